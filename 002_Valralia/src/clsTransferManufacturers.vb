@@ -1,0 +1,91 @@
+Imports RalleBex
+Imports IxraVel
+
+Partial Public MustInherit Class clsTransferManufacturers
+    Inherits clsUSTransfer
+
+    Public DatabaseManufacturerRecord As RalleBex.Tables.GenericTable
+    Protected MustOverride Function AddGenericItem(ByVal clManufacturer As RalleBex.Tables.GenericEntites.GEManufacturer) As Boolean
+    Public Sub New()
+        _Description = "Manufacturers"
+    End Sub
+    Public Overrides Function RunFunction(ByRef pwProgressWindow As RalleBex.ProgressWindow, ByRef FormProgressBar As System.Windows.Forms.ProgressBar, ByRef lblStatusLabel As System.Windows.Forms.ToolStripStatusLabel) As IxraVel.TransferStatus
+        Try
+
+            Dim Skipped As Integer = 0
+            Dim Succeeded As Integer = 0
+            Dim Failed As Integer = 0
+
+            Dim dtExceptions As DataTable
+
+            Dim MYOB As RalleBex.Common.clsMYOBConnection = New RalleBex.Common.clsMYOBConnection
+            Dim USData As RalleBex.Common.clsMYSQLNetConnection = New RalleBex.Common.clsMYSQLNetConnection
+
+
+            Dim rstMYOBManufacturer As ADODB.Recordset
+            Dim MYOBTable As RalleBex.Tables.CYMELIA.CustomList = New RalleBex.Tables.CYMELIA.CustomList
+            Dim ManufacturerID As Integer
+
+            Dim ManufacturerIDList As ArrayList
+
+
+            'get id
+            ManufacturerID = GetCustomListNumberID("Item Manufacturer")
+            If ManufacturerID > 0 Then
+
+                MYOB.BindDB(MYOBDB)
+                USData.BindDB(MYSQLDB)
+                DatabaseManufacturerRecord._ConnectedDatabase = MYSQLDB
+
+                dtExceptions = DatabaseManufacturerRecord.GetDataRecords("", "", True)
+
+                If bolGlobalCancel Then Exit Try
+
+                rstMYOBManufacturer = MYOBTable.GetRecords(RalleBex.Tables.CYMELIA.ListTypes.ItemManufacturers, CStr(ManufacturerID), "", False)
+                If rstMYOBManufacturer.EOF Then Exit Try
+
+                ManufacturerIDList = New ArrayList
+
+                ManufacturerIDList.Insert(0, "")
+
+                For Each r As DataRow In dtExceptions.Rows
+                    ManufacturerIDList.Add(r.Item("CustomListID").ToString)
+                    If bolGlobalCancel Then Exit Try
+                Next
+
+                FormProgressBar.Value = 0
+                FormProgressBar.Maximum = rstMYOBManufacturer.RecordCount
+                lblStatusLabel.Text = "Transferring Item Manufacturers " & FormProgressBar.Value & " of " & FormProgressBar.Maximum
+
+                Do While rstMYOBManufacturer.EOF = False
+
+                    If bolGlobalCancel Then Exit Try
+
+                    If ManufacturerIDList.IndexOf(rstMYOBManufacturer.Fields("CustomListID").Value.ToString.Trim) <= 0 Then
+                        If AddItem(rstMYOBManufacturer, MYSQLDB) Then
+                            Succeeded += 1
+                        Else
+                            Failed += 1
+                        End If
+                    Else
+                        Skipped += 1
+                    End If
+
+                    FormProgressBar.Increment(1)
+                    lblStatusLabel.Text = "Transferring Item Manufacturers " & FormProgressBar.Value & " of " & FormProgressBar.Maximum & " (Succeeded: " & Succeeded & ", Skipped: " & Skipped & ", Failed: " & Failed & ")"
+                    Application.DoEvents()
+
+                    rstMYOBManufacturer.MoveNext()
+
+                Loop
+
+            Else
+                _LogErrors.AddGenericError(Nothing, Me.GetType().Name, System.Reflection.MethodBase.GetCurrentMethod().Name, RalleBex.ErrorSeverity.Warning, "Unable to transfer manufacturers.  You haven't selected a custom list in MYOB for the manufacturers", "")
+            End If
+
+        Catch e As Exception
+            _LogErrors.AddGenericError(e, Me.GetType().Name, System.Reflection.MethodBase.GetCurrentMethod().Name, RalleBex.ErrorSeverity.Errors, "Unhandled Error", "")
+        End Try
+
+    End Function
+End Class

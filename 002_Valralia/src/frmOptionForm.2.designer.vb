@@ -1,0 +1,4 @@
+Partial Class frmOptionForm
+    Inherits System.Windows.Forms.Form
+
+End Class

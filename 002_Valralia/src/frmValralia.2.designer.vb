@@ -1,0 +1,4 @@
+Partial Class frmValralia
+    Inherits System.Windows.Forms.Form
+
+End Class

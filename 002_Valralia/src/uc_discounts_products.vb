@@ -1,0 +1,30 @@
+''' <summary>
+''' Maps the discount-to-product link table keyed on discount_product_id. CorrectItemIDs in
+''' uc_discounts truncates and refills it.
+''' </summary>
+Public Class uc_discounts_products
+    Inherits RalleBex.Tables.MYSQL_Table
+
+    Public Property discount_product_id As String
+    Public Property discount_id As String
+    Public Property product_id As String
+
+    Public Sub New()
+        MyBase.New("uc_discounts_products", "discount_product_id", "uc_discounts_products", Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' UserID is ignored, and no user field list is passed.
+    ''' </summary>
+    Public Overloads Sub Load(Optional ByVal RecordID As Double = 0, Optional UserID As String = "")
+        Dim AllUserFields As String() = Nothing
+
+        MyBase.Load(RecordID, AllUserFields)
+    End Sub
+
+    Public Function GetRecords() As ADODB.Recordset
+        Dim _SQL As String = "SELECT * FROM " & _INPUT_TABLE & " ORDER BY " & _INDEX_FIELD & ";"
+        Return GetRecordset(_SQL)
+    End Function
+
+End Class

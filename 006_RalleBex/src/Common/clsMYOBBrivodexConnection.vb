@@ -1,0 +1,8 @@
+Namespace Common
+''' <summary>
+''' Has no members, so nothing is bound through this type.
+''' </summary>
+Public Class clsMYOBBrivodexConnection
+
+End Class
+End Namespace

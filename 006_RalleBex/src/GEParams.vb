@@ -1,0 +1,352 @@
+Imports RalleBex.Tables.GenericEntites
+''' <summary>
+''' NetSuite account and token credentials, with a flag for sandbox mode.
+''' </summary>
+Public Class GENetsuiteParams
+    Inherits GEDBConnectionParams
+    Public Property AccountID As String
+    Public Property Email As String
+    Public Property auth_type As String
+    Public Property auth_consumer_key As String
+    Public Property auth_consumer_secret As String
+    Public Property auth_token_id As String
+    Public Property auth_token_secret As String
+    Public Property SandboxMode As Boolean
+End Class
+
+''' <summary>
+''' Xero client credentials plus a Windows Forms form, so this object holds a reference to a live
+''' form.
+''' </summary>
+Public Class GEXeroParams
+    Inherits GEDBConnectionParams
+    Public Property client_id As String
+    Public Property client_secret As String
+    Public Property AuthenticationForm As System.Windows.Forms.Form
+End Class
+
+Public Class GEWoocommerceParams
+    Inherits GEDBConnectionParams
+    Public Property API_URL As String
+    Public Property API_KEY As String
+    Public Property API_Secret As String
+    Public Property wp_api_url As String
+    Public Property wp_client_key As String
+    Public Property wp_client_secret As String
+    Public Property wp_oauth_token As String
+    Public Property wp_oauth_secret As String
+End Class
+
+''' <summary>
+''' This class and the Magento 2, Shopify and SPLynx classes below inherit geConnectionParams, so
+''' they also carry its URL, Username, Password, HTTPUsername and HTTPPassword fields.
+''' </summary>
+Public Class GEMagento1Params
+    Inherits geConnectionParams
+    ''' <summary>
+    ''' These sit beside the inherited HTTPUsername and HTTPPassword fields, so a caller can set
+    ''' either pair.
+    ''' </summary>
+    Public Property http_username As String
+    Public Property http_password As String
+End Class
+
+Public Class GEMagento2Params
+    Inherits geConnectionParams
+    Public Property token As String
+End Class
+
+Public Class GEShopifyParams
+    Inherits geConnectionParams
+    Public Property token As String
+    Public Property api_url As String
+    Public Property api_key As String
+    Public Property api_secret As String
+    Public Property redirect_url As String
+End Class
+
+Public Class GESPLynxParams
+    Inherits geConnectionParams
+    Public Property access_token As String
+    ''' <summary>
+    ''' Both expiration values are kept as strings and nothing in this class parses or checks them.
+    ''' </summary>
+    Public Property access_token_expiration As String
+    Public Property refresh_token As String
+    Public Property refresh_token_expiration As String
+    Public Property api_url As String
+    Public Property auth_type As String
+    Public Property login As String
+End Class
+''' <summary>
+''' Holds one version number and one task to run, together with the field, table or query that task
+''' needs.
+''' </summary>
+Public Class geVersionParams
+    Public Enum AvailableFunctions
+        AddField
+        RemoveField
+        InsertRecord
+        RemoveRecord
+        RunQuery
+    End Enum
+
+    Public Major As Double
+    Public Minor As Double
+    Public Build As Integer
+    Public Revision As Integer
+
+    Public FieldName As String
+    Public FieldType As String
+    Public TableName As String
+
+    Public FunctionToRun As AvailableFunctions
+    Public FullQuery As String
+    Readonly Property BuildString As Double
+        Get
+            Return (((Major * 1000 * 1000 * 1000) + (Minor * 1000 * 1000) + (Build * 1000)) + Revision)
+        End Get
+    End Property
+
+    ReadOnly Property FullVersion As String
+        Get
+            ' Major and Minor are Doubles, so a fractional value prints its decimal part and adds
+            ' an extra dot to the string.
+            Return Major & "." & Minor & "." & Build & "." & Revision
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Assigns all four parts without any check and always returns True.
+    ''' </summary>
+    Public Function SetVersion(dMajor As Double, dMinor As Double, iBuild As Integer, iRevision As Integer) As Boolean
+        Major = dMajor
+        Minor = dMinor
+        Build = iBuild
+        Revision = iRevision
+        Return True
+    End Function
+    ''' <summary>
+    ''' Overwrites all five task fields, so any argument left out resets its field to an empty
+    ''' string instead of keeping the earlier value.
+    ''' </summary>
+    Public Function SetTasks(oFunctionToRun As AvailableFunctions, Optional ByVal sFieldName As String = "", Optional ByVal sFieldType As String = "", Optional ByVal sTableName As String = "", Optional ByVal sQuery As String = "") As Boolean
+        FunctionToRun = oFunctionToRun
+        TableName = sTableName
+        FieldName = sFieldName
+        FieldType = sFieldType
+        FullQuery = sQuery
+        Return True
+    End Function
+
+End Class
+
+''' <summary>
+''' Plain public fields, not properties, holding the shop URL and both sets of credentials.
+''' </summary>
+Public Class geConnectionParams
+    Inherits RalleBex.GEParams
+    Public URL As String
+    Public Username As String
+    Public Password As String
+    Public HTTPUsername As String
+    Public HTTPPassword As String
+
+End Class
+
+Public Class GECustomerParams
+    Inherits GEParams
+    Public SyncAllCustomers As Integer
+    ''' <summary>
+    ''' False unless the caller asks for IDs only.
+    ''' </summary>
+    Public GetIDsOnly As Boolean = False
+End Class
+
+Public Class GEEmployeeParams
+    Inherits GEParams
+    Public GetIDsOnly As Boolean = False
+End Class
+
+Public Class GESupplierParams
+    Inherits GEParams
+    Public SyncAllSuppliers As Integer
+    Public GetIDsOnly As Boolean = False
+End Class
+
+Public Class GEDepartmentParams
+    Inherits GEParams
+    Public ExistingCategories As ExistingCategoryOptions?
+End Class
+
+Public Class GEItemParams
+    Inherits GEParams
+    ''' <summary>
+    ''' The nullable members keep "not given" apart from False or 0.
+    ''' </summary>
+    Public AttributeSetID As Integer?
+    Public Categories As List(Of GEDepartment)
+    Public Manufacturers As List(Of GEManufacturer)
+    Public DefaultLevel As String
+    Public DimensionsField As Integer?
+    Public ExistingCategories As String
+    Public FullImageHeight As Integer?
+    Public FullImageWidth As Integer?
+    ''' <summary>
+    ''' Group pricing and pricing in general are on by default; store pricing, image resizing and
+    ''' quantity breaks are off.
+    ''' </summary>
+    Public GroupPricing As Boolean = True
+    Public IncTax As Boolean?
+    Public ParentSkuField As Integer?
+    ''' <summary>
+    ''' Declared with no type, so it is Object and accepts any value.
+    ''' </summary>
+    Public PriceLevel
+    Public PricingByStore As Boolean = False
+    Public MarginListID As Integer?
+    Public MYOFile As String
+    Public NewRecord As Boolean?
+    Public RemotePath As String
+    Public RemoteBasePath As String
+    Public ResizeImage As Boolean = False
+    Public SpecialLevel As String
+    Public TaxRate As Double?
+    Public ThumbnailImageHeight As Integer?
+    Public ThumbnailImageWidth As Integer?
+    Public TransferImages As Boolean?
+    Public UpdateCategoriesOnExisting As Boolean?
+    Public UpdateDescriptionOnExisting As Boolean?
+    Public UpdateDisabled As Boolean?
+    Public UpdateNamesOnExisting As Boolean?
+    Public UploadThumbnail As Boolean?
+    Public WebsiteIDs As String
+    Public WeightField As Integer?
+    ''' <summary>
+    ''' Holds a single ItemPrice value rather than a list.
+    ''' </summary>
+    Public PricingMatrix As Tables.CYMELIA_Brivodex.ItemPrice
+    Public LastSuccessfulSync As Date?
+    Public IncludePricing As Boolean = True
+    Public qty_breaks_are_variations As Boolean = False
+    Public qty_stock_on_hand As QuantityStockOnHandOptions?
+
+End Class
+
+Public Class GEJobParams
+    Inherits GEParams
+    'Not needed for now, placeholder
+End Class
+
+Public Class GEManufacturerParams
+    Inherits GEParams
+    Public ExistingManufacturers As ExistingCategoryOptions?
+End Class
+
+Public Class GEPaymentParams
+    Inherits GEParams
+    Public GetIDsOnly As Boolean = False
+    ''' <summary>
+    ''' Either end of the date range can be left as Nothing.
+    ''' </summary>
+    Public EndDate As Date?
+    Public StartDate As Date?
+End Class
+
+Public Class GESaleParams
+    Inherits GEParams
+    Public AdjustTimezone As Boolean?
+    Public BaseItemPrices As BaseItemPriceOptions
+    Public CouponItem As String
+    Public OrderID As String
+    Public CashCustomer As GEAccountingSystem.CashCustomerOption
+    Public CashCustomerID As String
+    Public CurrencyCode As String
+    Public CustomerPONumber As String
+    Public CustomerTaxCode As String
+    Public CustEmailValues As Dictionary(Of String, String)
+    Public CustIDValues As Dictionary(Of String, String)
+    Public DefaultTaxCode As String
+    Public DefaultLocation As String
+    Public ExportTaxCode As String
+    Public ForceRefresh As Boolean?
+    Public FeeItem As String
+    Public FilterSaleTypes As FilterSaleTypes
+    Public FreightAsItem As Boolean?
+    Public FreightItem As String
+    Public FreightIncludesTax As Boolean?
+    Public ImportPayments As ImportPaymentOptions
+    Public ImportTaxInclusive As Boolean?
+    Public InvoiceNumberSource As InvoiceNumberSources
+    Public JobID As String
+    Public LocationList As Dictionary(Of String, Tables.CYMELIA.Location)
+    Public LoadFullRecord As Boolean?
+    Public OrderPONum As OrderPONumberOptions
+    Public MatchEmail As Boolean?
+    ''' <summary>
+    ''' ArrayList is untyped, so nothing here checks what kind of payment entries it holds.
+    ''' </summary>
+    Public PaymentMethods As ArrayList
+    Public ReorderInvoiceLines As InvoiceLineOrder
+    Public ReferralSource As String
+    Public SalesPerson As GEAccountingSystem.SalesPerson
+    Public SaleType As String
+    Public ShipVia As String
+    Public SkuList As Dictionary(Of String, String)
+    Public Surcharge As Boolean?
+    Public SurchargeItems As Dictionary(Of String, GEItem)
+    Public SaleItemDescription As Integer?
+    Public UseVAT As Boolean?
+    Public UseVariations As Boolean?
+    Public WebsiteIDs As Dictionary(Of String, String)
+End Class
+
+''' <summary>
+''' Mirrors GESaleParams with supplier names in place of customer names.
+''' </summary>
+Public Class GEPurchaseParams
+    Inherits GEParams
+    Public AdjustTimezone As Boolean?
+    Public BaseItemPrices As BaseItemPriceOptions
+    Public CouponItem As String
+    Public OrderID As String
+    ''' <summary>
+    ''' Reuses the customer cash option enum for suppliers.
+    ''' </summary>
+    Public CashSupplier As GEAccountingSystem.CashCustomerOption
+    Public CashSupplierID As String
+    Public SupplierInvNumber As String
+    Public SupplierTaxCode As String
+    Public SupplierEmailValues As Dictionary(Of String, String)
+    Public SupplierIDValues As Dictionary(Of String, String)
+    Public DefaultTaxCode As String
+    Public DefaultLocation As String
+    Public ImportTaxCode As String
+    Public ForceRefresh As Boolean?
+    Public FeeItem As String
+    Public FilterPurchaseTypes As FilterPurchaseTypes
+    Public FreightAsItem As Boolean?
+    Public FreightItem As String
+    Public FreightIncludesTax As Boolean?
+    Public ImportPayments As ImportPaymentOptions
+    Public ImportTaxInclusive As Boolean?
+    Public InvoiceNumberSource As PurchaseNumberSources
+    Public JobID As String
+    Public OrderPONum As OrderPONumberOptions
+    Public MatchEmail As Boolean?
+    Public PaymentMethods As ArrayList
+    Public ReorderInvoiceLines As PurchaseLineOrder
+    Public SalesPerson As GEAccountingSystem.SalesPerson
+    Public PurchaseType As String
+    Public ShipVia As String
+    Public SkuList As Dictionary(Of String, String)
+    Public Surcharge As Boolean?
+    Public SurchargeItems As Dictionary(Of String, GEItem)
+    Public UseVAT As Boolean?
+    Public WebsiteIDs As Dictionary(Of String, String)
+End Class
+
+Public Class GETaxParams
+    Inherits GEParams
+    'Not needed for now, placeholder
+End Class

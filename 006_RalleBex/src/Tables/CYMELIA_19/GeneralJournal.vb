@@ -1,0 +1,34 @@
+Imports System.Windows.Forms
+Imports RalleBex.Common.DatabaseFunctions
+
+Namespace Tables.CYMELIA_19 
+
+Public Class GeneralJournal
+    Inherits CYMELIA.GeneralJournal
+
+    Sub New()
+        ' Journals write to the same import table as their lines.
+        MyBase.New("MYOB.GeneralJournals", "GeneralJournalNumber", "Myob.Import_General_Journals")
+
+    End Sub
+
+    Public Overrides Function GetRecords(Optional ByVal strCriteria As String = "", Optional ByVal Ordering As String = "", Optional ByVal MakeSafe As Boolean = True) As ADODB.Recordset
+        ' This always reads every journal in GeneralJournalNumber order; the arguments are not
+        ' passed on.
+        Return GetMYOBRecordset(getQuery(, , True), Common._CONST.TYPE.ForwardOnly)
+
+    End Function
+
+    Public Overrides Function getQuery(Optional ByVal strCriteria As String = "", Optional ByVal Ordering As String = "", Optional ByVal MakeSafe As Boolean = True) As String
+        Try
+            If Ordering = "" Then Ordering = "ORDER BY " & SafeName(_INDEX_FIELD)
+            ' The table name is fixed here, and the criteria must be empty or start with WHERE.
+            getQuery = "SELECT * FROM MYOB.GeneralJournals " & strCriteria & " " & Ordering & ";"
+        Catch ex As Exception
+            getQuery = ""
+        End Try
+    End Function
+
+End Class
+
+End Namespace

@@ -1,0 +1,179 @@
+Imports USD.NetSuite
+Imports System.Windows.Forms.VisualStyles.VisualStyleElement
+Imports RalleBex.Tables.NetsuiteTables
+Namespace Tables.GenericEntites.Netsuite
+Partial Public Class NetsuiteAccountingSystem
+    Inherits GEAccountingSystem
+    Protected clDepartments As List(Of GEDepartment)
+    Protected clTaxCodes As List(Of GETax)
+
+
+    Public Sub New()
+        MyBase.New()
+        MyBase._AccountingName = "Netsuite"
+        MyBase._AccountingSystemID = AccountingSystemType.Netsuite
+        MyBase._Logo = My.Resources.Resources.accounting_netsuite
+    End Sub
+
+    ''' <summary>
+    ''' Returns website categories as departments. The result is Nothing when the search returns
+    ''' Nothing or anything throws, and may be an empty list otherwise.
+    ''' </summary>
+    Public Overrides Function GetDepartments(oParams As GEParams) As List(Of GEDepartment)
+        Try
+            Dim clWebsiteCategories As New List(Of GEDepartment)
+            Dim clCustomRecords As List(Of com.netsuite.webservices.CustomRecord)
+            Dim itmType As New RalleBex.Tables.NetsuiteTables.NetsuiteWebsiteCategory
+            Dim siWebStoreOnly As com.netsuite.webservices.SearchBooleanCustomField
+
+            itmType._NetSuiteConnection = (Me._ConnectedDatabase)._NetsuiteConnection
+            Dim crCustomRecordSearch As New com.netsuite.webservices.CustomRecordSearchBasic
+            crCustomRecordSearch.isInactive = New com.netsuite.webservices.SearchBooleanField
+            crCustomRecordSearch.isInactive.searchValue = False
+            crCustomRecordSearch.isInactive.searchValueSpecified = True
+            siWebStoreOnly = New com.netsuite.webservices.SearchBooleanCustomField
+            ' Only active custom records whose custrecord_wc_modified flag is True are returned.
+            siWebStoreOnly.scriptId = "custrecord_wc_modified"
+            siWebStoreOnly.searchValueSpecified = True
+            siWebStoreOnly.searchValue = True
+
+            crCustomRecordSearch.customFieldList = {siWebStoreOnly}
+            ' Narrows the search to the category given in oParams.ItemCategory.
+            itmType.custrecord_wc_internal_id = oParams.ItemCategory
+            clCustomRecords = itmType.getWebsiteCategoryItems(crCustomRecordSearch, False)
+
+            If IsNothing(clCustomRecords) = False Then
+                For Each clSearchItem In clCustomRecords
+                    Dim oCategory = New GEDepartment
+                    oCategory.internalIdField = clSearchItem.internalId
+                    oCategory.externalIdField = clSearchItem.externalId
+                    oCategory.displayNameField = clSearchItem.name
+                    oCategory.modifiedDateField = clSearchItem.lastModified
+                    oCategory.createdDateField = clSearchItem.created
+                    ' NetSuite stores inactivity, so the flag is inverted into isActiveField.
+                    oCategory.isActiveField = (clSearchItem.isInactive = False)
+                    clWebsiteCategories.Add(oCategory)
+                Next
+
+                Return clWebsiteCategories
+            Else
+                Return Nothing
+            End If
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+
+    Public Overrides Function getAccountingSalesCriteria(dEarliestDate As Date) As List(Of String)
+        ' Always returns an empty list, so callers get no extra sales criteria.
+        Dim clCriteriaList As New List(Of String)
+        Return clCriteriaList
+    End Function
+
+    Public Overrides Function GetPayments(oParams As GEPaymentParams) As List(Of GEPayment)
+        Return New List(Of GEPayment)
+    End Function
+
+    ''' <summary>
+    ''' Returns every tax code from getItems with its rate as a Double. The result is Nothing on
+    ''' failure.
+    ''' </summary>
+    Public Overrides Function GetTaxCodes(oParams As GETaxParams) As List(Of GETax)
+        Try
+            Dim clTaxes As New List(Of GETax)
+            Dim clSearchResults As New List(Of com.netsuite.webservices.SalesTaxItem)
+            Dim clSalesTaxItem As New NetsuiteSalesTaxCode
+            clSalesTaxItem._NetSuiteConnection = Me._ConnectedDatabase._NetsuiteConnection
+
+            Dim stSaiesTaxSearch As New com.netsuite.webservices.TaxGroupSearchBasic
+            stSaiesTaxSearch.isInactive = New com.netsuite.webservices.SearchBooleanField
+            stSaiesTaxSearch.isInactive.searchValue = False
+            stSaiesTaxSearch.isInactive.searchValueSpecified = True
+
+            clSearchResults = clSalesTaxItem.getItems({}, True)
+
+            If IsNothing(clSearchResults) = False Then
+                For Each clSearchItem In clSearchResults
+                    Dim oTax = New GETax
+                    oTax.internalIdField = clSearchItem.internalId
+                    oTax.externalIdField = clSearchItem.externalId
+                    oTax.tax_name = clSearchItem.name
+                    oTax.tax_percentage_rate = New Nullable(Of Double)(CType(clSearchItem.rate, Double))
+                    clTaxes.Add(oTax)
+                Next
+
+                Return clTaxes
+            Else
+                Return Nothing
+            End If
+
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+
+    Public Overrides Function GetSales(oParams As GESaleParams) As List(Of GESale)
+        Try
+            Dim NetSuiteSale As New Tables.NetsuiteTables.NetsuiteSale
+            NetSuiteSale._NetSuiteConnection = _ConnectedDatabase._NetsuiteConnection
+
+            Dim clSavedSearch As New com.netsuite.webservices.TransactionSearchAdvanced
+            ' The sales come from a saved search in NetSuite, so its filters decide which sales
+            ' are read.
+            clSavedSearch.savedSearchId = oParams.SearchID.Value
+
+            Return NetSuiteSale.getSalesFromSavedSearch(clSavedSearch)
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Returns False only when there is no connection or something throws. An empty result still
+    ''' returns True and leaves _TaxCodeList as it was.
+    ''' </summary>
+    Protected Overrides Function LoadTaxRates(oParams As GESaleParams) As Boolean
+        Try
+            If IsNothing(_ConnectedDatabase) = False Then
+                If IsNothing(oParams.DefaultTaxCode) = False Then
+                    Dim strDefaultTaxCodeID = oParams.DefaultTaxCode
+                End If
+
+                Dim taxResults As New List(Of GETax)
+                Dim clSearchResults As New List(Of com.netsuite.webservices.SalesTaxItem)
+                Dim itmSalesTaxCode As New RalleBex.Tables.NetsuiteTables.NetsuiteSalesTaxCode
+
+                itmSalesTaxCode._NetSuiteConnection = _ConnectedDatabase._NetsuiteConnection
+                Dim stSaiesTaxSearch As New com.netsuite.webservices.TaxGroupSearchBasic
+                stSaiesTaxSearch.isInactive = New com.netsuite.webservices.SearchBooleanField
+                stSaiesTaxSearch.isInactive.searchValue = False
+                stSaiesTaxSearch.isInactive.searchValueSpecified = True
+
+                clSearchResults = itmSalesTaxCode.getItems({}, True)
+
+                If clSearchResults.Count > 0 Then
+                    _TaxCodeList = New Dictionary(Of String, Double)
+                    For Each oTaxCode In clSearchResults
+                        ' Keys are display names. Two codes with the same display name make Add
+                        ' throw, which returns False with the list only partly filled.
+                        _TaxCodeList.Add(oTaxCode.displayName, oTaxCode.rate)
+                        Application.DoEvents()
+                    Next
+                End If
+            Else
+                Return False
+            End If
+
+            Return True
+
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    Public Overrides Function setPricingLevels(oParams As GEParams) As Boolean
+        ' Always reports success without changing any price levels.
+        Return True
+    End Function
+End Class
+End Namespace

@@ -1,0 +1,77 @@
+Namespace Tables.GenericEntites.Netsuite
+Partial Class NetsuiteOptions
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents grpPanel1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents application_id As System.Windows.Forms.TextBox
+    Friend WithEvents labmyob_exe As System.Windows.Forms.Label
+    Friend WithEvents account_id As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblConnection As System.Windows.Forms.Label
+    Friend WithEvents grpPanel2 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblGeneral As System.Windows.Forms.Label
+    Friend WithEvents id_header As System.Windows.Forms.ComboBox
+    Friend WithEvents Label48 As System.Windows.Forms.Label
+    Friend WithEvents grpPanel5 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label67 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents grpPanel6 As System.Windows.Forms.GroupBox
+    Friend WithEvents labsale_status As System.Windows.Forms.Label
+    Friend WithEvents lblCustomers As System.Windows.Forms.Label
+    Friend WithEvents labcategory_text As System.Windows.Forms.Label
+    Friend WithEvents lblSales As System.Windows.Forms.Label
+    Friend WithEvents grpPanel3 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblDepartments As System.Windows.Forms.Label
+    Friend WithEvents lblExistingDepartments As System.Windows.Forms.Label
+    Friend WithEvents grpPanel4 As System.Windows.Forms.GroupBox
+    Friend WithEvents lblItems As System.Windows.Forms.Label
+    Friend WithEvents Label62 As System.Windows.Forms.Label
+    Friend WithEvents Label59 As System.Windows.Forms.Label
+    Friend WithEvents btnOK As System.Windows.Forms.Button
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents lblTitle As System.Windows.Forms.Label
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents labupdate_email As System.Windows.Forms.Label
+    Friend WithEvents lblEmail As System.Windows.Forms.Label
+    Friend WithEvents password As System.Windows.Forms.TextBox
+    Friend WithEvents lblPassword As System.Windows.Forms.Label
+    Friend WithEvents email As System.Windows.Forms.TextBox
+    Friend WithEvents auth_token_secret As System.Windows.Forms.TextBox
+    Friend WithEvents auth_token_id As System.Windows.Forms.TextBox
+    Friend WithEvents auth_consumer_secret As System.Windows.Forms.TextBox
+    Friend WithEvents auth_consumer_key As System.Windows.Forms.TextBox
+    Friend WithEvents lblTokenSecret As System.Windows.Forms.Label
+    Friend WithEvents lblTokenID As System.Windows.Forms.Label
+    Friend WithEvents lblConsumerSecret As System.Windows.Forms.Label
+    Friend WithEvents lblConsumerKey As System.Windows.Forms.Label
+    Friend WithEvents auth_type As System.Windows.Forms.ComboBox
+    Friend WithEvents customer_saved_search_id As System.Windows.Forms.ComboBox
+    Friend WithEvents communication As System.Windows.Forms.ComboBox
+    Friend WithEvents tax_code_id As System.Windows.Forms.ComboBox
+    Friend WithEvents create_contact As System.Windows.Forms.ComboBox
+    Friend WithEvents inventory_transfer_search_id As System.Windows.Forms.ComboBox
+    Friend WithEvents serial_location_search_id As System.Windows.Forms.ComboBox
+    Friend WithEvents addon_saved_search_id As System.Windows.Forms.ComboBox
+    Friend WithEvents special_qty_schedule As System.Windows.Forms.TextBox
+    Friend WithEvents receipt_saved_search As System.Windows.Forms.ComboBox
+    Friend WithEvents website_description_field_id As System.Windows.Forms.TextBox
+    Friend WithEvents warranty_threshold As System.Windows.Forms.TextBox
+    Friend WithEvents warranty_rounding As System.Windows.Forms.ComboBox
+    Friend WithEvents Label129 As System.Windows.Forms.Label
+    Friend WithEvents Label127 As System.Windows.Forms.Label
+    Friend WithEvents Label121 As System.Windows.Forms.Label
+    Friend WithEvents Label116 As System.Windows.Forms.Label
+    Friend WithEvents Label114 As System.Windows.Forms.Label
+    Friend WithEvents Label103 As System.Windows.Forms.Label
+    Friend WithEvents Label100 As System.Windows.Forms.Label
+    Friend WithEvents Label128 As System.Windows.Forms.Label
+    Friend WithEvents Label126 As System.Windows.Forms.Label
+    Friend WithEvents Label113 As System.Windows.Forms.Label
+    Friend WithEvents Label111 As System.Windows.Forms.Label
+    Friend WithEvents Label107 As System.Windows.Forms.Label
+    Friend WithEvents Label105 As System.Windows.Forms.Label
+End Class
+End Namespace

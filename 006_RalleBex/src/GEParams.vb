@@ -1,5 +1,190 @@
 Imports RalleBex.Tables.GenericEntites
 ''' <summary>
+''' Base of every parameter class: the search criteria, with the forms the back ends want them in
+''' (SQL, MYOB OData and JSON filters), and the settings that the sync steps hand to the tables.
+''' </summary>
+Public Class GEParams
+    Public Enum enumInvoiceNumberSource
+        InvoiceNumber
+        SupplierInvoiceNumber
+    End Enum
+
+    Public Criteria As New List(Of String)
+    Public Ordering As String
+    Public MakeSafe As Boolean = True
+    Public Header As String
+    Public DynamicHeaders As Boolean
+    Public SearchID As Integer?
+    Public MaximumRecords As Integer?
+    Public SaleStatus As String
+    Public Profile As String
+    Public ProgramDataPath As String
+    Public TempPath As String
+    Public WebImagePath As String
+    Public ItemCategory As String
+    Public CategoryListID As Integer?
+    Public CategoryIDField As Integer?
+    Public ManufacturerListID As Integer?
+    Public ItemManufacturer As String
+    Public CompanyAttnLine As String
+    Public CountryOnInvoice As String
+    Public VendorCountry As String
+    Public PostcodeLocation As clPostcodeLocation
+
+    ''' <summary>
+    ''' The criteria joined with AND behind a WHERE, or "" when there are none.
+    ''' </summary>
+    Public Function getSQLCriteria() As String
+        If IsNothing(Criteria) OrElse Criteria.Count = 0 Then Return ""
+        Return "WHERE " & String.Join(" AND ", Criteria)
+    End Function
+
+    ''' <summary>
+    ''' The criteria joined with "and", as the body of an OData $filter.
+    ''' </summary>
+    Public Function GetJsonCriteria() As String
+        If IsNothing(Criteria) OrElse Criteria.Count = 0 Then Return ""
+        Return String.Join(" and ", Criteria)
+    End Function
+
+    ''' <summary>
+    ''' The criteria as the query string of a MYOB request ("?$filter=..."), or "" when there are none.
+    ''' </summary>
+    Public Function GetBrivodexCriteria() As String
+        Dim sFilter As String = GetJsonCriteria()
+        If sFilter = "" Then Return ""
+        Return "?$filter=" & sFilter
+    End Function
+End Class
+
+''' <summary>
+''' Base of the connection parameters: the login and the connection string built from the rest.
+''' </summary>
+Public Class GEDBConnectionParams
+    Inherits GEParams
+    Public Username As String
+    Public Password As String
+
+    Public Overridable ReadOnly Property ConnectionString As String
+        Get
+            Return ""
+        End Get
+    End Property
+End Class
+
+''' <summary>
+''' A MySQL server, reached through MySql.Data.
+''' </summary>
+Public Class GEMysqlParams
+    Inherits GEDBConnectionParams
+    Public Server As String
+    Public Port As String
+    Public Database As String
+    Public Driver As String
+    Public SSLConnect As String
+    Public PFXCertificate As String
+
+    Public Overrides ReadOnly Property ConnectionString As String
+        Get
+            Dim sConnection As String = "Server=" & Server & ";Database=" & Database & ";Uid=" & Username & ";Pwd=" & Password & ";Allow Zero Datetime=True;"
+            If Trim(Port & "") <> "" Then sConnection &= "Port=" & Port & ";"
+            If LCase(Trim(SSLConnect & "")) = "true" Or Trim(SSLConnect & "") = "1" Then
+                sConnection &= "SslMode=Required;"
+                If Trim(PFXCertificate & "") <> "" Then sConnection &= "CertificateFile=" & PFXCertificate & ";"
+            Else
+                sConnection &= "SslMode=None;"
+            End If
+            Return sConnection
+        End Get
+    End Property
+End Class
+
+''' <summary>
+''' An Access database file.
+''' </summary>
+Public Class GEAccessConnectionParams
+    Inherits GEDBConnectionParams
+    Public MDBFile As String
+
+    Public Overrides ReadOnly Property ConnectionString As String
+        Get
+            Return "Driver={Microsoft Access Driver (*.mdb)};Dbq=" & MDBFile & ";Uid=" & Username & ";Pwd=" & Password & ";"
+        End Get
+    End Property
+End Class
+
+''' <summary>
+''' A MYOB AccountRight 19 company file, reached through its ODBC driver.
+''' </summary>
+Public Class GEMYOB19Params
+    Inherits GEDBConnectionParams
+    Public Location As String
+    Public EXELocation As String
+    Public Driver As String
+
+    Public Overrides ReadOnly Property ConnectionString As String
+        Get
+            Return "Driver={" & Driver & "}" _
+                & ";Database=" & Location _
+                & ";TYPE=MYOB" _
+                & ";UID=" & Username _
+                & ";PWD=" & Password _
+                & ";KEY=YOUR_MYOB_ODBC_KEY" _
+                & ";ACCESS_TYPE=READ_WRITE" _
+                & ";HOST_EXE_PATH=" & EXELocation _
+                & ";IDENTIFY_BY=RECORD_ID" _
+                & ";DRIVER_COMPLETION=DRIVER_PROMPT" _
+                & ";SQL_LOGIN_TIMEOUT=30" _
+                & ";SUPPRESS_WARNINGS=TRUE" _
+                & ";NETWORK_PROTOCOL=TCPIP;"
+        End Get
+    End Property
+End Class
+
+''' <summary>
+''' A MYOB AccountRight Live company file: the server (localhost or the cloud), the file, the
+''' company file login and the my.MYOB login for the OAuth tokens.
+''' </summary>
+Public Class GEMYOBBrivodexParams
+    Inherits GEDBConnectionParams
+    Public Server As String
+    Public DataLocations As String
+    Public brivodex_data_file As String
+    Public mymyob_username As String
+    Public mymyob_password As String
+    Public AuthorizationCode As String
+End Class
+
+''' <summary>
+''' A Microsoft SQL Server database.
+''' </summary>
+Public Class GEMSSQLConnectionParams
+    Inherits GEDBConnectionParams
+    Public Server As String
+    Public Database As String
+
+    Public Overrides ReadOnly Property ConnectionString As String
+        Get
+            Return "Provider=SQLOLEDB;Data Source=" & Server & ";Initial Catalog=" & Database & ";User ID=" & Username & ";Password=" & Password & ";"
+        End Get
+    End Property
+End Class
+
+''' <summary>
+''' A folder of CSV files, read as a text database.
+''' </summary>
+Public Class GECSVConnectionParams
+    Inherits GEDBConnectionParams
+    Public Folder As String
+
+    Public Overrides ReadOnly Property ConnectionString As String
+        Get
+            Return "Driver={Microsoft Text Driver (*.txt; *.csv)};Dbq=" & Folder & ";Extensions=asc,csv,tab,txt;"
+        End Get
+    End Property
+End Class
+
+''' <summary>
 ''' NetSuite account and token credentials, with a flag for sandbox mode.
 ''' </summary>
 Public Class GENetsuiteParams
@@ -35,6 +220,8 @@ Public Class GEWoocommerceParams
     Public Property wp_client_secret As String
     Public Property wp_oauth_token As String
     Public Property wp_oauth_secret As String
+    Public Property HTTPUsername As String
+    Public Property HTTPPassword As String
 End Class
 
 ''' <summary>
@@ -230,6 +417,7 @@ Public Class GEItemParams
     Public IncludePricing As Boolean = True
     Public qty_breaks_are_variations As Boolean = False
     Public qty_stock_on_hand As QuantityStockOnHandOptions?
+    Public FtpControl As clsFTP
 
 End Class
 
@@ -330,7 +518,7 @@ Public Class GEPurchaseParams
     Public FreightIncludesTax As Boolean?
     Public ImportPayments As ImportPaymentOptions
     Public ImportTaxInclusive As Boolean?
-    Public InvoiceNumberSource As PurchaseNumberSources
+    Public InvoiceNumberSource As enumInvoiceNumberSource
     Public JobID As String
     Public OrderPONum As OrderPONumberOptions
     Public MatchEmail As Boolean?

@@ -2,7 +2,7 @@ Imports ADODB
 Imports PrisaVel.PrisaVel
 Imports RalleBex.Common
 
-Namespace Tables.MYOB
+Namespace Tables.CYMELIA
     Public MustInherit Class MYOB_Table
         Inherits GenericTable
 
@@ -53,11 +53,27 @@ Namespace Tables.MYOB
 
         Sub New(strINPUT_TABLE As String, Optional strINDEX_FIELD As String = "id", Optional strOUTPUT_TABLE As String = "", Optional ByVal BaseClass As Object = Nothing)
             MyBase.New(strINPUT_TABLE, strINDEX_FIELD, strOUTPUT_TABLE, BaseClass)
-            ' Field names are wrapped in square brackets. With the default index field "id", the
-            ' default ordering reads ORDER BY [id].
-            _FIELD_HEADER_START = "["
-            _FIELD_HEADER_END = "]"
         End Sub
+
+        ' Field names are wrapped in square brackets. With the default index field "id", the
+        ' default ordering reads ORDER BY [id].
+        Protected Overrides ReadOnly Property _FIELD_HEADER_START As String
+            Get
+                Return "["
+            End Get
+        End Property
+
+        Protected Overrides ReadOnly Property _FIELD_HEADER_END As String
+            Get
+                Return "]"
+            End Get
+        End Property
+
+        Protected Overrides ReadOnly Property DELETE_SYNTAX As String
+            Get
+                Return "DELETE "
+            End Get
+        End Property
 
         Public Overrides Function Load(strIndex As String, Optional ExtraParams() As String = Nothing) As Boolean
 
@@ -112,7 +128,7 @@ Namespace Tables.MYOB
                 ' output table has, and the values are then built from that trimmed list, so names
                 ' and values keep the same order and count. The trim stays on this instance for
                 ' later calls.
-                ValidateOutputFields(SaveParent)
+                ValidateOutputFields(SaveParent, False)
                 UpdateFieldValues()
                 Dim ReturnValue = ExecuteMYOBSQL("INSERT INTO " & _OUTPUT_TABLE & " (" & _FIELD_NAMES & ")" & " VALUES " & "(" & _FIELD_VALUES & ");", bolUpdateDuplicates)
                 ' The query log is written only when one has been set.
@@ -230,7 +246,7 @@ Namespace Tables.MYOB
             End Try
         End Function
 
-        Protected Overrides Function ValidateOutputFields(ByVal SaveParent As Boolean) As Boolean
+        Protected Overrides Function ValidateOutputFields(ByVal SaveParent As Boolean, bUpdate As Boolean) As Boolean
             Try
                 Dim strSQL As String
                 Dim tblName As String = _OUTPUT_TABLE

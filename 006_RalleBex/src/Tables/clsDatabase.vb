@@ -82,6 +82,13 @@ Namespace Tables
 
 		Public MustOverride Function Reconnect() As Boolean
 
+		''' <summary>
+		''' Connects with the settings this connection already holds.
+		''' </summary>
+		Public Overridable Function Connect() As Boolean
+			Return Reconnect()
+		End Function
+
 		Public Sub New()
 			clEncryption.RegistryKey = RegistryKey
 		End Sub

@@ -79,6 +79,21 @@ Public Class clsMYOBDatabase
     End Function
 
     ''' <summary>
+    ''' The settings come from the profile's registry section, so the parameters are not read.
+    ''' </summary>
+    Public Overrides Function NewConnect(ByVal ConnectionParams As GEParams) As Boolean
+        Return Connect()
+    End Function
+
+    Public Overrides Function Reconnect() As Boolean
+        Return Connect()
+    End Function
+
+    Public Overrides Function GetFieldValue(ByVal sTable As String, ByVal sSearchField As String, ByVal sReturnField As String, ByVal sSearchValue As String) As String
+        Return GetMyobFieldValue(sTable, sSearchField, sReturnField, sSearchValue)
+    End Function
+
+    ''' <summary>
     ''' The log is closed before the base class drops the connection.
     ''' </summary>
     Public Overrides Function Disconnect() As Boolean

@@ -75,6 +75,18 @@ Public Class clsXeroDatabase
         Return True
     End Function
 
+    Public Overrides Function NewConnect(ByVal ConnectionParams As GEParams) As Boolean
+        Return Connect()
+    End Function
+
+    Public Overrides Function Reconnect() As Boolean
+        Return Connect()
+    End Function
+
+    Public Overrides Function GetFieldValue(ByVal sTable As String, ByVal sSearchField As String, ByVal sReturnField As String, ByVal sSearchValue As String) As String
+        Throw New NotImplementedException
+    End Function
+
     Public Sub New()
 
     End Sub

@@ -13,6 +13,15 @@ Public MustInherit Class GEAccountingSystem
         AccountrightBrivodex
         Netsuite
         Xero
+        ' The other names the program gives the two MYOB systems.
+        MYOB19 = AccountrightClassic
+        MYOB_19 = AccountrightClassic
+        MYOBClassic = AccountrightClassic
+        MYOB = AccountrightClassic
+        Legacy = AccountrightClassic
+        MYOBBrivodex = AccountrightBrivodex
+        Brivodex = AccountrightBrivodex
+        MYOB_ASIA = AccountrightBrivodex
     End Enum
 
     Public Enum CashCustomerOption

@@ -29,6 +29,25 @@ Public Class GeneralJournal
         End Try
     End Function
 
+    ''' <summary>
+    ''' The journal lines matching the criteria, each bound from its row.
+    ''' </summary>
+    Public Overrides Function getJournals(oParams As GEParams) As List(Of CYMELIA.GeneralJournalLine)
+        Try
+            Dim oLines As New List(Of CYMELIA.GeneralJournalLine)
+            Dim rs As ADODB.Recordset = GetMYOBRecordset(New GeneralJournalLine().getQuery(oParams.getSQLCriteria, oParams.Ordering), Common._CONST.TYPE.ForwardOnly)
+            Do While Not rs.EOF
+                Dim oLine As New GeneralJournalLine
+                oLine.Bind(rs)
+                oLines.Add(oLine)
+                rs.MoveNext()
+            Loop
+            Return oLines
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+
 End Class
 
 End Namespace

@@ -56,6 +56,30 @@ Namespace Tables.CYMELIA_19
             End Try
         End Function
 
+        ''' <summary>
+        ''' The service sales matching the criteria, headers only; Nothing on failure.
+        ''' </summary>
+        Public Overrides Function getGenericSales(oParams As GESaleParams) As List(Of GESale)
+            Try
+                Dim rst As ADODB.Recordset = GetRecords(oParams.getSQLCriteria, oParams.Ordering, oParams.MakeSafe)
+                Dim RecordList As New List(Of GESale)
+                Do While Not rst.EOF
+                    Dim r As New GEMYOB19Sale
+                    If r.LoadRecordset(rst) Then
+                        If oParams.InvoiceNumberSource = InvoiceNumberSources.Accounting Then
+                            r.external_id = r.cust_po_number
+                        Else
+                            r.external_id = r.document_number
+                        End If
+                        RecordList.Add(r)
+                    End If
+                    rst.MoveNext()
+                Loop
+                Return RecordList
+            Catch ex As Exception
+                Return Nothing
+            End Try
+        End Function
 
     End Class
 

@@ -70,7 +70,7 @@ Namespace Tables.CYMELIA_19
             Return Nothing
         End Function
 
-        Public Overrides Function GetGenericItems(oParams As Tables.GenericEntites.GEItemParams) As List(Of Tables.GenericEntites.GEItem)
+        Public Overrides Function GetGenericItems(oParams As GEItemParams) As List(Of Tables.GenericEntites.GEItem)
             Try
                 Dim strCriteria As String = oParams.getSQLCriteria
                 Dim arrItems As New List(Of Tables.GenericEntites.GEItem)

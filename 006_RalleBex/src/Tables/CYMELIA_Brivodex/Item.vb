@@ -1348,5 +1348,24 @@ Again:
     End Function
 
 
+    ' The SQL-side members of the item base; the AccountRight SDK offers no counterpart here.
+    Public Overrides Function DeactivateItems(varItemList As ArrayList) As Boolean
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function GetBasicRecords(Optional ByVal strCriteria As String = "", Optional Ordering As String = "", Optional MakeSafe As Boolean = True) As ADODB.Recordset
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function getNonSellableItemLocationQuantities() As Specialized.NameValueCollection
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function GetRecordsWithPricingLevels(Optional strCriteria As String = "") As MYOBPricingItems()
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function getReorderInfo(ByRef pbProgressBar As ProgressBar, Optional sCriteria As String = "", Optional sOrdering As String = " ORDER BY ItemID ") As ItemHistoryLine()
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function setItemDimensionField(intCustomFieldID As Integer) As Boolean
+        Throw New NotImplementedException()
+    End Function
 End Class
 End Namespace

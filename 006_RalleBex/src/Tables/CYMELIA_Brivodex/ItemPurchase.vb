@@ -1,5 +1,4 @@
-Imports JobFlexPlusSDKv2
-Imports Job = JobFlexPlusSDKv2.Job
+Imports Job = RalleBex.Tables.CYMELIA_Brivodex.Job
 Imports MYOB.AccountRight.SDK
 Imports MYOB.AccountRight.SDK.Contracts
 Imports MYOB.AccountRight.SDK.Contracts.Version2
@@ -484,7 +483,7 @@ Public Class ItemPurchase
 	''' </summary>
 	Protected Overloads Function LoadJobList() As Boolean
 		Try
-			Dim clJob As JobFlexPlusSDKv2.Job = New JobFlexPlusSDKv2.Job With {._ConnectedDatabase = _ConnectedDatabase}
+			Dim clJob As Job = New Job With {._ConnectedDatabase = _ConnectedDatabase}
 			Dim clGEJobparams As New GEJobParams With {.Criteria = New List(Of String) From {"IsActive eq true"}}
 			_JobList = clJob.getGenericJobs(clGEJobparams)
 			Return True

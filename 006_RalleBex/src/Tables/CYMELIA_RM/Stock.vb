@@ -531,6 +531,25 @@ Namespace Tables.CYMELIA_RM
             MyBase.Load(Code, Nothing)
         End Sub
 
+        ''' <summary>
+        ''' The tax codes matching the criteria as generic taxes; Nothing on failure.
+        ''' </summary>
+        Public Overrides Function GetGenericItems(oParams As GEParams) As List(Of GenericEntites.GETax)
+            Try
+                Dim oTaxes As New List(Of GenericEntites.GETax)
+                Dim rs As ADODB.Recordset = GetRecords(oParams.getSQLCriteria, oParams.Ordering)
+                Do While Not rs.EOF
+                    Dim oRow As New TaxCodes
+                    oRow.Bind(rs)
+                    oTaxes.Add(New GenericEntites.GETax With {.internalIdField = oRow.tax_id, .tax_code = oRow.code, .tax_name = oRow.description, .tax_description = oRow.description, .tax_percentage_rate = Val(oRow.percentage), .tax_code_type = oRow.tax_type})
+                    rs.MoveNext()
+                Loop
+                Return oTaxes
+            Catch ex As Exception
+                Return Nothing
+            End Try
+        End Function
+
     End Class
 
 End Namespace

@@ -417,10 +417,8 @@ Namespace com.netsuite.webservices
     Partial Public MustInherit Class CustomFieldRef
         
         Private internalIdField As String
-        
         Private scriptIdField As String
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property internalId() As String
             Get
@@ -431,7 +429,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property scriptId() As String
             Get
@@ -452,10 +449,8 @@ Namespace com.netsuite.webservices
     Partial Public MustInherit Class SearchCustomField
         
         Private internalIdField As String
-        
         Private scriptIdField As String
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property internalId() As String
             Get
@@ -466,7 +461,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property scriptId() As String
             Get
@@ -497,14 +491,10 @@ Namespace com.netsuite.webservices
     Partial Public Class ListOrRecordRef
         
         Private nameField As String
-        
         Private internalIdField As String
-        
         Private externalIdField As String
-        
         Private typeIdField As String
         
-        '''<remarks/>
         Public Property name() As String
             Get
                 Return Me.nameField
@@ -514,7 +504,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property internalId() As String
             Get
@@ -525,7 +514,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property externalId() As String
             Get
@@ -536,7 +524,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property typeId() As String
             Get
@@ -556,10 +543,8 @@ Namespace com.netsuite.webservices
     Partial Public Class SearchBooleanField
         
         Private searchValueField As Boolean
-        
         Private searchValueFieldSpecified As Boolean
         
-        '''<remarks/>
         Public Property searchValue() As Boolean
             Get
                 Return Me.searchValueField
@@ -569,7 +554,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property searchValueSpecified() As Boolean
             Get
@@ -605,12 +589,9 @@ Namespace com.netsuite.webservices
     Partial Public Class SearchMultiSelectField
         
         Private searchValueField() As RecordRef
-        
         Private operatorField As SearchMultiSelectFieldOperator
-        
         Private operatorFieldSpecified As Boolean
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("searchValue")>  _
         Public Property searchValue() As RecordRef()
             Get
@@ -621,7 +602,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property [operator]() As SearchMultiSelectFieldOperator
             Get
@@ -632,7 +612,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property operatorSpecified() As Boolean
             Get
@@ -653,10 +632,8 @@ Namespace com.netsuite.webservices
         Inherits SearchCustomField
         
         Private searchValueField As Boolean
-        
         Private searchValueFieldSpecified As Boolean
         
-        '''<remarks/>
         Public Property searchValue() As Boolean
             Get
                 Return Me.searchValueField
@@ -666,7 +643,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property searchValueSpecified() As Boolean
             Get
@@ -688,7 +664,6 @@ Namespace com.netsuite.webservices
         
         Private searchValueField As Boolean
         
-        '''<remarks/>
         Public Property searchValue() As Boolean
             Get
                 Return Me.searchValueField
@@ -709,7 +684,6 @@ Namespace com.netsuite.webservices
         
         Private valueField As String
         
-        '''<remarks/>
         Public Property value() As String
             Get
                 Return Me.valueField
@@ -730,7 +704,6 @@ Namespace com.netsuite.webservices
         
         Private valueField As Date
         
-        '''<remarks/>
         Public Property value() As Date
             Get
                 Return Me.valueField
@@ -751,7 +724,6 @@ Namespace com.netsuite.webservices
         
         Private valueField As ListOrRecordRef
         
-        '''<remarks/>
         Public Property value() As ListOrRecordRef
             Get
                 Return Me.valueField
@@ -772,7 +744,6 @@ Namespace com.netsuite.webservices
         
         Private valueField() As ListOrRecordRef
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("value")>  _
         Public Property value() As ListOrRecordRef()
             Get
@@ -865,22 +836,14 @@ Namespace com.netsuite.webservices
     Partial Public Class TransactionShipGroup
         
         Private weightField As Double
-        
         Private weightFieldSpecified As Boolean
-        
         Private handlingRateField As Double
-        
         Private handlingRateFieldSpecified As Boolean
-        
         Private isHandlingTaxableField As Boolean
-        
         Private isHandlingTaxableFieldSpecified As Boolean
-        
         Private handlingTax2AmtField As Double
-        
         Private handlingTax2AmtFieldSpecified As Boolean
         
-        '''<remarks/>
         Public Property weight() As Double
             Get
                 Return Me.weightField
@@ -890,7 +853,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property weightSpecified() As Boolean
             Get
@@ -901,7 +863,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property handlingRate() As Double
             Get
                 Return Me.handlingRateField
@@ -911,7 +872,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property handlingRateSpecified() As Boolean
             Get
@@ -922,7 +882,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property isHandlingTaxable() As Boolean
             Get
                 Return Me.isHandlingTaxableField
@@ -932,7 +891,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property isHandlingTaxableSpecified() As Boolean
             Get
@@ -943,7 +901,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property handlingTax2Amt() As Double
             Get
                 Return Me.handlingTax2AmtField
@@ -953,7 +910,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property handlingTax2AmtSpecified() As Boolean
             Get
@@ -975,7 +931,6 @@ Namespace com.netsuite.webservices
         
         Private isInactiveField As SearchBooleanField
         
-        '''<remarks/>
         Public Property isInactive() As SearchBooleanField
             Get
                 Return Me.isInactiveField
@@ -995,16 +950,11 @@ Namespace com.netsuite.webservices
         Inherits SearchRecordBasic
         
         Private companyField As SearchMultiSelectField
-        
         Private contactRoleField As SearchMultiSelectField
-        
         Private emailField As SearchStringField
-        
         Private externalIdField As SearchMultiSelectField
-        
         Private typeField As SearchEnumMultiSelectField
         
-        '''<remarks/>
         Public Property company() As SearchMultiSelectField
             Get
                 Return Me.companyField
@@ -1014,7 +964,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property contactRole() As SearchMultiSelectField
             Get
                 Return Me.contactRoleField
@@ -1024,7 +973,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property email() As SearchStringField
             Get
                 Return Me.emailField
@@ -1034,7 +982,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property externalId() As SearchMultiSelectField
             Get
                 Return Me.externalIdField
@@ -1044,7 +991,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property [type]() As SearchEnumMultiSelectField
             Get
                 Return Me.typeField
@@ -1064,12 +1010,9 @@ Namespace com.netsuite.webservices
         Inherits SearchRecordBasic
         
         Private externalIdField As SearchMultiSelectField
-        
         Private internalIdField As SearchMultiSelectField
-        
         Private priceLevelField As SearchMultiSelectField
         
-        '''<remarks/>
         Public Property externalId() As SearchMultiSelectField
             Get
                 Return Me.externalIdField
@@ -1079,7 +1022,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property internalId() As SearchMultiSelectField
             Get
                 Return Me.internalIdField
@@ -1089,7 +1031,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property priceLevel() As SearchMultiSelectField
             Get
                 Return Me.priceLevelField
@@ -1110,7 +1051,6 @@ Namespace com.netsuite.webservices
         
         Private isInactiveField As SearchBooleanField
         
-        '''<remarks/>
         Public Property isInactive() As SearchBooleanField
             Get
                 Return Me.isInactiveField
@@ -1131,7 +1071,6 @@ Namespace com.netsuite.webservices
         
         Private salesRepField As SearchBooleanField
         
-        '''<remarks/>
         Public Property salesRep() As SearchBooleanField
             Get
                 Return Me.salesRepField
@@ -1152,7 +1091,6 @@ Namespace com.netsuite.webservices
         
         Private nameField As SearchStringField
         
-        '''<remarks/>
         Public Property name() As SearchStringField
             Get
                 Return Me.nameField
@@ -1172,16 +1110,11 @@ Namespace com.netsuite.webservices
         Inherits SearchRecordBasic
         
         Private internalIdField As SearchMultiSelectField
-        
         Private isInactiveField As SearchBooleanField
-        
         Private isOnlineField As SearchBooleanField
-        
         Private itemIdField As SearchStringField
-        
         Private typeField As SearchEnumMultiSelectField
         
-        '''<remarks/>
         Public Property internalId() As SearchMultiSelectField
             Get
                 Return Me.internalIdField
@@ -1191,7 +1124,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property isInactive() As SearchBooleanField
             Get
                 Return Me.isInactiveField
@@ -1201,7 +1133,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property isOnline() As SearchBooleanField
             Get
                 Return Me.isOnlineField
@@ -1211,7 +1142,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property itemId() As SearchStringField
             Get
                 Return Me.itemIdField
@@ -1221,7 +1151,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property [type]() As SearchEnumMultiSelectField
             Get
                 Return Me.typeField
@@ -1242,7 +1171,6 @@ Namespace com.netsuite.webservices
         
         Private isInactiveField As SearchBooleanField
         
-        '''<remarks/>
         Public Property isInactive() As SearchBooleanField
             Get
                 Return Me.isInactiveField
@@ -1263,7 +1191,6 @@ Namespace com.netsuite.webservices
         
         Private isInactiveField As SearchBooleanField
         
-        '''<remarks/>
         Public Property isInactive() As SearchBooleanField
             Get
                 Return Me.isInactiveField
@@ -1282,13 +1209,20 @@ Namespace com.netsuite.webservices
     Partial Public Class TransactionSearchBasic
         Inherits SearchRecordBasic
         
+        Private createdFromField As SearchMultiSelectField
         Private externalIdField As SearchMultiSelectField
-        
         Private internalIdField As SearchMultiSelectField
-        
         Private typeField As SearchEnumMultiSelectField
         
-        '''<remarks/>
+        Public Property createdFrom() As SearchMultiSelectField
+            Get
+                Return Me.createdFromField
+            End Get
+            Set
+                Me.createdFromField = value
+            End Set
+        End Property
+        
         Public Property externalId() As SearchMultiSelectField
             Get
                 Return Me.externalIdField
@@ -1298,7 +1232,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property internalId() As SearchMultiSelectField
             Get
                 Return Me.internalIdField
@@ -1308,7 +1241,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property [type]() As SearchEnumMultiSelectField
             Get
                 Return Me.typeField
@@ -1329,7 +1261,6 @@ Namespace com.netsuite.webservices
         
         Private isInactiveField As SearchBooleanField
         
-        '''<remarks/>
         Public Property isInactive() As SearchBooleanField
             Get
                 Return Me.isInactiveField
@@ -1350,7 +1281,6 @@ Namespace com.netsuite.webservices
         
         Private isInactiveField As SearchBooleanField
         
-        '''<remarks/>
         Public Property isInactive() As SearchBooleanField
             Get
                 Return Me.isInactiveField
@@ -1371,7 +1301,6 @@ Namespace com.netsuite.webservices
         
         Private internalIdField() As SearchColumnSelectField
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("internalId")>  _
         Public Property internalId() As SearchColumnSelectField()
             Get
@@ -1393,7 +1322,6 @@ Namespace com.netsuite.webservices
         
         Private internalIdField() As SearchColumnSelectField
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("internalId")>  _
         Public Property internalId() As SearchColumnSelectField()
             Get
@@ -1414,14 +1342,10 @@ Namespace com.netsuite.webservices
         Inherits SearchRowBasic
         
         Private entityIdField() As SearchColumnStringField
-        
         Private externalIdField() As SearchColumnSelectField
-        
         Private internalIdField() As SearchColumnSelectField
-        
         Private customFieldListField() As SearchColumnCustomField
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("entityId")>  _
         Public Property entityId() As SearchColumnStringField()
             Get
@@ -1432,7 +1356,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("externalId")>  _
         Public Property externalId() As SearchColumnSelectField()
             Get
@@ -1443,7 +1366,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("internalId")>  _
         Public Property internalId() As SearchColumnSelectField()
             Get
@@ -1454,7 +1376,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlArrayItemAttribute("customField", [Namespace]:="urn:core_2023_2.platform.webservices.netsuite.com", IsNullable:=false)>  _
         Public Property customFieldList() As SearchColumnCustomField()
             Get
@@ -1475,14 +1396,10 @@ Namespace com.netsuite.webservices
         Inherits SearchRowBasic
         
         Private externalIdField() As SearchColumnSelectField
-        
         Private firstNameField() As SearchColumnStringField
-        
         Private internalIdField() As SearchColumnSelectField
-        
         Private lastNameField() As SearchColumnStringField
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("externalId")>  _
         Public Property externalId() As SearchColumnSelectField()
             Get
@@ -1493,7 +1410,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("firstName")>  _
         Public Property firstName() As SearchColumnStringField()
             Get
@@ -1504,7 +1420,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("internalId")>  _
         Public Property internalId() As SearchColumnSelectField()
             Get
@@ -1515,7 +1430,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("lastName")>  _
         Public Property lastName() As SearchColumnStringField()
             Get
@@ -1536,12 +1450,9 @@ Namespace com.netsuite.webservices
         Inherits SearchRowBasic
         
         Private purchaseOrderField() As SearchColumnSelectField
-        
         Private quantityRemainingField() As SearchColumnDoubleField
-        
         Private customFieldListField() As SearchColumnCustomField
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("purchaseOrder")>  _
         Public Property purchaseOrder() As SearchColumnSelectField()
             Get
@@ -1552,7 +1463,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("quantityRemaining")>  _
         Public Property quantityRemaining() As SearchColumnDoubleField()
             Get
@@ -1563,7 +1473,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlArrayItemAttribute("customField", [Namespace]:="urn:core_2023_2.platform.webservices.netsuite.com", IsNullable:=false)>  _
         Public Property customFieldList() As SearchColumnCustomField()
             Get
@@ -1584,36 +1493,21 @@ Namespace com.netsuite.webservices
         Inherits SearchRowBasic
         
         Private externalIdField() As SearchColumnSelectField
-        
         Private internalIdField() As SearchColumnSelectField
-        
         Private isDropShipItemField() As SearchColumnBooleanField
-        
         Private isSerialItemField() As SearchColumnBooleanField
-        
         Private itemIdField() As SearchColumnStringField
-        
         Private locationQuantityAvailableField() As SearchColumnDoubleField
-        
         Private locationQuantityCommittedField() As SearchColumnDoubleField
-        
         Private locationQuantityOnHandField() As SearchColumnDoubleField
-        
         Private locationQuantityOnOrderField() As SearchColumnDoubleField
-        
         Private memberItemField() As SearchColumnSelectField
-        
         Private memberQuantityField() As SearchColumnDoubleField
-        
         Private quantityBackOrderedField() As SearchColumnDoubleField
-        
         Private saleUnitField() As SearchColumnSelectField
-        
         Private typeField() As SearchColumnEnumSelectField
-        
         Private customFieldListField() As SearchColumnCustomField
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("externalId")>  _
         Public Property externalId() As SearchColumnSelectField()
             Get
@@ -1624,7 +1518,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("internalId")>  _
         Public Property internalId() As SearchColumnSelectField()
             Get
@@ -1635,7 +1528,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("isDropShipItem")>  _
         Public Property isDropShipItem() As SearchColumnBooleanField()
             Get
@@ -1646,7 +1538,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("isSerialItem")>  _
         Public Property isSerialItem() As SearchColumnBooleanField()
             Get
@@ -1657,7 +1548,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("itemId")>  _
         Public Property itemId() As SearchColumnStringField()
             Get
@@ -1668,7 +1558,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("locationQuantityAvailable")>  _
         Public Property locationQuantityAvailable() As SearchColumnDoubleField()
             Get
@@ -1679,7 +1568,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("locationQuantityCommitted")>  _
         Public Property locationQuantityCommitted() As SearchColumnDoubleField()
             Get
@@ -1690,7 +1578,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("locationQuantityOnHand")>  _
         Public Property locationQuantityOnHand() As SearchColumnDoubleField()
             Get
@@ -1701,7 +1588,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("locationQuantityOnOrder")>  _
         Public Property locationQuantityOnOrder() As SearchColumnDoubleField()
             Get
@@ -1712,7 +1598,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("memberItem")>  _
         Public Property memberItem() As SearchColumnSelectField()
             Get
@@ -1723,7 +1608,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("memberQuantity")>  _
         Public Property memberQuantity() As SearchColumnDoubleField()
             Get
@@ -1734,7 +1618,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("quantityBackOrdered")>  _
         Public Property quantityBackOrdered() As SearchColumnDoubleField()
             Get
@@ -1745,7 +1628,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("saleUnit")>  _
         Public Property saleUnit() As SearchColumnSelectField()
             Get
@@ -1756,7 +1638,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("type")>  _
         Public Property [type]() As SearchColumnEnumSelectField()
             Get
@@ -1767,7 +1648,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlArrayItemAttribute("customField", [Namespace]:="urn:core_2023_2.platform.webservices.netsuite.com", IsNullable:=false)>  _
         Public Property customFieldList() As SearchColumnCustomField()
             Get
@@ -1788,38 +1668,22 @@ Namespace com.netsuite.webservices
         Inherits SearchRowBasic
         
         Private amountField() As SearchColumnDoubleField
-        
         Private amountPaidField() As SearchColumnDoubleField
-        
         Private closeDateField() As SearchColumnDateField
-        
         Private createdFromField() As SearchColumnSelectField
-        
         Private emailField() As SearchColumnStringField
-        
         Private entityField() As SearchColumnSelectField
-        
         Private externalIdField() As SearchColumnSelectField
-        
         Private internalIdField() As SearchColumnSelectField
-        
         Private itemField() As SearchColumnSelectField
-        
         Private lastModifiedDateField() As SearchColumnDateField
-        
         Private quantityField() As SearchColumnDoubleField
-        
         Private salesOrderField() As SearchColumnSelectField
-        
         Private tranDateField() As SearchColumnDateField
-        
         Private tranIdField() As SearchColumnStringField
-        
         Private typeField() As SearchColumnEnumSelectField
-        
         Private customFieldListField() As SearchColumnCustomField
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("amount")>  _
         Public Property amount() As SearchColumnDoubleField()
             Get
@@ -1830,7 +1694,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("amountPaid")>  _
         Public Property amountPaid() As SearchColumnDoubleField()
             Get
@@ -1841,7 +1704,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("closeDate")>  _
         Public Property closeDate() As SearchColumnDateField()
             Get
@@ -1852,7 +1714,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("createdFrom")>  _
         Public Property createdFrom() As SearchColumnSelectField()
             Get
@@ -1863,7 +1724,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("email")>  _
         Public Property email() As SearchColumnStringField()
             Get
@@ -1874,7 +1734,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("entity")>  _
         Public Property entity() As SearchColumnSelectField()
             Get
@@ -1885,7 +1744,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("externalId")>  _
         Public Property externalId() As SearchColumnSelectField()
             Get
@@ -1896,7 +1754,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("internalId")>  _
         Public Property internalId() As SearchColumnSelectField()
             Get
@@ -1907,7 +1764,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("item")>  _
         Public Property item() As SearchColumnSelectField()
             Get
@@ -1918,7 +1774,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("lastModifiedDate")>  _
         Public Property lastModifiedDate() As SearchColumnDateField()
             Get
@@ -1929,7 +1784,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("quantity")>  _
         Public Property quantity() As SearchColumnDoubleField()
             Get
@@ -1940,7 +1794,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("salesOrder")>  _
         Public Property salesOrder() As SearchColumnSelectField()
             Get
@@ -1951,7 +1804,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("tranDate")>  _
         Public Property tranDate() As SearchColumnDateField()
             Get
@@ -1962,7 +1814,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("tranId")>  _
         Public Property tranId() As SearchColumnStringField()
             Get
@@ -1973,7 +1824,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("type")>  _
         Public Property [type]() As SearchColumnEnumSelectField()
             Get
@@ -1984,7 +1834,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlArrayItemAttribute("customField", [Namespace]:="urn:core_2023_2.platform.webservices.netsuite.com", IsNullable:=false)>  _
         Public Property customFieldList() As SearchColumnCustomField()
             Get
@@ -2005,22 +1854,14 @@ Namespace com.netsuite.webservices
         Inherits Record
         
         Private companyField As RecordRef
-        
         Private firstNameField As String
-        
         Private lastNameField As String
-        
         Private phoneField As String
-        
         Private mobilePhoneField As String
-        
         Private emailField As String
-        
         Private internalIdField As String
-        
         Private externalIdField As String
         
-        '''<remarks/>
         Public Property company() As RecordRef
             Get
                 Return Me.companyField
@@ -2030,7 +1871,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property firstName() As String
             Get
                 Return Me.firstNameField
@@ -2040,7 +1880,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property lastName() As String
             Get
                 Return Me.lastNameField
@@ -2050,7 +1889,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property phone() As String
             Get
                 Return Me.phoneField
@@ -2060,7 +1898,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property mobilePhone() As String
             Get
                 Return Me.mobilePhoneField
@@ -2070,7 +1907,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property email() As String
             Get
                 Return Me.emailField
@@ -2080,7 +1916,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property internalId() As String
             Get
@@ -2091,7 +1926,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property externalId() As String
             Get
@@ -2112,54 +1946,28 @@ Namespace com.netsuite.webservices
         Inherits Record
         
         Private entityIdField As String
-        
         Private isPersonField As Boolean
-        
-        Private isPersonFieldSpecified As Boolean
-        
         Private companyNameField As String
-        
         Private firstNameField As String
-        
         Private lastNameField As String
-        
         Private phoneField As String
-        
         Private faxField As String
-        
         Private emailField As String
-        
         Private altPhoneField As String
-        
         Private categoryField As RecordRef
-        
         Private printTransactionsField As Boolean
-        
         Private printTransactionsFieldSpecified As Boolean
-        
         Private emailTransactionsField As Boolean
-        
         Private emailTransactionsFieldSpecified As Boolean
-        
         Private priceLevelField As RecordRef
-        
         Private termsField As RecordRef
-        
         Private creditHoldOverrideField As CustomerCreditHoldOverride
-        
-        Private creditHoldOverrideFieldSpecified As Boolean
-        
         Private taxItemField As RecordRef
-        
         Private addressbookListField As CustomerAddressbookList
-        
         Private customFieldListField() As CustomFieldRef
-        
         Private internalIdField As String
-        
         Private externalIdField As String
         
-        '''<remarks/>
         Public Property entityId() As String
             Get
                 Return Me.entityIdField
@@ -2169,7 +1977,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property isPerson() As Boolean
             Get
                 Return Me.isPersonField
@@ -2179,18 +1986,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property isPersonSpecified() As Boolean
-            Get
-                Return Me.isPersonFieldSpecified
-            End Get
-            Set
-                Me.isPersonFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property companyName() As String
             Get
                 Return Me.companyNameField
@@ -2200,7 +1995,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property firstName() As String
             Get
                 Return Me.firstNameField
@@ -2210,7 +2004,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property lastName() As String
             Get
                 Return Me.lastNameField
@@ -2220,7 +2013,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property phone() As String
             Get
                 Return Me.phoneField
@@ -2230,7 +2022,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property fax() As String
             Get
                 Return Me.faxField
@@ -2240,7 +2031,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property email() As String
             Get
                 Return Me.emailField
@@ -2250,7 +2040,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property altPhone() As String
             Get
                 Return Me.altPhoneField
@@ -2260,7 +2049,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property category() As RecordRef
             Get
                 Return Me.categoryField
@@ -2270,7 +2058,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property printTransactions() As Boolean
             Get
                 Return Me.printTransactionsField
@@ -2280,7 +2067,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property printTransactionsSpecified() As Boolean
             Get
@@ -2291,7 +2077,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property emailTransactions() As Boolean
             Get
                 Return Me.emailTransactionsField
@@ -2301,7 +2086,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property emailTransactionsSpecified() As Boolean
             Get
@@ -2312,7 +2096,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property priceLevel() As RecordRef
             Get
                 Return Me.priceLevelField
@@ -2322,7 +2105,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property terms() As RecordRef
             Get
                 Return Me.termsField
@@ -2332,7 +2114,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property creditHoldOverride() As CustomerCreditHoldOverride
             Get
                 Return Me.creditHoldOverrideField
@@ -2342,18 +2123,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property creditHoldOverrideSpecified() As Boolean
-            Get
-                Return Me.creditHoldOverrideFieldSpecified
-            End Get
-            Set
-                Me.creditHoldOverrideFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property taxItem() As RecordRef
             Get
                 Return Me.taxItemField
@@ -2363,7 +2132,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property addressbookList() As CustomerAddressbookList
             Get
                 Return Me.addressbookListField
@@ -2373,7 +2141,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlArrayItemAttribute("customField", [Namespace]:="urn:core_2023_2.platform.webservices.netsuite.com", IsNullable:=false)>  _
         Public Property customFieldList() As CustomFieldRef()
             Get
@@ -2384,7 +2151,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property internalId() As String
             Get
@@ -2395,7 +2161,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property externalId() As String
             Get
@@ -2416,16 +2181,10 @@ Namespace com.netsuite.webservices
         Inherits Record
         
         Private companyNameField As String
-        
         Private dateCreatedField As Date
-        
-        Private dateCreatedFieldSpecified As Boolean
-        
         Private internalIdField As String
-        
         Private externalIdField As String
         
-        '''<remarks/>
         Public Property companyName() As String
             Get
                 Return Me.companyNameField
@@ -2435,7 +2194,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property dateCreated() As Date
             Get
                 Return Me.dateCreatedField
@@ -2445,18 +2203,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property dateCreatedSpecified() As Boolean
-            Get
-                Return Me.dateCreatedFieldSpecified
-            End Get
-            Set
-                Me.dateCreatedFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property internalId() As String
             Get
@@ -2467,7 +2213,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property externalId() As String
             Get
@@ -2489,7 +2234,6 @@ Namespace com.netsuite.webservices
         
         Private basicField As CustomerSearchBasic
         
-        '''<remarks/>
         Public Property basic() As CustomerSearchBasic
             Get
                 Return Me.basicField
@@ -2510,7 +2254,6 @@ Namespace com.netsuite.webservices
         
         Private savedSearchIdField As String
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property savedSearchId() As String
             Get
@@ -2540,10 +2283,8 @@ Namespace com.netsuite.webservices
         Inherits SearchRow
         
         Private basicField As ContactSearchRowBasic
-        
         Private customerJoinField As CustomerSearchRowBasic
         
-        '''<remarks/>
         Public Property basic() As ContactSearchRowBasic
             Get
                 Return Me.basicField
@@ -2553,7 +2294,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property customerJoin() As CustomerSearchRowBasic
             Get
                 Return Me.customerJoinField
@@ -2574,7 +2314,6 @@ Namespace com.netsuite.webservices
         
         Private basicField As CustomerSearchRowBasic
         
-        '''<remarks/>
         Public Property basic() As CustomerSearchRowBasic
             Get
                 Return Me.basicField
@@ -2629,7 +2368,6 @@ Namespace com.netsuite.webservices
         
         Private basicField As EmployeeSearchRowBasic
         
-        '''<remarks/>
         Public Property basic() As EmployeeSearchRowBasic
             Get
                 Return Me.basicField
@@ -2727,7 +2465,6 @@ Namespace com.netsuite.webservices
         
         Private customFieldListField() As CustomFieldRef
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlArrayItemAttribute("customField", [Namespace]:="urn:core_2023_2.platform.webservices.netsuite.com", IsNullable:=false)>  _
         Public Property customFieldList() As CustomFieldRef()
             Get
@@ -2748,20 +2485,12 @@ Namespace com.netsuite.webservices
         Inherits Record
         
         Private itemIdField As String
-        
         Private displayNameField As String
-        
         Private rateField As String
-        
         Private exportField As Boolean
-        
-        Private exportFieldSpecified As Boolean
-        
         Private internalIdField As String
-        
         Private externalIdField As String
         
-        '''<remarks/>
         Public Property itemId() As String
             Get
                 Return Me.itemIdField
@@ -2771,7 +2500,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property displayName() As String
             Get
                 Return Me.displayNameField
@@ -2781,7 +2509,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property rate() As String
             Get
                 Return Me.rateField
@@ -2791,7 +2518,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property export() As Boolean
             Get
                 Return Me.exportField
@@ -2801,18 +2527,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property exportSpecified() As Boolean
-            Get
-                Return Me.exportFieldSpecified
-            End Get
-            Set
-                Me.exportFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property internalId() As String
             Get
@@ -2823,7 +2537,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property externalId() As String
             Get
@@ -2844,16 +2557,11 @@ Namespace com.netsuite.webservices
         Inherits Record
         
         Private inventoryNumberField As String
-        
         Private itemField As RecordRef
-        
         Private locationsListField As InventoryNumberLocationsList
-        
         Private internalIdField As String
-        
         Private externalIdField As String
         
-        '''<remarks/>
         Public Property inventoryNumber() As String
             Get
                 Return Me.inventoryNumberField
@@ -2863,7 +2571,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property item() As RecordRef
             Get
                 Return Me.itemField
@@ -2873,7 +2580,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property locationsList() As InventoryNumberLocationsList
             Get
                 Return Me.locationsListField
@@ -2883,7 +2589,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property internalId() As String
             Get
@@ -2894,7 +2599,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property externalId() As String
             Get
@@ -2915,7 +2619,6 @@ Namespace com.netsuite.webservices
         
         Private locationsField() As InventoryNumberLocations
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("locations")>  _
         Public Property locations() As InventoryNumberLocations()
             Get
@@ -2936,7 +2639,6 @@ Namespace com.netsuite.webservices
         
         Private locationField As RecordRef
         
-        '''<remarks/>
         Public Property location() As RecordRef
             Get
                 Return Me.locationField
@@ -2957,7 +2659,6 @@ Namespace com.netsuite.webservices
         
         Private basicField As ItemSearchBasic
         
-        '''<remarks/>
         Public Property basic() As ItemSearchBasic
             Get
                 Return Me.basicField
@@ -3049,10 +2750,8 @@ Namespace com.netsuite.webservices
         Inherits Record
         
         Private internalIdField As String
-        
         Private externalIdField As String
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property internalId() As String
             Get
@@ -3063,7 +2762,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property externalId() As String
             Get
@@ -3084,94 +2782,44 @@ Namespace com.netsuite.webservices
         Inherits Record
         
         Private createdDateField As Date
-        
-        Private createdDateFieldSpecified As Boolean
-        
         Private entityField As RecordRef
-        
         Private tranDateField As Date
-        
         Private tranDateFieldSpecified As Boolean
-        
         Private tranIdField As String
-        
         Private sourceField As String
-        
         Private orderStatusField As SalesOrderOrderStatus
-        
         Private orderStatusFieldSpecified As Boolean
-        
         Private otherRefNumField As String
-        
         Private memoField As String
-        
         Private salesEffectiveDateField As Date
-        
         Private salesEffectiveDateFieldSpecified As Boolean
-        
         Private salesRepField As RecordRef
-        
         Private emailField As String
-        
         Private toBePrintedField As Boolean
-        
         Private toBePrintedFieldSpecified As Boolean
-        
         Private toBeEmailedField As Boolean
-        
         Private toBeEmailedFieldSpecified As Boolean
-        
         Private billingAddressField As Address
-        
         Private shipMethodField As RecordRef
-        
         Private shippingTaxCodeField As RecordRef
-        
         Private shippingTax1RateField As Double
-        
-        Private shippingTax1RateFieldSpecified As Boolean
-        
         Private shippingAddressField As Address
-        
         Private actualShipDateField As Date
-        
-        Private actualShipDateFieldSpecified As Boolean
-        
         Private paymentMethodField As RecordRef
-        
         Private subTotalField As Double
-        
-        Private subTotalFieldSpecified As Boolean
-        
         Private taxItemField As RecordRef
-        
         Private taxTotalField As Double
-        
-        Private taxTotalFieldSpecified As Boolean
-        
         Private totalField As Double
-        
-        Private totalFieldSpecified As Boolean
-        
         Private termsField As RecordRef
-        
         Private shippingCostField As Double
-        
         Private shippingCostFieldSpecified As Boolean
-        
         Private departmentField As RecordRef
-        
         Private classField As RecordRef
-        
         Private itemListField As SalesOrderItemList
-        
         Private customFieldListField() As CustomFieldRef
-        
         Private internalIdField As String
-        
         Private externalIdField As String
         
-        '''<remarks/>
         Public Property createdDate() As Date
             Get
                 Return Me.createdDateField
@@ -3181,18 +2829,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property createdDateSpecified() As Boolean
-            Get
-                Return Me.createdDateFieldSpecified
-            End Get
-            Set
-                Me.createdDateFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property entity() As RecordRef
             Get
                 Return Me.entityField
@@ -3202,7 +2838,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property tranDate() As Date
             Get
                 Return Me.tranDateField
@@ -3212,7 +2847,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property tranDateSpecified() As Boolean
             Get
@@ -3223,7 +2857,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property tranId() As String
             Get
                 Return Me.tranIdField
@@ -3233,7 +2866,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property source() As String
             Get
                 Return Me.sourceField
@@ -3243,7 +2875,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property orderStatus() As SalesOrderOrderStatus
             Get
                 Return Me.orderStatusField
@@ -3253,7 +2884,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property orderStatusSpecified() As Boolean
             Get
@@ -3264,7 +2894,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property otherRefNum() As String
             Get
                 Return Me.otherRefNumField
@@ -3274,7 +2903,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property memo() As String
             Get
                 Return Me.memoField
@@ -3284,7 +2912,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property salesEffectiveDate() As Date
             Get
                 Return Me.salesEffectiveDateField
@@ -3294,7 +2921,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property salesEffectiveDateSpecified() As Boolean
             Get
@@ -3305,7 +2931,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property salesRep() As RecordRef
             Get
                 Return Me.salesRepField
@@ -3315,7 +2940,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property email() As String
             Get
                 Return Me.emailField
@@ -3325,7 +2949,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property toBePrinted() As Boolean
             Get
                 Return Me.toBePrintedField
@@ -3335,7 +2958,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property toBePrintedSpecified() As Boolean
             Get
@@ -3346,7 +2968,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property toBeEmailed() As Boolean
             Get
                 Return Me.toBeEmailedField
@@ -3356,7 +2977,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property toBeEmailedSpecified() As Boolean
             Get
@@ -3367,7 +2987,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property billingAddress() As Address
             Get
                 Return Me.billingAddressField
@@ -3377,7 +2996,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property shipMethod() As RecordRef
             Get
                 Return Me.shipMethodField
@@ -3387,7 +3005,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property shippingTaxCode() As RecordRef
             Get
                 Return Me.shippingTaxCodeField
@@ -3397,7 +3014,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property shippingTax1Rate() As Double
             Get
                 Return Me.shippingTax1RateField
@@ -3407,18 +3023,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property shippingTax1RateSpecified() As Boolean
-            Get
-                Return Me.shippingTax1RateFieldSpecified
-            End Get
-            Set
-                Me.shippingTax1RateFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property shippingAddress() As Address
             Get
                 Return Me.shippingAddressField
@@ -3428,7 +3032,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property actualShipDate() As Date
             Get
                 Return Me.actualShipDateField
@@ -3438,18 +3041,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property actualShipDateSpecified() As Boolean
-            Get
-                Return Me.actualShipDateFieldSpecified
-            End Get
-            Set
-                Me.actualShipDateFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property paymentMethod() As RecordRef
             Get
                 Return Me.paymentMethodField
@@ -3459,7 +3050,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property subTotal() As Double
             Get
                 Return Me.subTotalField
@@ -3469,18 +3059,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property subTotalSpecified() As Boolean
-            Get
-                Return Me.subTotalFieldSpecified
-            End Get
-            Set
-                Me.subTotalFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property taxItem() As RecordRef
             Get
                 Return Me.taxItemField
@@ -3490,7 +3068,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property taxTotal() As Double
             Get
                 Return Me.taxTotalField
@@ -3500,18 +3077,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property taxTotalSpecified() As Boolean
-            Get
-                Return Me.taxTotalFieldSpecified
-            End Get
-            Set
-                Me.taxTotalFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property total() As Double
             Get
                 Return Me.totalField
@@ -3521,18 +3086,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property totalSpecified() As Boolean
-            Get
-                Return Me.totalFieldSpecified
-            End Get
-            Set
-                Me.totalFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property terms() As RecordRef
             Get
                 Return Me.termsField
@@ -3542,7 +3095,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property shippingCost() As Double
             Get
                 Return Me.shippingCostField
@@ -3552,7 +3104,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property shippingCostSpecified() As Boolean
             Get
@@ -3563,7 +3114,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property department() As RecordRef
             Get
                 Return Me.departmentField
@@ -3573,7 +3123,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property [class]() As RecordRef
             Get
                 Return Me.classField
@@ -3583,7 +3132,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property itemList() As SalesOrderItemList
             Get
                 Return Me.itemListField
@@ -3593,7 +3141,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlArrayItemAttribute("customField", [Namespace]:="urn:core_2023_2.platform.webservices.netsuite.com", IsNullable:=false)>  _
         Public Property customFieldList() As CustomFieldRef()
             Get
@@ -3604,7 +3151,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property internalId() As String
             Get
@@ -3615,7 +3161,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property externalId() As String
             Get
@@ -3636,7 +3181,6 @@ Namespace com.netsuite.webservices
         
         Private itemField() As SalesOrderItem
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("item")>  _
         Public Property item() As SalesOrderItem()
             Get
@@ -3656,40 +3200,23 @@ Namespace com.netsuite.webservices
     Partial Public Class SalesOrderItem
         
         Private itemField As RecordRef
-        
         Private quantityField As Double
-        
         Private quantityFieldSpecified As Boolean
-        
         Private quantityCommittedField As Double
-        
         Private quantityCommittedFieldSpecified As Boolean
-        
         Private descriptionField As String
-        
         Private priceField As RecordRef
-        
         Private rateField As String
-        
         Private amountField As Double
-        
         Private amountFieldSpecified As Boolean
-        
         Private vsoePriceField As Double
-        
         Private vsoePriceFieldSpecified As Boolean
-        
         Private taxCodeField As RecordRef
-        
         Private taxAmountField As Double
-        
         Private taxAmountFieldSpecified As Boolean
-        
         Private grossAmtField As Double
-        
         Private grossAmtFieldSpecified As Boolean
         
-        '''<remarks/>
         Public Property item() As RecordRef
             Get
                 Return Me.itemField
@@ -3699,7 +3226,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property quantity() As Double
             Get
                 Return Me.quantityField
@@ -3709,7 +3235,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property quantitySpecified() As Boolean
             Get
@@ -3720,7 +3245,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property quantityCommitted() As Double
             Get
                 Return Me.quantityCommittedField
@@ -3730,7 +3254,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property quantityCommittedSpecified() As Boolean
             Get
@@ -3741,7 +3264,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property description() As String
             Get
                 Return Me.descriptionField
@@ -3751,7 +3273,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property price() As RecordRef
             Get
                 Return Me.priceField
@@ -3761,7 +3282,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property rate() As String
             Get
                 Return Me.rateField
@@ -3771,7 +3291,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property amount() As Double
             Get
                 Return Me.amountField
@@ -3781,7 +3300,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property amountSpecified() As Boolean
             Get
@@ -3792,7 +3310,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property vsoePrice() As Double
             Get
                 Return Me.vsoePriceField
@@ -3802,7 +3319,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property vsoePriceSpecified() As Boolean
             Get
@@ -3813,7 +3329,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property taxCode() As RecordRef
             Get
                 Return Me.taxCodeField
@@ -3823,7 +3338,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property taxAmount() As Double
             Get
                 Return Me.taxAmountField
@@ -3833,7 +3347,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property taxAmountSpecified() As Boolean
             Get
@@ -3844,7 +3357,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property grossAmt() As Double
             Get
                 Return Me.grossAmtField
@@ -3854,7 +3366,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property grossAmtSpecified() As Boolean
             Get
@@ -3875,92 +3386,47 @@ Namespace com.netsuite.webservices
         Inherits Record
         
         Private createdDateField As Date
-        
-        Private createdDateFieldSpecified As Boolean
-        
         Private lastModifiedDateField As Date
-        
         Private lastModifiedDateFieldSpecified As Boolean
-        
         Private entityField As RecordRef
-        
         Private tranDateField As Date
-        
         Private tranDateFieldSpecified As Boolean
-        
         Private tranIdField As String
-        
         Private sourceField As String
-        
         Private createdFromField As RecordRef
-        
         Private otherRefNumField As String
-        
         Private emailField As String
-        
         Private toBePrintedField As Boolean
-        
-        Private toBePrintedFieldSpecified As Boolean
-        
         Private toBeEmailedField As Boolean
-        
         Private toBeEmailedFieldSpecified As Boolean
-        
         Private billingAddressField As Address
-        
         Private shippingAddressField As Address
-        
         Private shipIsResidentialField As Boolean
-        
         Private shipIsResidentialFieldSpecified As Boolean
-        
         Private shipMethodField As RecordRef
-        
         Private shippingTax1RateField As Double
-        
         Private shippingTax1RateFieldSpecified As Boolean
-        
         Private linkedTrackingNumbersField As String
-        
         Private subTotalField As Double
-        
         Private subTotalFieldSpecified As Boolean
-        
         Private discountTotalField As Double
-        
         Private discountTotalFieldSpecified As Boolean
-        
         Private altShippingCostField As Double
-        
         Private altShippingCostFieldSpecified As Boolean
-        
         Private giftCertAppliedField As Double
-        
         Private giftCertAppliedFieldSpecified As Boolean
-        
         Private totalCostEstimateField As Double
-        
         Private totalCostEstimateFieldSpecified As Boolean
-        
         Private estGrossProfitField As Double
-        
         Private estGrossProfitFieldSpecified As Boolean
-        
         Private estGrossProfitPercentField As Double
-        
         Private estGrossProfitPercentFieldSpecified As Boolean
-        
         Private itemListField As InvoiceItemList
-        
         Private shipGroupListField As InvoiceShipGroupList
-        
         Private customFieldListField() As CustomFieldRef
-        
         Private internalIdField As String
-        
         Private externalIdField As String
         
-        '''<remarks/>
         Public Property createdDate() As Date
             Get
                 Return Me.createdDateField
@@ -3970,18 +3436,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property createdDateSpecified() As Boolean
-            Get
-                Return Me.createdDateFieldSpecified
-            End Get
-            Set
-                Me.createdDateFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property lastModifiedDate() As Date
             Get
                 Return Me.lastModifiedDateField
@@ -3991,7 +3445,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property lastModifiedDateSpecified() As Boolean
             Get
@@ -4002,7 +3455,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property entity() As RecordRef
             Get
                 Return Me.entityField
@@ -4012,7 +3464,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property tranDate() As Date
             Get
                 Return Me.tranDateField
@@ -4022,7 +3473,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property tranDateSpecified() As Boolean
             Get
@@ -4033,7 +3483,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property tranId() As String
             Get
                 Return Me.tranIdField
@@ -4043,7 +3492,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property source() As String
             Get
                 Return Me.sourceField
@@ -4053,7 +3501,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property createdFrom() As RecordRef
             Get
                 Return Me.createdFromField
@@ -4063,7 +3510,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property otherRefNum() As String
             Get
                 Return Me.otherRefNumField
@@ -4073,7 +3519,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property email() As String
             Get
                 Return Me.emailField
@@ -4083,7 +3528,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property toBePrinted() As Boolean
             Get
                 Return Me.toBePrintedField
@@ -4093,18 +3537,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property toBePrintedSpecified() As Boolean
-            Get
-                Return Me.toBePrintedFieldSpecified
-            End Get
-            Set
-                Me.toBePrintedFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property toBeEmailed() As Boolean
             Get
                 Return Me.toBeEmailedField
@@ -4114,7 +3546,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property toBeEmailedSpecified() As Boolean
             Get
@@ -4125,7 +3556,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property billingAddress() As Address
             Get
                 Return Me.billingAddressField
@@ -4135,7 +3565,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property shippingAddress() As Address
             Get
                 Return Me.shippingAddressField
@@ -4145,7 +3574,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property shipIsResidential() As Boolean
             Get
                 Return Me.shipIsResidentialField
@@ -4155,7 +3583,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property shipIsResidentialSpecified() As Boolean
             Get
@@ -4166,7 +3593,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property shipMethod() As RecordRef
             Get
                 Return Me.shipMethodField
@@ -4176,7 +3602,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property shippingTax1Rate() As Double
             Get
                 Return Me.shippingTax1RateField
@@ -4186,7 +3611,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property shippingTax1RateSpecified() As Boolean
             Get
@@ -4197,7 +3621,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property linkedTrackingNumbers() As String
             Get
                 Return Me.linkedTrackingNumbersField
@@ -4207,7 +3630,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property subTotal() As Double
             Get
                 Return Me.subTotalField
@@ -4217,7 +3639,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property subTotalSpecified() As Boolean
             Get
@@ -4228,7 +3649,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property discountTotal() As Double
             Get
                 Return Me.discountTotalField
@@ -4238,7 +3658,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property discountTotalSpecified() As Boolean
             Get
@@ -4249,7 +3668,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property altShippingCost() As Double
             Get
                 Return Me.altShippingCostField
@@ -4259,7 +3677,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property altShippingCostSpecified() As Boolean
             Get
@@ -4270,7 +3687,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property giftCertApplied() As Double
             Get
                 Return Me.giftCertAppliedField
@@ -4280,7 +3696,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property giftCertAppliedSpecified() As Boolean
             Get
@@ -4291,7 +3706,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property totalCostEstimate() As Double
             Get
                 Return Me.totalCostEstimateField
@@ -4301,7 +3715,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property totalCostEstimateSpecified() As Boolean
             Get
@@ -4312,7 +3725,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property estGrossProfit() As Double
             Get
                 Return Me.estGrossProfitField
@@ -4322,7 +3734,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property estGrossProfitSpecified() As Boolean
             Get
@@ -4333,7 +3744,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property estGrossProfitPercent() As Double
             Get
                 Return Me.estGrossProfitPercentField
@@ -4343,7 +3753,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property estGrossProfitPercentSpecified() As Boolean
             Get
@@ -4354,7 +3763,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property itemList() As InvoiceItemList
             Get
                 Return Me.itemListField
@@ -4364,7 +3772,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property shipGroupList() As InvoiceShipGroupList
             Get
                 Return Me.shipGroupListField
@@ -4374,7 +3781,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlArrayItemAttribute("customField", [Namespace]:="urn:core_2023_2.platform.webservices.netsuite.com", IsNullable:=false)>  _
         Public Property customFieldList() As CustomFieldRef()
             Get
@@ -4385,7 +3791,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property internalId() As String
             Get
@@ -4396,7 +3801,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property externalId() As String
             Get
@@ -4417,7 +3821,6 @@ Namespace com.netsuite.webservices
         
         Private itemField() As InvoiceItem
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("item")>  _
         Public Property item() As InvoiceItem()
             Get
@@ -4437,38 +3840,20 @@ Namespace com.netsuite.webservices
     Partial Public Class InvoiceItem
         
         Private itemField As RecordRef
-        
         Private quantityField As Double
-        
-        Private quantityFieldSpecified As Boolean
-        
         Private quantityOnHandField As Double
-        
         Private quantityOnHandFieldSpecified As Boolean
-        
         Private quantityRemainingField As Double
-        
         Private quantityRemainingFieldSpecified As Boolean
-        
         Private inventoryDetailField As InventoryDetail
-        
         Private amountField As Double
-        
         Private amountFieldSpecified As Boolean
-        
         Private taxAmountField As Double
-        
-        Private taxAmountFieldSpecified As Boolean
-        
         Private costEstimateTypeField As ItemCostEstimateType
-        
         Private costEstimateTypeFieldSpecified As Boolean
-        
         Private costEstimateField As Double
-        
         Private costEstimateFieldSpecified As Boolean
         
-        '''<remarks/>
         Public Property item() As RecordRef
             Get
                 Return Me.itemField
@@ -4478,7 +3863,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property quantity() As Double
             Get
                 Return Me.quantityField
@@ -4488,18 +3872,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property quantitySpecified() As Boolean
-            Get
-                Return Me.quantityFieldSpecified
-            End Get
-            Set
-                Me.quantityFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property quantityOnHand() As Double
             Get
                 Return Me.quantityOnHandField
@@ -4509,7 +3881,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property quantityOnHandSpecified() As Boolean
             Get
@@ -4520,7 +3891,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property quantityRemaining() As Double
             Get
                 Return Me.quantityRemainingField
@@ -4530,7 +3900,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property quantityRemainingSpecified() As Boolean
             Get
@@ -4541,7 +3910,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property inventoryDetail() As InventoryDetail
             Get
                 Return Me.inventoryDetailField
@@ -4551,7 +3919,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property amount() As Double
             Get
                 Return Me.amountField
@@ -4561,7 +3928,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property amountSpecified() As Boolean
             Get
@@ -4572,7 +3938,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property taxAmount() As Double
             Get
                 Return Me.taxAmountField
@@ -4582,18 +3947,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property taxAmountSpecified() As Boolean
-            Get
-                Return Me.taxAmountFieldSpecified
-            End Get
-            Set
-                Me.taxAmountFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property costEstimateType() As ItemCostEstimateType
             Get
                 Return Me.costEstimateTypeField
@@ -4603,7 +3956,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property costEstimateTypeSpecified() As Boolean
             Get
@@ -4614,7 +3966,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property costEstimate() As Double
             Get
                 Return Me.costEstimateField
@@ -4624,7 +3975,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property costEstimateSpecified() As Boolean
             Get
@@ -4645,7 +3995,6 @@ Namespace com.netsuite.webservices
         
         Private shipGroupField() As TransactionShipGroup
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("shipGroup")>  _
         Public Property shipGroup() As TransactionShipGroup()
             Get
@@ -4676,7 +4025,6 @@ Namespace com.netsuite.webservices
         
         Private basicField As TransactionSearchBasic
         
-        '''<remarks/>
         Public Property basic() As TransactionSearchBasic
             Get
                 Return Me.basicField
@@ -4696,10 +4044,8 @@ Namespace com.netsuite.webservices
         Inherits SearchRecord
         
         Private criteriaField As TransactionSearch
-        
         Private savedSearchIdField As String
         
-        '''<remarks/>
         Public Property criteria() As TransactionSearch
             Get
                 Return Me.criteriaField
@@ -4709,7 +4055,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property savedSearchId() As String
             Get
@@ -4730,16 +4075,11 @@ Namespace com.netsuite.webservices
         Inherits SearchRow
         
         Private basicField As TransactionSearchRowBasic
-        
         Private createdFromJoinField As TransactionSearchRowBasic
-        
         Private customerJoinField As CustomerSearchRowBasic
-        
         Private itemJoinField As ItemSearchRowBasic
-        
         Private itemNumberJoinField As InventoryNumberSearchRowBasic
         
-        '''<remarks/>
         Public Property basic() As TransactionSearchRowBasic
             Get
                 Return Me.basicField
@@ -4749,7 +4089,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property createdFromJoin() As TransactionSearchRowBasic
             Get
                 Return Me.createdFromJoinField
@@ -4759,7 +4098,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property customerJoin() As CustomerSearchRowBasic
             Get
                 Return Me.customerJoinField
@@ -4769,7 +4107,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property itemJoin() As ItemSearchRowBasic
             Get
                 Return Me.itemJoinField
@@ -4779,7 +4116,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property itemNumberJoin() As InventoryNumberSearchRowBasic
             Get
                 Return Me.itemNumberJoinField
@@ -4799,38 +4135,20 @@ Namespace com.netsuite.webservices
         Inherits Record
         
         Private createdDateField As Date
-        
-        Private createdDateFieldSpecified As Boolean
-        
         Private tranDateField As Date
-        
         Private tranDateFieldSpecified As Boolean
-        
         Private tranIdField As String
-        
         Private entityField As RecordRef
-        
         Private otherRefNumField As String
-        
         Private emailField As String
-        
         Private toBePrintedField As Boolean
-        
-        Private toBePrintedFieldSpecified As Boolean
-        
         Private toBeEmailedField As Boolean
-        
         Private toBeEmailedFieldSpecified As Boolean
-        
         Private itemListField As CreditMemoItemList
-        
         Private customFieldListField() As CustomFieldRef
-        
         Private internalIdField As String
-        
         Private externalIdField As String
         
-        '''<remarks/>
         Public Property createdDate() As Date
             Get
                 Return Me.createdDateField
@@ -4840,18 +4158,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property createdDateSpecified() As Boolean
-            Get
-                Return Me.createdDateFieldSpecified
-            End Get
-            Set
-                Me.createdDateFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property tranDate() As Date
             Get
                 Return Me.tranDateField
@@ -4861,7 +4167,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property tranDateSpecified() As Boolean
             Get
@@ -4872,7 +4177,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property tranId() As String
             Get
                 Return Me.tranIdField
@@ -4882,7 +4186,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property entity() As RecordRef
             Get
                 Return Me.entityField
@@ -4892,7 +4195,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property otherRefNum() As String
             Get
                 Return Me.otherRefNumField
@@ -4902,7 +4204,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property email() As String
             Get
                 Return Me.emailField
@@ -4912,7 +4213,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property toBePrinted() As Boolean
             Get
                 Return Me.toBePrintedField
@@ -4922,18 +4222,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property toBePrintedSpecified() As Boolean
-            Get
-                Return Me.toBePrintedFieldSpecified
-            End Get
-            Set
-                Me.toBePrintedFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property toBeEmailed() As Boolean
             Get
                 Return Me.toBeEmailedField
@@ -4943,7 +4231,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property toBeEmailedSpecified() As Boolean
             Get
@@ -4954,7 +4241,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property itemList() As CreditMemoItemList
             Get
                 Return Me.itemListField
@@ -4964,7 +4250,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlArrayItemAttribute("customField", [Namespace]:="urn:core_2023_2.platform.webservices.netsuite.com", IsNullable:=false)>  _
         Public Property customFieldList() As CustomFieldRef()
             Get
@@ -4975,7 +4260,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property internalId() As String
             Get
@@ -4986,7 +4270,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property externalId() As String
             Get
@@ -5007,7 +4290,6 @@ Namespace com.netsuite.webservices
         
         Private itemField() As CreditMemoItem
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlElementAttribute("item")>  _
         Public Property item() As CreditMemoItem()
             Get
@@ -5028,28 +4310,17 @@ Namespace com.netsuite.webservices
         Inherits Record
         
         Private salesOrderField As RecordRef
-        
         Private paymentField As Double
-        
         Private paymentFieldSpecified As Boolean
-        
         Private tranDateField As Date
-        
         Private tranDateFieldSpecified As Boolean
-        
         Private memoField As String
-        
         Private undepFundsField As Boolean
-        
         Private undepFundsFieldSpecified As Boolean
-        
         Private accountField As RecordRef
-        
         Private internalIdField As String
-        
         Private externalIdField As String
         
-        '''<remarks/>
         Public Property salesOrder() As RecordRef
             Get
                 Return Me.salesOrderField
@@ -5059,7 +4330,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property payment() As Double
             Get
                 Return Me.paymentField
@@ -5069,7 +4339,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property paymentSpecified() As Boolean
             Get
@@ -5080,7 +4349,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property tranDate() As Date
             Get
                 Return Me.tranDateField
@@ -5090,7 +4358,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property tranDateSpecified() As Boolean
             Get
@@ -5101,7 +4368,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property memo() As String
             Get
                 Return Me.memoField
@@ -5111,7 +4377,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property undepFunds() As Boolean
             Get
                 Return Me.undepFundsField
@@ -5121,7 +4386,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property undepFundsSpecified() As Boolean
             Get
@@ -5132,7 +4396,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property account() As RecordRef
             Get
                 Return Me.accountField
@@ -5142,7 +4405,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property internalId() As String
             Get
@@ -5153,7 +4415,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property externalId() As String
             Get
@@ -5183,16 +4444,10 @@ Namespace com.netsuite.webservices
         Inherits Record
         
         Private createdDateField As Date
-        
-        Private createdDateFieldSpecified As Boolean
-        
         Private tranIdField As String
-        
         Private internalIdField As String
-        
         Private externalIdField As String
         
-        '''<remarks/>
         Public Property createdDate() As Date
             Get
                 Return Me.createdDateField
@@ -5202,18 +4457,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property createdDateSpecified() As Boolean
-            Get
-                Return Me.createdDateFieldSpecified
-            End Get
-            Set
-                Me.createdDateFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property tranId() As String
             Get
                 Return Me.tranIdField
@@ -5223,7 +4466,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property internalId() As String
             Get
@@ -5234,7 +4476,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property externalId() As String
             Get
@@ -5263,16 +4504,10 @@ Namespace com.netsuite.webservices
     Partial Public Class ItemReceiptItem
         
         Private itemField As RecordRef
-        
         Private descriptionField As String
-        
         Private quantityField As Double
-        
-        Private quantityFieldSpecified As Boolean
-        
         Private inventoryDetailField As InventoryDetail
         
-        '''<remarks/>
         Public Property item() As RecordRef
             Get
                 Return Me.itemField
@@ -5282,7 +4517,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property description() As String
             Get
                 Return Me.descriptionField
@@ -5292,7 +4526,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property quantity() As Double
             Get
                 Return Me.quantityField
@@ -5302,18 +4535,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property quantitySpecified() As Boolean
-            Get
-                Return Me.quantityFieldSpecified
-            End Get
-            Set
-                Me.quantityFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property inventoryDetail() As InventoryDetail
             Get
                 Return Me.inventoryDetailField
@@ -5334,7 +4555,6 @@ Namespace com.netsuite.webservices
         
         Private savedSearchIdField As String
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property savedSearchId() As String
             Get
@@ -5355,10 +4575,8 @@ Namespace com.netsuite.webservices
         Inherits SearchRow
         
         Private basicField As InboundShipmentSearchRowBasic
-        
         Private itemJoinField As ItemSearchRowBasic
         
-        '''<remarks/>
         Public Property basic() As InboundShipmentSearchRowBasic
             Get
                 Return Me.basicField
@@ -5368,7 +4586,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property itemJoin() As ItemSearchRowBasic
             Get
                 Return Me.itemJoinField
@@ -5412,6 +4629,33 @@ Namespace com.netsuite.webservices
         Inherits Record
     End Class
     
+    ' Transfer.3.vb fills a CheckItem like an expense line: with an account and a
+    ' descriptionSpecified flag, which the generated class lacks.
+    Partial Public Class CheckItem
+        
+        Private accountField As RecordRef
+        Private descriptionSpecifiedField As Boolean
+        
+        Public Property account() As RecordRef
+            Get
+                Return Me.accountField
+            End Get
+            Set
+                Me.accountField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property descriptionSpecified() As Boolean
+            Get
+                Return Me.descriptionSpecifiedField
+            End Get
+            Set
+                Me.descriptionSpecifiedField = value
+            End Set
+        End Property
+    End Class
+    
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9032.0"),  _
      System.SerializableAttribute(),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
@@ -5420,10 +4664,8 @@ Namespace com.netsuite.webservices
     Partial Public Class InventoryTransferInventory
         
         Private itemField As RecordRef
-        
         Private inventoryDetailField As InventoryDetail
         
-        '''<remarks/>
         Public Property item() As RecordRef
             Get
                 Return Me.itemField
@@ -5433,7 +4675,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property inventoryDetail() As InventoryDetail
             Get
                 Return Me.inventoryDetailField
@@ -5477,24 +4718,13 @@ Namespace com.netsuite.webservices
         Inherits Record
         
         Private nameField As String
-        
         Private folderField As RecordRef
-        
         Private fileTypeField As MediaType
-        
-        Private fileTypeFieldSpecified As Boolean
-        
         Private urlField As String
-        
         Private lastModifiedDateField As Date
-        
-        Private lastModifiedDateFieldSpecified As Boolean
-        
         Private internalIdField As String
-        
         Private externalIdField As String
         
-        '''<remarks/>
         Public Property name() As String
             Get
                 Return Me.nameField
@@ -5504,7 +4734,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property folder() As RecordRef
             Get
                 Return Me.folderField
@@ -5514,7 +4743,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property fileType() As MediaType
             Get
                 Return Me.fileTypeField
@@ -5524,18 +4752,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property fileTypeSpecified() As Boolean
-            Get
-                Return Me.fileTypeFieldSpecified
-            End Get
-            Set
-                Me.fileTypeFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property url() As String
             Get
                 Return Me.urlField
@@ -5545,7 +4761,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property lastModifiedDate() As Date
             Get
                 Return Me.lastModifiedDateField
@@ -5555,18 +4770,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property lastModifiedDateSpecified() As Boolean
-            Get
-                Return Me.lastModifiedDateFieldSpecified
-            End Get
-            Set
-                Me.lastModifiedDateFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property internalId() As String
             Get
@@ -5577,7 +4780,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property externalId() As String
             Get
@@ -5607,32 +4809,16 @@ Namespace com.netsuite.webservices
         Inherits Record
         
         Private nameField As String
-        
         Private isInactiveField As Boolean
-        
-        Private isInactiveFieldSpecified As Boolean
-        
         Private createdField As Date
-        
-        Private createdFieldSpecified As Boolean
-        
         Private lastModifiedField As Date
-        
-        Private lastModifiedFieldSpecified As Boolean
-        
         Private parentField As RecordRef
-        
         Private descriptionField As String
-        
         Private customFieldListField() As CustomFieldRef
-        
         Private internalIdField As String
-        
         Private externalIdField As String
-        
         Private recTypeField As RecordRef
         
-        '''<remarks/>
         Public Property name() As String
             Get
                 Return Me.nameField
@@ -5642,7 +4828,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property isInactive() As Boolean
             Get
                 Return Me.isInactiveField
@@ -5652,18 +4837,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property isInactiveSpecified() As Boolean
-            Get
-                Return Me.isInactiveFieldSpecified
-            End Get
-            Set
-                Me.isInactiveFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property created() As Date
             Get
                 Return Me.createdField
@@ -5673,18 +4846,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property createdSpecified() As Boolean
-            Get
-                Return Me.createdFieldSpecified
-            End Get
-            Set
-                Me.createdFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property lastModified() As Date
             Get
                 Return Me.lastModifiedField
@@ -5694,18 +4855,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
-        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
-        Public Property lastModifiedSpecified() As Boolean
-            Get
-                Return Me.lastModifiedFieldSpecified
-            End Get
-            Set
-                Me.lastModifiedFieldSpecified = value
-            End Set
-        End Property
-        
-        '''<remarks/>
         Public Property parent() As RecordRef
             Get
                 Return Me.parentField
@@ -5715,7 +4864,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property description() As String
             Get
                 Return Me.descriptionField
@@ -5725,7 +4873,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlArrayItemAttribute("customField", [Namespace]:="urn:core_2023_2.platform.webservices.netsuite.com", IsNullable:=false)>  _
         Public Property customFieldList() As CustomFieldRef()
             Get
@@ -5736,7 +4883,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property internalId() As String
             Get
@@ -5747,7 +4893,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         <System.Xml.Serialization.XmlAttributeAttribute()>  _
         Public Property externalId() As String
             Get
@@ -5758,7 +4903,6 @@ Namespace com.netsuite.webservices
             End Set
         End Property
         
-        '''<remarks/>
         Public Property recType() As RecordRef
             Get
                 Return Me.recTypeField

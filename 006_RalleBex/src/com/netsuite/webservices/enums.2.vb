@@ -256,7 +256,8 @@ Namespace com.netsuite.webservices
     estimate
     purchaseOrder
     returnAuthorization
-    salesOrder
+    ' The program casts the number 18 to this member, so its value is fixed.
+    salesOrder = 18
     vendor
   End Enum
 
@@ -271,7 +272,8 @@ Namespace com.netsuite.webservices
     customerPayment
     depositApplication
     estimate
-    invoice
+    ' The program casts the number 12 to this member, so its value is fixed.
+    invoice = 12
     itemFulfillment
     itemReceipt
     purchaseOrder
@@ -661,6 +663,8 @@ Namespace com.netsuite.webservices
     noninventoryResaleItem
     noninventorySaleItem
     paymentMethod
+    ' The program casts the number 136 to this member, so its value is fixed.
+    priceLevel = 136
     salesOrder
     salesTaxItem
     serializedInventoryItem

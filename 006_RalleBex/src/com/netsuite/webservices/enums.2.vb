@@ -94,7 +94,6 @@ Namespace com.netsuite.webservices
     _wednesday
     _thursday
     _friday
-    _saturday
   End Enum
 
   <System.SerializableAttribute(), _
@@ -116,12 +115,6 @@ Namespace com.netsuite.webservices
     _april
     _may
     _june
-    _july
-    _august
-    _september
-    _october
-    _november
-    _december
   End Enum
 
   <System.SerializableAttribute(), _
@@ -157,10 +150,6 @@ Namespace com.netsuite.webservices
     _documentsAndFiles
     _emailTemplates
     _faxTemplates
-    _images
-    _letterTemplates
-    _templates
-    _webSiteHostingFiles
   End Enum
 
   <System.SerializableAttribute(), _
@@ -173,22 +162,6 @@ Namespace com.netsuite.webservices
     campaignChannel
     campaignFamily
     campaignOffer
-    campaignSearchEngine
-    campaignSubscription
-    campaignVertical
-    costCategory
-    currency
-    leadSource
-    salesTaxItem
-    state
-    supportCaseIssue
-    supportCaseOrigin
-    supportCasePriority
-    supportCaseStatus
-    supportCaseType
-    taxAcct
-    taxGroup
-    taxType
   End Enum
 
   <System.SerializableAttribute(), _
@@ -201,10 +174,6 @@ Namespace com.netsuite.webservices
     entityCustomField
     itemCustomField
     itemNumberCustomField
-    itemOptionCustomField
-    otherCustomField
-    transactionBodyCustomField
-    transactionColumnCustomField
   End Enum
 
   <System.SerializableAttribute(), _
@@ -316,29 +285,6 @@ Namespace com.netsuite.webservices
     _box
     _bucket
     _bundle
-    _cage
-    _carton
-    _case
-    _chest
-    _container
-    _crate
-    _cylinder
-    _drum
-    _envelope
-    _package
-    _pail
-    _pallet
-    _parcel
-    _pieces
-    _reel
-    _roll
-    _sack
-    _shrinkWrapped
-    _skid
-    _tank
-    _toteBin
-    _tube
-    _unit
   End Enum
 
   <System.SerializableAttribute(), _
@@ -534,47 +480,14 @@ Namespace com.netsuite.webservices
    System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9032.0"), _
    System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:types.filecabinet_2023_2.documents.webservices.netsuite.com")> _
   Public Enum MediaType
-    _APPCACHE
-    _AUTOCAD
     _BMPIMAGE
-    _CERTIFICATE
-    _CONFIG
-    _CSV
-    _EXCEL
-    _FLASH
-    _FREEMARKER
     _GIFIMAGE
-    _GZIP
-    _HTMLDOC
-    _ICON
-    _JAVASCRIPT
     _JPGIMAGE
-    _JSON
-    _MESSAGERFC
-    _MP3
-    _MPEGMOVIE
-    _MSPROJECT
     _PDF
     _PJPGIMAGE
     _PLAINTEXT
     _PNGIMAGE
-    _POSTSCRIPT
-    _POWERPOINT
-    _QUICKTIME
-    _RTF
-    _SCSS
-    _SMS
-    _STYLESHEET
     _SVG
-    _TAR
-    _TIFFIMAGE
-    _VISIO
-    _WEBAPPPAGE
-    _WEBAPPSCRIPT
-    _WORD
-    _XMLDOC
-    _XSD
-    _ZIP
   End Enum
 
   <System.SerializableAttribute(), _
@@ -716,18 +629,6 @@ Namespace com.netsuite.webservices
     lastMonth
     lastWeek
     lastYear
-    nextBusinessWeek
-    nextMonth
-    nextWeek
-    thisBusinessWeek
-    thisFiscalQuarter
-    thisFiscalYear
-    thisMonth
-    thisWeek
-    thisYear
-    today
-    tomorrow
-    yesterday
   End Enum
 
   <System.SerializableAttribute(), _
@@ -740,14 +641,6 @@ Namespace com.netsuite.webservices
     notAfter
     notBefore
     notEmpty
-    notOn
-    notOnOrAfter
-    notOnOrBefore
-    notWithin
-    [on]
-    onOrAfter
-    onOrBefore
-    within
   End Enum
 
   <System.SerializableAttribute(), _
@@ -814,14 +707,6 @@ Namespace com.netsuite.webservices
     greaterThan
     greaterThanOrEqualTo
     lessThan
-    lessThanOrEqualTo
-    notBetween
-    notEmpty
-    notEqualTo
-    notGreaterThan
-    notGreaterThanOrEqualTo
-    notLessThan
-    notLessThanOrEqualTo
   End Enum
 
   <System.SerializableAttribute(), _
@@ -842,12 +727,6 @@ Namespace com.netsuite.webservices
     _03
     _04
     _05
-    _06
-    _07
-    _08
-    _09
-    _10
-    _auto
   End Enum
 
   <System.SerializableAttribute(), _
@@ -910,9 +789,6 @@ Namespace com.netsuite.webservices
     _partiallyFulfilled
     _pendingReceiptPartFulfilled
     _pendingReceipt
-    _received
-    _closed
-    _undefined
   End Enum
 
   <System.SerializableAttribute(), _
@@ -925,9 +801,6 @@ Namespace com.netsuite.webservices
     _partiallyReturned
     _pendingCreditPartReturned
     _pendingCredit
-    _credited
-    _closed
-    _undefined
   End Enum
 
   <System.SerializableAttribute(), _

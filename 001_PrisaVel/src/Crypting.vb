@@ -52,10 +52,20 @@ Public Class Crypting
             If ProfileNumber > 0 Then
                 ProfilePath = "Profiles\Profile" & ProfileNumber & "\"
             End If
-            clCommon.RegistryKey = _RegistryKey
+            Return encrypt_string(InputString, New EncryptionProperties With {.RegKey = ProfilePath & "GENERAL", .RegSubKey = "enc", .RegistryKey = _RegistryKey})
+        Catch ex As Exception
+            Return InputString
+        End Try
+    End Function
+    Function encrypt_string(InputString As String, Properties As EncryptionProperties) As String
+        Try
+            clCommon.RegistryKey = If(Properties.RegistryKey, _RegistryKey)
             If Trim(InputString) = "" Then Return InputString
 
-            clCommon.SaveReg(ProfilePath & "GENERAL", "enc", rsa.ToXmlString(True))
+            'Keep the key already stored there, so that the values encrypted with it stay readable
+            Dim StoredKey As String = CStr(clCommon.GetReg(Properties.RegKey, Properties.RegSubKey, ""))
+            If StoredKey <> "" Then rsa.FromXmlString(StoredKey)
+            clCommon.SaveReg(Properties.RegKey, Properties.RegSubKey, rsa.ToXmlString(True))
 
             Dim dataToEncrypt As Byte() = encoder.GetBytes(InputString & salt)
             Dim encryptedData As Byte() = rsa.Encrypt(dataToEncrypt, True)
@@ -72,11 +82,18 @@ Public Class Crypting
             If ProfileNumber > 0 Then
                 ProfilePath = "Profiles\Profile" & ProfileNumber & "\"
             End If
-            clCommon.RegistryKey = _RegistryKey
+            Return decrypt_string(InputString, New EncryptionProperties With {.RegKey = ProfilePath & "GENERAL", .RegSubKey = "enc", .RegistryKey = _RegistryKey})
+        Catch ex As Exception
+            Return InputString
+        End Try
+    End Function
+    Function decrypt_string(InputString As String, Properties As EncryptionProperties) As String
+        Try
+            clCommon.RegistryKey = If(Properties.RegistryKey, _RegistryKey)
             If Trim(InputString) = "" Then Return InputString
 
             Dim encryptedData As Byte() = Convert.FromBase64String(InputString)
-            rsa.FromXmlString(CStr(clCommon.GetReg(ProfilePath & "GENERAL", "enc", "")))
+            rsa.FromXmlString(CStr(clCommon.GetReg(Properties.RegKey, Properties.RegSubKey, "")))
             Dim decryptedData As Byte() = rsa.Decrypt(encryptedData, True)
             Dim decryptedText As String = encoder.GetString(decryptedData)
             Return Left(decryptedText, Len(decryptedText) - salt.Length)
@@ -84,6 +101,13 @@ Public Class Crypting
             Return InputString
         End Try
     End Function
+
+    'Where the key lives: the registry hive (RegistryKey, else this object's), the key under the program's path and the value name
+    Public Class EncryptionProperties
+        Public Property RegKey As String
+        Public Property RegSubKey As String
+        Public Property RegistryKey As String
+    End Class
 #End Region
 
 End Class

@@ -40,8 +40,8 @@ Public Class clsPrisaVel
             Dim iMax As Integer
             Dim wmi As Object
 
-            'Initialize WMI Object
-            wmi = GetObject("winmgmts:\\.\root\default:StdRegProv")
+            'Initialize WMI Object (no WMI here: the stand-in answers from unixODBC's driver list)
+            wmi = New StdRegProv
 
             Dim strKeyPath As String = "SOFTWARE\ODBC\ODBCINST.INI\ODBC Drivers"
             wmi.EnumValues(HKEY_LOCAL_MACHINE, strKeyPath, strValueNames, strValues)
@@ -118,11 +118,24 @@ Public Class clsPrisaVel
         Return ParentObject.GetType.GetProperty(PropertyName, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.IgnoreCase Or BindingFlags.Instance) IsNot Nothing
     End Function
 
-    Sub SaveReg(strKey As String, strProperty As String, strValue As String)
+    Sub SaveReg(sKey As String, sProperty As String, sValue As String)
         Dim MyTitle As String = My.Application.Info.Title
         Dim MyCompany As String = My.Application.Info.CompanyName
-        My.Computer.Registry.SetValue(_RegistryKey & "\Software\" & MyCompany & "\" & MyTitle & "\" & strKey, strProperty, strValue)
+        My.Computer.Registry.SetValue(_RegistryKey & "\Software\" & MyCompany & "\" & MyTitle & "\" & sKey, sProperty, sValue)
     End Sub
+
+    'The path parts are joined into one key; their own leading and trailing backslashes and empty parts are dropped
+    Function GetRegValue(sPath As String(), sProperty As String, Optional sDefaultValue As Object = "") As Object
+        Return GetReg(JoinRegPath(sPath), sProperty, sDefaultValue)
+    End Function
+
+    Sub SetRegValue(sPath As String(), sProperty As String, sValue As Object)
+        SaveReg(JoinRegPath(sPath), sProperty, sValue)
+    End Sub
+
+    Private Function JoinRegPath(sPath As String()) As String
+        Return String.Join("\", sPath.Select(Function(s) If(s, "").Trim("\"c)).Where(Function(s) s <> ""))
+    End Function
 
     Function GetReg(strKey As String, strProperty As String, Optional strDefaultValue As String = "") As Object
         Dim MyTitle As String = My.Application.Info.Title
@@ -644,6 +657,20 @@ Public Class clsPrisaVel
     Function ExtractName(strInputPath As String) As String
         Dim oDir As Array = Split(strInputPath, "\")
         Return Microsoft.VisualBasic.Right(strInputPath, Len(strInputPath) - Len(ExtractPath(strInputPath)))
+    End Function
+
+    Function FileIsWriteable(sFilename As String) As Boolean
+        Try
+            Using fs As New FileStream(sFilename, FileMode.Open, FileAccess.Write)
+            End Using
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    Function ComputerID() As String
+        Return MachineName
     End Function
 
     Function FileExists(sFilename As String) As Boolean

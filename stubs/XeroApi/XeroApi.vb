@@ -18,7 +18,8 @@ Namespace Model
 End Namespace
 
 Public Class XeroApiPrivateSession
-    Private Const ApiUrl As String = "https://api.xero.com/api.xro/2.0/"
+    ' The API address is a setting (appSettings "XeroApiUrl"); by default the local host stand-in.
+    Private Shared ReadOnly ApiUrl As String = If(Global.System.Configuration.ConfigurationManager.AppSettings("XeroApiUrl"), "http://127.0.0.1:8085/xero/api.xro/2.0/")
     Private ReadOnly _UserAgent As String
     Private ReadOnly _ConsumerKey As String
     Private ReadOnly _Certificate As X509Certificate2

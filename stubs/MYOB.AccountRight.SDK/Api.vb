@@ -19,7 +19,6 @@ Public Class ApiConfiguration
     Private ReadOnly _redirectUrl As String
     Friend ReadOnly ClientSecret As String
     Friend ReadOnly ApiBaseUrl As String
-    Friend ReadOnly RequiresOAuth As Boolean
     Friend ReadOnly Proxy As IWebProxy
 
     Public Sub New(apiBaseUrl As String)
@@ -31,7 +30,6 @@ Public Class ApiConfiguration
         Me.ClientSecret = clientSecret
         _redirectUrl = redirectUrl
         Me.ApiBaseUrl = apiBaseUrl
-        Me.RequiresOAuth = requiresOAuth
         Me.Proxy = proxy
     End Sub
 

@@ -54,6 +54,8 @@ Namespace Contracts.Version2.GeneralLedger
         Public Property UID As Guid
         Public Property Number As String
         Public Property Name As String
+        Public Property IsHeader As Boolean
+        Public Property IsActive As Boolean
         Public Property LinkedCustomer As CustomerLink
     End Class
 

@@ -1,6 +1,13 @@
 ' Stand-in for the MYOB AccountRight SDK, written from the calls that RalleBex and IxraVel make.
 ' The base of the entity services: each one reads and writes one resource of a company file, at
 ' <company file Uri>/<route>, blocking or with completion and error callbacks.
+' What goes over the wire (JSON, enums by name, unset fields left out):
+'   GET  <route>[?query]  -> {"Items": [...], "Count": n}     GET <route>/<UID> -> the record
+'   POST <route>          -> 201 with a Location header        PUT <route>/<UID> -> 200
+'   GET  Inventory/Item/<UID>/Photo -> the picture's bytes
+'   errors -> {"Errors": [{"Message", "ErrorCode", "AdditionalDetails"}]}, 400 for validation
+' Headers: x-myobapi-cftoken = Base64(user:password), x-myobapi-version = v2, x-myobapi-key =
+' the client id when set, Authorization: Bearer <access token> when signed in.
 Imports System.Threading.Tasks
 
 Namespace Services

@@ -51,6 +51,7 @@ Namespace Contracts.Version2.Contact
         Public Property ItemPriceLevel As String
         Public Property SalesPerson As EmployeeLink
         Public Property ShippingMethod As String
+        Public Property TaxIdNumber As String
         Public Property HourlyBillingRate As Decimal?
         Public Property TaxCode As TaxCodeLink
         Public Property FreightTaxCode As TaxCodeLink

@@ -49,6 +49,7 @@ Namespace Contracts.Version2.Sale
 
     Public Class SaleLink
         Public Property UID As Guid
+        Public Property Number As String
     End Class
 
     Public Class SaleOrderLink

@@ -194,6 +194,18 @@ Namespace Contracts.Version2.Sale
         Public Property Freight As Decimal
         Public Property Subtotal As Decimal
         Public Property TotalAmount As Decimal
+        Public Property Terms As InvoiceTerms
+        Public Property IsTaxInclusive As Boolean
+        Public Property FreightTaxCode As TaxCodeLink
+        Public Property TotalTax As Decimal
+        Public Property Category As CategoryLink
+        Public Property Salesperson As EmployeeLink
+        Public Property Comment As String
+        Public Property JournalMemo As String
+        Public Property ReferralSource As String
+        Public Property LastModified As DateTime?
+        Public Property RowVersion As String
+        Public Property InvoiceDeliveryStatus As DocumentAction?
     End Class
 
     Public Class ServiceOrder
@@ -207,6 +219,18 @@ Namespace Contracts.Version2.Sale
         Public Property Freight As Decimal
         Public Property Subtotal As Decimal
         Public Property TotalAmount As Decimal
+        Public Property Terms As InvoiceTerms
+        Public Property IsTaxInclusive As Boolean
+        Public Property FreightTaxCode As TaxCodeLink
+        Public Property TotalTax As Decimal
+        Public Property Category As CategoryLink
+        Public Property Salesperson As EmployeeLink
+        Public Property Comment As String
+        Public Property JournalMemo As String
+        Public Property ReferralSource As String
+        Public Property LastModified As DateTime?
+        Public Property RowVersion As String
+        Public Property DeliveryStatus As DocumentAction?
     End Class
 
     Public Class ServiceQuote
@@ -220,6 +244,18 @@ Namespace Contracts.Version2.Sale
         Public Property Freight As Decimal
         Public Property Subtotal As Decimal
         Public Property TotalAmount As Decimal
+        Public Property Terms As InvoiceTerms
+        Public Property IsTaxInclusive As Boolean
+        Public Property FreightTaxCode As TaxCodeLink
+        Public Property TotalTax As Decimal
+        Public Property Category As CategoryLink
+        Public Property Salesperson As EmployeeLink
+        Public Property Comment As String
+        Public Property JournalMemo As String
+        Public Property ReferralSource As String
+        Public Property LastModified As DateTime?
+        Public Property RowVersion As String
+        Public Property DeliveryStatus As DocumentAction?
     End Class
 
     Public Class MiscellaneousInvoice
@@ -233,6 +269,18 @@ Namespace Contracts.Version2.Sale
         Public Property Freight As Decimal
         Public Property Subtotal As Decimal
         Public Property TotalAmount As Decimal
+        Public Property Terms As InvoiceTerms
+        Public Property IsTaxInclusive As Boolean
+        Public Property FreightTaxCode As TaxCodeLink
+        Public Property TotalTax As Decimal
+        Public Property Category As CategoryLink
+        Public Property Salesperson As EmployeeLink
+        Public Property Comment As String
+        Public Property JournalMemo As String
+        Public Property ReferralSource As String
+        Public Property LastModified As DateTime?
+        Public Property RowVersion As String
+        Public Property InvoiceDeliveryStatus As DocumentAction?
     End Class
 
     Public Class ProfessionalInvoice
@@ -246,6 +294,18 @@ Namespace Contracts.Version2.Sale
         Public Property Freight As Decimal
         Public Property Subtotal As Decimal
         Public Property TotalAmount As Decimal
+        Public Property Terms As InvoiceTerms
+        Public Property IsTaxInclusive As Boolean
+        Public Property FreightTaxCode As TaxCodeLink
+        Public Property TotalTax As Decimal
+        Public Property Category As CategoryLink
+        Public Property Salesperson As EmployeeLink
+        Public Property Comment As String
+        Public Property JournalMemo As String
+        Public Property ReferralSource As String
+        Public Property LastModified As DateTime?
+        Public Property RowVersion As String
+        Public Property InvoiceDeliveryStatus As DocumentAction?
     End Class
 
     Public Class TimeBillingInvoice
@@ -259,6 +319,18 @@ Namespace Contracts.Version2.Sale
         Public Property Freight As Decimal
         Public Property Subtotal As Decimal
         Public Property TotalAmount As Decimal
+        Public Property Terms As InvoiceTerms
+        Public Property IsTaxInclusive As Boolean
+        Public Property FreightTaxCode As TaxCodeLink
+        Public Property TotalTax As Decimal
+        Public Property Category As CategoryLink
+        Public Property Salesperson As EmployeeLink
+        Public Property Comment As String
+        Public Property JournalMemo As String
+        Public Property ReferralSource As String
+        Public Property LastModified As DateTime?
+        Public Property RowVersion As String
+        Public Property InvoiceDeliveryStatus As DocumentAction?
     End Class
 
     Public Class CustomerPayment

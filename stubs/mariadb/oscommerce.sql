@@ -221,3 +221,19 @@ CREATE TABLE IF NOT EXISTS `orders_total` (
   `sort_order` INT NULL,
   PRIMARY KEY (`orders_total_id`)
 );
+CREATE TABLE IF NOT EXISTS `address_book` (
+  `address_book_id` INT NOT NULL AUTO_INCREMENT,
+  `customers_id` INT NULL,
+  `entry_gender` TEXT NULL,
+  `entry_company` TEXT NULL,
+  `entry_firstname` TEXT NULL,
+  `entry_lastname` TEXT NULL,
+  `entry_street_address` TEXT NULL,
+  `entry_suburb` TEXT NULL,
+  `entry_postcode` TEXT NULL,
+  `entry_city` TEXT NULL,
+  `entry_state` TEXT NULL,
+  `entry_country_id` INT NULL,
+  `entry_zone_id` INT NULL,
+  PRIMARY KEY (`address_book_id`)
+);

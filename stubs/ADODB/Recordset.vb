@@ -18,10 +18,14 @@ Public Class Recordset
         End Get
     End Property
 
-    Default Public ReadOnly Property Item(Index As Object) As Field
+    ' rs("Name") reads the Field; rs!Name = x sets the Field's value, as the callers write it.
+    Default Public Property Item(Index As Object) As Object
         Get
             Return _fields(Index)
         End Get
+        Set(value As Object)
+            _fields(Index).Value = value
+        End Set
     End Property
 
     Public ReadOnly Property EOF As Boolean

@@ -212,7 +212,22 @@ Public Module Xero
     ''' <summary>Xero's where: clauses such as Name=="A", Contact.ContactID==Guid("..."), Date>=DateTime(2024,01,31), Name.Contains("x"), joined by AND / OR (AND first).</summary>
     Private Function Where_(o As JObject, where As String) As Boolean
         Return Regex.Split(where, "\s+(?:OR|\|\|)\s+", RegexOptions.IgnoreCase).Any(
-            Function(anyPart) Regex.Split(anyPart, "\s+(?:AND|&&)\s+", RegexOptions.IgnoreCase).All(Function(c) Clause(o, c.Trim().Trim("("c, ")"c).Trim())))
+            Function(anyPart) Regex.Split(anyPart, "\s+(?:AND|&&)\s+", RegexOptions.IgnoreCase).All(Function(c) Clause(o, Bare(c))))
+    End Function
+
+    ''' <summary>A clause without the grouping parentheses around it (a method call keeps its own).</summary>
+    Private Function Bare(c As String) As String
+        c = c.Trim()
+        While c.StartsWith("(") AndAlso c.Count(Function(x) x = "("c) > c.Count(Function(x) x = ")"c)
+            c = c.Substring(1).Trim()
+        End While
+        While c.EndsWith(")") AndAlso c.Count(Function(x) x = ")"c) > c.Count(Function(x) x = "("c)
+            c = c.Substring(0, c.Length - 1).Trim()
+        End While
+        While c.StartsWith("(") AndAlso c.EndsWith(")")
+            c = c.Substring(1, c.Length - 2).Trim()
+        End While
+        Return c
     End Function
 
     Private Function Clause(o As JObject, c As String) As Boolean

@@ -2,7 +2,8 @@
 ' (XML-RPC) and 2, Splynx, WooCommerce and Shopify (REST), their sign-in pages, Slack and Teams webhooks,
 ' the update check and mail (SMTP). Each host keeps its own in-memory store, so what one call writes
 ' the next reads. Ports on 127.0.0.1 (fixed, see README):
-'   8085  everything path-routed (first path segment names the host, see Route)
+'   8085  everything path-routed (first path segment names the host, see Route; any collection of the
+'         REST hosts also takes POST, which is how a run seeds lists the real API only reads)
 '   8080  the MYOB AccountRight local route (http://localhost:8080/accountright)
 '   2525  SMTP
 ' The data folder (HOSTSTANDIN_DATA, default ./data beside the program) holds what a run sets:
@@ -71,6 +72,9 @@ Public Module Program
     Private Sub Route(r As Req)
         Dim parts = r.Segments
         Dim first As String = If(parts.Length > 0, parts(0).ToLowerInvariant(), "")
+        ' NetSuite answers at any path ending in its port name, so a URL setting such as
+        ' http://127.0.0.1:8085/netsuite.com/services/NetSuitePort_2023_2 also reaches it.
+        If r.Path.TrimEnd("/"c).EndsWith("/NetSuitePort_2023_2", StringComparison.OrdinalIgnoreCase) Then first = "services"
         Select Case first
             Case "services" : NetSuite.Handle(r)
             Case "xero" : Xero.Handle(r, r.Rest(1))

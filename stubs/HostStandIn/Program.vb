@@ -87,6 +87,8 @@ Public Module Program
             Case "slack", "teams" : Webhooks.Handle(r, first)
             Case "updates" : Webhooks.UpdateCheck(r)
             Case "mail" : r.Json(200, Smtp.Messages())
+            ' The licence server always refuses: an empty reply to authenticate, assignsubscription and setnotes.
+            Case "licence" : r.Text(200, "")
             Case "" : r.Text(200, "HostStandIn")
             Case Else : r.Text(404, "No stand-in host at /" & first)
         End Select

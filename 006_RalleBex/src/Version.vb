@@ -110,7 +110,7 @@ Public Class Version
 
                 ' Only status "OK" yields a version. Any other status returns Nothing.
                 If objResponse("status") = "OK" Then
-                    Dim objExtension As modunifiedextensions.Extensions = modunifiedextensions.ConvertResponsetoExtension(objResponse)
+                    Dim objExtension As clsValraliaExtension = modunifiedextensions.ConvertResponsetoExtension(objResponse)
                     Return objExtension.version
 
                 End If

@@ -1,7 +1,7 @@
 Imports PrisaVel.Crypting
 Imports System.Reflection
 Imports PrisaVel
-Module modOptionFormMethods
+Public Module modOptionFormMethods
 
     Public Const OPTIONS_DEFAULT_PANEL_EXPANDED_HEIGHT = 350
     Public Const OPTIONS_PANEL_COLLAPSED_HEIGHT = 25
@@ -48,6 +48,20 @@ Module modOptionFormMethods
 
     Public clEncryption As New Crypting
     Public ComboItemList As New Dictionary(Of String, String()) 'Had to use generic Dictionary for items with no key
+
+    ''' <summary>
+    ''' The option forms set the profile path and screen scaling here before they load. The path is
+    ''' the PROFILE that saving and loading read.
+    ''' </summary>
+    Public Property _PROFILE_PATH As String
+        Get
+            Return PROFILE
+        End Get
+        Set(value As String)
+            PROFILE = value
+        End Set
+    End Property
+    Public _CURRENT_SCREEN_SCALING As Double = 1
 
     Public Const OPTIONS_PANEL_CONNECTION = 1
     Public Const OPTIONS_PANEL_GENERAL = 2

@@ -26,6 +26,7 @@ Public Enum ErrorSeverity
     ERR_FTP = 1
     ERR_NETSUITE = 1
     High = 1
+    Important = 1
     HighError = 1
     Failure = 1
     Failure_Processing = 1
@@ -127,17 +128,15 @@ Public Class clsErrorLogging
     End Sub
 
     Public Sub AddGenericError(clAddition As ErrorLogAddition)
-        With clAddition
-            AddEntry(New ErrorLogEntry With {
-                .InnerException = .exException,
-                .ModuleName = .sComponentModuleName,
-                .FunctionName = .sComponentFunctionName,
-                .Severity = .clServerity,
-                .Message = .sExplanation,
-                .Explanation = .sExplanation,
-                .IDNumber = .sID,
-                .ErrorNumber = .iErrorID})
-        End With
+        AddEntry(New ErrorLogEntry With {
+            .InnerException = clAddition.exException,
+            .ModuleName = clAddition.sComponentModuleName,
+            .FunctionName = clAddition.sComponentFunctionName,
+            .Severity = clAddition.clServerity,
+            .Message = clAddition.sExplanation,
+            .Explanation = clAddition.sExplanation,
+            .IDNumber = clAddition.sID,
+            .ErrorNumber = clAddition.iErrorID})
     End Sub
 
     Public Sub AddGenericErrorOld(ex As Exception, sModuleName As String, sFunctionName As String,

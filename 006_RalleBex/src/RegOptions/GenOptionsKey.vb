@@ -24,8 +24,8 @@ Public Class GenOptionsKey
     End Sub
 
     Protected Sub LoadValues()
-        Dim clCrypting As New Crypting
-        For Each pProperty In GetType().GetProperties(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
+        Dim clCrypting As New PrisaVel.Crypting
+        For Each pProperty In Me.GetType().GetProperties(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
             If Not pProperty.CanWrite OrElse pProperty.GetIndexParameters.Length > 0 OrElse pProperty.DeclaringType Is GetType(GenOptionsKey) Then Continue For
             Dim tValue As Type = If(Nullable.GetUnderlyingType(pProperty.PropertyType), pProperty.PropertyType)
             If Not (tValue.IsPrimitive OrElse tValue.IsEnum OrElse tValue Is GetType(String) OrElse tValue Is GetType(Decimal) OrElse tValue Is GetType(Date)) Then Continue For

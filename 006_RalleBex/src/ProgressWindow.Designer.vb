@@ -45,8 +45,6 @@ Partial Class ProgressWindow
         Me.ProcessImage.Location = New System.Drawing.Point(12, 12)
         Me.ProcessImage.Name = "ProcessImage"
         Me.ProcessImage.Size = New System.Drawing.Size(48, 48)
-        Me.ProcessImage.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
-        Me.ProcessImage.TabStop = False
         '
         'ProcessName
         '
@@ -81,40 +79,30 @@ Partial Class ProgressWindow
         Me.CartImage.Location = New System.Drawing.Point(12, 124)
         Me.CartImage.Name = "CartImage"
         Me.CartImage.Size = New System.Drawing.Size(48, 48)
-        Me.CartImage.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
-        Me.CartImage.TabStop = False
         '
         'CartConnectionImage
         '
         Me.CartConnectionImage.Location = New System.Drawing.Point(82, 124)
         Me.CartConnectionImage.Name = "CartConnectionImage"
         Me.CartConnectionImage.Size = New System.Drawing.Size(48, 48)
-        Me.CartConnectionImage.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
-        Me.CartConnectionImage.TabStop = False
         '
         'TransferDirectionImage
         '
         Me.TransferDirectionImage.Location = New System.Drawing.Point(188, 124)
         Me.TransferDirectionImage.Name = "TransferDirectionImage"
         Me.TransferDirectionImage.Size = New System.Drawing.Size(48, 48)
-        Me.TransferDirectionImage.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
-        Me.TransferDirectionImage.TabStop = False
         '
         'AccountingConnectionImage
         '
         Me.AccountingConnectionImage.Location = New System.Drawing.Point(294, 124)
         Me.AccountingConnectionImage.Name = "AccountingConnectionImage"
         Me.AccountingConnectionImage.Size = New System.Drawing.Size(48, 48)
-        Me.AccountingConnectionImage.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
-        Me.AccountingConnectionImage.TabStop = False
         '
         'AccountingImage
         '
         Me.AccountingImage.Location = New System.Drawing.Point(364, 124)
         Me.AccountingImage.Name = "AccountingImage"
         Me.AccountingImage.Size = New System.Drawing.Size(48, 48)
-        Me.AccountingImage.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
-        Me.AccountingImage.TabStop = False
         '
         'ProgressWindow
         '

@@ -24,7 +24,8 @@ Public Class GenOptionsKey
     End Sub
 
     Protected Sub LoadValues()
-        Dim clCrypting As New PrisaVel.Crypting
+        'the option forms keep their encrypted values and key under the current user
+        Dim clCrypting As New PrisaVel.Crypting With {.RegistryKey = "HKEY_CURRENT_USER"}
         For Each pProperty In Me.GetType().GetProperties(Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance)
             If Not pProperty.CanWrite OrElse pProperty.GetIndexParameters.Length > 0 OrElse pProperty.DeclaringType Is GetType(GenOptionsKey) Then Continue For
             Dim tValue As Type = If(Nullable.GetUnderlyingType(pProperty.PropertyType), pProperty.PropertyType)

@@ -72,6 +72,7 @@ Public Class frmSend
                 If clCommon.FileExists(sDiagnosticsFile) Then
                     ' create the attachment
                     Dim myAttachment As New System.Net.Mail.Attachment(sDiagnosticsFile)
+                    mail.Attachments.Add(myAttachment)
                 Else
                     MsgBox("Sorry, unable to create the diagnostics file", MsgBoxStyle.Exclamation)
                     Return False

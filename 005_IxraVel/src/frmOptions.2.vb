@@ -28,6 +28,7 @@ Partial Public Class frmOptions
 
     'Objects
     Private NetsuiteDB As New RalleBex.Tables.clsNetSuite
+    Private clMySQLDB As RalleBex.Tables.clsMYSQL_NET
     Public myForms As New ArrayList
 
 

@@ -1,0 +1,57 @@
+Imports IxraVel
+Imports RalleBex
+
+Public Class TransferTests
+
+    ''' <summary>
+    ''' A step as the program's steps are written: a description, a log entry, and a Boolean
+    ''' outcome returned as a TransferStatus.
+    ''' </summary>
+    Private Class CountingStep
+        Inherits clsUSTransfer
+
+        Public Sub New()
+            _Description = "Counting"
+        End Sub
+
+        Public Overrides Function RunFunction(ByRef pwProgressWindow As ProgressWindow, ByRef FormProgressBar As ProgressBar, ByRef lblStatusLabel As ToolStripStatusLabel) As TransferStatus
+            FormProgressBar.Maximum = 2
+            FormProgressBar.Value = 2
+            lblStatusLabel.Text = "Counted 2 of 2"
+            _LogErrors.AddGenericError(Nothing, Me.GetType.Name, "RunFunction", ErrorSeverity.Warning, "One record skipped", "")
+            Dim bSuccess As Boolean = True
+            Return CType(CInt(bSuccess), TransferStatus)
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub RunFunction_ReturnsTheStepsStatus()
+        ' Driven the way the program's run drives a step.
+        Dim oStep As clsUSTransfer = New CountingStep
+        oStep.Key = 1
+        oStep.PROFILE_ID = 1
+        oStep.SetupCustomLists()
+        oStep.LogErrors.ResetLog()
+        Dim oBar As New ProgressBar
+        Dim oLabel As New ToolStripStatusLabel
+
+        Dim tsResult As TransferStatus = oStep.RunFunction(New ProgressWindow, oBar, oLabel)
+
+        Assert.Equal(TransferStatus.Success, tsResult)
+        Assert.Equal(TransferStatus.TRANSFER_SUCCESSFUL, tsResult)
+        Assert.Equal("Counting", oStep.Description)
+        Assert.Equal("Counted 2 of 2", oLabel.Text)
+        Assert.Single(oStep.LogErrors.LogEntries)
+    End Sub
+
+    <Fact>
+    Public Sub StatusSpellings_KeepOutcomesApart()
+        ' Steps test success as "Not FAILED" and count skipped and cancelled runs apart.
+        Assert.Equal(TransferStatus.Succeeded, CType(Not TransferStatus.FAILED, TransferStatus))
+        Assert.NotEqual(TransferStatus.Failed, TransferStatus.Cancelled)
+        Assert.NotEqual(TransferStatus.Succeeded, TransferStatus.SucceededSkippedTransfer)
+        Assert.NotEqual(TransferStatus.TRANSFER_SUCCESSFUL, TransferStatus.TRANSFER_SUCCESSFUL_WITH_WARNING)
+        Assert.NotEqual(TransferStatus.Succeeded, TransferStatus.NoAction)
+    End Sub
+
+End Class

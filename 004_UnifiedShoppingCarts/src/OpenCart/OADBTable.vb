@@ -10,6 +10,19 @@ Namespace OpenCart
 ''' </summary>
 Public Class oc_address
     Inherits MYSQL_Table
+    Private _address_id As String
+    Private _customer_id As String
+    Private _firstname As String
+    Private _lastname As String
+    Private _company As String
+    Private _company_id As String
+    Private _tax_id As String
+    Private _address_1 As String
+    Private _address_2 As String
+    Private _city As String
+    Private _postcode As String
+    Private _country_id As String
+    Private _zone_id As String
 
     Sub New(ByVal sTableHeader As String)
         ' The table name is the prefix plus the base name, so a header of "shop_" maps to
@@ -130,6 +143,16 @@ End Class
 ''' </summary>
 Public Class oc_category
     Inherits MYSQL_Table
+    Private _category_id As String
+    Private _image As String
+    Private _parent_id As String
+    Private _top As String
+    Private _column As String
+    Private _sort_order As String
+    Private _status As String
+    Private _date_added As String
+    Private _date_modified As String
+    Private _external_id As String
 
     Sub New(ByVal sTableHeader As String)
         MyBase.New(sTableHeader & "category", "category_id", sTableHeader & "category", Nothing)
@@ -419,6 +442,14 @@ End Class
 ''' </summary>
 Public Class oc_category_description
     Inherits MYSQL_Table
+    Private _id As String
+    Private _category_id As String
+    Private _language_id As String
+    Private _name As String
+    Private _description As String
+    Private _meta_title As String
+    Private _meta_description As String
+    Private _meta_keyword As String
 
     Sub New(ByVal sTableHeader As String)
         MyBase.New(sTableHeader & "category_description", "id", sTableHeader & "category_description", Nothing)
@@ -516,6 +547,9 @@ End Class
 ''' </summary>
 Public Class oc_category_path
     Inherits MYSQL_Table
+    Private _id As String
+    Private _category_id As String
+    Private _path_id As String
 
     Sub New(ByVal sTableHeader As String)
         MyBase.New(sTableHeader & "category_path", "id", sTableHeader & "category_path", Nothing)
@@ -568,6 +602,9 @@ End Class
 ''' </summary>
 Public Class oc_category_store
     Inherits MYSQL_Table
+    Private _id As String
+    Private _category_id As String
+    Private _store_id As String
 
     Sub New(ByVal sTableHeader As String)
         MyBase.New(sTableHeader & "category_to_store", "id", sTableHeader & "category_to_store", Nothing)
@@ -623,6 +660,11 @@ End Class
 ''' </summary>
 Public Class oc_country
     Inherits MYSQL_Table
+    Private _country_id As Integer?
+    Private _name As String
+    Private _iso_code_2 As String
+    Private _iso_code_3 As String
+    Private _address_format As String
 
     Sub New(ByVal sTableHeader As String)
         MyBase.New(sTableHeader & "country", "country_id", sTableHeader & "country", Nothing)
@@ -697,6 +739,25 @@ End Class
 ''' </summary>
 Public Class oc_customer
     Inherits MYSQL_Table
+    Private _customer_id As String
+    Private _store_id As String
+    Private _firstname As String
+    Private _lastname As String
+    Private _email As String
+    Private _telephone As String
+    Private _fax As String
+    Private _password As String
+    Private _cart As String
+    Private _wishlist As String
+    Private _newsletter As String
+    Private _address_id As String
+    Private _customer_group_id As String
+    Private _ip As String
+    Private _status As String
+    Private _approved As String
+    Private _token As String
+    Private _date_added As Date?
+    Private _external_id As String
 
     Sub New(ByVal sTableHeader As String)
 

@@ -5,6 +5,65 @@ Namespace OpenCart
 
 Partial Public Class oc_order
     Inherits RalleBex.Tables.MYSQL_Table
+    Private _order_id As String
+    Private _invoice_no As String
+    Private _invoice_prefix As String
+    Private _store_id As String
+    Private _store_name As String
+    Private _store_url As String
+    Private _customer_id As String
+    Private _customer_group_id As String
+    Private _firstname As String
+    Private _lastname As String
+    Private _email As String
+    Private _telephone As String
+    Private _fax As String
+    Private _payment_firstname As String
+    Private _payment_lastname As String
+    Private _payment_company As String
+    Private _payment_company_id As String
+    Private _payment_tax_id As String
+    Private _payment_address_1 As String
+    Private _payment_address_2 As String
+    Private _payment_city As String
+    Private _payment_postcode As String
+    Private _payment_country As String
+    Private _payment_country_id As String
+    Private _payment_zone As String
+    Private _payment_zone_id As String
+    Private _payment_address_format As String
+    Private _payment_method As String
+    Private _payment_code As String
+    Private _shipping_firstname As String
+    Private _shipping_lastname As String
+    Private _shipping_company As String
+    Private _shipping_address_1 As String
+    Private _shipping_address_2 As String
+    Private _shipping_city As String
+    Private _shipping_postcode As String
+    Private _shipping_country As String
+    Private _shipping_country_id As String
+    Private _shipping_zone As String
+    Private _shipping_zone_id As String
+    Private _shipping_address_format As String
+    Private _shipping_method As String
+    Private _shipping_code As String
+    Private _comment As String
+    Private _total As String
+    Private _order_status_id As String
+    Private _affiliate_id As String
+    Private _commission As String
+    Private _language_id As String
+    Private _currency_id As String
+    Private _currency_code As String
+    Private _currency_value As String
+    Private _ip As String
+    Private _forwarded_ip As String
+    Private _user_agent As String
+    Private _accept_language As String
+    Private _date_added As Nullable(Of DateTime)
+    Private _date_modified As Nullable(Of DateTime)
+    Private _external_id As String
 
     ''' <summary>
     ''' Every column except date_added and date_modified is held as String, so numeric values such

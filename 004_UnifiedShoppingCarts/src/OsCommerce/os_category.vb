@@ -10,6 +10,14 @@ Namespace OsCommerce
 ''' </summary>
 Public Class os_category
     Inherits MYSQL_Table
+    Private _categories_id As String
+    Private _categories_image As String
+    Private _parent_id As String
+    Private _sort_order As String
+    Private _date_added As String
+    Private _last_modified As String
+    Private _categories_status As String
+    Private _external_id As String
 
     Public Property categories_id As String
         Get
@@ -265,6 +273,11 @@ End Class
 ''' </summary>
 Public Class os_category_description
     Inherits MYSQL_Table
+    Private _id As String
+    Private _categories_id As String
+    Private _language_id As String
+    Private _categories_name As String
+    Private _categories_description As String
 
     Public Property id As String
         Get
@@ -344,6 +357,12 @@ End Class
 
 Public Class os_country
     Inherits MYSQL_Table
+    Private _countries_id As Nullable(Of Integer)
+    Private _countries_name As String
+    Private _countries_iso_code_2 As String
+    Private _countries_iso_code_3 As String
+    Private _address_format_id As Nullable(Of Integer)
+    Private _status As String
 
     Public Property countries_id As Nullable(Of Integer)
         Get

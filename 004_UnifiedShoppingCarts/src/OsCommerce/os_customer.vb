@@ -8,6 +8,18 @@ Namespace OsCommerce
 ''' </summary>
 Public Class os_customer
     Inherits MYSQL_Table
+    Private _customers_id As Nullable(Of Integer)
+    Private _customers_gender As String
+    Private _customers_firstname As String
+    Private _customers_lastname As String
+    Private _customers_dob As Nullable(Of DateTime)
+    Private _customers_email_address As String
+    Private _customers_default_address_id As Nullable(Of Integer)
+    Private _customers_telephone As String
+    Private _customers_fax As String
+    Private _customers_password As String
+    Private _customers_newsletter As String
+    Private _external_id As String
 
     Public Sub New(sTableHeader As String)
         MyBase.New(sTableHeader & "customers", "customers_id", sTableHeader & "customers")

@@ -9,6 +9,55 @@ Namespace OsCommerce
 #Region "Tables"
 Partial Public Class os_order
     Inherits RalleBex.Tables.MYSQL_Table
+    Private _orders_id As Double?
+    Private _customers_id As Double?
+    Private _customers_name As String
+    Private _customers_company As String
+    Private _customers_street_address As String
+    Private _customers_suburb As String
+    Private _customers_city As String
+    Private _customers_postcode As String
+    Private _customers_state As String
+    Private _customers_country As String
+    Private _customers_telephone As String
+    Private _customers_email_address As String
+    Private _customers_address_format_id As Integer?
+    Private _delivery_name As String
+    Private _delivery_company As String
+    Private _delivery_street_address As String
+    Private _delivery_suburb As String
+    Private _delivery_city As String
+    Private _delivery_postcode As String
+    Private _delivery_state As String
+    Private _delivery_country As String
+    Private _delivery_address_format_id As Integer?
+    Private _billing_name As String
+    Private _billing_company As String
+    Private _billing_street_address As String
+    Private _billing_suburb As String
+    Private _billing_city As String
+    Private _billing_postcode As String
+    Private _billing_state As String
+    Private _billing_country As String
+    Private _billing_address_format_id As Integer?
+    Private _payment_method As String
+    Private _shipping_method As String
+    Private _cc_type As String
+    Private _cc_owner As String
+    Private _cc_number As String
+    Private _cc_expires As String
+    Private _last_modified As Date?
+    Private _date_purchased As Date?
+    Private _orders_status As Integer?
+    Private _orders_date_finished As Date?
+    Private _currency As String
+    Private _currency_value As String
+    Private _order_total As Double?
+    Private _order_tax As Double?
+    Private _paypal_ipn_id As Integer?
+    Private _ip_address As String
+    Private _order_weight As Double?
+    Private _external_id As String
 
     Public Property orders_id As Double?
         Get

@@ -6,6 +6,7 @@ Imports RalleBex.Tables.GenericEntites
 Namespace ZenCart
 Partial Public Class zc_country
     Inherits MYSQL_Table
+    Private _status As String
 
 #Region "    Field Definitions"
     Public Property countries_id As Integer?

@@ -7,6 +7,8 @@ Imports RalleBex.Tables
 Namespace ZenCart
 Partial Public Class zc_order
     Inherits Tables.MYSQL_Table
+    Private _orders_id As Double?
+    Private _customers_id As Double?
 
 
     Public Property orders_id As Double?

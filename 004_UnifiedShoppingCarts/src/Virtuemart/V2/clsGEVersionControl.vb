@@ -259,6 +259,7 @@ End Class
 ''' </summary>
 Public Class vm_productmedia
     Inherits vmTable
+    Private _ordering As String
 
 #Region "Public Properties"
     Public Property id As String

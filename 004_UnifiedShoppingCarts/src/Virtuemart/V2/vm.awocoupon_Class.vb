@@ -7,6 +7,8 @@ Namespace Virtuemart.V2
 
     Partial Public Class vm_awocoupon
         Inherits vmTable
+        Private _coupon_value_type As String
+        Private _exclude_giftcert As Boolean?
 
         ''' <summary>
         ''' Nullable so the table lookup runs once per instance; later reads reuse the cached

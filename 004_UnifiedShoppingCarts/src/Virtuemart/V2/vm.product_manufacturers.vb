@@ -5,6 +5,8 @@ Namespace Virtuemart.V2
 
     Partial Public Class vm_product_manufacturers
         Inherits vmTable
+        Private _virtuemart_product_id As Integer?
+        Private _virtuemart_manufacturer_id As Integer?
 
         Public Property id As Integer?
         Public Property virtuemart_product_id As Integer?

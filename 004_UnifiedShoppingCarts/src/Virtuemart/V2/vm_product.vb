@@ -6,6 +6,7 @@ Namespace Virtuemart.V2
 
     Public Class vm_product
         Inherits vmTable
+        Private __product_ids As Hashtable
 
         Property virtuemart_product_id As System.Nullable(Of Integer)   'required
         Property virtuemart_vendor_id As System.Nullable(Of Integer)  ' int(1) DEFAULT '1',

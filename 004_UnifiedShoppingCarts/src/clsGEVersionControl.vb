@@ -188,6 +188,20 @@ Public MustInherit Class clsGEVersionControl
     Inherits RalleBex.Tables.MYSQL_Table
     ' YOU WILL NEED TO BE WARY OF LOWER CASE TABLE NAMES
     ' Important - this is not synchronised or standardised in any way so similar components will register differently for each application even on the same database.
+    Protected _id As Integer
+    Protected _component As String
+    Protected _major As Integer
+    Protected _minor As Integer
+    Protected _build As Integer
+    Protected _revision As Integer
+    Protected _Application_Name As String
+    Protected _Current_Version_Major As Integer
+    Protected _Current_Version_Minor As Integer
+    Protected _Current_Version_Build As Integer
+    Protected _Current_Version_Revision As Integer
+
+    Protected MustOverride Function RunUpgrades() As Boolean
+
     Public Property id() As Integer
         Get
             Return _id

@@ -17,7 +17,7 @@ Module modImages
 
             If IsNothing(grItem.mainImage) Then Return False
             If IsNothing(grItem.mainImage.name) Then
-                grItem.mainImage.name = MakeSKUSafe(grItem.sku)
+                grItem.mainImage.name = clCommon.MakeSKUSafe(grItem.sku)
             End If
             Dim ImgPath As String
             Select Case True
@@ -106,7 +106,7 @@ Module modImages
             ' "initial_" copy. Otherwise the deletes below would remove the picture before it is
             ' loaded.
             If sMainFileName = imPath Then
-                Dim newPath As String = ExtractPath(imPath) & "initial_" & ExtractName(imPath)
+                Dim newPath As String = clCommon.ExtractPath(imPath) & "initial_" & clCommon.ExtractName(imPath)
                 Try
                     If (System.IO.File.Exists(newPath)) Then Kill(newPath)
                 Catch ex As Exception
@@ -127,7 +127,7 @@ Module modImages
             End Try
 
             'did the delete fail
-            If FileExists(sThumbFileName) Or FileExists(sMainFileName) Then
+            If clCommon.FileExists(sThumbFileName) Or clCommon.FileExists(sMainFileName) Then
                 ImageErrors = "Unable to remove the previous images" & imPath
                 Return False
             End If
@@ -235,7 +235,7 @@ Module modImages
             End Try
 
             'did the delete fail
-            If FileExists(sThumbFileName) Or FileExists(sMainFileName) Then
+            If clCommon.FileExists(sThumbFileName) Or clCommon.FileExists(sMainFileName) Then
                 ImageErrors = "Unable to remove the previous images" & imPath
                 ' This returns False, leaving the reason in ImageErrors.
                 Exit Function
@@ -307,13 +307,13 @@ Module modImages
             If Uri.IsWellFormedUriString(sFileName, UriKind.Absolute) Then
                 Dim myWebClient As Net.WebClient = New Net.WebClient()
                 aImage = myWebClient.DownloadData(sFileName)
-                Return ToBase64(aImage)
+                Return clCommon.ToBase64(aImage)
             Else
                 Dim oFileStream As FileStream = New FileStream(sFileName, FileMode.Open, FileAccess.Read, FileShare.Read)
                 Dim oBR As BinaryReader = New BinaryReader(oFileStream)
                 aImage = oBR.ReadBytes(oFileStream.Length)
                 oFileStream.Close()
-                Return ToBase64(aImage)
+                Return clCommon.ToBase64(aImage)
             End If
         Catch ex As Exception
             Return Nothing
@@ -325,7 +325,7 @@ Module modImages
             ' image with the same name.
             Dim oFileStream As FileStream = New FileStream(sFileName, FileMode.Create, FileAccess.Write)
             Dim oBW As BinaryWriter = New BinaryWriter(oFileStream, System.Text.Encoding.ASCII)
-            Dim aImage() As Byte = FromBase64(sEncodedImage)
+            Dim aImage() As Byte = clCommon.FromBase64(sEncodedImage)
             oBW.Write(aImage)
             oFileStream.Close()
             Return True

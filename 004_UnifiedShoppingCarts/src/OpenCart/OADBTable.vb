@@ -345,7 +345,7 @@ Public Class oc_category
                     ' Defaults are applied only to new rows, so an update keeps the stored parent,
                     ' status and date_added.
                     .parent_id = 0
-                    .date_added = MYSQLDateTime(Now)
+                    .date_added = clCommon.MYSQLDateTime(Now)
                     .date_modified = .date_added
                     .status = 1
                 End If

@@ -2,6 +2,7 @@ Imports System.Collections.Generic
 Imports RalleBex
 Imports System.Reflection
 Imports UnifiedShoppingCarts.Magento.V1
+Imports MediaGalleryEntry = UnifiedShoppingCarts.Magento.V2.MediaGalleryEntry
 Imports Newtonsoft.Json
 Imports RestSharp
 Imports System.IO

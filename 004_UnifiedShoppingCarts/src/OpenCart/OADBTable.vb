@@ -739,6 +739,9 @@ End Class
 ''' </summary>
 Public Class oc_customer
     Inherits MYSQL_Table
+    Protected CountryList As Dictionary(Of Integer, String)
+    Protected AddressList As Dictionary(Of String, GEAddress)
+    Protected AddressToCustomer As Dictionary(Of Integer, Integer)
     Private _customer_id As String
     Private _store_id As String
     Private _firstname As String

@@ -8,6 +8,9 @@ Namespace OsCommerce
 ''' </summary>
 Public Class os_customer
     Inherits MYSQL_Table
+    Protected CountryList As Dictionary(Of Integer, String)
+    Protected AddressList As Dictionary(Of String, GEAddress)
+    Protected AddressToCustomer As Dictionary(Of Integer, Integer)
     Private _customers_id As Nullable(Of Integer)
     Private _customers_gender As String
     Private _customers_firstname As String

@@ -6,6 +6,9 @@ Imports RalleBex.Tables.GenericEntites
 Namespace ZenCart
 Public Class zc_customer
     Inherits MYSQL_Table
+    Protected CountryList As Dictionary(Of Integer, String)
+    Protected AddressList As Dictionary(Of String, GEAddress)
+    Protected AddressToCustomer As Dictionary(Of Integer, Integer)
 
 #Region "    Field Definitions"
     Public Property customers_id As Integer?

@@ -10,6 +10,7 @@ Namespace Virtuemart.V2
 ''' </summary>
 Public Class vm_user
     Inherits MYSQL_Table
+    Protected AddressList As Dictionary(Of String, List(Of GEAddress))
 
     Public Property id As Nullable(Of Integer)
 

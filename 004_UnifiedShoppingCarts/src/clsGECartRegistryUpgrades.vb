@@ -15,6 +15,21 @@ Public MustInherit Class clsGECartRegistryUpgrades
         Fairscan = 8
         Shopify = 9
         SPLynx = 10
+        ' The other names the parts use for the same carts.
+        NoCart = Unknown
+        cMagento_1 = Magento1
+        cMagento_2 = Magento2
+        Magento2XE = Magento2
+        SHOPPING_CART_MAGENTO2 = Magento2
+        cOpenCart = Opencart
+        cOsCommerce = OsCommerce
+        cVirtuemart_3 = Virtuemart
+        cWoocommerce = WooCommerce
+        cZenCart = Zencart
+        cart_zencart = Zencart
+        cFairscan = Fairscan
+        cShopify = Shopify
+        cSPLynx = SPLynx
     End Enum
 
     Public MustOverride ReadOnly Property CartName As String

@@ -19,12 +19,12 @@ Public Class GEMagento1RegistryUpgrades
     Public Overrides ReadOnly Property ConnectionUpgrades As Dictionary(Of String, String)
         Get
             Return New Dictionary(Of String, String) From {
-                {"Cart\\mg_api_url", "api_url"},
-                {"Cart\\mg_api_username", "api_username"},
-                {"Cart\\mg_api_password", "api_password"},
-                {"Cart\\mg_store_id", "store_id"},
-                {"Cart\\mg_website_id", "website_id"},
-                {"Cart\\magento_version", "magento_version"}
+                {"Cart\mg_api_url", "api_url"},
+                {"Cart\mg_api_username", "api_username"},
+                {"Cart\mg_api_password", "api_password"},
+                {"Cart\mg_store_id", "store_id"},
+                {"Cart\mg_website_id", "website_id"},
+                {"Cart\magento_version", "magento_version"}
             }
         End Get
     End Property
@@ -59,11 +59,11 @@ Public Class GEMagento1RegistryUpgrades
     Public Overrides ReadOnly Property ItemUpgrades As Dictionary(Of String, String)
         Get
             Return New Dictionary(Of String, String) From {
-                {"Cart\\mg_use_product_cache", "use_product_cache"},
-                {"Cart\\mg_only_add_products", "mg_only_add_products"},
-                {"Cart\\mg_always_in_stock", "always_in_stock"},
-                {"Cart\\mg_disable_inactive_products", "disable_inactive_products"},
-                {"Cart\\mg_prices_include_tax", "prices_include_tax"}
+                {"Cart\mg_use_product_cache", "use_product_cache"},
+                {"Cart\mg_only_add_products", "mg_only_add_products"},
+                {"Cart\mg_always_in_stock", "always_in_stock"},
+                {"Cart\mg_disable_inactive_products", "disable_inactive_products"},
+                {"Cart\mg_prices_include_tax", "prices_include_tax"}
             }
         End Get
     End Property

@@ -102,6 +102,25 @@ Namespace Magento.V2
             End Try
         End Function
 
+        Private varCategoryIDList As ArrayList
+
+        ''' <summary>
+        ''' The accounting number that CategoryIDList holds for a shop category, from lines such as
+        ''' "12,category-345;"; -1 for "category-skip", 0 when there is none.
+        ''' </summary>
+        Protected Function GetMyobCategoryID(MagentoCategoryID As String) As Integer
+            If IsNothing(varCategoryIDList) Then Return 0
+            For Each sLine As String In varCategoryIDList
+                Dim itemrecord As String() = sLine.Split(",")
+                If itemrecord(0) = MagentoCategoryID Then
+                    Dim sCategoryID As String = clCommon.Chop(itemrecord(1).Replace("category-", ""))
+                    If sCategoryID = "skip" Then Return -1
+                    Return CInt(Val(sCategoryID))
+                End If
+            Next
+            Return 0
+        End Function
+
         Property CategoryIDList() As ArrayList
             Get
                 Return varCategoryIDList

@@ -8,6 +8,22 @@ Public MustInherit Class MGObject
     Public MustOverride Function Store() As Boolean
     Public MustOverride Function GetRecords(Optional ByVal sCriteria As String = "?searchCriteria") As Object()
     Public MustOverride Function RemoveRecords() As Boolean
+    ''' <summary>
+    ''' The connection's request and client, for the classes that build their calls themselves.
+    ''' </summary>
+    Protected Function createRequest(ByVal sRequest As String, ByVal eRequestType As RestSharp.Method, Optional ByVal sPath As String = "rest/V1/") As Boolean
+        Return MGConnection.createRequest(sRequest, eRequestType, sPath)
+    End Function
+    Protected ReadOnly Property Request As RestSharp.RestRequest
+        Get
+            Return MGConnection.Request
+        End Get
+    End Property
+    Protected ReadOnly Property Client As RestSharp.RestClient
+        Get
+            Return MGConnection.Client
+        End Get
+    End Property
     Public Overridable Function AddCustomAttribute(ByRef AttributeList() As CustomAttribute, ByVal sAttributeCode As String, ByVal oAttributeValue As Object) As Boolean
         Try
             Dim clCustomAttribute As New CustomAttribute()

@@ -323,19 +323,20 @@ Public Class ShopifyOptions
         Try
             Dim bConnected As Boolean
 
-            ' This save is needed because ConnectMYSQL reads settings from the registry rather
-            ' than from the form.
             SaveFormControlValues(Me)
-            JOOMLA_TABLE_HEADER = table_prefix.Text
 
-            bConnected = ConnectMYSQL()
+            ' Connected means the shop listed its products for the entered URL and token.
+            Dim oConnection As New Connection
+            If oConnection.Connect(New RalleBex.GEShopifyParams With {.URL = api_url.Text, .token = token.Text, .api_key = api_key.Text, .api_secret = api_secret.Text}) Then
+                bConnected = Not IsNothing(New Tables.product With {._ShopifyConnection = oConnection}.GetRecords())
+            End If
             ' The department, item and sales panels stay hidden unless the connection succeeds.
             showDetailPanels(bConnected)
             If bConnected Then
-                ' Values are reloaded after the lists are filled, so saved ids can now match the
-                ' database items.
                 LoadFormControlValues(Me)
                 MsgBox("Connected Successfully")
+            Else
+                MsgBox("Unable to connect to Shopify", MsgBoxStyle.Exclamation)
             End If
 
         Catch ex As Exception

@@ -111,6 +111,24 @@ Public Class SPLynxOptions
         Me.Close()
     End Sub
 
+    Private Sub cmdTest_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdTest.Click
+        Try
+            SaveFormControlValues(Me)
+            ' Connected means the shop issued an admin token for the entered login.
+            Dim oConnection As New Connection
+            Dim bConnected As Boolean = oConnection.Connect(New RalleBex.GESPLynxParams With {.URL = url.Text, .Username = login.Text, .Password = password.Text})
+            showDetailPanels(bConnected)
+            If bConnected Then
+                LoadFormControlValues(Me)
+                MsgBox("Successfully connected to " & url.Text, MsgBoxStyle.OkOnly, "Connection Successful")
+            Else
+                MsgBox("Unable to connect to Splynx", MsgBoxStyle.Exclamation, "Connection Failed")
+            End If
+        Catch ex As Exception
+            MsgBox("Unhandled error connecting to Splynx", MsgBoxStyle.Exclamation)
+        End Try
+    End Sub
+
     Protected Sub LoadFormFields()
         ' PROFILE_PATH must be set before Load. The key is built from the form and connection
         ' Tags, e.g. {PROFILE_PATH, "ShoppingCart", "SPLynx", "Connection"}.

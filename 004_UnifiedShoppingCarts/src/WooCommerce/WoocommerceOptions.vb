@@ -178,12 +178,20 @@ Public Class WoocommerceOptions
             ' Values are saved before the panels change and are then reloaded into the controls.
             SaveFormControlValues(Me)
 
-            Success = True
+            ' Connected means the shop answered the system-status call with the entered keys.
+            Dim oConnection As New RalleBex.Tables.clsWooCommerceConnection
+            Success = oConnection.NewConnect(New RalleBex.GEWoocommerceParams With {
+                .API_URL = api_url.Text, .API_KEY = api_key.Text, .API_Secret = api_password.Text,
+                .HTTPUsername = http_username.Text, .HTTPPassword = http_password.Text,
+                .wp_api_url = wp_api_url.Text, .wp_client_key = wp_client_key.Text, .wp_client_secret = wp_client_secret.Text,
+                .wp_oauth_token = wp_oauth_token.Text, .wp_oauth_secret = wp_oauth_secret.Text})
             showDetailPanels(Success)
 
             If Success Then
                 Call LoadFormControlValues(Me)
                 MsgBox("Connected Successfully", MsgBoxStyle.OkOnly)
+            Else
+                MsgBox("Unable to connect to WooCommerce", MsgBoxStyle.Exclamation)
             End If
         Catch ex As Exception
             MsgBox("Unhandled error connecting to database", MsgBoxStyle.Exclamation)

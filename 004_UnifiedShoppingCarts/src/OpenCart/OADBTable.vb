@@ -1019,6 +1019,7 @@ Public Class oc_customer
             AddressList = New Dictionary(Of String, GEAddress)
             AddressToCustomer = New Dictionary(Of Integer, Integer)
             Dim oCustomerAddresses As New oc_address(OPENCART_TABLE_HEADER)
+            oCustomerAddresses._ConnectedDatabase = Me._ConnectedDatabase
             Dim dR = oCustomerAddresses.GetDataRecords
             ' Returns False with both dictionaries empty, so every customer gets no addresses.
             If IsNothing(dR) Then Return False

@@ -1,0 +1,74 @@
+Imports MySql.Data.MySqlClient
+Imports UnifiedShoppingCarts.Virtuemart
+
+''' <summary>
+''' The VirtueMart options form against the local MariaDB (stubs/mariadb/start.sh: backend/backend on
+''' 127.0.0.1:3306).
+''' </summary>
+Public Class VirtuemartOptionsTests
+    Private Const TEST_DATABASE As String = "usc_vm_tests"
+    Private Const TABLE_PREFIX As String = "jos_"
+
+    ''' <summary>
+    ''' The shop tables whose rows the form's lists show.
+    ''' </summary>
+    Private Shared Sub CreateShop()
+        Using oConnection As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;")
+            oConnection.Open()
+            Dim sSQL As String = "DROP DATABASE IF EXISTS " & TEST_DATABASE & "; CREATE DATABASE " & TEST_DATABASE & "; USE " & TEST_DATABASE & ";" &
+                "CREATE TABLE jos_virtuemart_orderstates (order_status_code CHAR(1), order_status_name VARCHAR(64));" &
+                "INSERT INTO jos_virtuemart_orderstates VALUES ('P', 'COM_VIRTUEMART_ORDER_STATUS_PENDING'), ('C', 'COM_VIRTUEMART_ORDER_STATUS_CONFIRMED');" &
+                "CREATE TABLE jos_virtuemart_userfields (virtuemart_userfield_id INT, name VARCHAR(64), type VARCHAR(16));" &
+                "CREATE TABLE jos_virtuemart_orders (virtuemart_order_id INT, order_number VARCHAR(64));" &
+                "CREATE TABLE jos_virtuemart_shoppergroups (virtuemart_shoppergroup_id INT, shopper_group_name VARCHAR(64), published INT);" &
+                "CREATE TABLE jos_usergroups (id INT, title VARCHAR(64));" &
+                "CREATE TABLE jos_content (id INT, title VARCHAR(64));" &
+                "CREATE TABLE jos_virtuemart_customs (virtuemart_custom_id INT, custom_title VARCHAR(64));"
+            Using oCommand As New MySqlCommand(sSQL, oConnection)
+                oCommand.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Clicks the button and closes each message box the click opens, returning their texts.
+    ''' </summary>
+    Private Shared Function ClickAnsweringMessages(oForm As Form, oButton As Button) As List(Of String)
+        Dim lstMessages As New List(Of String)
+        Using oTimer As New Timer With {.Interval = 200}
+            AddHandler oTimer.Tick, Sub()
+                                        For Each oOpen As Form In Application.OpenForms.Cast(Of Form).ToList
+                                            If oOpen IsNot oForm Then
+                                                lstMessages.Add(String.Join(" ", oOpen.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                                oOpen.Close()
+                                            End If
+                                        Next
+                                    End Sub
+            oTimer.Start()
+            oButton.PerformClick()
+        End Using
+        Return lstMessages
+    End Function
+
+    <Fact>
+    Public Sub Test_FillsTheOrderStatusListFromTheShop()
+        CreateShop()
+        Dim sProfile As String = "UscTests\"
+        ' The form builds its lists' queries from the saved prefix when it opens.
+        Call New PrisaVel.clsPrisaVel(False).SetRegValue({sProfile, "ShoppingCart", "Virtuemart", "Connection"}, "table_prefix", TABLE_PREFIX)
+        Using oForm As New VirtuemartOptions With {.PROFILE_PATH = sProfile}
+            oForm.Show()
+            oForm.server.Text = "127.0.0.1"
+            oForm.port.Text = "3306"
+            oForm.database.Text = TEST_DATABASE
+            oForm.username.Text = "backend"
+            oForm.password.Text = "backend"
+            oForm.table_prefix.Text = TABLE_PREFIX
+
+            Dim lstMessages As List(Of String) = ClickAnsweringMessages(oForm, oForm.cmdTest)
+
+            Assert.Contains(lstMessages, Function(m) m.Contains("Connected Successfully"))
+            Assert.Equal({"CONFIRMED", "PENDING"}, oForm.order_status.Items.Cast(Of Object).Select(Function(i) i.ToString).OrderBy(Function(s) s).ToArray)
+        End Using
+    End Sub
+End Class

@@ -14,11 +14,10 @@ Public Class MagentoV1Tests
     ''' </summary>
     Private Shared Function Answer(sAnswer As String, ByRef sUrl As String) As Task(Of String)
         Dim iPort As Integer
-        Using oProbe As New Sockets.TcpListener(IPAddress.Loopback, 0)
-            oProbe.Start()
-            iPort = CType(oProbe.LocalEndpoint, IPEndPoint).Port
-            oProbe.Stop()
-        End Using
+        Dim oProbe As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        oProbe.Start()
+        iPort = CType(oProbe.LocalEndpoint, IPEndPoint).Port
+        oProbe.Stop()
         sUrl = "http://127.0.0.1:" & iPort & "/api/xmlrpc/"
         Dim oListener As New HttpListener
         oListener.Prefixes.Add(sUrl)

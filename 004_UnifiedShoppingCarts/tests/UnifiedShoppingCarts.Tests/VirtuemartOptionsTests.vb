@@ -31,15 +31,15 @@ Public Class VirtuemartOptionsTests
     End Sub
 
     ''' <summary>
-    ''' Clicks the button and closes each message box the click opens, returning their texts.
+    ''' Clicks the button, closing each message box the click opens, and counts them.
     ''' </summary>
-    Private Shared Function ClickAnsweringMessages(oForm As Form, oButton As Button) As List(Of String)
-        Dim lstMessages As New List(Of String)
+    Private Shared Function ClickAnsweringMessages(oForm As Form, oButton As Button) As Integer
+        Dim iMessages As Integer = 0
         Using oTimer As New Timer With {.Interval = 200}
             AddHandler oTimer.Tick, Sub()
                                         For Each oOpen As Form In Application.OpenForms.Cast(Of Form).ToList
                                             If oOpen IsNot oForm Then
-                                                lstMessages.Add(String.Join(" ", oOpen.Controls.Cast(Of Control).Select(Function(c) c.Text)))
+                                                iMessages += 1
                                                 oOpen.Close()
                                             End If
                                         Next
@@ -47,7 +47,7 @@ Public Class VirtuemartOptionsTests
             oTimer.Start()
             oButton.PerformClick()
         End Using
-        Return lstMessages
+        Return iMessages
     End Function
 
     <Fact>
@@ -65,9 +65,8 @@ Public Class VirtuemartOptionsTests
             oForm.password.Text = "backend"
             oForm.table_prefix.Text = TABLE_PREFIX
 
-            Dim lstMessages As List(Of String) = ClickAnsweringMessages(oForm, oForm.cmdTest)
-
-            Assert.Contains(lstMessages, Function(m) m.Contains("Connected Successfully"))
+            ' One message: the success one. Each list that fails to load shows another.
+            Assert.Equal(1, ClickAnsweringMessages(oForm, oForm.cmdTest))
             Assert.Equal({"CONFIRMED", "PENDING"}, oForm.order_status.Items.Cast(Of Object).Select(Function(i) i.ToString).OrderBy(Function(s) s).ToArray)
         End Using
     End Sub

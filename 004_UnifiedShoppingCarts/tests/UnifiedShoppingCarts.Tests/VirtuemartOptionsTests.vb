@@ -58,16 +58,18 @@ Public Class VirtuemartOptionsTests
         Call New PrisaVel.clsPrisaVel(False).SetRegValue({sProfile, "ShoppingCart", "Virtuemart", "Connection"}, "table_prefix", TABLE_PREFIX)
         Using oForm As New VirtuemartOptions With {.PROFILE_PATH = sProfile}
             oForm.Show()
-            oForm.server.Text = "127.0.0.1"
-            oForm.port.Text = "3306"
-            oForm.database.Text = TEST_DATABASE
-            oForm.username.Text = "backend"
-            oForm.password.Text = "backend"
-            oForm.table_prefix.Text = TABLE_PREFIX
+            Dim Field = Function(sName As String) oForm.Controls.Find(sName, True)(0)
+            Field("server").Text = "127.0.0.1"
+            Field("port").Text = "3306"
+            Field("database").Text = TEST_DATABASE
+            Field("username").Text = "backend"
+            Field("password").Text = "backend"
+            Field("table_prefix").Text = TABLE_PREFIX
 
             ' One message: the success one. Each list that fails to load shows another.
-            Assert.Equal(1, ClickAnsweringMessages(oForm, oForm.cmdTest))
-            Assert.Equal({"CONFIRMED", "PENDING"}, oForm.order_status.Items.Cast(Of Object).Select(Function(i) i.ToString).OrderBy(Function(s) s).ToArray)
+            Assert.Equal(1, ClickAnsweringMessages(oForm, Field("cmdTest")))
+            Dim oOrderStatus As ListBox = Field("order_status")
+            Assert.Equal({"CONFIRMED", "PENDING"}, oOrderStatus.Items.Cast(Of Object).Select(Function(i) i.ToString).OrderBy(Function(s) s).ToArray)
         End Using
     End Sub
 End Class

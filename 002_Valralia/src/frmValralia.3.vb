@@ -219,7 +219,7 @@ Partial Public Class frmValralia
             REGKEY_OPTIONS.RegistryKey = clCommon.RegistryKey
             REGKEY_LOGIN.RegistryKey = clCommon.RegistryKey
 
-            ConnectToBriveDor()
+            ConnectToUnifiedSystems()
 
             Application.DoEvents()
 

@@ -25,15 +25,6 @@ Imports System.Management
 Imports System.IO
 Imports RalleBex.Transactions
 Partial Module modTransfer
-#Region "Global Variables"
-
-    ''' <summary>
-    ''' Entries are "number|label|number", separated by commas. The space before "10" is accepted
-    ''' because CInt trims it when the number is read.
-    ''' </summary>
-    Public Const sCustomFields As String = "0|Not Available|0,1|Extra Categories|1,2|Item Weight|2,3|Parent SKU|3,4|Default Quantity|4,5|Stock Level|5,6|Item Dimensions (L: D: H: W:)|6,7|Barcode|7,8|Custom Field ID|8,9|Website ID|9, 10|Minimum Price|10"
-
-#End Region
 
 
     Public Function UpdateCustomerPricingLevels(ByRef FormProgressBar As System.Windows.Forms.ProgressBar, ByRef lblStatusLabel As System.Windows.Forms.ToolStripStatusLabel) As Boolean

@@ -1,13 +1,6 @@
 Partial Module modTransfer
 
     ''' <summary>
-    ''' Each comma-separated entry has three bar-separated parts, and only the first part, a number,
-    ''' is read. A list name must not contain a comma or a bar, or the split would break the entry
-    ''' apart. Both attribute entries carry 3, so they resolve to the same slot.
-    ''' </summary>
-    Public Const sCustomLists As String = "0|Not Available|0,1|Item Category|1,2|Item Manufacturer|2,3|Item Attribute 1|3,3|Item Attribute 2|3"
-  
-    ''' <summary>
     ''' Returns which configured custom list slot (1 to 3) holds the named list. It returns 0 when
     ''' the name matches nothing, matches the "Not Available" entry, or is not assigned to any slot.
     ''' Any error also gives 0.

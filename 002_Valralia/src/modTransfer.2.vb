@@ -43,7 +43,7 @@ Partial Module modTransfer
             Try
                 ' A value the current culture cannot parse falls through to the fixed invariant
                 ' format below. If that also fails, dLastSync keeps whatever it held before.
-                dLastSync = DateTime.Parse(GetRegValue({sProfile, "General"}, "LastSync", Nothing))
+                dLastSync = DateTime.Parse(clCommon.GetRegValue({sProfile, "General"}, "LastSync", Nothing))
                 If VALRALIA_OPTIONS.Logging.log_to_db And Not IsNothing(MYSQLDB) Then
                     cLogTable = New cbErrorLog("valralia_errorlog", "id", "valralia_errorlog") With {
                         ._ConnectedDatabase = MYSQLDB
@@ -56,7 +56,7 @@ Partial Module modTransfer
                     ' Fixed format is day/month/year, 12-hour time with AM/PM, then the UTC
                     ' offset. The invariant culture makes the parse independent of the machine's
                     ' regional settings.
-                    dLastSync = DateTime.ParseExact(GetRegValue({sProfile, "General"}, "LastSync", Nothing), "dd/MM/yyyy h:mm tt zzz", System.Globalization.CultureInfo.InvariantCulture)
+                    dLastSync = DateTime.ParseExact(clCommon.GetRegValue({sProfile, "General"}, "LastSync", Nothing), "dd/MM/yyyy h:mm tt zzz", System.Globalization.CultureInfo.InvariantCulture)
                 Catch exc As Exception
                 End Try
             End Try
@@ -74,7 +74,7 @@ Partial Module modTransfer
             cErrorLogging.ResetLog()
             cErrorLogging.AddNotice("Valralia", "Run Transfer", "StartOfRun", "", "")
             sCancelledMessage = ""
-            SaveReg("Profiles", "CurrentProfile", "Profile" & PROFILE_ID)
+            clCommon.SaveReg("Profiles", "CurrentProfile", "Profile" & PROFILE_ID)
 
             Select Case VALRALIA_OPTIONS.accounting_product
                 Case Tables.GenericEntites.GEAccountingSystem.AccountingSystemType.Netsuite
@@ -691,7 +691,7 @@ Partial Module modTransfer
 
                     ' Every step gets the same RegistryKey. This happens after the custom ordering
                     ' above, which matched on each task's own REGISTRY_KEY.
-                    TransferItems(iItem).REGISTRY_KEY = RegistryKey
+                    TransferItems(iItem).REGISTRY_KEY = clCommon.RegistryKey
                     TransferItems(iItem).MYOBDB = MYOB_Database
                     Try
                         TransferItems(iItem)._ConnectedAccountingProduct = ConnectedAccountingSystem
@@ -971,7 +971,7 @@ ContinuousSync:
                 e.ShowDialog()
             Else
                 'Save the registry date so we can check on it next time
-                SaveReg(sProfile & "General", "LastSync", dCurrentSync)
+                clCommon.SaveReg(sProfile & "General", "LastSync", dCurrentSync)
                 pwProgressWindow.TransferDirectionImage.Image = My.Resources.transfer_succeeded
                 Application.DoEvents()
 

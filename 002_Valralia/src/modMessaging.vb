@@ -22,7 +22,7 @@ Module modMessaging
             sMessage = ValidateSlackMessage(sMessage)
 
             '''' Build JSON request
-            Dim Message As New Message("<!channel> " & sMessage)
+            Dim Message As New SlackMessenger.Message("<!channel> " & sMessage)
             Slack.Send(Message)
 
             Return True

@@ -399,7 +399,7 @@ Partial Public Class frmValralia
         '
         'PictureBox1
         '
-        Me.PictureBox1.Image = My.Resources.Resources.usl_logo_sm_transparent
+        Me.PictureBox1.Image = My.Resources.Resources.tornevio_logo_sm_transparent
         Me.PictureBox1.Location = New System.Drawing.Point(50, 513)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(134, 68)
@@ -842,7 +842,7 @@ Partial Public Class frmValralia
         'PictureBox2
         '
         Me.PictureBox2.ErrorImage = My.Resources.Resources.usllogo
-        Me.PictureBox2.Image = My.Resources.Resources.usl_logo_sm_transparent
+        Me.PictureBox2.Image = My.Resources.Resources.tornevio_logo_sm_transparent
         Me.PictureBox2.InitialImage = My.Resources.Resources.usllogo
         Me.PictureBox2.Location = New System.Drawing.Point(712, 409)
         Me.PictureBox2.Name = "PictureBox2"

@@ -12,7 +12,7 @@ Public Class clsValraliaVersion
     Protected _revision As Integer
 
     Protected _release_date As Date
-    Protected _Connection_V2 As Common.DbConnection
+    Protected _Connection_V2 As System.Data.Common.DbConnection
 
     Public Property id As Integer
         Get

@@ -1,3 +1,4 @@
+Imports CardAddress = MYOB.AccountRight.SDK.Contracts.Version2.Contact.Address
 Imports RalleBex.Tables.CYMELIA
 Imports RalleBex.Tables.GenericEntites
 Imports RalleBex.Tables.CYMELIA.GenericEntities.MYOB

@@ -1,3 +1,4 @@
+Imports CardAddress = MYOB.AccountRight.SDK.Contracts.Version2.Contact.Address
 Imports MYOB.AccountRight.SDK.Contracts
 Imports RalleBex.Tables.MYOB
 Imports MYOB.AccountRight.SDK.Services

@@ -24,10 +24,10 @@ Public Class ItemPurchase
 		Try
 
 			Dim clMYOBService As New BillServiceConnector
-			Dim itm As Purchase.ItemPurchaseOrderLine() = New Purchase.ItemPurchaseOrderLine() {}
+			Dim itm As Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemPurchaseOrderLine() = New Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemPurchaseOrderLine() {}
 
 			'Used for both lines
-			Dim itmBillLines As New List(Of Purchase.ItemBillLine)
+			Dim itmBillLines As New List(Of Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemBillLine)
 			Dim clTaxCodeLink As New GeneralLedger.TaxCodeLink
 			Dim serTaxCode As Services.GeneralLedger.TaxCodeService = New Services.GeneralLedger.TaxCodeService(_ConnectedDatabase._configuration,, _ConnectedDatabase._oAuthKeyService)
 			If IsNothing(_JobList) = True Then
@@ -41,18 +41,18 @@ Public Class ItemPurchase
 				' Company files served from localhost are opened without the web factory and OAuth
 				' key service.
 				If _ConnectedDatabase._company_file.Uri.Host = "localhost" Then
-					clMYOBService.ItemPurchaseOrderService = New Purchase.ItemPurchaseOrderService(_ConnectedDatabase._configuration, Nothing, Nothing)
+					clMYOBService.ItemPurchaseOrderService = New Global.MYOB.AccountRight.SDK.Services.Purchase.ItemPurchaseOrderService(_ConnectedDatabase._configuration, Nothing, Nothing)
 				Else
-					clMYOBService.ItemPurchaseOrderService = New Purchase.ItemPurchaseOrderService(_ConnectedDatabase._configuration, _ConnectedDatabase._web_factory, _ConnectedDatabase._oAuthKeyService)
+					clMYOBService.ItemPurchaseOrderService = New Global.MYOB.AccountRight.SDK.Services.Purchase.ItemPurchaseOrderService(_ConnectedDatabase._configuration, _ConnectedDatabase._web_factory, _ConnectedDatabase._oAuthKeyService)
 				End If
-				clMYOBService.ItemPurchaseOrder = New Purchase.ItemPurchaseOrder
+				clMYOBService.ItemPurchaseOrder = New Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemPurchaseOrder
 			Else
 				If _ConnectedDatabase._company_file.Uri.Host = "localhost" Then
-					clMYOBService.ItemBillService = New Purchase.ItemBillService(_ConnectedDatabase._configuration, Nothing, Nothing)
+					clMYOBService.ItemBillService = New Global.MYOB.AccountRight.SDK.Services.Purchase.ItemBillService(_ConnectedDatabase._configuration, Nothing, Nothing)
 				Else
-					clMYOBService.ItemBillService = New Purchase.ItemBillService(_ConnectedDatabase._configuration, _ConnectedDatabase._web_factory, _ConnectedDatabase._oAuthKeyService)
+					clMYOBService.ItemBillService = New Global.MYOB.AccountRight.SDK.Services.Purchase.ItemBillService(_ConnectedDatabase._configuration, _ConnectedDatabase._web_factory, _ConnectedDatabase._oAuthKeyService)
 				End If
-				clMYOBService.ItemBill = New Purchase.ItemBill
+				clMYOBService.ItemBill = New Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemBill
 			End If
 
 			' The first attached line carries the header fields (supplier, number, date, address,
@@ -137,9 +137,9 @@ Public Class ItemPurchase
 					' lines and bill lines.
 					Dim itmBillLine As New Object
 					If AttachedLines(1).PurchaseStatus = "O" Then
-						itmBillLine = New Purchase.ItemPurchaseOrderLine()
+						itmBillLine = New Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemPurchaseOrderLine()
 					Else
-						itmBillLine = New Purchase.ItemBillLine()
+						itmBillLine = New Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemBillLine()
 					End If
 					Dim strDetails As String = "Description: " & objItemPurchase.Description & ",Price:" & objItemPurchase.Price & ", IncPrice: " & objItemPurchase.IncTaxPrice & ",Qty: " & objItemPurchase.Quantity & ",Total:" & objItemPurchase.Total & ",IncTotal:" & objItemPurchase.IncTaxTotal
 
@@ -297,7 +297,7 @@ Public Class ItemPurchase
 					' Order lines collect into an array and bill lines into a list, matching each
 					' document's Lines type.
 					If AttachedLines(1).PurchaseStatus = "O" Then
-						clCommon.AddToArray(itm, CType(itmBillLine, Purchase.ItemPurchaseOrderLine))
+						clCommon.AddToArray(itm, CType(itmBillLine, Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemPurchaseOrderLine))
 					Else
 						itmBillLines.Add(itmBillLine)
 					End If
@@ -340,9 +340,9 @@ Public Class ItemPurchase
 						clPaymentService = New Services.Purchase.SupplierPaymentService(_ConnectedDatabase._configuration, _ConnectedDatabase._web_factory, _ConnectedDatabase._oAuthKeyService)
 					End If
 
-					Dim clPayment As New Purchase.SupplierPayment
+					Dim clPayment As New Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.SupplierPayment
 					clPayment.AmountPaid = dblAmount
-					clPayment.PayFrom = Purchase.PayFrom.Account
+					clPayment.PayFrom = Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.PayFrom.Account
 
 
 					Dim clSupLink As New Contact.CardLink
@@ -407,14 +407,14 @@ Public Class ItemPurchase
 					Dim clAccountLink As New GeneralLedger.AccountLink With {.UID = clMYOBBank.UID}
 
 
-					Dim clAppliedLine As New Purchase.SupplierPaymentLine With {.Purchase = New Purchase.PurchaseLink With {.UID = clPurchaseObject.UID, .Number = clPurchaseObject.Number}, .AmountApplied = dblAmount}
+					Dim clAppliedLine As New Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.SupplierPaymentLine With {.Purchase = New Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.PurchaseLink With {.UID = clPurchaseObject.UID, .Number = clPurchaseObject.Number}, .AmountApplied = dblAmount}
 
 					' The payment line type follows the runtime type of the fetched purchase, so
 					' an order gets an Order line and a bill gets a Bill line.
 					If clPurchaseObject.GetType().Name = "ItemBill" Then
-						clAppliedLine.Type = Purchase.SupplierPaymentLineType.Bill
+						clAppliedLine.Type = Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.SupplierPaymentLineType.Bill
 					Else
-						clAppliedLine.Type = Purchase.SupplierPaymentLineType.Order
+						clAppliedLine.Type = Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.SupplierPaymentLineType.Order
 					End If
 
 					clPayment.Lines = {clAppliedLine}
@@ -502,11 +502,11 @@ Public Class ItemPurchase
 			Dim bolResult As Boolean = True
 			Dim clitemservice As New BillServiceConnector
 			If _ConnectedDatabase._company_file.Uri.Host = "localhost" Then
-				clitemservice.ItemPurchaseOrderService = New Purchase.ItemPurchaseOrderService(_ConnectedDatabase._configuration, Nothing, Nothing)
+				clitemservice.ItemPurchaseOrderService = New Global.MYOB.AccountRight.SDK.Services.Purchase.ItemPurchaseOrderService(_ConnectedDatabase._configuration, Nothing, Nothing)
 			Else
-				clitemservice.ItemPurchaseOrderService = New Purchase.ItemPurchaseOrderService(_ConnectedDatabase._configuration, _ConnectedDatabase._web_factory, _ConnectedDatabase._oAuthKeyService)
+				clitemservice.ItemPurchaseOrderService = New Global.MYOB.AccountRight.SDK.Services.Purchase.ItemPurchaseOrderService(_ConnectedDatabase._configuration, _ConnectedDatabase._web_factory, _ConnectedDatabase._oAuthKeyService)
 			End If
-			Dim clOrder As Purchase.ItemPurchaseOrder = clitemservice.ItemPurchaseOrderService.Get(_ConnectedDatabase._company_file, Guid.Parse(clPurchase.internal_id), _ConnectedDatabase._credentials)
+			Dim clOrder As Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemPurchaseOrder = clitemservice.ItemPurchaseOrderService.Get(_ConnectedDatabase._company_file, Guid.Parse(clPurchase.internal_id), _ConnectedDatabase._credentials)
 			clOrder.OrderDeliveryStatus = iDeliveryStatus
 
 			bMYOBBrivodexStillRunning = True
@@ -530,19 +530,19 @@ Public Class ItemPurchase
 		Try
 			Dim clitemservice As New BillServiceConnector
 			If _ConnectedDatabase._company_file.Uri.Host = "localhost" Then
-				clitemservice.ItemPurchaseOrderService = New Purchase.ItemPurchaseOrderService(_ConnectedDatabase._configuration, Nothing, Nothing)
-				clitemservice.ItemBillService = New Purchase.ItemBillService(_ConnectedDatabase._configuration, Nothing, Nothing)
+				clitemservice.ItemPurchaseOrderService = New Global.MYOB.AccountRight.SDK.Services.Purchase.ItemPurchaseOrderService(_ConnectedDatabase._configuration, Nothing, Nothing)
+				clitemservice.ItemBillService = New Global.MYOB.AccountRight.SDK.Services.Purchase.ItemBillService(_ConnectedDatabase._configuration, Nothing, Nothing)
 
 			Else
-				clitemservice.ItemPurchaseOrderService = New Purchase.ItemPurchaseOrderService(_ConnectedDatabase._configuration, _ConnectedDatabase._web_factory, _ConnectedDatabase._oAuthKeyService)
-				clitemservice.ItemBillService = New Purchase.ItemBillService(_ConnectedDatabase._configuration, _ConnectedDatabase._web_factory, _ConnectedDatabase._oAuthKeyService)
+				clitemservice.ItemPurchaseOrderService = New Global.MYOB.AccountRight.SDK.Services.Purchase.ItemPurchaseOrderService(_ConnectedDatabase._configuration, _ConnectedDatabase._web_factory, _ConnectedDatabase._oAuthKeyService)
+				clitemservice.ItemBillService = New Global.MYOB.AccountRight.SDK.Services.Purchase.ItemBillService(_ConnectedDatabase._configuration, _ConnectedDatabase._web_factory, _ConnectedDatabase._oAuthKeyService)
 
 			End If
 
-			Dim clOrder As Purchase.ItemPurchaseOrder = clitemservice.ItemPurchaseOrderService.Get(_ConnectedDatabase._company_file, Guid.Parse(clPurchase.internal_id), _ConnectedDatabase._credentials)
+			Dim clOrder As Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemPurchaseOrder = clitemservice.ItemPurchaseOrderService.Get(_ConnectedDatabase._company_file, Guid.Parse(clPurchase.internal_id), _ConnectedDatabase._credentials)
 
-			Dim itmBillLines As New List(Of Purchase.ItemBillLine)
-			For Each ordline As Purchase.ItemPurchaseOrderLine In clOrder.Lines
+			Dim itmBillLines As New List(Of Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemBillLine)
+			For Each ordline As Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemPurchaseOrderLine In clOrder.Lines
 
 				' Lines with more than one unit and no discount get their unit price recalculated
 				' from the total. For example, 10.00 over 3 gives 3.3333. Single-unit lines keep
@@ -561,7 +561,7 @@ Public Class ItemPurchase
 				' Purchase items whose SKU is not found in MYOB are skipped without an error.
 				Dim invitem As Inventory.Item = clItems.GetItemBySku(itm.sku)
 				If IsNothing(invitem) = False Then
-					Dim newline As New Purchase.ItemBillLine
+					Dim newline As New Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemBillLine
 					If IsNothing(invitem) = False Then
 						newline.Item = New Inventory.ItemLink With {.UID = invitem.UID}
 					End If
@@ -577,13 +577,13 @@ Public Class ItemPurchase
 				End If
 			Next
 
-			Dim clNewBill As New Purchase.ItemBill With {.Number = clOrder.Number, .Date = clOrder.Date, .SupplierInvoiceNumber = clOrder.SupplierInvoiceNumber, .Supplier = clOrder.Supplier, .Lines = itmBillLines, .ShippingMethod = clPurchase.shipping_method_name}
+			Dim clNewBill As New Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemBill With {.Number = clOrder.Number, .Date = clOrder.Date, .SupplierInvoiceNumber = clOrder.SupplierInvoiceNumber, .Supplier = clOrder.Supplier, .Lines = itmBillLines, .ShippingMethod = clPurchase.shipping_method_name}
 			clNewBill.Terms = New Sale.InvoiceTerms With {.BalanceDueDate = clOrder.Terms.BalanceDueDate, .DiscountDate = clOrder.Terms.DiscountDate, .DueDate = clOrder.Terms.DueDate, .PaymentIsDue = clOrder.Terms.PaymentIsDue, .DiscountForEarlyPayment = clOrder.Terms.DiscountForEarlyPayment}
 			' Defaults to no delivery action. Printing status P, E or B overrides it, and any
 			' other value keeps the default.
 			clNewBill.BillDeliveryStatus = Sale.DocumentAction.[Nothing]
 			clNewBill.ShipToAddress = clOrder.ShipToAddress
-			clNewBill.Order = New Purchase.PurchaseOrderLink With {.UID = clOrder.UID}
+			clNewBill.Order = New Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.PurchaseOrderLink With {.UID = clOrder.UID}
 			clNewBill.Freight = clOrder.Freight
 			clNewBill.FreightTaxCode = clOrder.FreightTaxCode
 			clNewBill.TotalAmount = clOrder.TotalAmount
@@ -629,11 +629,11 @@ Public Class ItemPurchase
 		End Try
 	End Function
 
-	Protected Function ConvertOrderLineToBillLine(PurchaseLine As Purchase.ItemPurchaseOrderLine) As Purchase.ItemBillLine
+	Protected Function ConvertOrderLineToBillLine(PurchaseLine As Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemPurchaseOrderLine) As Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemBillLine
 		Try
 
-			Dim clLine As New Purchase.ItemBillLine
-			Dim ObjectCopier As New clsObjectCopier(Of Purchase.ItemPurchaseOrderLine, Purchase.ItemBillLine)
+			Dim clLine As New Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemBillLine
+			Dim ObjectCopier As New clsObjectCopier(Of Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemPurchaseOrderLine, Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemBillLine)
 			If ObjectCopier.Copy(PurchaseLine, clLine) = True Then
 				' Clearing RowID and RowVersion keeps the bill line from carrying the order line's
 				' row identity and version.
@@ -655,17 +655,17 @@ Public Class ItemPurchase
 	''' </summary>
 	Protected Class BillServiceConnector
 
-		Public ItemBillService As Purchase.ItemBillService
-		Public ItemPurchaseOrderService As Purchase.ItemPurchaseOrderService
+		Public ItemBillService As Global.MYOB.AccountRight.SDK.Services.Purchase.ItemBillService
+		Public ItemPurchaseOrderService As Global.MYOB.AccountRight.SDK.Services.Purchase.ItemPurchaseOrderService
 
-		Public ServiceBillService As Purchase.ServiceBillService
-		Public ServicePurchaseOrderService As Purchase.ServicePurchaseOrderService
+		Public ServiceBillService As Global.MYOB.AccountRight.SDK.Services.Purchase.ServiceBillService
+		Public ServicePurchaseOrderService As Global.MYOB.AccountRight.SDK.Services.Purchase.ServicePurchaseOrderService
 
-		Public ItemBill As Purchase.ItemBill
-		Public ItemPurchaseOrder As Purchase.ItemPurchaseOrder
+		Public ItemBill As Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemBill
+		Public ItemPurchaseOrder As Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemPurchaseOrder
 
-		Public ServiceBill As Purchase.ServiceBill
-		Public ServicePurchaseOrder As Purchase.ServicePurchaseOrder
+		Public ServiceBill As Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ServiceBill
+		Public ServicePurchaseOrder As Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ServicePurchaseOrder
 
 		Enum eConnectorType
 			Unknown

@@ -1,3 +1,4 @@
+Imports CardAddress = MYOB.AccountRight.SDK.Contracts.Version2.Contact.Address
 Imports MYOB.AccountRight.SDK
 Imports MYOB.AccountRight.SDK.Contracts
 Imports MYOB.AccountRight.SDK.Contracts.Version2

@@ -175,5 +175,106 @@ Partial Public Class NetsuiteAccountingSystem
         ' Always reports success without changing any price levels.
         Return True
     End Function
+
+    ''' <summary>
+    ''' The first sale that GetSales finds, or Nothing.
+    ''' </summary>
+    Public Overrides Function GetSale(oParams As GESaleParams) As GESale
+        Dim clSales As List(Of GESale) = GetSales(oParams)
+        If IsNothing(clSales) OrElse clSales.Count = 0 Then Return Nothing
+        Return clSales(0)
+    End Function
+
+    ' NetSuite reads through saved searches, whose own filters pick the records, so it adds no
+    ' criteria of its own (as getAccountingSalesCriteria above).
+    Public Overrides Function GetItemCriteria(iCategoryListID As Integer, iParentSkuFieldID As Integer, dLastSyncDate As Date?) As List(Of String)
+        Return New List(Of String)
+    End Function
+
+    Public Overrides Function GetSurchargeCriteria() As List(Of String)
+        Return New List(Of String)
+    End Function
+
+    ''' <summary>
+    ''' The internal id of the NetSuite shipping method named sShipVia, or "" when none matches.
+    ''' </summary>
+    Public Overrides Function getShipVia(sShipVia As String, clCustomerEntity As GECustomerEntity, oParams As GEParams) As String
+        Try
+            Dim clShipMethod As New NetsuiteShippingMethod With {._NetSuiteConnection = _ConnectedDatabase._NetsuiteConnection}
+            Dim refShipVia As com.netsuite.webservices.RecordRef = clShipMethod.getShipMethodItem(TryCast(oParams, GENetsuiteParams), "", sShipVia)
+            If IsNothing(refShipVia) Then Return ""
+            Return refShipVia.internalId
+        Catch ex As Exception
+            Return ""
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Loads the account's price levels; False when none could be read.
+    ''' </summary>
+    Protected Overrides Function LoadPriceLevels(oParams As GEParams) As Boolean
+        Try
+            Dim clPricing As New NetsuitePricingLevel With {._NetSuiteConnection = _ConnectedDatabase._NetsuiteConnection}
+            Return Not IsNothing(clPricing.getItems(New String() {"isInactive eq False"}))
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ' The members below have no NetSuite table behind them yet.
+    Public Overrides Function GetCustomer(oParams As GECustomerParams) As GECustomerEntity
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function GetCustomers(oParams As GECustomerParams) As List(Of GECustomerEntity)
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function PutCustomer(NewCustomer As GECustomerEntity) As Boolean
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function GetDepartment(oParams As GEDepartmentParams) As GEDepartment
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function GetItem(oParams As GEItemParams) As GEItem
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function GetItems(oParams As GEItemParams) As List(Of GEItem)
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function PutItem(NewItem As GEItem) As Boolean
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function GetManufacturer(oParams As GEManufacturerParams) As GEManufacturer
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function GetManufacturers(oParams As GEManufacturerParams) As List(Of GEManufacturer)
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function PutSale(oWebsiteOrder As GESale, oParams As GESaleParams) As Boolean
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function setCardExternalID(sInternalID As String, sExternalID As String) As Boolean
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function getItemPhoto(ByRef clItem As GEItem) As Boolean
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function getSalesperson(sSalesPersonID As String, clCustomerEntity As GECustomerEntity) As GEAccountingSystem.SalesPerson
+        Throw New NotImplementedException()
+    End Function
+    Public Overrides Function getDeliveryStatus(sValue As String, clCustomerEntity As GECustomerEntity, oParams As GEParams) As String
+        Throw New NotImplementedException()
+    End Function
+    Protected Overrides Function LoadSalesPersonIDList() As Boolean
+        Throw New NotImplementedException()
+    End Function
+    Protected Overrides Function LoadCardList(Optional sCriteria As List(Of String) = Nothing) As Boolean
+        Throw New NotImplementedException()
+    End Function
+    Protected Overrides Function LoadSingleCard(sCardIdentification As String) As GECustomerEntity
+        Throw New NotImplementedException()
+    End Function
+    Protected Overrides Function LoadSingleCardByEmail(sEmail As String) As GECustomerEntity
+        Throw New NotImplementedException()
+    End Function
 End Class
 End Namespace

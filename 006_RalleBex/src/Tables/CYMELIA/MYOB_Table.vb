@@ -8,6 +8,15 @@ Namespace Tables.CYMELIA
 
 #Region "Properties"
         ''' <summary>
+        ''' The shared error log, as the NetSuite and Xero table bases give it.
+        ''' </summary>
+        Public ReadOnly Property LogErrors As clsErrorLogging
+            Get
+                Return DatabaseFunctions._LogErrors
+            End Get
+        End Property
+
+        ''' <summary>
         ''' ErrorLog to be used for given instance of GenericTable
         ''' </summary>
         ''' <remarks>Check admin tool if you are failing/errored by using base LogErrors. When using shared ConnectedDatabase set through 'GetRecordset()' its better to use override these shared assignments to file specific value</remarks>

@@ -9,6 +9,17 @@ Namespace Tables.CYMELIA
     Public MustInherit Class Purchase
         Inherits ML_MYOB_Table
 
+        Protected _AddPayment As Boolean = False
+
+        Public Property AddPayment As Boolean
+            Get
+                Return _AddPayment
+            End Get
+            Set(value As Boolean)
+                _AddPayment = value
+            End Set
+        End Property
+
         Sub New(Optional ByVal sInputTable As String = "MYOB.Purchases",
             Optional ByVal sRecordID As String = "PurchaseID",
             Optional ByVal sOutputTable As String = "Myob.Import_Item_Purchases",

@@ -64,7 +64,7 @@ Namespace Tables.CYMELIA_19
                 Dim rst As ADODB.Recordset = GetRecords(oParams.getSQLCriteria, oParams.Ordering, oParams.MakeSafe)
                 Dim RecordList As New List(Of GESale)
                 Do While Not rst.EOF
-                    Dim r As New GEMYOB19Sale
+                    Dim r As New GenericEntites.MYOB19.GEMYOB19Sale
                     If r.LoadRecordset(rst) Then
                         If oParams.InvoiceNumberSource = InvoiceNumberSources.Accounting Then
                             r.external_id = r.cust_po_number

@@ -151,7 +151,7 @@ Namespace Tables.CYMELIA_Brivodex
                 oAccountService.GetRange(_ConnectedDatabase._company_file, Nothing, _ConnectedDatabase._credentials, Sub(code, y) MYOBHuxleyonGetComplete(code, y), AddressOf MYOBBrivodexOnError)
 
                 ' Returns Nothing on failure. The callers' CType then passes Nothing on.
-                If Not ProcessMYOBBrivodexOutput(Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, "", LogEntries) Then
+                If Not ProcessMYOBBrivodexOutput(Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, "", LogErrors.LogEntries) Then
                     Return Nothing
                 End If
 

@@ -287,7 +287,7 @@ Namespace Tables.CYMELIA_Brivodex
                             If Not IsNothing(clGESale) AndAlso Not ProcessedRecords.Contains(clGESale.internal_id) Then
                                 ' external_id comes from the document number or from the customer
                                 ' PO number, as InvoiceNumberSource selects.
-                                If oParams.InvoiceNumberSource = GenericEntites.GESaleParams.InvoiceNumberSources.Number Then
+                                If oParams.InvoiceNumberSource = InvoiceNumberSources.Number Then
                                     clGESale.external_id = clGESale.document_number
                                 Else
                                     clGESale.external_id = clGESale.cust_po_number

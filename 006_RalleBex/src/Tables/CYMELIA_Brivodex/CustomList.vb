@@ -489,14 +489,14 @@ Public Class CustomList
 
             Dim strGroupsList As String = "|"
 
-            If FileExists(sCacheFile) Then
+            If File.Exists(sCacheFile) Then
 
                 Dim objStreamReader As StreamReader
 
                 Try
                     objStreamReader = File.OpenText(sCacheFile)
                 Catch ex As Exception
-                    AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unable to open myob cache (" & sCacheFile & ") for reading")
+                    LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unable to open myob cache (" & sCacheFile & ") for reading")
                     Return False
                 End Try
 
@@ -506,14 +506,14 @@ Public Class CustomList
                         buffer = objStreamReader.ReadLine()
                         strGroupsList = strGroupsList & buffer & "|"
                     Catch ex As Exception
-                        AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Warning, "Unable to read from myob cache")
+                        LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Warning, "Unable to read from myob cache")
                     End Try
                 End While
 
                 Try
                     objStreamReader.Close()
                 Catch ex As Exception
-                    AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unable to close myob cache (" & sCacheFile & ") after reading")
+                    LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unable to close myob cache (" & sCacheFile & ") after reading")
                     Return False
                 End Try
 
@@ -522,7 +522,7 @@ Public Class CustomList
             Return strGroupsList
 
         Catch ex As Exception
-            AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unhandled Error")
+            LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unhandled Error")
             Return "|"
         End Try
 
@@ -555,7 +555,7 @@ Public Class CustomList
             objStreamWriter.Close()
             Return True
         Catch ex As Exception
-            AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unhandled Error")
+            LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unhandled Error")
             Return False
         End Try
 

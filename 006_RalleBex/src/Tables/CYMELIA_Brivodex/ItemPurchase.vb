@@ -578,10 +578,10 @@ Public Class ItemPurchase
 			Next
 
 			Dim clNewBill As New Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.ItemBill With {.Number = clOrder.Number, .Date = clOrder.Date, .SupplierInvoiceNumber = clOrder.SupplierInvoiceNumber, .Supplier = clOrder.Supplier, .Lines = itmBillLines, .ShippingMethod = clPurchase.shipping_method_name}
-			clNewBill.Terms = New Sale.InvoiceTerms With {.BalanceDueDate = clOrder.Terms.BalanceDueDate, .DiscountDate = clOrder.Terms.DiscountDate, .DueDate = clOrder.Terms.DueDate, .PaymentIsDue = clOrder.Terms.PaymentIsDue, .DiscountForEarlyPayment = clOrder.Terms.DiscountForEarlyPayment}
+			clNewBill.Terms = New Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.InvoiceTerms With {.BalanceDueDate = clOrder.Terms.BalanceDueDate, .DiscountDate = clOrder.Terms.DiscountDate, .DueDate = clOrder.Terms.DueDate, .PaymentIsDue = clOrder.Terms.PaymentIsDue, .DiscountForEarlyPayment = clOrder.Terms.DiscountForEarlyPayment}
 			' Defaults to no delivery action. Printing status P, E or B overrides it, and any
 			' other value keeps the default.
-			clNewBill.BillDeliveryStatus = Sale.DocumentAction.[Nothing]
+			clNewBill.BillDeliveryStatus = Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction.[Nothing]
 			clNewBill.ShipToAddress = clOrder.ShipToAddress
 			clNewBill.Order = New Global.MYOB.AccountRight.SDK.Contracts.Version2.Purchase.PurchaseOrderLink With {.UID = clOrder.UID}
 			clNewBill.Freight = clOrder.Freight
@@ -594,11 +594,11 @@ Public Class ItemPurchase
 
 			Select Case clPurchase.printing_status.ToUpper().Trim
 				Case "P"
-					clNewBill.BillDeliveryStatus = Sale.DocumentAction.Print
+					clNewBill.BillDeliveryStatus = Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction.Print
 				Case "E"
-					clNewBill.BillDeliveryStatus = Sale.DocumentAction.Email
+					clNewBill.BillDeliveryStatus = Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction.Email
 				Case "B"
-					clNewBill.BillDeliveryStatus = Sale.DocumentAction.PrintAndEmail
+					clNewBill.BillDeliveryStatus = Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction.PrintAndEmail
 			End Select
 
 			Dim intTries As Integer = 0

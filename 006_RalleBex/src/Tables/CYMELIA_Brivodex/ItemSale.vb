@@ -104,19 +104,19 @@ Namespace Tables.CYMELIA_Brivodex
 
                     ' A missing DeliveryStatus leaves DocumentAction.Nothing. An unrecognised code
                     ' is sent as PrintAndEmail.
-                    Dim eDeliveryStatus As Sale.DocumentAction = Sale.DocumentAction.[Nothing]
+                    Dim eDeliveryStatus As Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction = Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction.[Nothing]
                     If Not IsNothing(kh.DeliveryStatus) Then
                         Select Case kh.DeliveryStatus
                             Case "A"
-                                eDeliveryStatus = Sale.DocumentAction.[Nothing]
+                                eDeliveryStatus = Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction.[Nothing]
                             Case "B"
-                                eDeliveryStatus = Sale.DocumentAction.PrintAndEmail
+                                eDeliveryStatus = Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction.PrintAndEmail
                             Case "E"
-                                eDeliveryStatus = Sale.DocumentAction.Email
+                                eDeliveryStatus = Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction.Email
                             Case "P"
-                                eDeliveryStatus = Sale.DocumentAction.Print
+                                eDeliveryStatus = Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction.Print
                             Case Else
-                                eDeliveryStatus = Sale.DocumentAction.PrintAndEmail
+                                eDeliveryStatus = Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction.PrintAndEmail
                         End Select
                     End If
 
@@ -901,14 +901,14 @@ Namespace Tables.CYMELIA_Brivodex
                     .Customer = clOrder.Customer,
                     .Lines = lNewLines,
                     .ShippingMethod = clSale.shipping_method_name,
-                    .Terms = New Sale.InvoiceTerms With {
+                    .Terms = New Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.InvoiceTerms With {
                         .BalanceDueDate = clOrder.Terms.BalanceDueDate,
                         .DiscountDate = clOrder.Terms.DiscountDate,
                         .DueDate = clOrder.Terms.DueDate,
                         .PaymentIsDue = clOrder.Terms.PaymentIsDue,
                         .DiscountForEarlyPayment = clOrder.Terms.DiscountForEarlyPayment
                     },
-                    .InvoiceDeliveryStatus = Sale.DocumentAction.[Nothing],
+                    .InvoiceDeliveryStatus = Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction.[Nothing],
                     .ShipToAddress = clOrder.ShipToAddress,
                     .Order = New Sale.SaleOrderLink With {.UID = clOrder.UID},
                     .Freight = clOrder.Freight,
@@ -925,11 +925,11 @@ Namespace Tables.CYMELIA_Brivodex
                 ' DocumentAction.Nothing.
                 Select Case clSale.printing_status.ToUpper.Trim
                     Case "P"
-                        clInvoice.InvoiceDeliveryStatus = Sale.DocumentAction.Print
+                        clInvoice.InvoiceDeliveryStatus = Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction.Print
                     Case "E"
-                        clInvoice.InvoiceDeliveryStatus = Sale.DocumentAction.Email
+                        clInvoice.InvoiceDeliveryStatus = Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction.Email
                     Case "B"
-                        clInvoice.InvoiceDeliveryStatus = Sale.DocumentAction.PrintAndEmail
+                        clInvoice.InvoiceDeliveryStatus = Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction.PrintAndEmail
                 End Select
 
                 ' Up to three insert attempts are made. A failure whose first message contains

@@ -34,7 +34,7 @@ Namespace Tables.CYMELIA_Brivodex
 
             oService.GetRange(_ConnectedDatabase._company_file, Nothing, _ConnectedDatabase._credentials, Sub(code, y) MYOBHuxleyonGetComplete(code, y), AddressOf MYOBBrivodexOnError)
 
-            If Not ProcessMYOBBrivodexOutput(Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, "", LogEntries) Then
+            If Not ProcessMYOBBrivodexOutput(Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, "", LogErrors.LogEntries) Then
                 Return False
             End If
 
@@ -82,7 +82,7 @@ Namespace Tables.CYMELIA_Brivodex
 
                     oService.GetRange(_ConnectedDatabase._company_file, sCriteria_extension, _ConnectedDatabase._credentials, Sub(code, y) MYOBHuxleyonGetComplete(code, y), AddressOf MYOBBrivodexOnError)
 
-                    If Not ProcessMYOBBrivodexOutput(Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, "", LogEntries) Then
+                    If Not ProcessMYOBBrivodexOutput(Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, "", LogErrors.LogEntries) Then
                         ' If any page fails, the pages already collected are dropped and Nothing
                         ' is returned.
                         Return Nothing
@@ -108,7 +108,7 @@ Namespace Tables.CYMELIA_Brivodex
 
                 Return oList
             Catch ex As Exception
-                AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unhandled Error", "")
+                LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unhandled Error", "")
                 Return Nothing
             End Try
 

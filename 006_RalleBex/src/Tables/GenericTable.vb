@@ -671,7 +671,7 @@ Public MustInherit Class GenericTable
 
 
     Public Function DBConvertRecordsetToObjects(rstRecordset As ADODB.Recordset, t As Type) As Object()
-        Return (DatabaseFunctions.ConvertDataTableToObjects(rstRecordset, t))
+        Return (DatabaseFunctions.ConvertRecordsetToObjects(rstRecordset, t))
     End Function
 End Class
 End Namespace

@@ -71,18 +71,18 @@ Public Class Customer
     End Property
     Public Property custom1 As String
         Get
-            Return _Custom1
+            Return _CustomField1
         End Get
         Set(value As String)
-            _Custom1 = value
+            _CustomField1 = value
         End Set
     End Property
     Public Property custom2 As String
         Get
-            Return _Custom2
+            Return _CustomField2
         End Get
         Set(value As String)
-            _Custom2 = value
+            _CustomField2 = value
         End Set
     End Property
     Public Property inactive As String

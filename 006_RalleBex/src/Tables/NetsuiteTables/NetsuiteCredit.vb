@@ -48,7 +48,7 @@ Namespace Tables.NetsuiteTables
                         End If
                     Else
                         For Each status As com.netsuite.webservices.StatusDetail In r.status.statusDetail
-                            DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, PrisaVel.Enums.DebugAndErrorClasses.ErrorSeverity.MinorError, status.message, "")
+                            DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, status.message, "")
                         Next
                         nsInvoice = Nothing
                     End If
@@ -58,7 +58,7 @@ Namespace Tables.NetsuiteTables
                     ' Or does not short-circuit, so HandleNetsuiteError is called on every
                     ' exception, even once i has passed 2.
                     If i > 2 Or clNSErrorHandler.HandleNetsuiteError(ex.Message) = clsNSErrorHandler.NetsuiteErrorHandling.Fail Then
-                        DatabaseFunctions._LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, PrisaVel.Enums.DebugAndErrorClasses.ErrorSeverity.MinorError, "Unhandled Error", "")
+                        DatabaseFunctions._LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unhandled Error", "")
                         nsInvoice = Nothing
                         Exit Do
                     Else
@@ -108,7 +108,7 @@ Namespace Tables.NetsuiteTables
                         End If
                     Else
                         For Each status As com.netsuite.webservices.StatusDetail In r.status.statusDetail
-                            DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, PrisaVel.Enums.DebugAndErrorClasses.ErrorSeverity.MinorError, status.message, "")
+                            DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, status.message, "")
                         Next
                         nsInvoices = Nothing
                     End If
@@ -116,7 +116,7 @@ Namespace Tables.NetsuiteTables
 
                 Catch ex As Exception
                     If i > 2 Or clNSErrorHandler.HandleNetsuiteError(ex.Message) = clsNSErrorHandler.NetsuiteErrorHandling.Fail Then
-                        DatabaseFunctions._LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, PrisaVel.Enums.DebugAndErrorClasses.ErrorSeverity.MinorError, "Unhandled Error", "")
+                        DatabaseFunctions._LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unhandled Error", "")
                         nsInvoices = Nothing
                         Exit Do
                     Else
@@ -231,7 +231,7 @@ Namespace Tables.NetsuiteTables
                         Else
                             ' Only the first status detail is logged. Exit Function then skips the
                             ' retry loop and discards rows from earlier pages.
-                            DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, PrisaVel.Enums.DebugAndErrorClasses.ErrorSeverity.MinorError, "Unable to retrieve stock levels, " & CStr(searchResults.status.statusDetail(0).code) & " " & searchResults.status.statusDetail(0).message, "")
+                            DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unable to retrieve stock levels, " & CStr(searchResults.status.statusDetail(0).code) & " " & searchResults.status.statusDetail(0).message, "")
                             getCreditMemosFromSavedSearch = Nothing
                             Exit Function
                         End If
@@ -247,7 +247,7 @@ Namespace Tables.NetsuiteTables
 
                 Catch ex As Exception
                     If i > 2 Or clNSErrorHandler.HandleNetsuiteError(ex.Message) = clsNSErrorHandler.NetsuiteErrorHandling.Fail Then
-                        DatabaseFunctions._LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, PrisaVel.Enums.DebugAndErrorClasses.ErrorSeverity.MinorError, "Unhandled Error", "")
+                        DatabaseFunctions._LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unhandled Error", "")
                         Return Nothing
                     Else
                         i += 1
@@ -296,7 +296,7 @@ Namespace Tables.NetsuiteTables
                         Return items
                     Else
                         For Each status As com.netsuite.webservices.StatusDetail In searchRes.status.statusDetail
-                            DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, PrisaVel.Enums.DebugAndErrorClasses.ErrorSeverity.MinorError, status.message, "")
+                            DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, status.message, "")
                         Next
                         Return Nothing
                     End If
@@ -304,7 +304,7 @@ Namespace Tables.NetsuiteTables
 
                 Catch ex As Exception
                     If i > 2 Or clNSErrorHandler.HandleNetsuiteError(ex.Message) = clsNSErrorHandler.NetsuiteErrorHandling.Fail Then
-                        DatabaseFunctions._LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, PrisaVel.Enums.DebugAndErrorClasses.ErrorSeverity.MinorError, "Unhandled Error", "")
+                        DatabaseFunctions._LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unhandled Error", "")
                         Return Nothing
                     Else
                         i += 1

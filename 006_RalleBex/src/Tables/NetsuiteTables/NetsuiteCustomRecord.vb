@@ -91,7 +91,7 @@ Restart:
                                     oInventoryNumber.locationsList = New InventoryNumberLocationsList()
                                     ' Only the first location of each row is kept, as the single
                                     ' entry in locationsList.
-                                    oInventoryNumber.locationsList.locations = New InventoryNumberLocations() {New InventoryNumberLocations With {.location = oSR.basic.location(0).searchValue.internalId}}
+                                    oInventoryNumber.locationsList.locations = New InventoryNumberLocations() {New InventoryNumberLocations With {.location = oSR.basic.location(0).searchValue}}
 
                                     With oInventoryNumber
                                         If Not IsNothing(oSR.basic.externalId) Then

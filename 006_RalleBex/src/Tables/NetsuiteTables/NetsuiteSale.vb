@@ -65,7 +65,7 @@ Retry:
 Retry:
             Try
                 esb.type = New SearchEnumMultiSelectField()
-                esb.type.@operator = SearchEnumMultiSelectFieldOperator.anyOf
+                esb.type.[operator] = SearchEnumMultiSelectFieldOperator.anyOf
                 esb.type.operatorSpecified = True
                 esb.type.searchValue = New String() {"_salesOrder"}
 

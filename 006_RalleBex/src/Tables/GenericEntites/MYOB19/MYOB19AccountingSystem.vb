@@ -62,7 +62,7 @@ Namespace Tables.GenericEntites.MYOB19
                     ' On a failed store, the card's own errors are copied to this object's log so
                     ' the caller can report them.
                     For Each clEntry As ErrorLogEntry In clCard.__LogErrors.LogEntries
-                        AddToArray(Of ErrorLogEntry)(_LogErrors.LogEntries, clEntry)
+                        clCommon.AddToArray(Of ErrorLogEntry)(_LogErrors.LogEntries, clEntry)
                     Next
                 End If
 
@@ -253,7 +253,7 @@ Namespace Tables.GenericEntites.MYOB19
         End Function
         Public Overrides Function getAccountingSalesCriteria(dEarliestDate As Date) As List(Of String)
             Try
-                Return New List(Of String) From {"[Date] >= '" & MYSQLDate(dEarliestDate) & "'"}
+                Return New List(Of String) From {"[Date] >= '" & clCommon.MYSQLDate(dEarliestDate) & "'"}
             Catch ex As Exception
                 Return New List(Of String)
             End Try
@@ -567,7 +567,7 @@ Namespace Tables.GenericEntites.MYOB19
                                     ' Each copied error ID is prefixed with the order, e.g.
                                     ' "Order: UC0001234, " followed by the line's own ID.
                                     clError.IDNumber = "Order: " & sDocNumber & ", " & clError.IDNumber
-                                    AddToArray(Of ErrorLogEntry)(_LogErrors.LogEntries, clError)
+                                    clCommon.AddToArray(Of ErrorLogEntry)(_LogErrors.LogEntries, clError)
                                 Next
                             End If
                             ' A failed line does not stop the loop, so every bad line logs its
@@ -1038,7 +1038,7 @@ Namespace Tables.GenericEntites.MYOB19
 
                 sSQL = "SELECT CardRecordID, CardIdentification, SalespersonID, ShippingMethodID, InvoiceDeliveryID " & _
                         " FROM MYOB.Customers" & _
-                        " WHERE CardIdentification = '" & MakeSKUSafe(sCardIdentification) & "'" & _
+                        " WHERE CardIdentification = '" & clCommon.MakeSKUSafe(sCardIdentification) & "'" & _
                          " ORDER BY CardIdentification"
                 Dim oRecordSet As Recordset = _ConnectedDatabase.GetRecordset(sSQL, "")
 
@@ -1074,7 +1074,7 @@ Namespace Tables.GenericEntites.MYOB19
                 sSQL = "SELECT Cust.CardRecordID, CardIdentification, SalespersonID, ShippingMethodID, InvoiceDeliveryID " & _
                         " FROM MYOB.Customers AS Cust " & _
                         " JOIN MYOB.Address AS Addr ON Addr.CardRecordID = Cust.CardRecordID " & _
-                        " WHERE Addr.Email = '" & MakeSKUSafe(sEmail) & "'" & _
+                        " WHERE Addr.Email = '" & clCommon.MakeSKUSafe(sEmail) & "'" & _
                          " ORDER BY CardIdentification"
                 Dim oRecordSet As Recordset = _ConnectedDatabase.GetRecordset(sSQL, "")
 
@@ -1116,7 +1116,7 @@ Namespace Tables.GenericEntites.MYOB19
                         If Not IsNothing(clTable.__LogErrors.LogEntries) Then
                             '* Copy errors
                             For Each clError As ErrorLogEntry In clTable.__LogErrors.LogEntries
-                                AddToArray(Of ErrorLogEntry)(_LogErrors.LogEntries, clError)
+                                clCommon.AddToArray(Of ErrorLogEntry)(_LogErrors.LogEntries, clError)
                             Next
                         Else
                             Throw New Exception("Unable to Update Card ID")
@@ -1130,7 +1130,7 @@ Namespace Tables.GenericEntites.MYOB19
                         ElseIf Not IsNothing(_ConnectedDatabase._LogErrors.LogEntries) Then
                             '* Copy errors
                             For Each clError As ErrorLogEntry In _ConnectedDatabase._LogErrors.LogEntries
-                                AddToArray(Of ErrorLogEntry)(_LogErrors.LogEntries, clError)
+                                clCommon.AddToArray(Of ErrorLogEntry)(_LogErrors.LogEntries, clError)
                             Next
                         Else
                             Throw New Exception("Unable to Update Card ID")

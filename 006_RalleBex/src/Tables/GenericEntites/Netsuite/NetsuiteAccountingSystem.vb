@@ -97,7 +97,7 @@ Partial Public Class NetsuiteAccountingSystem
                     Dim oTax = New GETax
                     oTax.internalIdField = clSearchItem.internalId
                     oTax.externalIdField = clSearchItem.externalId
-                    oTax.tax_name = clSearchItem.name
+                    oTax.tax_name = clSearchItem.itemId
                     oTax.tax_percentage_rate = New Nullable(Of Double)(CType(clSearchItem.rate, Double))
                     clTaxes.Add(oTax)
                 Next

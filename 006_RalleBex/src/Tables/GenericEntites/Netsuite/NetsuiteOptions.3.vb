@@ -104,7 +104,7 @@ Namespace Tables.GenericEntites.Netsuite
                Dim _cnt As Integer = 0
 
 
-               For Each val In vals
+               For Each val As Object In vals
                   If _sales_type = "" Then
                      ' The position comes from _cnt, counted from 0, not from the enum value.
                      _sales_type = _cnt & "|" & val.ToString.Replace("_", "") & "|" & Integer.Parse(val)

@@ -214,7 +214,7 @@ Namespace Tables.GenericEntites.Xero
                         Dim clTax As New GETax
                         clTax.internalIdField = clRecord.internalId
                         clTax.externalIdField = clRecord.externalId
-                        clTax.tax_name = clRecord.name
+                        clTax.tax_name = clRecord.itemId
                         clTax.tax_percentage_rate = CDbl(clRecord.rate)
                         clTaxCodes.Add(clTax)
                     Next

@@ -151,7 +151,7 @@ Namespace Tables
                 If CompanyParams.Server.ToLower = "localhost" Then
                     _configuration = New ApiConfiguration("http://" & CompanyParams.Server & ":8080/accountright")
                     cfService = New CompanyFileService(_configuration)
-                    _oAuthKeyService = New Helpers.MYOB_Brivodex.MYOBOAuthKeyService
+                    _oAuthKeyService = New SimpleOAuthKeyService
                 Else
                     _configuration = New ApiConfiguration("YOUR_MYOB_API_KEY", _
                                                           "YOUR_MYOB_API_SECRET", _
@@ -160,7 +160,7 @@ Namespace Tables
                                                           True, _
                                                           Nothing)
 
-                    _oAuthKeyService = New Helpers.MYOB_Brivodex.MYOBOAuthKeyService
+                    _oAuthKeyService = New SimpleOAuthKeyService
                     Dim oAuthService As New OAuthService(_configuration)
                     _oAuthKeyService.OAuthResponse = oAuthService.GetTokens(Helpers.MYOB_Brivodex.MYOBOAuthLogin.GetAuthorizationCode(_configuration, CompanyParams.mymyob_username, CompanyParams.mymyob_password))
                     cfService = New CompanyFileService(_configuration, Nothing, _oAuthKeyService)

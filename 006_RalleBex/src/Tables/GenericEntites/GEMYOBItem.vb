@@ -40,7 +40,7 @@ Public Class GEMYOBItem
     Public Overrides Function LoadRecordset(rstRecordset As ADODB.Recordset) As Boolean
         Try
             Dim bolReturn As Boolean = MyBase.LoadRecordset(rstRecordset)
-            Dim itmNewPrice As New GEItemPrices
+            Dim itmNewPrice As New GEItemPrice
             itmNewPrice.isBasePrice = True
             ' With dTaxRate 10, an inclusive 110 gives an exclusive 100 and an exclusive 100 gives
             ' an inclusive 110. At -100 the divisor is zero, so exPrice is left Nothing.
@@ -55,7 +55,8 @@ Public Class GEMYOBItem
             End If
             ' One base price is always appended, whether or not the tax rate allowed an exclusive
             ' price.
-            clCommon.AddToArray(pricing, itmNewPrice)
+            If IsNothing(pricing) Then pricing = New List(Of GEItemPrice)
+            pricing.Add(itmNewPrice)
 
             ' The list category fills internalIdField. Custom field categories fill
             ' externalIdField.
@@ -108,7 +109,7 @@ Public Class GEMYOBItem
             Try
                 If rstRecordset.Fields("Picture").Value.ToString.Trim.Length > 0 Then
                     ' The picture path is built under Graphics\ in the path taken from sMYOFile.
-                    mainImage = clCommon.ExtractPath(sMYOFile) & "Graphics\" & rstRecordset.Fields("Picture").Value.ToString.Trim()
+                    mainImage = New GEItemImage With {.path = clCommon.ExtractPath(sMYOFile) & "Graphics\" & rstRecordset.Fields("Picture").Value.ToString.Trim()}
                 End If
             Catch ex As Exception
 

@@ -135,10 +135,10 @@ Partial Public Class clsUSXeroService
                 ' 0) is used.
                 Dim sTenant As String = ""
                 If dtConnections.Rows.Count = 1 Then
-                    sTenant = dtConnections(0).Item(0)
+                    sTenant = dtConnections.Rows(0).Item(0)
                 ElseIf dtConnections.Rows.Count > 1 Then
                     'just pick the first one
-                    sTenant = dtConnections(0).Item(0)
+                    sTenant = dtConnections.Rows(0).Item(0)
                 Else
                     MsgBox("Xero Intergration requires a Xero Account to be authorised to connect to!", MsgBoxStyle.Exclamation, "Authorised Xero Account Required...")
                     Return False

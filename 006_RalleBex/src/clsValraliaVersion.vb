@@ -76,7 +76,7 @@ Public Class clsValraliaVersion
     ''' </summary>
     Public Function getSupportDate() As Date
         Dim oAppInfo = My.Application.Info
-        Dim oCurrentVersion As Version = oAppInfo.Version
+        Dim oCurrentVersion As System.Version = oAppInfo.Version
         ' The version parts are integers, so they are joined straight into the query text.
         Dim sSQL As String = "SELECT * FROM " & SafeName(_INPUT_TABLE) & " AS version  WHERE major = " & oCurrentVersion.Major & "  AND minor = " & oCurrentVersion.Minor & "  AND build = " & oCurrentVersion.Build & "  AND revision = " & oCurrentVersion.Revision & ";"
         Dim dt As DataTable = GetDataTable(sSQL)

@@ -9,9 +9,8 @@ Public Class clsAccessConnection
     ''' <param name="AccessDB">Database object to bind the connection to.</param>
     ''' <remarks></remarks>
     Public Sub BindDB(ByRef AccessDB As clsAccessDatabase)
-        ' Binds the object's connection rather than the passed object, overwriting the shared
-        ' connection.
-        DatabaseFunctions.conAccessConnection = CType(AccessDB._Connection, clsAccessDatabase)
+        ' Replaces the shared connection for every caller, so the latest BindDB call wins.
+        DatabaseFunctions.conAccessConnection = AccessDB
     End Sub
 
 

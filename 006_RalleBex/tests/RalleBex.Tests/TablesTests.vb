@@ -1,0 +1,53 @@
+Imports RalleBex.Tables
+Imports RalleBex.Tables.GenericEntites
+
+Public Class TablesTests
+    ' The local MariaDB (stubs/mariadb/start.sh); RALLEBEX_TEST_DB_SERVER points the test at another one.
+    Private ReadOnly DbServer As String = If(Environment.GetEnvironmentVariable("RALLEBEX_TEST_DB_SERVER"), "127.0.0.1")
+
+    <Fact>
+    Public Sub VersionRowIsWrittenAndReadBackThroughMysqlTable()
+        Dim db As New clsMYSQL_NET
+        Assert.True(db.NewConnect(New GEMysqlParams With {.Server = DbServer, .Port = "3306", .Database = "mysql", .Username = "backend", .Password = "backend"}))
+        db.ExecuteSQL("CREATE DATABASE IF NOT EXISTS rallebex_tests")
+        db.ExecuteSQL("DROP TABLE IF EXISTS rallebex_tests.valralia_versions")
+        db.ExecuteSQL("CREATE TABLE rallebex_tests.valralia_versions (id INT AUTO_INCREMENT PRIMARY KEY, major INT, minor INT, build INT, revision INT, release_date DATETIME)")
+        Assert.True(db.NewConnect(New GEMysqlParams With {.Server = DbServer, .Port = "3306", .Database = "rallebex_tests", .Username = "backend", .Password = "backend"}))
+
+        ' The first call finds no row for the running version and stores one; the second reads it.
+        Dim dFirst As Date = New clsValraliaVersion With {._ConnectedDatabase = db}.getSupportDate()
+        Dim dSecond As Date = New clsValraliaVersion With {._ConnectedDatabase = db}.getSupportDate()
+
+        Assert.NotEqual(Date.MinValue, dFirst)
+        Assert.Equal(1, db.getDataTable("SELECT * FROM valralia_versions").Rows.Count)
+        Assert.Equal(dFirst.ToString("yyyy-MM-dd HH:mm:ss"), dSecond.ToString("yyyy-MM-dd HH:mm:ss"))
+    End Sub
+
+    <Fact>
+    Public Sub CymeliaPurchaseQueryIsBuiltFromTheCriteria()
+        Dim oParams As New GEPurchaseParams
+        oParams.Criteria.Add("PurchaseID > 5")
+        oParams.Criteria.Add("IsHistorical = 'N'")
+
+        Dim sSQL As String = New Tables.CYMELIA_19.ItemPurchase().getQuery(oParams.getSQLCriteria, oParams.Ordering)
+
+        Assert.Equal("SELECT *  FROM MYOB.Purchases  WHERE PurchaseID > 5 AND IsHistorical = 'N' ORDER BY [PurchaseNumber];", sSQL)
+        Assert.Equal("?$filter=PurchaseID > 5 and IsHistorical = 'N'", oParams.GetBrivodexCriteria)
+        Assert.Equal("", New GEPurchaseParams().getSQLCriteria)
+    End Sub
+
+    <Fact>
+    Public Sub EachAccountingSystemTypeValraliaNamesHasItsSystem()
+        Dim oClassic As New MYOB19.MYOB19AccountingSystem
+        Dim oLive As New MYOBBrivodex.GEBrivodexAccountingSystem
+        For Each t In {GEAccountingSystem.AccountingSystemType.MYOB19, GEAccountingSystem.AccountingSystemType.MYOB_19, GEAccountingSystem.AccountingSystemType.MYOBClassic,
+                       GEAccountingSystem.AccountingSystemType.MYOB, GEAccountingSystem.AccountingSystemType.Legacy}
+            Assert.Equal(t, oClassic.AccountingSystemID)
+        Next
+        For Each t In {GEAccountingSystem.AccountingSystemType.MYOBBrivodex, GEAccountingSystem.AccountingSystemType.Brivodex, GEAccountingSystem.AccountingSystemType.MYOB_ASIA}
+            Assert.Equal(t, oLive.AccountingSystemID)
+        Next
+        Assert.Equal(GEAccountingSystem.AccountingSystemType.NETSUITE, New Netsuite.NetsuiteAccountingSystem().AccountingSystemID)
+        Assert.Equal(GEAccountingSystem.AccountingSystemType.XERO, New Xero.XeroAccountingSystem().AccountingSystemID)
+    End Sub
+End Class

@@ -30,6 +30,8 @@ Public Class GEParams
     Public CountryOnInvoice As String
     Public VendorCountry As String
     Public PostcodeLocation As clPostcodeLocation
+    Public DefaultPriceLevelName As String
+    Public StoreBatchRecord As Boolean = True
 
     ''' <summary>
     ''' The criteria joined with AND behind a WHERE, or "" when there are none.
@@ -418,6 +420,8 @@ Public Class GEItemParams
     Public qty_breaks_are_variations As Boolean = False
     Public qty_stock_on_hand As QuantityStockOnHandOptions?
     Public FtpControl As clsFTP
+    Public DefaultPriceLevel As String
+    Public AlwaysUploadImages As Boolean = False
 
 End Class
 

@@ -295,7 +295,7 @@ Reset:      For Each MyTabPage As TabPage In tabOptions.Controls
                         'Connect and get information to load the files
                         'Database parameter just doesn't load any connection files
                         clsMyobDB.LoadRemoteConfig()
-                        ParamsAPI.AuthorizationCode = OAuthLogin.GetAuthorizationCode(clsMyobDB._configuration)
+                        ParamsAPI.AuthorizationCode = RalleBex.Helpers.MYOB_Brivodex.MYOBOAuthLogin.GetAuthorizationCode(clsMyobDB._configuration, ParamsAPI.mymyob_username, ParamsAPI.mymyob_password)
                         ParamsAPI.Server = "desktop"
                     End If
                     clsMyobDB.LoadCompanyFiles(brivodex_data_file, ParamsAPI)

@@ -4,17 +4,26 @@
 ''' </summary>
 Module modUSTransfer
 
-    Public clCommon As New PrisaVel.clsPrisaVel(True)
+    Public clCommon As New PrisaVel.clsPrisaVel(False)
 
     ''' <summary>
-    ''' The current profile's registry path, e.g. "Profiles\Profile1" (no trailing "\").
+    ''' The current profile's registry path, e.g. "Profiles\Profile1" (no trailing "\"), read
+    ''' afresh so a profile the program switches to is followed.
     ''' </summary>
-    Public PROFILE As String = String.Join("", "Profiles\", clCommon.GetReg("Profiles", "CurrentProfile", "{No Profile}")).Replace("Profiles\{No Profile}", "")
+    Public ReadOnly Property PROFILE As String
+        Get
+            Return String.Join("", "Profiles\", clCommon.GetReg("Profiles", "CurrentProfile", "{No Profile}")).Replace("Profiles\{No Profile}", "")
+        End Get
+    End Property
 
     ''' <summary>
-    ''' Passwords are saved and read back with this same object.
+    ''' Passwords of a profile are saved and read back with these settings.
     ''' </summary>
-    Public REGKEY_OPTIONS As New PrisaVel.Crypting.EncryptionProperties With {.RegKey = PROFILE & "\General", .RegSubKey = "enc"}
+    Public ReadOnly Property REGKEY_OPTIONS As PrisaVel.Crypting.EncryptionProperties
+        Get
+            Return New PrisaVel.Crypting.EncryptionProperties With {.RegKey = PROFILE & "\General", .RegSubKey = "enc"}
+        End Get
+    End Property
 
     Public clMYOBDB As RalleBex.Tables.clsDatabase
     Public sMYOB_VERSION As String = ""

@@ -1,7 +1,7 @@
 Imports MYOB.AccountRight.SDK
 
 Namespace Helpers.MYOB_Brivodex
-    Module MYOBOAuthLogin
+    Public Module MYOBOAuthLogin
 
         Private Const csOAuthServer As String = "https://secure.myob.com/oauth2/account/authorize/"
         Private Const csOAuthScope As String = "CompanyFile"

@@ -127,6 +127,15 @@ Public Class clsErrorLogging
             .IDNumber = sExtra})
     End Sub
 
+    ''' <summary>
+    ''' The form the image uploads call with named arguments; the log is this machine's, so
+    ''' For_Computer adds nothing to the entry.
+    ''' </summary>
+    Public Sub AddGenericError(sender As String, ProcName As String, severity As ErrorSeverity, message As String,
+                               Optional For_Computer As String = "")
+        AddGenericError(Nothing, sender, ProcName, severity, message)
+    End Sub
+
     Public Sub AddGenericError(clAddition As ErrorLogAddition)
         AddEntry(New ErrorLogEntry With {
             .InnerException = clAddition.exException,

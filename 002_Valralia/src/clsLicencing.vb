@@ -94,13 +94,13 @@ Public Class clsLicencing
 
     'METHODS
 
-    Public Function CheckRegistration(clUser As Tables.Unified.users) As Boolean
+    Public Function CheckRegistration(clUser As Unified.users) As Boolean
         Try
 
             Dim sMachineName As String = GetMachineName()
             Dim sUniqueID As String = getUniqueID()
 
-            Dim clsSub As New Tables.Unified.rsmembership_membership_subscribers
+            Dim clsSub As New Unified.rsmembership_membership_subscribers
             ' The hostname and the hardware fingerprint are sent with the lookup, so the
             ' subscription is checked for this particular machine.
             Dim bRes As Boolean = clsSub.LoadSubscription(clUser, sUniqueID, sMachineName)
@@ -255,8 +255,8 @@ Public Class clsLicencing
     Public Function LoadCachedInfo() As Boolean
         Try
 
-            Dim clDBLicence As New Tables.Unified.rsmembership_membership_subscribers
-            Dim clLicence As Tables.Unified.LocalRegistration = clDBLicence.getLocalRegistration()
+            Dim clDBLicence As New Unified.rsmembership_membership_subscribers
+            Dim clLicence As Unified.LocalRegistration = clDBLicence.getLocalRegistration()
 
             _IsOffline = True
 
@@ -297,7 +297,7 @@ Public Class clsLicencing
 
     Public Function LoginUser(sUsername As String, sPassword As String) As Boolean
         Try
-            UNIFIED_USER = New Tables.Unified.users
+            UNIFIED_USER = New Unified.users
             UNIFIED_USER = UNIFIED_USER.LoginUser(sUsername, sPassword)
 
             ' A user counts as logged in only when the id is positive. If LoginUser returns

@@ -6,6 +6,7 @@ Imports RalleBex
 Imports RalleBex.Common
 Imports RalleBex.com.netsuite.webservices
 Imports RalleBex.Tables
+Imports RalleBex.Tables.GenericEntites
 Imports RalleBex.Tables.NetsuiteTables
 Imports RalleBex.Tables.NetsuiteTables.SerializedNetsuiteItem
 Imports UnifiedShoppingCarts.Virtuemart.V2

@@ -472,7 +472,7 @@ Partial Public Class frmValralia
         Try
             ' Created when missing so UNIFIED_USER is never Nothing when LoginUser runs.
             If IsNothing(UNIFIED_USER) Then
-                UNIFIED_USER = New Tables.Unified.users
+                UNIFIED_USER = New Unified.users
             End If
             If UNIFIED_LICENCING.LoginUser(login_username.Text, login_password.Text) Then
                 login_username.BackColor = Color.White

@@ -3,7 +3,7 @@ Imports MYOB.AccountRight.SDK.Services.Contact
 Imports MYOB.AccountRight.SDK.Services.Item
 Imports MYOB.AccountRight.SDK.Services.GeneralLedger
 Imports MYOB.AccountRight.SDK.Services.Banking
-Imports Valralia.Tables.Unified
+Imports Valralia.Unified
 Imports ShopifySharp
 Imports WooCommerceNET
 Imports RalleBex.Version

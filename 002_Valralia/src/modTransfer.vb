@@ -23,7 +23,7 @@ Partial Module modTransfer
     Private varRegionList As ArrayList
 
     Public UNIFIED_LICENCING As New clsLicencing
-    Public UNIFIED_USER As Valralia.Tables.Unified.users
+    Public UNIFIED_USER As Valralia.Unified.users
     Public VALRALIA_OPTIONS As clsValraliaOptions
     Public ConnectedAccountingSystem As RalleBex.Tables.GenericEntites.GEAccountingSystem
     Private MagnetoConn As New UnifiedShoppingCarts.Magento.V1.mg_connection

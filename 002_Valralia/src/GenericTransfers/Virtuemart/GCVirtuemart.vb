@@ -5,6 +5,8 @@ Imports System.Windows.Forms
 Imports RalleBex
 Imports UnifiedShoppingCarts
 Imports RalleBex.Tables
+Imports RalleBex.Tables.GenericEntites
+Imports IxraVel
 Imports MYOB.AccountRight.SDK.Contracts.Version2.Inventory
 Imports Valralia.GenericTransfers
 Imports IxraVel.My.Resources

@@ -4,7 +4,7 @@ Imports System.Text
 Imports Newtonsoft.Json
 
 #Region "Unified Tables"
-Namespace Tables.Unified
+Namespace Unified
 Public Class LocalRegistration
 
     ''' <summary>
@@ -382,7 +382,7 @@ Public Class users : Inherits MYSQL_Table
 
             Try
 
-                Dim oReturnValue As New Valralia.Tables.Unified.users
+                Dim oReturnValue As New Valralia.Unified.users
                 oReturnValue.subscriptions = New List(Of user_subscriptions)
 
                 sServerReply = SendRequest(oUri, byteArray, postContentType, "POST")
@@ -404,7 +404,7 @@ Public Class users : Inherits MYSQL_Table
                             Dim myVal As Object = JsonConvert.DeserializeObject(tpe.value.ToString)
                             For Each jitem As Object In myVal
                                 Dim jitem2 As Object = JsonConvert.DeserializeObject(jitem.ToString)
-                                Dim oSubscription As New Valralia.Tables.Unified.user_subscriptions
+                                Dim oSubscription As New Valralia.Unified.user_subscriptions
                                 For Each bl As Object In jitem2
                                     CallByName(oSubscription, bl.name, vbSet, bl.value.ToString)
                                 Next

@@ -1,5 +1,5 @@
 Imports RalleBex.Tables
-Namespace Tables.Unified
+Namespace Unified
 ''' <summary>
 ''' One row of the memberships table. Most columns are nullable, so a missing value stays Nothing
 ''' instead of becoming zero.
@@ -894,7 +894,7 @@ Public Class rsmembership_membership_subscribers
             ' match. With several matching rows, each one rewrites the local registration and
             ' sends notes again, and the last match decides PlanName, CustomerName and the record
             ' copied at the end.
-            For Each clSub As Valralia.Tables.Unified.user_subscriptions In clUser.subscriptions
+            For Each clSub As Valralia.Unified.user_subscriptions In clUser.subscriptions
                 If clSub.custom_1 = sApplicationID And clSub.custom_2 = sMachineName Then
                     Me._PlanName = clSub.name
                     Me._CustomerName = clSub.customer_name
@@ -936,7 +936,7 @@ Public Class rsmembership_membership_subscribers
             ' Second pass, run only when nothing matched. Only rows with an empty custom_1 are
             ' offered, meaning rows not yet tied to any application.
             If Not bFound Then
-                For Each clSub As Valralia.Tables.Unified.user_subscriptions In clUser.subscriptions
+                For Each clSub As Valralia.Unified.user_subscriptions In clUser.subscriptions
                     If clSub.custom_1 = "" Then
                         ' Reset for each row so that one row's date never carries over to the
                         ' next.
@@ -978,7 +978,7 @@ Public Class rsmembership_membership_subscribers
             ' here, including rows whose custom_1 is already set, so a row attached to another
             ' installation can be reassigned to this one.
             If Not bFound Then
-                For Each clSub As Valralia.Tables.Unified.user_subscriptions In clUser.subscriptions
+                For Each clSub As Valralia.Unified.user_subscriptions In clUser.subscriptions
                     ' A row without an end date throws here. The outer Catch then ends the whole
                     ' method with False, and later rows are never offered.
                     Dim dTest As Date = DateTime.Parse(clSub.membership_end.Value)

@@ -1,4 +1,4 @@
-Namespace Tables.Unified
+Namespace Unified
 ''' <summary>
 ''' Row mapping for the membership subscriber table. The address data sits in the fN fields, and f6
 ''' and f7 have no property here.

@@ -665,6 +665,8 @@ Public Class oc_country
     Private _iso_code_2 As String
     Private _iso_code_3 As String
     Private _address_format As String
+    Private _postcode_required As Boolean?
+    Private _status As Boolean?
 
     Sub New(ByVal sTableHeader As String)
         MyBase.New(sTableHeader & "country", "country_id", sTableHeader & "country", Nothing)

@@ -4,6 +4,10 @@ Imports UnifiedShoppingCarts.modUnifiedMagento
 Namespace OsCommerce
 Partial Public Class os_product
     Inherits RalleBex.Tables.MYSQL_Table
+    Private _products_type As String
+    Private _products_ordered As String
+    Private _products_quantity_order_min As String
+    Private _products_quantity_order_units As String
 
 	Public Property products_id As Integer?
 

@@ -3,6 +3,7 @@ Option Strict Off
 Namespace OsCommerce
 Partial Public Class os_product_description
     Inherits RalleBex.Tables.MYSQL_Table
+    Private _products_id As Integer?
 
     Public Overloads Property products_id As String
         Get

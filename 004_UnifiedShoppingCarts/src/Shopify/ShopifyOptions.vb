@@ -58,6 +58,8 @@ Public Class ShopifyOptions
     End Property
 #End Region
 
+    Private clMySQLDB As RalleBex.Tables.clsMYSQL_NET
+
     Public Sub New()
         MyBase.New()
 

@@ -1,5 +1,13 @@
 Namespace ZenCart
     Public Class zc_category : Inherits RalleBex.Tables.MYSQL_Table
+        Private _categories_id As String
+        Private _categories_image As String
+        Private _parent_id As String
+        Private _sort_order As String
+        Private _date_added As String
+        Private _last_modified As String
+        Private _categories_status As String
+        Private _external_id As String
 
 
         Public Property categories_id As String

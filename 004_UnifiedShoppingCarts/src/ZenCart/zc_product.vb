@@ -6,6 +6,10 @@ Imports System.Collections.Generic
 Namespace ZenCart
 Partial Public Class zc_product
     Inherits MYSQL_Table
+    Private _products_type As Integer?
+    Private _products_ordered As Double?
+    Private _products_quantity_order_min As Double?
+    Private _products_quantity_order_units As Double?
 
     Public Property products_id As Nullable(Of Integer)
 

@@ -1,4 +1,5 @@
 Imports PrisaVel
+Imports RestSharp
 Imports RalleBex
 
 Namespace Magento.V2

@@ -1,4 +1,5 @@
 Imports Newtonsoft.Json
+Imports RestSharp
 
 Namespace Magento.V2
 Public Class MGCustomer

@@ -47,6 +47,8 @@ Public Class MagentoOptions
 
 #Region " Windows Form Designer generated code "
 
+    Private clMySQLDB As RalleBex.Tables.clsMYSQL_NET
+
     Public Sub New()
         MyBase.New()
 

@@ -59,17 +59,17 @@ Namespace Virtuemart.V2
 
         Sub New(sTableHeader As String)
             MyBase.New(sTableHeader & "virtuemart_products", "virtuemart_product_id", sTableHeader & "virtuemart_products", Nothing)
-            GenericTable._NAME_FIELD = "products_model"
+            _NAME_FIELD = "products_model"
             ' This sets the module-wide header that SaveRecord and FinalizeSpecials use for every
             ' table they create. The most recently built vm_product decides it for all of them.
             modVirtuemart.JOOMLA_TABLE_HEADER = sTableHeader
 
             _TABLE_HEADER = "virtuemart_"
             _TABLE_NAME = "products"
-            GenericTable._INDEX_FIELD = "virtuemart_product_id"
-            GenericTable._NAME_FIELD = "product_sku"
+            _INDEX_FIELD = "virtuemart_product_id"
+            _NAME_FIELD = "product_sku"
 
-            GenericTable._IN_MYOB_FIELD_NAME = ""
+            _IN_MYOB_FIELD_NAME = ""
         End Sub
 
 
@@ -454,11 +454,11 @@ Namespace Virtuemart.V2
 
                 ' The SKU goes through MYSQLText before it is quoted. Only the first matching
                 ' row's id is returned.
-                Dim sSql = "SELECT " & SafeName(GenericTable._INDEX_FIELD) & " FROM " & SafeName(GenericTable._INPUT_TABLE) & " WHERE product_sku = '" & clCommon.MYSQLText(sProductSku) & "' "
+                Dim sSql = "SELECT " & SafeName(_INDEX_FIELD) & " FROM " & SafeName(_INPUT_TABLE) & " WHERE product_sku = '" & clCommon.MYSQLText(sProductSku) & "' "
                 Dim dt As DataTable = GetDataTable(sSql)
                 If Not IsNothing(dt) Then
                     For Each r As DataRow In dt.Rows
-                        Return r(GenericTable._INDEX_FIELD)
+                        Return r(_INDEX_FIELD)
                     Next
                 End If
                 Return 0
@@ -484,7 +484,7 @@ Namespace Virtuemart.V2
                 Else
 
 
-                    Dim sSql As String = "SELECT " & SafeName(GenericTable._INDEX_FIELD) & " as id FROM " & SafeName(GenericTable._INPUT_TABLE) & " WHERE product_sku = '" & clCommon.MYSQLText(product_sku) & "' "
+                    Dim sSql As String = "SELECT " & SafeName(_INDEX_FIELD) & " as id FROM " & SafeName(_INPUT_TABLE) & " WHERE product_sku = '" & clCommon.MYSQLText(product_sku) & "' "
 
                     Dim dt As DataTable = _ConnectedDatabase.getDataTable(sSql, "")
                     If dt.Rows.Count > 0 Then
@@ -505,7 +505,7 @@ Namespace Virtuemart.V2
             Try
                 ' Each call replaces the whole cache.
                 __product_ids = New Hashtable
-                Dim sSql As String = "SELECT " & SafeName(GenericTable._INDEX_FIELD) & ", product_sku FROM " & SafeName(GenericTable._INPUT_TABLE) & "; "
+                Dim sSql As String = "SELECT " & SafeName(_INDEX_FIELD) & ", product_sku FROM " & SafeName(_INPUT_TABLE) & "; "
                 Dim dt As DataTable = GetDataTable(sSql)
                 For Each dr As DataRow In dt.Rows
                     ' Blank SKUs are left out of the cache.
@@ -513,7 +513,7 @@ Namespace Virtuemart.V2
                         Try
                             ' Hashtable.Add throws on a repeated key, and the empty Catch ignores
                             ' it. When SKUs repeat, the first row read keeps its id.
-                            __product_ids.Add(dr("product_sku").ToString, dr(GenericTable._INDEX_FIELD).ToString)
+                            __product_ids.Add(dr("product_sku").ToString, dr(_INDEX_FIELD).ToString)
 
                         Catch ex As Exception
 
@@ -532,7 +532,7 @@ Namespace Virtuemart.V2
             Try
 
                 ' Setting the stock also resets product_ordered to 0.
-                Dim sSql As String = "UPDATE " & SafeName(GenericTable._OUTPUT_TABLE) & " SET product_in_stock = " & Me.product_in_stock & ", product_ordered = 0 WHERE " & SafeName(GenericTable._INDEX_FIELD) & " = " & Me.virtuemart_product_id & ";"
+                Dim sSql As String = "UPDATE " & SafeName(_OUTPUT_TABLE) & " SET product_in_stock = " & Me.product_in_stock & ", product_ordered = 0 WHERE " & SafeName(_INDEX_FIELD) & " = " & Me.virtuemart_product_id & ";"
                 Return ExecuteSQL(sSql, False)
             Catch ex As Exception
                 Return False
@@ -555,14 +555,14 @@ Namespace Virtuemart.V2
                     Next
 
                     'disable all products
-                    sSql = "UPDATE " & SafeName(GenericTable._OUTPUT_TABLE) & " SET published = 0 WHERE external_id <> 0 AND external_id IS NOT NULL;"
+                    sSql = "UPDATE " & SafeName(_OUTPUT_TABLE) & " SET published = 0 WHERE external_id <> 0 AND external_id IS NOT NULL;"
                     ' The order matters. Every product with an external_id is unpublished first,
                     ' and then only the SKUs in the list are published again. Rows without an
                     ' external_id are never touched.
                     _ConnectedDatabase.ExecuteSQL(sSql, False)
 
 
-                    sSql = "UPDATE " & SafeName(GenericTable._OUTPUT_TABLE) & " SET published = 1 WHERE product_sku IN ('" & String.Join("','", l.Select(Function(sSku) clCommon.MYSQLText(sSku)).ToArray) & "');"
+                    sSql = "UPDATE " & SafeName(_OUTPUT_TABLE) & " SET published = 1 WHERE product_sku IN ('" & String.Join("','", l.Select(Function(sSku) clCommon.MYSQLText(sSku)).ToArray) & "');"
                     _ConnectedDatabase.ExecuteSQL(sSql, False)
 
                 End If
@@ -582,7 +582,7 @@ Namespace Virtuemart.V2
         Public Overridable Function FinalizeSpecials() As Boolean
 
             Try
-                Dim sSql As String = "SELECT virtuemart_product_id FROM " & SafeName(GenericTable._INPUT_TABLE) & " WHERE has_discount = 1;"
+                Dim sSql As String = "SELECT virtuemart_product_id FROM " & SafeName(_INPUT_TABLE) & " WHERE has_discount = 1;"
                 Dim dt = GetDataTable(sSql)
                 Dim l As String = ""
                 For Each dr As DataRow In dt.Rows

@@ -24,7 +24,7 @@ Module modShoppingCart
     End Function
     Public Function ConvertObjectToDictionary(clRecord) As Dictionary(Of String, Object)
         Try
-            Dim oArray = DirectCast(Newtonsoft.Json.Linq.JObject.FromObject(clRecord).ToObject(New Dictionary(Of String, Object).GetType), Dictionary(Of String, Object))
+            Dim oArray = DirectCast(Newtonsoft.Json.Linq.JObject.FromObject(clRecord).ToObject(GetType(Dictionary(Of String, Object))), Dictionary(Of String, Object))
 
             Dim oOutArray As New Dictionary(Of String, Object)
             For Each row In oArray

@@ -30,12 +30,15 @@ Public Class VirtuemartOptionsTests
         End Using
     End Sub
 
-    ''' <summary>
-    ''' Clicks the button, closing each message box the click opens, and counts them.
-    ''' </summary>
-    Private Shared Function ClickAnsweringMessages(oForm As Form, oButton As Button) As Integer
+    <Fact>
+    Public Sub Test_FillsTheOrderStatusListFromTheShop()
+        CreateShop()
+        Dim sProfile As String = "UscTests\"
+        ' The form builds its lists' queries from the saved prefix when it opens.
+        Call New PrisaVel.clsPrisaVel(False).SetRegValue({sProfile, "ShoppingCart", "Virtuemart", "Connection"}, "table_prefix", TABLE_PREFIX)
         Dim iMessages As Integer = 0
-        Using oTimer As New Timer With {.Interval = 200}
+        Using oForm As New VirtuemartOptions With {.PROFILE_PATH = sProfile}, oTimer As New Timer With {.Interval = 200}
+            ' Each message box the form opens is counted and closed.
             AddHandler oTimer.Tick, Sub()
                                         For Each oOpen As Form In Application.OpenForms.Cast(Of Form).ToList
                                             If oOpen IsNot oForm Then
@@ -45,18 +48,6 @@ Public Class VirtuemartOptionsTests
                                         Next
                                     End Sub
             oTimer.Start()
-            oButton.PerformClick()
-        End Using
-        Return iMessages
-    End Function
-
-    <Fact>
-    Public Sub Test_FillsTheOrderStatusListFromTheShop()
-        CreateShop()
-        Dim sProfile As String = "UscTests\"
-        ' The form builds its lists' queries from the saved prefix when it opens.
-        Call New PrisaVel.clsPrisaVel(False).SetRegValue({sProfile, "ShoppingCart", "Virtuemart", "Connection"}, "table_prefix", TABLE_PREFIX)
-        Using oForm As New VirtuemartOptions With {.PROFILE_PATH = sProfile}
             oForm.Show()
             Dim Field = Function(sName As String) oForm.Controls.Find(sName, True)(0)
             Field("server").Text = "127.0.0.1"
@@ -65,9 +56,12 @@ Public Class VirtuemartOptionsTests
             Field("username").Text = "backend"
             Field("password").Text = "backend"
             Field("table_prefix").Text = TABLE_PREFIX
+            iMessages = 0
+
+            CType(Field("cmdTest"), Button).PerformClick()
 
             ' One message: the success one. Each list that fails to load shows another.
-            Assert.Equal(1, ClickAnsweringMessages(oForm, Field("cmdTest")))
+            Assert.Equal(1, iMessages)
             Dim oOrderStatus As ListBox = Field("order_status")
             Assert.Equal({"CONFIRMED", "PENDING"}, oOrderStatus.Items.Cast(Of Object).Select(Function(i) i.ToString).OrderBy(Function(s) s).ToArray)
         End Using

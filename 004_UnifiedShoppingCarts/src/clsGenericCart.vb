@@ -172,12 +172,12 @@ Public Class clsGenericCart
 
             If oParams.ResizeImage = True Then
                 If ResizeImage(sMainFile, oParams) = False Then
-                    _logErrors.AddGenericError(Nothing, Me.GetType.Name, Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MediumError, ImageErrors)
+                    _logErrors.AddGenericError(sender:=Me.GetType.Name, ProcName:=Reflection.MethodBase.GetCurrentMethod.Name, severity:=ErrorSeverity.MediumError, message:=ImageErrors)
                     Return False
                 End If
             Else
                 If CopyImage(sThumbnailFile, oParams) = False Then
-                    _logErrors.AddGenericError(Nothing, Me.GetType.Name, Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MediumError, ImageErrors)
+                    _logErrors.AddGenericError(sender:=Me.GetType.Name, ProcName:=Reflection.MethodBase.GetCurrentMethod.Name, severity:=ErrorSeverity.MediumError, message:=ImageErrors)
                     Return False
                 End If
             End If
@@ -219,7 +219,7 @@ Public Class clsGenericCart
                         ' The stored URL leaves out RemotePath.
                         _sFullImageURL = oParams.WebImagePath & sImageName
                     Case Else
-                        _logErrors.AddGenericError(Nothing, "modNetsuiteFunctions", Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.HighError, "FTP Error - Can't upload file (" & sOrigName & " to " & sFTPFile & ") : " & ftp.LastErrorText, clCommon.ComputerID)
+                        _logErrors.AddGenericError(For_Computer:=clCommon.ComputerID, sender:="modNetsuiteFunctions", ProcName:=Reflection.MethodBase.GetCurrentMethod.Name, severity:=ErrorSeverity.HighError, message:="FTP Error - Can't upload file (" & sOrigName & " to " & sFTPFile & ") : " & ftp.LastErrorText)
                         Return False
                 End Select
 
@@ -229,7 +229,7 @@ Public Class clsGenericCart
                         Case FtpStatusCode.CommandOK, FtpStatusCode.ClosingData, FtpStatusCode.FileActionOK
                             '' continue
                         Case Else
-                            _logErrors.AddGenericError(Nothing, "modNetsuiteFunctions", Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.HighError, "FTP Error - Change change to resized folder " & oParams.WebImagePath & "resized/: " & oParams.FtpControl.LastErrorText, clCommon.ComputerID)
+                            _logErrors.AddGenericError(For_Computer:=clCommon.ComputerID, sender:="modNetsuiteFunctions", ProcName:=Reflection.MethodBase.GetCurrentMethod.Name, severity:=ErrorSeverity.HighError, message:="FTP Error - Change change to resized folder " & oParams.WebImagePath & "resized/: " & oParams.FtpControl.LastErrorText)
                             Return False
                     End Select
 
@@ -243,7 +243,7 @@ Public Class clsGenericCart
                         Case FtpStatusCode.CommandOK, FtpStatusCode.ClosingData, FtpStatusCode.FileActionOK
                             _sThumbnailURL = oParams.WebImagePath & "resized/" & sImageName
                         Case Else
-                            _logErrors.AddGenericError(Nothing, "modNetsuiteFunctions", Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.HighError, "FTP Error - Can't upload file (" & sOrigName & " to " & sFTPFile & ") : " & ftp.LastErrorText, clCommon.ComputerID)
+                            _logErrors.AddGenericError(For_Computer:=clCommon.ComputerID, sender:="modNetsuiteFunctions", ProcName:=Reflection.MethodBase.GetCurrentMethod.Name, severity:=ErrorSeverity.HighError, message:="FTP Error - Can't upload file (" & sOrigName & " to " & sFTPFile & ") : " & ftp.LastErrorText)
                             Return False
                     End Select
 

@@ -278,6 +278,15 @@ Public Class geVersionParams
         InsertRecord
         RemoveRecord
         RunQuery
+        'The other spellings the version controls use
+        ADD_COLUMN = AddField
+        AddFieldIfNew = AddField
+        DeleteField = RemoveField
+        RunSQL = RunQuery
+        RUN_SQL = RunQuery
+        RunNonQuery = RunQuery
+        DROP_PRIMARY_KEY = RunQuery
+        RemovePrimaryKey = RunQuery
     End Enum
 
     Public Major As Double

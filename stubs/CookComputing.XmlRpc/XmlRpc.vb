@@ -270,6 +270,8 @@ Friend Module XmlRpcSerializer
         Dim typeAttr = target.GetCustomAttribute(Of XmlRpcMissingMappingAttribute)(True)
         If typeAttr IsNot Nothing Then mapping = typeAttr.Action
         Dim result As Object = Activator.CreateInstance(target)
+        ' A structure is held as ValueType: VB copies a boxed structure passed from an Object variable.
+        Dim boxed As ValueType = TryCast(result, ValueType)
         Dim members As IEnumerable(Of MemberInfo) = target.GetFields(BindingFlags.Public Or BindingFlags.Instance).Cast(Of MemberInfo)().Concat(
             target.GetProperties(BindingFlags.Public Or BindingFlags.Instance).Where(Function(p) p.CanWrite AndAlso p.GetIndexParameters().Length = 0))
         For Each member In members
@@ -283,12 +285,13 @@ Friend Module XmlRpcSerializer
             If struct.ContainsKey(member.Name) Then key = member.Name
             If TypeOf member Is FieldInfo Then
                 Dim field = CType(member, FieldInfo)
-                field.SetValue(result, ToType(struct(key), field.FieldType, mapping))
+                If boxed IsNot Nothing Then field.SetValue(boxed, ToType(struct(key), field.FieldType, mapping)) Else field.SetValue(result, ToType(struct(key), field.FieldType, mapping))
             Else
                 Dim prop = CType(member, PropertyInfo)
-                prop.SetValue(result, ToType(struct(key), prop.PropertyType, mapping))
+                If boxed IsNot Nothing Then prop.SetValue(boxed, ToType(struct(key), prop.PropertyType, mapping)) Else prop.SetValue(result, ToType(struct(key), prop.PropertyType, mapping))
             End If
         Next
+        If boxed IsNot Nothing Then Return boxed
         Return result
     End Function
 End Module

@@ -24,8 +24,12 @@ Public MustInherit Class clsTransferCustomers
         _Description = "Customers"
     End Sub
 
-    Protected MustOverride Function AddCustomer(drRow As DataRow, Optional bNewCard As Boolean = True) As Boolean
-    Public MustOverride Function LoadCardFromRow(ByVal drRow As DataRow, ByRef clMYOBCustomerCard As BaseCustomerCard, ByVal bNewCard As Boolean) As Boolean
+    Protected Overridable Function AddCustomer(drRow As DataRow, Optional bNewCard As Boolean = True) As Boolean
+        Return False
+    End Function
+    Public Overridable Function LoadCardFromRow(ByVal drRow As DataRow, ByRef clMYOBCustomerCard As BaseCustomerCard, ByVal bNewCard As Boolean) As Boolean
+        Return False
+    End Function
 
     Public Overrides Function RunFunction(ByRef pwProgressWindow As ProgressWindow, ByRef FormProgressBar As System.Windows.Forms.ProgressBar, ByRef lblStatusLabel As System.Windows.Forms.ToolStripStatusLabel) As TransferStatus
         Dim bSuccess As Boolean = True

@@ -371,7 +371,9 @@ Public MustInherit Class clsTransferItems
 
 	Protected WithEvents MyFTPControl As New clsFTP
 
-	Protected MustOverride Function AddBrivodexItem(oitem As MYOB.AccountRight.SDK.Contracts.Version2.Inventory.Item, ByRef MySQLDB As Tables.clsDatabase, ByRef MyFTPControl As clsFTP, ByRef FormProgressBar As ProgressBar, ByRef lblStatusLabel As ToolStripStatusLabel, Optional intRunNumber As Integer = 1) As Boolean
+	Protected Overridable Function AddBrivodexItem(oitem As MYOB.AccountRight.SDK.Contracts.Version2.Inventory.Item, ByRef MySQLDB As Tables.clsDatabase, ByRef MyFTPControl As clsFTP, ByRef FormProgressBar As ProgressBar, ByRef lblStatusLabel As ToolStripStatusLabel, Optional intRunNumber As Integer = 1) As Boolean
+		Return False
+	End Function
 
 
 	Protected nvcItemPrices As NameValueCollection

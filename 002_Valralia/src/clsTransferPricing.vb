@@ -13,7 +13,9 @@ Public MustInherit Class clsTransferPricing
     ''' Subclasses handle one cloud item per call. ByRef lets an implementation replace the caller's
     ''' item reference.
     ''' </summary>
-    Public MustOverride Function RunBrivodexFunction(ByRef oItem As MYOB.AccountRight.SDK.Contracts.Version2.Inventory.Item, ByRef FormProgressBar As ProgressBar, ByRef lblStatusLabel As ToolStripStatusLabel) As TransferStatus
+    Public Overridable Function RunBrivodexFunction(ByRef oItem As MYOB.AccountRight.SDK.Contracts.Version2.Inventory.Item, ByRef FormProgressBar As ProgressBar, ByRef lblStatusLabel As ToolStripStatusLabel) As TransferStatus
+        Return TransferStatus.Failed
+    End Function
 
     Private MyMYSQL As New Common.clsMYSQLNetConnection
     Public nvcPricingLevels As System.Collections.Specialized.NameValueCollection

@@ -75,6 +75,14 @@ Namespace GenericTransfers
 
         Protected MustOverride Function setCustomerID(clWebsiteCustomerRecord As GECustomerEntity) As Boolean
 
+        ''' <summary>
+        ''' Adds or updates one accounting customer in the shop's own customer table, for the shops
+        ''' whose RunReverseTransfer copies customers back; the base adds none.
+        ''' </summary>
+        Protected Overridable Function AddDBCustomer(clAccountingCustomer As GECustomerEntity) As Boolean
+            Return False
+        End Function
+
 #Region "Procedures"
 
         ''' <summary>
@@ -613,12 +621,18 @@ Namespace GenericTransfers
         ''' <summary>
         ''' Returning Nothing fails the whole category transfer.
         ''' </summary>
-        Protected MustOverride Function GetProductCategoryItems(bUseCategoryCache As Boolean) As List(Of GEDepartment)
+        Protected Overridable Function GetProductCategoryItems(bUseCategoryCache As Boolean) As List(Of GEDepartment)
+            Return Nothing
+        End Function
 
 #Region "Retrieving from the database"
-        Protected MustOverride Function AddGenericItem(ByVal clDepartment As GEDepartment, oldrstRecordset As ADODB.Recordset, ByRef MYSQLDB As clsDatabase) As Boolean
+        Protected Overridable Function AddGenericItem(ByVal clDepartment As GEDepartment, oldrstRecordset As ADODB.Recordset, ByRef MYSQLDB As clsDatabase) As Boolean
+            Return False
+        End Function
 
-        Protected MustOverride Function SaveChildrenToCache(clDepartments As List(Of GEDepartment)) As Boolean
+        Protected Overridable Function SaveChildrenToCache(clDepartments As List(Of GEDepartment)) As Boolean
+            Return False
+        End Function
 
 #End Region
 

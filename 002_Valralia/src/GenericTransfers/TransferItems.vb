@@ -19,11 +19,17 @@ Public MustInherit Class TransferItems
 
 #Region "Abstract Methods"
 
-    Protected MustOverride Function GetProductItems() As List(Of RalleBex.Tables.GenericEntites.GEItem)
+    Protected Overridable Function GetProductItems() As List(Of RalleBex.Tables.GenericEntites.GEItem)
+        Return Nothing
+    End Function
     Public MustOverride Function ActivateProducts(ByVal oParams As GEItemParams, ByRef pwProgressWindow As ProgressWindow) As Boolean
     Protected MustOverride Function getCartCacheDepartments() As List(Of RalleBex.Tables.GenericEntites.GEDepartment)
-    Protected MustOverride Function AddGenericItem(ByVal clItem As Tables.GenericEntites.GEItem, ByRef MySQLDB As Tables.clsDatabase, ByRef MyFTPControl As clsFTP, oParams As GEItemParams, ByRef FormProgressBar As ProgressBar, ByRef lblStatusLabel As ToolStripStatusLabel, Optional intRunNumber As Integer = 1) As Boolean
-    Protected MustOverride Function SaveChildrenToCache(clDepartments As List(Of RalleBex.Tables.GenericEntites.GEItem)) As Boolean
+    Protected Overridable Function AddGenericItem(ByVal clItem As Tables.GenericEntites.GEItem, ByRef MySQLDB As Tables.clsDatabase, ByRef MyFTPControl As clsFTP, oParams As GEItemParams, ByRef FormProgressBar As ProgressBar, ByRef lblStatusLabel As ToolStripStatusLabel, Optional intRunNumber As Integer = 1) As Boolean
+        Return False
+    End Function
+    Protected Overridable Function SaveChildrenToCache(clDepartments As List(Of RalleBex.Tables.GenericEntites.GEItem)) As Boolean
+        Return False
+    End Function
 
 #End Region
 

@@ -13,11 +13,15 @@ Namespace GenericTransfers
         ''' <summary>
         ''' A Nothing result makes the For Each throw, which is logged and returns FAIL.
         ''' </summary>
-        MustOverride Function getTaxClasses() As List(Of GETax)
+        Overridable Function getTaxClasses() As List(Of GETax)
+            Return Nothing
+        End Function
         ''' <summary>
         ''' False counts as a failure and makes the job return FAIL.
         ''' </summary>
-        Public MustOverride Function AddTaxItem(ByVal clAccountingTax As GETax) As Boolean
+        Public Overridable Function AddTaxItem(ByVal clAccountingTax As GETax) As Boolean
+            Return False
+        End Function
         Public Overridable ReadOnly Property TransferLogo As Image
             Get
                 Return _transferlogo

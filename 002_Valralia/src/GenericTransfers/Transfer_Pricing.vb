@@ -14,9 +14,13 @@ Namespace GenericTransfers
 
 #Region "MustOverride"
 
-        Public MustOverride Function AddProductPrices(clItem As GEItem, oParams As GEParams) As Boolean
+        Public Overridable Function AddProductPrices(clItem As GEItem, oParams As GEParams) As Boolean
+            Return False
+        End Function
 
-        Public MustOverride Function AddGenericItem(clItemPrice As GEItemPrice, iItemID As Integer, oParams As GEParams) As Boolean
+        Public Overridable Function AddGenericItem(clItemPrice As GEItemPrice, iItemID As Integer, oParams As GEParams) As Boolean
+            Return False
+        End Function
 
 #End Region
 

@@ -423,7 +423,7 @@ Namespace GenericTransfers.Woocommerce
             Inherits Valralia.GenericTransfers.TransferItems
             Public MGConnection As clsMagneto
             Public sCustomerGroups As Dictionary(Of String, Integer)
-            Protected WebItem As New WooCommerce.Product
+            Protected WebItem As New UnifiedShoppingCarts.WooCommerce.Product
             Public Sub New()
                 REGISTRY_KEY = clCommon.RegistryKey
             End Sub

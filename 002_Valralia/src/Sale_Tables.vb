@@ -7,6 +7,7 @@ Imports RalleBex.clMSSQLBL
 
 Public Class VM2_Sale_Dispatch
     Inherits MYSQL_Table
+    Protected Const CLASS_NAME As String = "VM2_Sale_Dispatch."
     Protected _id As Integer
     Protected _sale_id As String
     Protected _cardrecordid As Integer
@@ -335,8 +336,8 @@ Public Class VM2_Sale_Dispatch
                                     Optional ByVal SkipLogging As Boolean = False) As Boolean
         Dim bolResult As Boolean
         Try
-            _sale_date = MYSQLDate(_sale_date)
-            _dispatch_date = MYSQLDate(_dispatch_date)
+            _sale_date = clCommon.MYSQLDate(_sale_date)
+            _dispatch_date = clCommon.MYSQLDate(_dispatch_date)
 
             bolResult = MyBase.Store(bolUpdateDuplicates, SpecifiedKeyValue)
 
@@ -376,7 +377,7 @@ Public Class VM2_Sale_Dispatch
 
             sSQL = "SELECT Dispatch.*, saleid FROM " & _FIELD_HEADER_START & _INPUT_TABLE & _FIELD_HEADER_END & " AS Dispatch " &
                     " JOIN " & VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetConnectionOpt.table_prefix & "us_sale_serial AS SerialTable ON Dispatch.sale_id = SerialTable.saleid " &
-                    " WHERE serial_no LIKE '%" & MYSQLText(sSerialNumber) & "%' " & sCriteria & " " &
+                    " WHERE serial_no LIKE '%" & clCommon.MYSQLText(sSerialNumber) & "%' " & sCriteria & " " &
                     " ORDER BY " & _FIELD_HEADER_START & _INDEX_FIELD & _FIELD_HEADER_END & ";"
 
             Dim rsDispatchSearch As ADODB.Recordset
@@ -394,7 +395,7 @@ Public Class VM2_Sale_Dispatch
         Try
 
             sSQL = "SELECT Dispatch.*, sale_id as saleid FROM " & _FIELD_HEADER_START & _INPUT_TABLE & _FIELD_HEADER_END & " AS Dispatch " &
-                    " WHERE courier_tracking LIKE '%" & MYSQLText(sSerialNumber) & "%' " & sCriteria & " " &
+                    " WHERE courier_tracking LIKE '%" & clCommon.MYSQLText(sSerialNumber) & "%' " & sCriteria & " " &
                     " ORDER BY " & _FIELD_HEADER_START & _INDEX_FIELD & _FIELD_HEADER_END & ";"
 
             Dim rsDispatchSearch As ADODB.Recordset
@@ -525,6 +526,7 @@ End Class
 
 Public Class VM2_Sale_Serial
     Inherits MYSQL_Table
+    Protected Const CLASS_NAME As String = "VM2_Sale_Serial."
     Protected _id As String
     Protected _saleid As String
     Protected _lineid As String
@@ -771,6 +773,7 @@ End Class
 
 Public Class VM2_States
     Inherits vmTable
+    Protected Const CLASS_NAME As String = "VM2_States."
     Protected _virtuemart_state_id As Integer
     Protected _virtuemart_vendor_id As Integer
     Protected _virtuemart_country_id As Integer

@@ -149,7 +149,7 @@ Partial Public Class frmValralia
 
     Private Sub LoadCustomListInfo(ByRef CustomTab As Object)
         Try
-            Dim myMYOBPricingLevel As New clsOldMYOBPricingLevel
+            Dim myMYOBPricingLevel As New IxraVel.clsOldMYOBPricingLevel
             ' Errors are swallowed so the options form still opens without the pricing level list.
             myMYOBPricingLevel.GetList(CustomTab.Controls("lstPricingLevelNames"))
         Catch ex As Exception
@@ -358,7 +358,7 @@ Partial Public Class frmValralia
                 Case 5
                     ConnectedShoppingCart = New Virtuemart.GCVirtuemart
                 Case 6
-                    ConnectedShoppingCart = New Woocommerce.GCWooCommerce
+                    ConnectedShoppingCart = New GenericTransfers.Woocommerce.GCWooCommerce
                 Case 7
                     ConnectedShoppingCart = New Zencart.ZCZenCart
             End Select

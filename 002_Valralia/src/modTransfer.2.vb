@@ -19,6 +19,7 @@ Imports Valralia.GenericTransfers.Opencart
 Imports System.Web
 Imports ComponentOwl.BetterListView
 Imports RalleBex.RegOptions
+Imports IxraVel
 
 Partial Module modTransfer
 
@@ -134,7 +135,7 @@ Partial Module modTransfer
                         For Each cFile As String In Directory.GetFiles(cDir, "*.dll")
                             Try
                                 'Just do everything/anything
-                                Dim path As String = (ExtractName(cFile).ToUpper.Substring(0, ExtractName(cFile).LastIndexOf(".")))
+                                Dim path As String = (clCommon.ExtractName(cFile).ToUpper.Substring(0, clCommon.ExtractName(cFile).LastIndexOf(".")))
 
                                 If VALRALIA_OPTIONS.Customs.is_enabled(path) Then
                                     Dim M As Reflection.Assembly = Reflection.Assembly.LoadFrom(cFile)

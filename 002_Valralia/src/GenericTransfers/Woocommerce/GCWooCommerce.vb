@@ -75,7 +75,7 @@ Namespace GenericTransfers.Woocommerce
             End Property
             Protected Overrides Function getCustomerList(oCustomerParams As GECustomerParams) As List(Of GECustomerEntity)
                 Try
-                    Dim oWoocommerceOrder As New WooCommerce.Customer()
+                    Dim oWoocommerceOrder As New UnifiedShoppingCarts.WooCommerce.Customer()
                     oWoocommerceOrder._WooCommerceService = WooCommerceConnection._WooCommerceConnection
                     Dim oParams As New Dictionary(Of String, String)
                     ' When SyncAllCustomers is off, only customers who have orders are requested,
@@ -113,7 +113,7 @@ Namespace GenericTransfers.Woocommerce
                     Dim oSaleParams As New GESaleParams()
                     oSaleParams.SaleStatus = VALRALIA_OPTIONS.ShoppingCart.Woocommerce.Sales.order_status
                     oSaleParams.Header = sHeader
-                    Dim oClient As New WooCommerce.Order()
+                    Dim oClient As New UnifiedShoppingCarts.WooCommerce.Order()
                     oClient._WooCommerceService = WooCommerceConnection._WooCommerceConnection
                     Dim lSales As List(Of GESale) = oClient.getItems(oSaleParams, _LogErrors)
 
@@ -134,7 +134,7 @@ Namespace GenericTransfers.Woocommerce
                 End Try
             End Function
             Protected Overrides Function setCustomerID(clWebsiteCustomerRecord As GECustomerEntity) As Boolean
-                Dim ocustomer As New WooCommerce.Customer
+                Dim ocustomer As New UnifiedShoppingCarts.WooCommerce.Customer
                 ocustomer._WooCommerceService = WooCommerceConnection._WooCommerceConnection
                 ' False is the new-record flag, as in the other SaveRecord calls, so the existing
                 ' shop customer is updated.
@@ -295,7 +295,7 @@ Namespace GenericTransfers.Woocommerce
 
             Protected Overridable Function UpdateOnHoldStatus(clWebsiteCustomer As GECustomerEntity) As Boolean
                 Try
-                    Dim ocustomer As New WooCommerce.Customer
+                    Dim ocustomer As New UnifiedShoppingCarts.WooCommerce.Customer
                     ' Hold status goes through _WordpressConnection and UpdateUserRole, not the
                     ' WooCommerce connection used everywhere else.
                     ocustomer._WooCommerceService = WooCommerceConnection._WordpressConnection
@@ -322,7 +322,7 @@ Namespace GenericTransfers.Woocommerce
             Protected Overrides Function GetProductCategoryItems(bUseCategoryCache As Boolean) As List(Of GEDepartment)
 
                 Try
-                    Dim woocatinst As New WooCommerce.ProductCategory()
+                    Dim woocatinst As New UnifiedShoppingCarts.WooCommerce.ProductCategory()
                     woocatinst._WooCommerceService = WooCommerceConnection._WooCommerceConnection
                     Return woocatinst.getItems(_LogErrors)
                 Catch ex As Exception
@@ -364,7 +364,7 @@ Namespace GenericTransfers.Woocommerce
 
                 Try
                     Try
-                        Dim clProductCategory As New WooCommerce.ProductCategory
+                        Dim clProductCategory As New UnifiedShoppingCarts.WooCommerce.ProductCategory
                         clProductCategory._WooCommerceService = WooCommerceConnection._WooCommerceConnection
                         ' Nothing means the shop lookup itself failed. This sets bolGlobalCancel
                         ' and so stops the whole run, not just this department.
@@ -442,7 +442,7 @@ Namespace GenericTransfers.Woocommerce
             End Function
             Protected Overrides Function GetProductItems() As List(Of GEItem)
                 Try
-                    Dim clProduct As New WooCommerce.Product
+                    Dim clProduct As New UnifiedShoppingCarts.WooCommerce.Product
                     clProduct._WooCommerceService = WooCommerceConnection._WooCommerceConnection
                     Return clProduct.getItems(_LogErrors)
                 Catch ex As Exception
@@ -555,7 +555,7 @@ Namespace GenericTransfers.Woocommerce
                     oSaleParams.SaleStatus = WOOCOMMERCE_ORDER_STATUS
                     oSaleParams.Header = sHeader
                     oSaleParams.UseVariations = VALRALIA_OPTIONS.ShoppingCart.Current.Items.qty_breaks_are_variations
-                    Dim oClient As New WooCommerce.Order()
+                    Dim oClient As New UnifiedShoppingCarts.WooCommerce.Order()
                     oClient._WooCommerceService = WooCommerceConnection._WooCommerceConnection
                     Return oClient.getItems(oSaleParams, _LogErrors)
 
@@ -567,7 +567,7 @@ Namespace GenericTransfers.Woocommerce
             Protected Overrides Function UpdateSaleStatus(clSale As GESale, sStatus As String) As Boolean
 
                 Try
-                    Dim oClient As New WooCommerce.Order()
+                    Dim oClient As New UnifiedShoppingCarts.WooCommerce.Order()
                     oClient._WooCommerceService = WooCommerceConnection._WooCommerceConnection
 
 
@@ -614,7 +614,7 @@ Namespace GenericTransfers.Woocommerce
                     pwProgressWindow.ProcessTask.Text = "Updating child stock levels...(" & clProductsToUpdate.Count & " records)"
                     Application.DoEvents()
 
-                    Dim client As New WooCommerce.Product
+                    Dim client As New UnifiedShoppingCarts.WooCommerce.Product
                     client._WooCommerceService = WooCommerceConnection._WooCommerceConnection
 
                     pwProgressWindow.ProcessTaskProgressBar.Maximum = clProductsToUpdate.Count
@@ -667,7 +667,7 @@ Namespace GenericTransfers.Woocommerce
                     lblStatusLabel.Text = "Updating product stock levels...(" & clProductsToUpdate.Count & " records)"
                     Application.DoEvents()
 
-                    Dim client As New WooCommerce.Product
+                    Dim client As New UnifiedShoppingCarts.WooCommerce.Product
                     client._WooCommerceService = WooCommerceConnection._WooCommerceConnection
 
                     pwProgressWindow.ProcessTaskProgressBar.Maximum = clProductsToUpdate.Count
@@ -706,7 +706,7 @@ Namespace GenericTransfers.Woocommerce
 
                 Try
 
-                    Dim client As New WooCommerce.Product
+                    Dim client As New UnifiedShoppingCarts.WooCommerce.Product
                     client._WooCommerceService = WooCommerceConnection._WooCommerceConnection
                     ' Every product on the shop is returned. Nothing is returned on error.
                     Return client.getItems(_LogErrors)

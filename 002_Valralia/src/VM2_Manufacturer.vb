@@ -836,7 +836,7 @@ _custom_jplugin_id As Integer
             Dim strSQL = "SELECT extension_id FROM " & modTransfer.VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetConnectionOpt.table_prefix & "extensions WHERE element = '" & clCommon.MYSQLText(selement) & "';"
             Dim dtResult As DataTable = GetDataTable(strSQL)
             If dtResult.Rows.Count > 0 Then
-                Return Val(dtResult(0)("extension_id").ToString)
+                Return Val(dtResult.Rows(0)("extension_id").ToString)
             Else
                 Return 0
             End If

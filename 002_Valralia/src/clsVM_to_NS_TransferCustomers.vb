@@ -536,7 +536,7 @@ LoopEnd:
                     'if we have transfered a customer record we must be sure to get the record from Netsuite to determine if it contains a primary contact reference
                     'if it does we will create a contact as the primary contact so that we can update the customer records primary billing contact upon transfer to the website
                     Dim nsCustomersMain As New RalleBex.Tables.NetsuiteTables.NetsuiteCustomer
-                    nsCustomersMain._NetSuiteConnection = Me._NETSUITE_CONNECTION
+                    nsCustomersMain._NetSuiteConnection = Me.NETSUITE_CONNECTION
                     Dim nsCustomerMain As com.netsuite.webservices.Customer
                     ' Re-reads the customer just written. Its internal ID and address book ids are
                     ' stored back on the website row before any contact is made.
@@ -850,7 +850,7 @@ LoopEnd:
             End If
 
             Dim nsTable As New RalleBex.Tables.NetsuiteTables.NetsuiteCustomerCategory
-            nsTable._NetSuiteConnection = Me._NETSUITE_CONNECTION
+            nsTable._NetSuiteConnection = Me.NETSUITE_CONNECTION
             Dim nsSearch As New com.netsuite.webservices.CustomerCategorySearchBasic
             nsSearch.isInactive = New com.netsuite.webservices.SearchBooleanField
             nsSearch.isInactive.searchValue = False

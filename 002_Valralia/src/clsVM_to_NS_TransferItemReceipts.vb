@@ -1378,22 +1378,22 @@ Public Class clsVM_to_NS_TransferItemReceipts
 
             clRecordRef = New com.netsuite.webservices.RecordRef
             Select Case iCashCustomer
-                Case CashCustomerOptions.Generated
+                Case RalleBex.Tables.GenericEntites.GEAccountingSystem.CashCustomerOption.CASH_CUST_OPT_ALWAYS
                     clRecordRef.externalId = sCashCustomerID
                     bolIsCashCustomer = True
-                Case CashCustomerOptions.CashMembers
+                Case RalleBex.Tables.GenericEntites.GEAccountingSystem.CashCustomerOption.CASH_CUST_OPT_CASH_SALES
                     If bGuest Then
                         clRecordRef.externalId = sCashCustomerID
                         bolIsCashCustomer = True
                     Else
                         clRecordRef.externalId = sCardIdentification
                     End If
-                Case CashCustomerOptions.VIPCustomers
+                Case RalleBex.Tables.GenericEntites.GEAccountingSystem.CashCustomerOption.CASH_CUST_OPT_NEVER
                     clRecordRef.externalId = sCardIdentification
-                Case CashCustomerOptions.NotinNetsuite
+                Case RalleBex.Tables.GenericEntites.GEAccountingSystem.CashCustomerOption.CASH_CUST_OPT_NOT_IN_MYOB
                     clRecordRef.externalId = sCardIdentification
                     _LogErrors.AddGenericError(Nothing, Me.GetType().Name, Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.Warning, "Sorry, not in Netsuite is not an option for Netsuite at the moment, using direct match (" & sCardIdentification & ")", "")
-                Case CashCustomerOptions.Generate
+                Case RalleBex.Tables.GenericEntites.GEAccountingSystem.CashCustomerOption.CASH_CUST_OPT_GENERATE
                     ' No search is made for this option.
                     _LogErrors.AddGenericError(Nothing, Me.GetType().Name, Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.Warning, "Sorry, generate is not an option for Netsuite (" & sCardIdentification & ")", "")
                     Return Nothing

@@ -175,11 +175,11 @@ Public Class clsVM_to_NS_TransferPricing
             ' this instance reuses it.
             If SelectedItems Is Nothing Then
                 SelectedItems = (New RalleBex.Tables.NetsuiteTables.SerializedNetsuiteItem With {
-                    ._NetSuiteConnection = _NETSUITE_CONNECTION
+                    ._NetSuiteConnection = NETSUITE_CONNECTION
                 }).getItems(nsItem, FormProgressBar, True)
             ElseIf SelectedItems.Count = 0 Then
                 SelectedItems = (New RalleBex.Tables.NetsuiteTables.SerializedNetsuiteItem With {
-                    ._NetSuiteConnection = _NETSUITE_CONNECTION
+                    ._NetSuiteConnection = NETSUITE_CONNECTION
                 }).getItems(nsItem, FormProgressBar, True)
             End If
 
@@ -203,7 +203,7 @@ Public Class clsVM_to_NS_TransferPricing
                     'Get the pricing
                     If IsNothing(selectedItem.pricingMatrix) Then
                         Dim nsItem1 As New RalleBex.Tables.NetsuiteTables.SerializedNetsuiteItem With {
-                            ._NetSuiteConnection = _NETSUITE_CONNECTION
+                            ._NetSuiteConnection = NETSUITE_CONNECTION
                         }
                         Dim nsItemRef As New RecordRef() With {
                             .internalId = selectedItem.internalID

@@ -165,7 +165,7 @@ Public MustInherit Class TransferItems
             ' are requested.
             If clAItemParams.UpdateDisabled OrElse _getAllProducts = True Then
                 'for oscommerce, we need to sync all the products each time
-                clAItemParams.Criteria = _ConnectedAccountingProduct.GetItemCriteria(intItemCategoryCustomListNumber, clAItemParams.ParentSkuField.Value)
+                clAItemParams.Criteria = _ConnectedAccountingProduct.GetItemCriteria(intItemCategoryCustomListNumber, clAItemParams.ParentSkuField.Value, Nothing)
             Else
                 'For most sites, you sync wecoms and ecoms changed since the last time we ran.
                 clAItemParams.Criteria = _ConnectedAccountingProduct.GetItemCriteria(intItemCategoryCustomListNumber, clAItemParams.ParentSkuField.Value, VALRALIA_OPTIONS.Transfers.last_successful_item_sync)

@@ -361,7 +361,7 @@ Namespace GenericTransfers.Virtuemart
                         Dim oParams As New GEManufacturerParams
                         ' Read from the registry under the profile plus "MYOB", defaulting to 0.
                         ' Val gives 0 for a non-numeric value.
-                        oParams.ExistingManufacturers = Val(clCommon.GetReg(Me.sProfile & "MYOB", "existing_manufacturers", 0))
+                        oParams.ExistingManufacturers = Val(clCommon.GetReg(sProfile & "MYOB", "existing_manufacturers", 0))
 
                         ' The flag is True only when the manufacturer has no website ID.
                         Return omanufacturer.SaveRecord(clManufacturer, (clManufacturer.externalIdField = 0), oParams, _LogErrors)
@@ -512,7 +512,7 @@ Namespace GenericTransfers.Virtuemart
                     ' Each of these fills only a value that is still Nothing.
                     If IsNothing(oItemParams.PricingMatrix) Then oItemParams.PricingMatrix = omyobprices
                     If IsNothing(oItemParams.PriceLevel) Then oItemParams.PriceLevel = VALRALIA_OPTIONS.Accounting.Current.Items.default_price_level
-                    If IsNothing(oItemParams.Profile) Then oItemParams.Profile = Me.sProfile
+                    If IsNothing(oItemParams.Profile) Then oItemParams.Profile = sProfile
                     If IsNothing(oItemParams.DefaultLevel) Then oItemParams.DefaultLevel = VALRALIA_OPTIONS.Accounting.Current.Items.default_price_level
                     If IsNothing(oItemParams.SpecialLevel) Then oItemParams.SpecialLevel = VALRALIA_OPTIONS.Accounting.Current.Items.special_price_level
 

@@ -192,7 +192,7 @@ Public Class clsVM_to_NS_TransferCustomers
                     .firstName = drUser("first_name").ToString()
                     .lastName = drUser("last_name").ToString()
                     .company = New com.netsuite.webservices.RecordRef
-                    .company.internalId = dbUser.GetCustomerExternalID(drUser("primary_user_id").ToString)
+                    .company.internalId = dbUser.GetCustomerExternalID(drUser("primary_user_id").ToString, False)
                     .email = drUser("user_email").ToString
                     .phone = drUser("phone_1").ToString
                     .mobilePhone = drUser("phone_2").ToString
@@ -550,8 +550,8 @@ LoopEnd:
                     dbUserMain.modified_by = 0
                     dbUserMain.created_by = 0
                     dbUserMain.Store()
-                    dbUserMain.SetCustomerExternalID(nsCustomerMain.internalId)
-                    If Not dbUserMain.SetAddressIDs(nsCustomerMain) Then
+                    dbUserMain.SetCustomerExternalID(nsCustomerMain.internalId, 0, False)
+                    If Not dbUserMain.SetAddressIDs(nsCustomerMain, Nothing) Then
                         _LogErrors.AddGenericError(Nothing, "clsVM_to_NS_TransferCustomers", "AddCustomerToNetsuite", ErrorSeverity.Severe,
                                            "Unable to set the Address id for user " & drRow("user_id").ToString & "", "")
                         iReturnValue = IxraVel.TransferStatus.Failed
@@ -1181,7 +1181,7 @@ LoopEnd:
             End Using
 
             ' The lookup uses the NetSuite customer id and the lower-cased, trimmed email.
-            Dim iVMUserID As Integer = dbUser.getUserID(VM2_UserInfo.AddressType.CustomerDetails, nsCustomer.internalId, nsCustomer.email.ToLower.Trim)
+            Dim iVMUserID As Integer = dbUser.getUserID(VM2_UserInfo.AddressType.CustomerDetails, nsCustomer.internalId, nsCustomer.email.ToLower.Trim, 0)
 
             If (IsNothing(nsPrimaryWebUser)) Then
                 _LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.Warning,
@@ -1231,7 +1231,7 @@ LoopEnd:
                     .email = .username
                     .ns_cust_external_id = nsCustomer.internalId
                 Else
-                    .Load(.id)
+                    .Load(CStr(.id))
                     If (.name.Trim = "") Then
                         If nsCustomer.isPerson Then
                             .name = Trim(nsCustomer.firstName & " " & nsCustomer.lastName)
@@ -1327,7 +1327,7 @@ LoopEnd:
             If Not IsNothing(nsCustomer.terms) And Not bPutOnStop Then
                 dbUser.SetAccountCustomer(clUser.id, arrCODTermIDs.Contains(nsCustomer.terms.internalId))
             Else
-                dbUser.SetAccountCustomer(clUser.id)
+                dbUser.SetAccountCustomer(clUser.id, False)
             End If
             Application.DoEvents()
             ' Only the external ID and custentity_modified are sent in this update. For example,
@@ -1576,7 +1576,7 @@ LoopEnd:
                 ' "101,102,105". Errors from the removal are ignored.
                 If sInternalIDsUsed.Trim.Length > 0 And Not IsNothing(nsCustomer.externalId) Then
                     Try
-                        dbInUseCheck.RemoveOldAddresses(Right(nsCustomer.externalId, 7), sInternalIDsUsed)
+                        dbInUseCheck.RemoveOldAddresses(Right(nsCustomer.externalId, 7), sInternalIDsUsed, True)
                     Catch ex As Exception
                     End Try
                 End If

@@ -267,7 +267,7 @@ Public Class clsVM_to_NS_TransferDepartments
                         strRemotePath = strRemotePath & "/"
                     End If
                     'Attempt to transfer the image first
-                    If TransferNetsuiteImage(nsmainfile, nsthumbfile, MyFTPControl, strRemotePath, _LogErrors) Then
+                    If TransferNetsuiteImage(nsmainfile, nsthumbfile, MyFTPControl, strRemotePath, _LogErrors, True, "") Then
                         If Not .CreateMediaLink(strRemotePath & nsmainfile.name, strRemotePath & "resized/" & nsthumbfile.name, .category_name) Then
                             _LogErrors.AddGenericError(Nothing, Me.GetType().Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.LOW, "Unable to create link to media for category (Category ID: " & .virtuemart_category_id & ")", "CategoryID: " & .virtuemart_category_id)
                         End If

@@ -648,7 +648,6 @@ Public Class clsVM_to_NS_TransferPricing
                 .product_id = clProductPriceInput.VirtuemartProductID
                 .product_price = clProductPriceInput.ExPrice
                 .product_currency = VALRALIA_OPTIONS.Transfers.currency_code
-                .price_not_taxed_edate = 0
                 .product_price_edate = 0
                 .c_date = 0
                 .mdate = 0

@@ -52,8 +52,8 @@ Public MustInherit Class clsTransferCustomers
             Dim clMYOBCustomerCard As CustomerCard
             Dim arlNewMinUserList As ArrayList
 
-            CUST_COMMON.BindDB(MYOBDB) : mysqlDB.BindDB(MYSQLDB)
-            DatabaseCustomerRecord._ConnectedDatabase = MYSQLDB
+            CUST_COMMON.BindDB(MYOBDB) : mysqlDB.BindDB(Me.MYSQLDB)
+            DatabaseCustomerRecord._ConnectedDatabase = Me.MYSQLDB
             dtCustomerList = DatabaseCustomerRecord.GetDataRecords(DatabaseCustomerRecord.getSearchCriteria, "", True)
 
             Dim nMinUser As Integer = 0

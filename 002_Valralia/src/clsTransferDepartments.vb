@@ -51,8 +51,8 @@ Public MustInherit Class clsTransferDepartments
             ' A value of 0 or less means no custom list was chosen. The error is logged but the
             ' run still returns Success, because no failure is counted.
             If nCustomListNumberID > 0 Then
-                CUST_COMMON.BindDB(MYOBDB) : mysqlDB.BindDB(MYSQLDB)
-                DatabaseCategoryRecord._ConnectedDatabase = MYSQLDB
+                CUST_COMMON.BindDB(MYOBDB) : mysqlDB.BindDB(Me.MYSQLDB)
+                DatabaseCategoryRecord._ConnectedDatabase = Me.MYSQLDB
                 dtCategoryList = DatabaseCategoryRecord.GetDataRecords("", "", True)
 
                 If dtCategoryList Is Nothing Then
@@ -120,7 +120,7 @@ Public MustInherit Class clsTransferDepartments
                             ' The counters are swapped here. A successful add increments
                             ' nSkipCount and an existing entry increments nSuccessCount. The
                             ' status line swaps them back, so the labels read correctly.
-                            If AddItem(Nothing, rstMYOBCustomLists, MYSQLDB) Then
+                            If AddItem(Nothing, rstMYOBCustomLists, Me.MYSQLDB) Then
                                 nSkipCount += 1
                             Else
                                 nFailedCount += 1

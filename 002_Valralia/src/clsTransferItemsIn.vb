@@ -30,7 +30,7 @@ Public MustInherit Class clsTransferItemsIn
     ''' A True result is counted as added and False as failed. The FTP control is handed over so
     ''' images can be sent with the item.
     ''' </summary>
-    Protected MustOverride Function AddItem(ByVal rstRecordset As Recordset,
+    Protected MustOverride Function AddItem(ByVal drItemRow As DataRow,
                                             ByRef MySQLDB As clsDatabase,
                                             ByRef MyFTPControl As clsFTP,
                                             Optional ByVal intRunNumber As Integer = 1) As Boolean

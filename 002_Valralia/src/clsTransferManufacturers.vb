@@ -62,7 +62,7 @@ Partial Public MustInherit Class clsTransferManufacturers
                     If bolGlobalCancel Then Exit Try
 
                     If ManufacturerIDList.IndexOf(rstMYOBManufacturer.Fields("CustomListID").Value.ToString.Trim) <= 0 Then
-                        If AddItem(rstMYOBManufacturer, MYSQLDB) Then
+                        If AddGenericItem(New RalleBex.Tables.GenericEntites.GEManufacturer With {.internalIdField = rstMYOBManufacturer.Fields("CustomListID").Value.ToString.Trim, .displayNameField = rstMYOBManufacturer.Fields("CustomListText").Value.ToString.Trim}) Then
                             Succeeded += 1
                         Else
                             Failed += 1

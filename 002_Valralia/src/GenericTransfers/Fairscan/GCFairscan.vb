@@ -117,13 +117,14 @@ Public Class GCFairscan
                 Dim drCustomers As DataTable = New UnifiedShoppingCarts.Fairscan.fs_newcust() With {._ConnectedDatabase = AccessDB}.GetDataRecords(" WHERE Exported = False AND DebtorCode IN ('" & String.Join("','", lCustomerIDs.ToArray) & "')", "", True)
 
                 Dim clAccountingConnection As New RalleBex.Common.clsMYOBConnection
+                Dim clAccountingCards As RalleBex.Tables.GenericTable
                 ' The customer card table depends on the accounting system. Any other system
                 ' returns Nothing rather than an empty list.
                 Select Case _ConnectedAccountingProduct.AccountingSystemID
                     Case GEAccountingSystem.AccountingSystemType.Legacy
-                        MYOBDB.Table = New RalleBex.Tables.CYMELIA_19.CustomerCard
+                        clAccountingCards = New RalleBex.Tables.CYMELIA_19.CustomerCard
                     Case GEAccountingSystem.AccountingSystemType.Brivodex
-                        MYOBDB.Table = New RalleBex.Tables.CYMELIA_Brivodex.CustomerCard
+                        clAccountingCards = New RalleBex.Tables.CYMELIA_Brivodex.CustomerCard
                     Case Else
                         Return Nothing
                 End Select

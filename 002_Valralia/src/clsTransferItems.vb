@@ -273,7 +273,7 @@ Public MustInherit Class clsTransferItems
 						BrivodexItemRecord2._ConnectedDatabase = Me.MYOBDB
 						oParams.Criteria = New List(Of String)
 						oParams.Criteria.Add(strDisplayWhere)
-						Dim oItems = BrivodexItemRecord2.GetGenericItems(oParams)
+						Dim oItems = BrivodexItemRecord2.getBaseItems(strDisplayWhere)
 
 						'get the number of records and exit if there are none left
 						If oItems Is Nothing Then Exit Function
@@ -285,7 +285,7 @@ Public MustInherit Class clsTransferItems
 						Me.RemoveOrphans()
 
 						' I am assuming none of the properties of the datalist match the recordset columns here, so do a proper mapping.
-						For Each item As MYOB.AccountRight.SDK.Contracts.Version2.Inventory.Item In oItems.items
+						For Each item As MYOB.AccountRight.SDK.Contracts.Version2.Inventory.Item In oItems
 							If bolGlobalCancel = True Then
 								Exit Function
 							End If

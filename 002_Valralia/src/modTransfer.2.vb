@@ -466,7 +466,7 @@ Partial Module modTransfer
             lsvListView.Items(0).ImageIndex = 1
             ChangeStep(0, lsvListView, -1)
 
-            Dim VMParams As geConnectionParams = Nothing
+            Dim VMParams As GEParams = Nothing
             Dim cartVersion As UnifiedShoppingCarts.clsGEVersionControl = Nothing
 
             If VALRALIA_OPTIONS.Transfers.enable_light = False Then

@@ -1,0 +1,90 @@
+Imports RalleBex.Tables.GenericEntites
+Imports UnifiedShoppingCarts
+
+''' <summary>
+''' The accounting and cart choosers of the main window's options page, each on a profile of its
+''' own so runs do not meet.
+''' </summary>
+Public Class ChooserTests
+
+    Private Class AccountingChooser
+        Inherits Valralia.frmSelectAccounting
+        Public Sub New(sProfilePath As String)
+            sRegKey = {sProfilePath, "Accounting"}
+        End Sub
+        Public Sub Pick(iSystem As GEAccountingSystem.AccountingSystemType)
+            UpdateAccountingSystem(iSystem)
+        End Sub
+    End Class
+
+    Private Class CartChooser
+        Inherits Valralia.frmSelectCart
+        Public Sub New(sProfilePath As String)
+            sRegKey = {sProfilePath, "ShoppingCart"}
+        End Sub
+        Public Sub Pick(iCart As clsGECartRegistryUpgrades.ShoppingCartTypes)
+            UpdateShoppingCart(iCart)
+        End Sub
+    End Class
+
+    Private Shared Function NewProfilePath() As String
+        Return "Profiles\ProfileTest" & Guid.NewGuid.ToString("N") & "\"
+    End Function
+
+    Private Shared Sub Click(fForm As Form, sButton As String)
+        DirectCast(fForm.Controls.Find(sButton, True)(0), Button).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub AccountingChooserSavesTheChoiceToTheProfile()
+        Dim sProfile As String = NewProfilePath()
+        Using f As New AccountingChooser(sProfile)
+            f.Show()
+            Assert.Equal(GEAccountingSystem.AccountingSystemType.Unknown, f.SelectedAccountingSystem)
+            f.Pick(GEAccountingSystem.AccountingSystemType.Xero)
+            Click(f, "btnOK")
+        End Using
+
+        Using g As New AccountingChooser(sProfile)
+            g.Show()
+            Assert.Equal(GEAccountingSystem.AccountingSystemType.Xero, g.SelectedAccountingSystem)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AccountingChooserCancelKeepsTheSavedChoice()
+        Dim sProfile As String = NewProfilePath()
+        Using f As New AccountingChooser(sProfile)
+            f.Show()
+            f.Pick(GEAccountingSystem.AccountingSystemType.Netsuite)
+            Click(f, "btnOK")
+        End Using
+        Using f As New AccountingChooser(sProfile)
+            f.Show()
+            f.Pick(GEAccountingSystem.AccountingSystemType.AccountrightClassic)
+            Click(f, "btnCancel")
+        End Using
+
+        Using g As New AccountingChooser(sProfile)
+            g.Show()
+            Assert.Equal(GEAccountingSystem.AccountingSystemType.Netsuite, g.SelectedAccountingSystem)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CartChooserSavesTheChoiceToTheProfile()
+        Dim sProfile As String = NewProfilePath()
+        Using f As New CartChooser(sProfile)
+            f.Show()
+            Assert.Equal(clsGECartRegistryUpgrades.ShoppingCartTypes.NoCart, f.SelectedShoppingCart)
+            f.Pick(clsGECartRegistryUpgrades.ShoppingCartTypes.OpenCart)
+            Click(f, "btnOK")
+        End Using
+
+        Using g As New CartChooser(sProfile)
+            g.Show()
+            Assert.Equal(clsGECartRegistryUpgrades.ShoppingCartTypes.OpenCart, g.SelectedShoppingCart)
+        End Using
+    End Sub
+
+End Class

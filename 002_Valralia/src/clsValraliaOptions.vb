@@ -118,8 +118,8 @@ Public Class clsValraliaOptions
         Inherits GenOptionsKey
         Protected _ProfilePath As String
 
-        Protected _enable_custom As Boolean?
-        Protected _custom_path As String
+        Protected _enable_custom As Boolean
+        Protected _custom_path As String = ""
         Protected _custom_properties As List(Of GenOptionsKey)
         Public Property custom_path() As String
             Get

@@ -292,6 +292,9 @@ Partial Public Class frmValralia
 
             CheckOldVersion()
 
+            ' RalleBex reads the profile path and its encryption settings from its own globals.
+            RalleBex.ModTransfer.PROFILE = sProfile
+            RalleBex.ModTransfer.REGKEY_OPTIONS = REGKEY_OPTIONS
             ' Built only after PROFILE_ID is final, because the options are read for that profile.
             VALRALIA_OPTIONS = New clsValraliaOptions(PROFILE_ID)
 

@@ -5,6 +5,52 @@ Partial Class frmOptionForm
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.tabOptions = New System.Windows.Forms.TabControl()
+        Me.tabGeneral = New System.Windows.Forms.TabPage()
+        Me.tabCart = New System.Windows.Forms.TabPage()
+        Me.tabCustomLists = New System.Windows.Forms.TabPage()
+        Me.tabOptions.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'tabOptions
+        '
+        Me.tabOptions.Controls.Add(Me.tabGeneral)
+        Me.tabOptions.Controls.Add(Me.tabCart)
+        Me.tabOptions.Controls.Add(Me.tabCustomLists)
+        Me.tabOptions.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.tabOptions.Name = "tabOptions"
+        '
+        'tabGeneral
+        '
+        Me.tabGeneral.Name = "tabGeneral"
+        Me.tabGeneral.Text = "General"
+        '
+        'tabCart
+        '
+        Me.tabCart.Name = "tabCart"
+        Me.tabCart.Text = "Cart"
+        '
+        'tabCustomLists
+        '
+        Me.tabCustomLists.Name = "tabCustomLists"
+        Me.tabCustomLists.Text = "Custom Lists"
+        '
+        'frmOptionForm
+        '
+        Me.ClientSize = New System.Drawing.Size(700, 500)
+        Me.Controls.Add(Me.tabOptions)
+        Me.Name = "frmOptionForm"
+        Me.Text = "Options"
+        Me.tabOptions.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
     Friend WithEvents tabOptions As System.Windows.Forms.TabControl
     Friend WithEvents tabGeneral As System.Windows.Forms.TabPage
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog

@@ -106,7 +106,9 @@ Reset:      For Each MyTabPage As TabPage In tabOptions.Controls
             Dim mySourceControl As TabPage
             Dim MySourceTabControl As New TabControl
             Dim MyTab As String
-            For Each mySourceControl In tabOptions.TabPages
+            ' Adding a page to another tab control takes it out of this collection, so the loop
+            ' runs over a copy.
+            For Each mySourceControl In tabOptions.TabPages.Cast(Of TabPage).ToArray
                 MySourceTabControl.TabPages.Add(mySourceControl)
             Next
 
@@ -125,7 +127,7 @@ Reset:      For Each MyTabPage As TabPage In tabOptions.Controls
                 End Try
             Next
             'Add any from the source pages that are missing so that you don't lose any
-            For Each mySourceControl In MySourceTabControl.TabPages
+            For Each mySourceControl In MySourceTabControl.TabPages.Cast(Of TabPage).ToArray
                 tabOptions.TabPages.Add(mySourceControl)
             Next
 

@@ -87,8 +87,9 @@ Public Class frmSend
 
             ' easier to send an Smtp client that needs host, user and password
             ' - use that as we don't rely on html/formmail a server which has previously been problematic
-            Dim client As New System.Net.Mail.SmtpClient("smtp.vendor.example")
-            client.Port = "26"
+            ' The server comes from the ErrorReportSmtpHost and ErrorReportSmtpPort app settings when set.
+            Dim client As New System.Net.Mail.SmtpClient(If(Global.System.Configuration.ConfigurationManager.AppSettings("ErrorReportSmtpHost"), "smtp.vendor.example"))
+            client.Port = If(Global.System.Configuration.ConfigurationManager.AppSettings("ErrorReportSmtpPort"), "26")
             Dim basicAuthenticationInfo As New System.Net.NetworkCredential("errors@vendor.example", "<smtp-password>")
             client.Credentials = basicAuthenticationInfo
             client.Send(mail)

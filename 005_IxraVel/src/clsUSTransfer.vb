@@ -32,7 +32,7 @@ Public MustInherit Class clsUSTransfer
     Public MAGENTO_CONNECTION As Object
     Public _ConnectedAccountingProduct As RalleBex.Tables.GenericEntites.GEAccountingSystem
     Public JOOMLA_TABLE_HEADER As String = ""
-    Public PROFILE_ID As Integer
+    Public Overridable Property PROFILE_ID As Integer
     Public REGISTRY_KEY As String = "HKEY_CURRENT_USER"
     ''' <summary>
     ''' The 1-based position of the step in the run.

@@ -209,7 +209,7 @@ Namespace Tables
 			Dim LogFilePath As String
 			Dim LogFile As String
 			Try
-				LogFilePath = Me._LogFileLocation.Trim()
+				LogFilePath = Trim(Me._LogFileLocation)
 				LogFile = _LOG_FILE_NAME
 				If clPrisaVel.Right(LogFilePath, 1) <> "\" Then
 					LogFilePath = LogFilePath & "\"

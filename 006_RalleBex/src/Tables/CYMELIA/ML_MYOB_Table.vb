@@ -42,7 +42,7 @@ Public MustInherit Class ML_MYOB_Table
             For Each OneRow As Object In AttachedLines
                 ' Every row ends with Chr(4), so Split yields one empty element after the last
                 ' row.
-                strInsertString &= "(" & FieldValues(OneRow) & ")" & Chr(4)
+                strInsertString &= FieldValues(OneRow) & Chr(4)
             Next
 
             Dim bolResult As Boolean = Common.DatabaseFunctions.ExecuteMultiLineMYOBSQL(Split(strInsertString, Chr(4)), strInsert, bolUpdateDuplicates, Common.DatabaseFunctions._LogErrors)

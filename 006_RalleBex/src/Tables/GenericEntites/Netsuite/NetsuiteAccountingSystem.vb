@@ -221,32 +221,153 @@ Partial Public Class NetsuiteAccountingSystem
         End Try
     End Function
 
-    ' The members below have no NetSuite table behind them yet.
-    Public Overrides Function GetCustomer(oParams As GECustomerParams) As GECustomerEntity
-        Throw New NotImplementedException()
-    End Function
+    ''' <summary>
+    ''' Customers from NetSuite's customer records. The GE criteria are SQL or OData text that a
+    ''' NetSuite search cannot take, so they are not applied. Nothing on failure.
+    ''' </summary>
     Public Overrides Function GetCustomers(oParams As GECustomerParams) As List(Of GECustomerEntity)
-        Throw New NotImplementedException()
+        Try
+            Dim clTable As New NetsuiteCustomer With {._NetSuiteConnection = _ConnectedDatabase._NetsuiteConnection}
+            Dim clCustomers As List(Of com.netsuite.webservices.Customer) = clTable.getCustomers(New com.netsuite.webservices.CustomerSearchBasic)
+            If IsNothing(clCustomers) Then Return Nothing
+            Return clCustomers.Select(Function(c) ToCustomerEntity(c)).ToList
+        Catch ex As Exception
+            Return Nothing
+        End Try
     End Function
+
+    ''' <summary>
+    ''' The first customer that GetCustomers finds, or Nothing.
+    ''' </summary>
+    Public Overrides Function GetCustomer(oParams As GECustomerParams) As GECustomerEntity
+        Dim clCustomers As List(Of GECustomerEntity) = GetCustomers(oParams)
+        If IsNothing(clCustomers) OrElse clCustomers.Count = 0 Then Return Nothing
+        Return clCustomers(0)
+    End Function
+
+    Private Function ToCustomerEntity(c As com.netsuite.webservices.Customer) As GECustomerEntity
+        Dim oCustomer As New GECustomerEntity With {
+            .internal_id = c.internalId, .external_id = c.externalId, .entity_number = c.entityId,
+            .company_name = c.companyName, .first_name = c.firstName, .last_name = c.lastName,
+            .customer_email = c.email, .phone1 = c.phone, .phone2 = c.altPhone, .fax = c.fax,
+            .is_individual = c.isPerson}
+        Return oCustomer
+    End Function
+
+    ''' <summary>
+    ''' The first category that GetDepartments finds for oParams.ItemCategory, or Nothing.
+    ''' </summary>
+    Public Overrides Function GetDepartment(oParams As GEDepartmentParams) As GEDepartment
+        Dim clDepartments As List(Of GEDepartment) = GetDepartments(oParams)
+        If IsNothing(clDepartments) OrElse clDepartments.Count = 0 Then Return Nothing
+        Return clDepartments(0)
+    End Function
+
+    ''' <summary>
+    ''' Items from the NetSuite saved item search oParams.SearchID, whose own filters pick the items (as
+    ''' GetSales reads its saved search). Nothing on failure.
+    ''' </summary>
+    Public Overrides Function GetItems(oParams As GEItemParams) As List(Of GEItem)
+        Try
+            Dim clTable As New NonSerializedNetsuiteItem With {._NetSuiteConnection = _ConnectedDatabase._NetsuiteConnection}
+            Dim clRows As com.netsuite.webservices.SearchRow() = clTable.getItemsFromSavedSearch(New com.netsuite.webservices.ItemSearchAdvanced With {.savedSearchId = oParams.SearchID.Value})
+            If IsNothing(clRows) Then Return Nothing
+            Dim oReturn As New List(Of GEItem)
+            For Each clRow As com.netsuite.webservices.ItemSearchRow In clRows
+                Dim oItem As New GEItem
+                With clRow.basic
+                    If Not IsNothing(.internalId) Then oItem.internalIdField = .internalId(0).searchValue.internalId
+                    If Not IsNothing(.externalId) Then oItem.externalIdField = .externalId(0).searchValue.externalId
+                    If Not IsNothing(.itemId) Then oItem.sku = .itemId(0).searchValue
+                End With
+                oReturn.Add(oItem)
+            Next
+            Return oReturn
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The first item that GetItems finds, or Nothing.
+    ''' </summary>
+    Public Overrides Function GetItem(oParams As GEItemParams) As GEItem
+        Dim clItems As List(Of GEItem) = GetItems(oParams)
+        If IsNothing(clItems) OrElse clItems.Count = 0 Then Return Nothing
+        Return clItems(0)
+    End Function
+
+    ''' <summary>
+    ''' Active manufacturer custom records from NetSuite. Nothing on failure.
+    ''' </summary>
+    Public Overrides Function GetManufacturers(oParams As GEManufacturerParams) As List(Of GEManufacturer)
+        Try
+            Dim clTable As New NetsuiteManufacturer With {._NetSuiteConnection = _ConnectedDatabase._NetsuiteConnection}
+            Dim crsb As New com.netsuite.webservices.CustomRecordSearchBasic
+            crsb.isInactive = New com.netsuite.webservices.SearchBooleanField With {.searchValue = False, .searchValueSpecified = True}
+            Dim clRecords As List(Of com.netsuite.webservices.CustomRecord) = clTable.getManufacturers(crsb)
+            If IsNothing(clRecords) Then Return Nothing
+            Return clRecords.Select(Function(r) New GEManufacturer With {
+                .internalIdField = r.internalId, .externalIdField = r.externalId, .displayNameField = r.name,
+                .createdDateField = r.created, .modifiedDateField = r.lastModified, .isActiveField = Not r.isInactive}).ToList
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The first manufacturer that GetManufacturers finds, or Nothing.
+    ''' </summary>
+    Public Overrides Function GetManufacturer(oParams As GEManufacturerParams) As GEManufacturer
+        Dim clManufacturers As List(Of GEManufacturer) = GetManufacturers(oParams)
+        If IsNothing(clManufacturers) OrElse clManufacturers.Count = 0 Then Return Nothing
+        Return clManufacturers(0)
+    End Function
+
+    ''' <summary>
+    ''' Fills the card lookups from GetCustomers: by entity id, and by lower-case email. First card wins.
+    ''' </summary>
+    Protected Overrides Function LoadCardList(Optional sCriteria As List(Of String) = Nothing) As Boolean
+        Try
+            Dim clCustomers As List(Of GECustomerEntity) = GetCustomers(New GECustomerParams With {.Criteria = sCriteria})
+            If IsNothing(clCustomers) Then Return False
+            _CardIDList = New Dictionary(Of String, GECustomerEntity)
+            _CardEmailList = New Dictionary(Of String, GECustomerEntity)
+            For Each oCard In clCustomers
+                If Not IsNothing(oCard.entity_number) AndAlso Not _CardIDList.ContainsKey(oCard.entity_number) Then _CardIDList.Add(oCard.entity_number, oCard)
+                If Not IsNothing(oCard.customer_email) AndAlso Not _CardEmailList.ContainsKey(oCard.customer_email.ToLower) Then _CardEmailList.Add(oCard.customer_email.ToLower, oCard)
+            Next
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The customer whose entity id is sCardIdentification, or Nothing. NetSuite's customer search here
+    ''' filters by internal and external id only, so the customers are read and matched.
+    ''' </summary>
+    Protected Overrides Function LoadSingleCard(sCardIdentification As String) As GECustomerEntity
+        Dim clCustomers As List(Of GECustomerEntity) = GetCustomers(New GECustomerParams)
+        If IsNothing(clCustomers) Then Return Nothing
+        Return clCustomers.FirstOrDefault(Function(c) c.entity_number = sCardIdentification)
+    End Function
+
+    ''' <summary>
+    ''' The customer with this email (any case), or Nothing; read and matched as LoadSingleCard.
+    ''' </summary>
+    Protected Overrides Function LoadSingleCardByEmail(sEmail As String) As GECustomerEntity
+        Dim clCustomers As List(Of GECustomerEntity) = GetCustomers(New GECustomerParams)
+        If IsNothing(clCustomers) Then Return Nothing
+        Return clCustomers.FirstOrDefault(Function(c) Not IsNothing(c.customer_email) AndAlso c.customer_email.ToLower = LCase(sEmail))
+    End Function
+
+    ' No NetSuite table here writes customers, items or sales, sets a customer's external id, reads
+    ' file contents or employee names, or holds delivery statuses.
     Public Overrides Function PutCustomer(NewCustomer As GECustomerEntity) As Boolean
         Throw New NotImplementedException()
     End Function
-    Public Overrides Function GetDepartment(oParams As GEDepartmentParams) As GEDepartment
-        Throw New NotImplementedException()
-    End Function
-    Public Overrides Function GetItem(oParams As GEItemParams) As GEItem
-        Throw New NotImplementedException()
-    End Function
-    Public Overrides Function GetItems(oParams As GEItemParams) As List(Of GEItem)
-        Throw New NotImplementedException()
-    End Function
     Public Overrides Function PutItem(NewItem As GEItem) As Boolean
-        Throw New NotImplementedException()
-    End Function
-    Public Overrides Function GetManufacturer(oParams As GEManufacturerParams) As GEManufacturer
-        Throw New NotImplementedException()
-    End Function
-    Public Overrides Function GetManufacturers(oParams As GEManufacturerParams) As List(Of GEManufacturer)
         Throw New NotImplementedException()
     End Function
     Public Overrides Function PutSale(oWebsiteOrder As GESale, oParams As GESaleParams) As Boolean
@@ -255,25 +376,16 @@ Partial Public Class NetsuiteAccountingSystem
     Public Overrides Function setCardExternalID(sInternalID As String, sExternalID As String) As Boolean
         Throw New NotImplementedException()
     End Function
+    Public Overrides Function getDeliveryStatus(sValue As String, clCustomerEntity As GECustomerEntity, oParams As GEParams) As String
+        Throw New NotImplementedException()
+    End Function
     Public Overrides Function getItemPhoto(ByRef clItem As GEItem) As Boolean
         Throw New NotImplementedException()
     End Function
     Public Overrides Function getSalesperson(sSalesPersonID As String, clCustomerEntity As GECustomerEntity) As GEAccountingSystem.SalesPerson
         Throw New NotImplementedException()
     End Function
-    Public Overrides Function getDeliveryStatus(sValue As String, clCustomerEntity As GECustomerEntity, oParams As GEParams) As String
-        Throw New NotImplementedException()
-    End Function
     Protected Overrides Function LoadSalesPersonIDList() As Boolean
-        Throw New NotImplementedException()
-    End Function
-    Protected Overrides Function LoadCardList(Optional sCriteria As List(Of String) = Nothing) As Boolean
-        Throw New NotImplementedException()
-    End Function
-    Protected Overrides Function LoadSingleCard(sCardIdentification As String) As GECustomerEntity
-        Throw New NotImplementedException()
-    End Function
-    Protected Overrides Function LoadSingleCardByEmail(sEmail As String) As GECustomerEntity
         Throw New NotImplementedException()
     End Function
 End Class

@@ -71,7 +71,7 @@ Public MustInherit Class clsTransferDepartments
                 Dim arrMYOBCustomerList() As RalleBex.Tables.GenericEntites.MYOB19.GEMYOB19Department = Nothing
                 Try
 
-                    rstMYOBCustomLists = objMyobCustomList.GetRecords(CYMELIA.ListTypes.ITEM_ASSEMBLY, nCustomListNumberID, "", False)
+                    rstMYOBCustomLists = objMyobCustomList.GetRecords(CYMELIA.ListTypes.Item, nCustomListNumberID, "", False)
 
                     ' An empty MYOB list ends the run with the function's default return value.
                     ' Progress is left untouched.

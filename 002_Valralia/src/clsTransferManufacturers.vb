@@ -41,7 +41,7 @@ Partial Public MustInherit Class clsTransferManufacturers
 
                 If bolGlobalCancel Then Exit Try
 
-                rstMYOBManufacturer = MYOBTable.GetRecords(RalleBex.Tables.CYMELIA.ListTypes.ItemManufacturers, CStr(ManufacturerID), "", False)
+                rstMYOBManufacturer = MYOBTable.GetRecords(RalleBex.Tables.CYMELIA.ListTypes.Item, CStr(ManufacturerID), "", False)
                 If rstMYOBManufacturer.EOF Then Exit Try
 
                 ManufacturerIDList = New ArrayList

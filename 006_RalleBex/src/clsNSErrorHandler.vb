@@ -2,6 +2,13 @@ Public Class clsNSErrorHandler
     Enum NetsuiteErrorHandling
         Retry = 1
         Fail = 0
+        NoHandle = Fail
+        AbortFunction = Fail
+        [Throw] = Fail
+        NOTRETRY = Fail
+        PermenantError = Fail
+        NOT_HANDLED = Fail
+        ExitRoutine = Fail
     End Enum
     ''' <summary>
     ''' Sorts a service error message into Retry or Fail by the text it contains. The phrase checks

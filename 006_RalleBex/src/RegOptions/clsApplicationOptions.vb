@@ -1897,8 +1897,7 @@ Public Class clsApplicationOptions
     _current_profile_version = clCommon.GetRegValue(New String() {_ProfilePath}, "version", 4)
     ' Each pass runs one upgrade step and then reads the version back from the registry. The loop
     ' ends only when the stored value reaches _Latest_Profile_Version, so every upgrade step must
-    ' write the new version itself, or the same step runs again. Registry value names are
-    ' case-insensitive, so the "Version" written by UpgradeTo4_1 is the "version" read here.
+    ' write the new version itself, or the same step runs again.
     Do While _current_profile_version < _Latest_Profile_Version
       ' On failure, the constructor returns before any accounting section is built. Every field of
       ' Accounting stays Nothing, Accounting.Current returns Nothing, and REGKEY_OPTIONS is not
@@ -2021,7 +2020,7 @@ Public Class clsApplicationOptions
       ' profile stays at 4, and the next load retries the whole upgrade; the item conversion above
       ' is skipped for values it already rewrote. The value is stored as the string "4.1", which
       ' the constructor compares against the decimal latest version.
-      If bSuccess Then clCommon.SaveReg(PROFILE & "\", "Version", "4.1")
+      If bSuccess Then clCommon.SaveReg(PROFILE & "\", "version", "4.1")
       Return bSuccess
     Catch ex As Exception
       Return False

@@ -234,7 +234,7 @@ Public Class MGOrder
         ''' <summary>
         ''' One string per street line.
         ''' </summary>
-        Public Property street() As String
+        Public Property street As String()
         Public Property telephone As String
     End Class
 
@@ -244,7 +244,7 @@ Public Class MGOrder
         ''' mapped to a class.
         ''' </summary>
         Public Property account_status As Object
-        Public Property additional_information() As String
+        Public Property additional_information As String()
         Public Property amount_ordered As Single
         Public Property amount_paid As Single
         Public Property base_amount_ordered As Single
@@ -266,16 +266,16 @@ Public Class MGOrder
         ''' <summary>
         ''' Each of these is an array, matching the JSON lists under extension_attributes.
         ''' </summary>
-        Public Property shipping_assignments() As Shipping_Assignments
-        Public Property payment_additional_info() As Payment_Additional_Info
-        Public Property applied_taxes() As Applied_Taxes
-        Public Property item_applied_taxes() As Item_Applied_Taxes
+        Public Property shipping_assignments As Shipping_Assignments()
+        Public Property payment_additional_info As Payment_Additional_Info()
+        Public Property applied_taxes As Applied_Taxes()
+        Public Property item_applied_taxes As Item_Applied_Taxes()
         Public Property converting_from_quote As Boolean
     End Class
 
     Public Class Shipping_Assignments
         Public Property shipping As Shipping
-        Public Property items() As Item
+        Public Property items As Item()
     End Class
 
     Public Class Shipping
@@ -298,7 +298,7 @@ Public Class MGOrder
         Public Property postcode As String
         Public Property region As String
         Public Property region_code As String
-        Public Property street() As String
+        Public Property street As String()
         Public Property telephone As String
     End Class
 
@@ -386,7 +386,7 @@ Public Class MGOrder
     Public Class Item_Applied_Taxes
         Public Property type As String
         Public Property item_id As Integer
-        Public Property applied_taxes() As Applied_Taxes1
+        Public Property applied_taxes As Applied_Taxes1()
     End Class
 
     ''' <summary>

@@ -19,7 +19,17 @@ Namespace Tables.CYMELIA_19
             ' strCriteria goes in verbatim after the joins, so it must be empty or a complete
             ' clause such as a WHERE. The LEFT JOINs keep items with no tax code or custom list,
             ' leaving those columns null.
-            Dim strSQL As String = "" & _
+            Dim strSQL As String = strCompleteQuery & strCriteria & " " & Ordering & ";"
+
+            Return DatabaseFunctions.GetMYOBRecordset(strSQL, 150)
+        End Function
+
+        ''' <summary>
+        ''' The item query with its tax and custom list joins, before any criteria or ordering.
+        ''' </summary>
+        Public ReadOnly Property strCompleteQuery As String
+            Get
+                Return "" & _
                 "SELECT Item.*, Item.BaseSellingPrice AS SellingPrice, Item.PriceIsInclusive AS SellPriceInclusive, " & _
                 "TaxPercentageRate, Custom1.CustomListText AS CustomList1Text, Custom1.CustomListName as CustomList1Name, " & _
                 "Custom2.CustomListText AS CustomList2Text, Custom2.CustomListName as CustomList2Name, Custom3.CustomListText AS CustomList3Text , Custom3.CustomListName as CustomList3Name " & _
@@ -27,11 +37,9 @@ Namespace Tables.CYMELIA_19
                 "LEFT JOIN MYOB.TaxCodes AS Tax ON Item.SellTaxCodeID = Tax.TaxCodeID " & _
                 "LEFT JOIN MYOB.CustomLists AS Custom1 ON Item.CustomList1ID = Custom1.CustomListID " & _
                 "LEFT JOIN MYOB.CustomLists AS Custom2 ON Item.CustomList2ID = Custom2.CustomListID " & _
-                "LEFT JOIN MYOB.CustomLists AS Custom3 ON Item.CustomList3ID = Custom3.CustomListID " & _
-            "" & strCriteria & " " & Ordering & ";"
-
-            Return DatabaseFunctions.GetMYOBRecordset(strSQL, 150)
-        End Function
+                "LEFT JOIN MYOB.CustomLists AS Custom3 ON Item.CustomList3ID = Custom3.CustomListID "
+            End Get
+        End Property
 
 
         Public Overrides Function GetBasicRecords(Optional strCriteria As String = "", Optional Ordering As String = "", Optional MakeSafe As Boolean = True) As ADODB.Recordset

@@ -60,6 +60,13 @@ Namespace Tables.NetsuiteTables
         End Function
 
         ''' <summary>
+        ''' Runs a saved customer search and returns its rows, reading at most iMaxPages pages.
+        ''' </summary>
+        Public Function getCustomersFromSavedSearch(ByVal nsSearch As CustomerSearchAdvanced, Optional ByVal iMaxPages As Integer = 100) As SearchRow()
+            Return GetSavedSearchRows(nsSearch, iMaxPages)
+        End Function
+
+        ''' <summary>
         ''' Nothing when the search fails or finds no rows.
         ''' </summary>
         Protected Function GetSavedSearchRows(ByVal nsSearch As SearchRecord, ByVal iMaxPages As Integer) As SearchRow()

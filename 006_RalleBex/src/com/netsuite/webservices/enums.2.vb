@@ -427,6 +427,13 @@ Namespace com.netsuite.webservices
 
   <System.SerializableAttribute(), _
    System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9032.0"), _
+   System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:types.accounting_2023_2.lists.webservices.netsuite.com")> _
+  Public Enum ItemWeightUnit
+    _kg
+  End Enum
+
+  <System.SerializableAttribute(), _
+   System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9032.0"), _
    System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:types.common_2023_2.platform.webservices.netsuite.com")> _
   Public Enum LandedCostMethod
     _quantity

@@ -205,6 +205,8 @@ Partial Module modTransfer
         sProfiles = ""
 
         For Each item In sReg
+            ' Mono's registry hands key names back in lower case; the rest of the program spells them "ProfileN".
+            item = Replace(item, "Profile", "Profile", Compare:=CompareMethod.Text)
             'Get the profile name and guid together
             sProfiles = sProfiles & clCommon.GetRegValue({"Profiles", item}, ("Profile_Name"), item) & "," & item & ";"
         Next

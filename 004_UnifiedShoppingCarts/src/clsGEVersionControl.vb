@@ -557,7 +557,7 @@ Public Class GEOpenCartVersion
 
         ElseIf CreateBuildString(_major, _minor, _build, _revision) < CreateBuildString(1, 0, 0, 4) Then
             oCartParam.SetVersion(1, 0, 0, 4)
-            oCartParam.SetTasks(geVersionParams.AvailableFunctions.AddField, "external_id", "INT VARCAR(38) NOT NULL;", sTablePrefix & "category", "")
+            oCartParam.SetTasks(geVersionParams.AvailableFunctions.AddField, "external_id", "VARCHAR(38) NOT NULL;", sTablePrefix & "category", "")
 
         ElseIf CreateBuildString(_major, _minor, _build, _revision) < CreateBuildString(1, 0, 0, 5) Then
             oCartParam.SetVersion(1, 0, 0, 5)

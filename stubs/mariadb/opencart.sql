@@ -208,7 +208,31 @@ CREATE TABLE IF NOT EXISTS `oc_product` (
   `quantity` INT NULL,
   `date_added` DATETIME NULL,
   `date_modified` DATETIME NULL,
+  `model` VARCHAR(64) NULL,
+  `status` INT NULL,
+  `price` DECIMAL(15,4) NULL,
+  `weight` DECIMAL(15,8) NULL,
+  `tax_class_id` INT NULL,
   PRIMARY KEY (`product_id`)
+);
+
+CREATE TABLE IF NOT EXISTS `oc_product_description` (
+  `product_id` INT NOT NULL,
+  `language_id` INT NOT NULL,
+  `name` VARCHAR(255) NULL,
+  `description` TEXT NULL,
+  `meta_title` VARCHAR(255) NULL,
+  PRIMARY KEY (`product_id`, `language_id`)
+);
+
+CREATE TABLE IF NOT EXISTS `oc_order_history` (
+  `order_history_id` INT NOT NULL AUTO_INCREMENT,
+  `order_id` INT NULL,
+  `order_status_id` INT NULL,
+  `notify` INT NULL,
+  `comment` TEXT NULL,
+  `date_added` DATETIME NULL,
+  PRIMARY KEY (`order_history_id`)
 );
 CREATE TABLE IF NOT EXISTS `oc_product_attribute` (
   `product_id` INT NOT NULL,

@@ -1,0 +1,53 @@
+Imports System.Net
+Imports Newtonsoft.Json.Linq
+
+''' <summary>
+''' The web shops' orders read through the program's classes from the local host stand-in
+''' (stubs/HostStandIn/start.sh, 127.0.0.1:8085), each seeded first through the host's own API.
+''' </summary>
+Public Class WebShopTests
+    Private Const HOST As String = "http://127.0.0.1:8085/"
+
+    ''' <summary>
+    ''' Posts oBody as JSON to the host and gives back what it answered.
+    ''' </summary>
+    Private Shared Function Seed(sPath As String, oBody As JObject, Optional sAuthorization As String = Nothing) As JToken
+        Using oClient As New WebClient
+            oClient.Headers(HttpRequestHeader.ContentType) = "application/json"
+            If sAuthorization IsNot Nothing Then oClient.Headers(HttpRequestHeader.Authorization) = sAuthorization
+            Return JToken.Parse(oClient.UploadString(HOST & sPath, oBody.ToString))
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub Magento2_OrderIsReadByStatus()
+        Dim sStatus As String = "usc" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Seed("magento2/rest/V1/orders", JObject.Parse("{""entity"": {""status"": """ & sStatus & """, ""store_id"": 1, ""customer_email"": ""ann@example.com"", ""grand_total"": 121.5, ""items"": [{""sku"": ""M2-1"", ""qty_ordered"": 2}]}}"))
+        Dim oConnection As New Magento.V2.Connection
+        Assert.True(oConnection.Connect(New RalleBex.GEMagento2Params With {.URL = HOST & "magento2/", .token = "token"}))
+        Dim oOrders As New Magento.V2.MGOrder With {.MGConnection = oConnection}
+
+        Dim aOrders = oOrders.GetRecords("?" & oOrders.CreateCriteriaString(New List(Of Magento.V2.MGCriteriaItem) From {
+            New Magento.V2.MGCriteriaItem With {.field_name = "status", .value = {sStatus}},
+            New Magento.V2.MGCriteriaItem With {.field_name = "store_id", .value = {"1"}}}))
+
+        Dim oOrder As Magento.V2.MGOrder.MGOrderObject = aOrders.Single
+        Assert.Equal("ann@example.com", oOrder.customer_email)
+        Assert.Equal(121.5F, oOrder.grand_total)
+        Assert.Equal("M2-1", oOrder.items.Single.sku)
+    End Sub
+
+    <Fact>
+    Public Sub Shopify_OrderIsReadById()
+        Dim iID As Long = Seed("shopify/admin/api/2024-01/orders.json", JObject.Parse("{""order"": {""customer"": {""email"": ""bob@example.com""}, ""total_price"": ""42.00"", ""line_items"": [{""sku"": ""SH-1"", ""quantity"": 3, ""price"": ""14.00""}]}}"))("order")("id")
+        Dim oConnection As New Shopify.Connection
+        Assert.True(oConnection.Connect(New RalleBex.GEShopifyParams With {.URL = HOST & "shopify", .token = "token"}))
+
+        Dim aOrders = New Shopify.Order.order With {._ShopifyConnection = oConnection}.GetRecords(New Dictionary(Of String, String) From {{"ids", iID.ToString}})
+
+        Dim oOrder As ShopifySharp.Order = aOrders.Single
+        Assert.Equal(iID, oOrder.Id)
+        Assert.Equal("bob@example.com", oOrder.Customer.Email)
+        Assert.Equal("SH-1", oOrder.LineItems.Single.SKU)
+    End Sub
+End Class

@@ -50,4 +50,25 @@ Public Class WebShopTests
         Assert.Equal("bob@example.com", oOrder.Customer.Email)
         Assert.Equal("SH-1", oOrder.LineItems.Single.SKU)
     End Sub
+
+    <Fact>
+    Public Sub WooCommerce_OrderIsReadByStatus()
+        Dim sStatus As String = "usc" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim iID As Integer = Seed("woo/wp-json/wc/v3/orders", JObject.Parse("{""status"": """ & sStatus & """, ""customer_id"": 7, ""billing"": {""first_name"": ""Cy"", ""last_name"": ""Ng"", ""email"": ""cy@example.com"", ""city"": ""Perth""}, ""shipping"": {""first_name"": ""Cy"", ""city"": ""Fremantle""}, ""shipping_total"": ""0.00"", ""shipping_tax"": ""0.00"", ""total"": ""10.00"", ""total_tax"": ""0.00"", ""meta_data"": [], ""line_items"": [{""id"": 1, ""product_id"": 11, ""sku"": ""WC-1"", ""name"": ""Jar"", ""quantity"": 4, ""price"": 2.5, ""subtotal"": ""10.00"", ""total"": ""10.00"", ""total_tax"": ""0.00""}]}"))("id")
+        Dim oConnection As New RalleBex.Tables.clsWooCommerceConnection
+        Assert.True(oConnection.NewConnect(New RalleBex.GEWoocommerceParams With {.API_URL = HOST & "woo/wp-json/wc/v3/", .API_KEY = "ck", .API_Secret = "cs",
+                                           .wp_client_key = "", .wp_client_secret = "", .wp_oauth_token = "", .wp_oauth_secret = ""}))
+
+        Dim oLog As New RalleBex.clsErrorLogging
+        Dim lstSales = New WooCommerce.Order With {._WooCommerceService = oConnection._WooCommerceConnection}.getItems(New RalleBex.GESaleParams With {.SaleStatus = sStatus, .Header = "W"}, oLog)
+
+        Assert.True(lstSales IsNot Nothing, String.Join(vbLf, If(oLog.LogEntries, {}).Select(Function(e) e.Message & " " & e.InnerException?.ToString)))
+        Dim oSale = lstSales.Single
+
+        Assert.Equal(iID.ToString, oSale.internal_id.ToString)
+        Assert.Equal("cy@example.com", oSale.customer_entity.billing_email)
+        Assert.Equal("WC-1", oSale.item_list.Single.sku)
+        Assert.Equal(4, oSale.item_list.Single.quantity)
+        Assert.Equal("Fremantle", oSale.shipping_address.city_name)
+    End Sub
 End Class

@@ -71,4 +71,23 @@ Public Class WebShopTests
         Assert.Equal(4, oSale.item_list.Single.quantity)
         Assert.Equal("Fremantle", oSale.shipping_address.city_name)
     End Sub
+
+    <Fact>
+    Public Sub Splynx_InvoiceIsReadByNumber()
+        Dim sNumber As String = "usc" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim sToken As String = Seed("splynx/api/2.0/admin/auth/tokens", JObject.Parse("{""auth_type"": ""admin"", ""login"": ""admin"", ""password"": ""secret""}"))("access_token")
+        Seed("splynx/api/2.0/admin/finance/invoices", JObject.Parse("{""customer_id"": 5, ""number"": """ & sNumber & """, ""status"": ""not_paid"", ""items"": [{""description"": ""Fibre 100"", ""quantity"": 1, ""price"": 79.95, ""tax"": 10}]}"),
+             "Splynx-EA (access_token=" & sToken & ")")
+        Dim oConnection As New Splynx.Connection
+        Assert.True(oConnection.Connect(New RalleBex.GESPLynxParams With {.URL = HOST & "splynx", .Username = "admin", .Password = "secret"}))
+        Dim oCriteria As New Splynx.SPLynxObject.QueryCriteria
+        oCriteria.Params.main_attributes = New List(Of Splynx.SPLynxObject.QueryCriteria.QueryParamaters.QueryValues) From {
+            New Splynx.SPLynxObject.QueryCriteria.QueryParamaters.QueryValues With {.field = "number", .operand = "=", .values = New List(Of String) From {sNumber}}}
+
+        Dim oInvoice As Splynx.Tables.invoice.InvoiceObject = New Splynx.Tables.invoice With {._SPLynxConnection = oConnection}.GetRecords(oCriteria).Single
+
+        Assert.Equal(5, oInvoice.customer_id)
+        Assert.Equal("not_paid", oInvoice.status)
+        Assert.Equal(79.95, oInvoice.items.Single.price)
+    End Sub
 End Class

@@ -149,7 +149,7 @@ Partial Public Class frmValralia
 
     Private Sub LoadCustomListInfo(ByRef CustomTab As Object)
         Try
-            Dim myMYOBPricingLevel As New clsOldMYOBPricingLevel
+            Dim myMYOBPricingLevel As New IxraVel.clsOldMYOBPricingLevel
             ' Errors are swallowed so the options form still opens without the pricing level list.
             myMYOBPricingLevel.GetList(CustomTab.Controls("lstPricingLevelNames"))
         Catch ex As Exception
@@ -358,7 +358,7 @@ Partial Public Class frmValralia
                 Case 5
                     ConnectedShoppingCart = New Virtuemart.GCVirtuemart
                 Case 6
-                    ConnectedShoppingCart = New Woocommerce.GCWooCommerce
+                    ConnectedShoppingCart = New GenericTransfers.Woocommerce.GCWooCommerce
                 Case 7
                     ConnectedShoppingCart = New Zencart.ZCZenCart
             End Select
@@ -472,7 +472,7 @@ Partial Public Class frmValralia
         Try
             ' Created when missing so UNIFIED_USER is never Nothing when LoginUser runs.
             If IsNothing(UNIFIED_USER) Then
-                UNIFIED_USER = New Tables.Unified.users
+                UNIFIED_USER = New Unified.users
             End If
             If UNIFIED_LICENCING.LoginUser(login_username.Text, login_password.Text) Then
                 login_username.BackColor = Color.White

@@ -3,50 +3,55 @@ Imports RalleBex.Tables.GenericEntites
 Imports UnifiedShoppingCarts.Virtuemart.V2
 
 ''' <summary>
-''' The VirtueMart tables read from the local MariaDB's virtuemart database (stubs/mariadb/start.sh),
-''' connected as the run connects them: clsMYSQL_NET.NewConnect with the shop's GEMysqlParams.
+''' A shop database on the local MariaDB (stubs/mariadb/start.sh), made afresh from its schema file in
+''' stubs/mariadb and connected as the run connects it: clsMYSQL_NET.NewConnect with GEMysqlParams.
+''' </summary>
+Public Module ShopDatabase
+    Public Function Create(sDatabase As String, sSchemaFile As String) As RalleBex.Tables.clsMYSQL_NET
+        Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until IO.File.Exists(IO.Path.Combine(sDir, "stubs/mariadb", sSchemaFile))
+            sDir = IO.Path.GetDirectoryName(sDir.TrimEnd("/"c))
+        Loop
+        Run("", "DROP DATABASE IF EXISTS " & sDatabase, "CREATE DATABASE " & sDatabase)
+        Run(sDatabase, IO.File.ReadAllText(IO.Path.Combine(sDir, "stubs/mariadb", sSchemaFile)))
+        Dim oDatabase As New RalleBex.Tables.clsMYSQL_NET
+        Assert.True(oDatabase.NewConnect(New RalleBex.GEMysqlParams With {.Server = "127.0.0.1", .Port = "3306", .Database = sDatabase, .Username = "backend", .Password = "backend"}))
+        Return oDatabase
+    End Function
+
+    Public Sub Run(sDatabase As String, ParamArray aSQL() As String)
+        Using oConnection As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;Database=" & sDatabase & ";")
+            oConnection.Open()
+            For Each sSQL As String In aSQL
+                Using oCommand As New MySqlCommand(sSQL, oConnection)
+                    oCommand.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+End Module
+
+''' <summary>
+''' The VirtueMart tables, on a shop brought up to the program's version as a run does before its
+''' steps.
 ''' </summary>
 Public Class VirtuemartTablesTests
     Private Const PREFIX As String = "jos_"
-
     Private Const DATABASE As String = "usc_vm_tables_tests"
-    Private Shared _Upgraded As Boolean
+    Private Shared _Database As RalleBex.Tables.clsMYSQL_NET
 
-    ''' <summary>
-    ''' A shop made from stubs/mariadb/virtuemart.sql, brought up to the program's version as a run
-    ''' does before its steps, then seeded with aSeed.
-    ''' </summary>
     Private Shared Function Connect(ParamArray aSeed() As String) As RalleBex.Tables.clsMYSQL_NET
-        Dim sConnection As String = "Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;"
-        If Not _Upgraded Then
-            Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
-            Do Until IO.File.Exists(IO.Path.Combine(sDir, "stubs/mariadb/virtuemart.sql"))
-                sDir = IO.Path.GetDirectoryName(sDir.TrimEnd("/"c))
-            Loop
-            aSeed = {"DROP DATABASE IF EXISTS " & DATABASE, "CREATE DATABASE " & DATABASE, "USE " & DATABASE,
-                     IO.File.ReadAllText(IO.Path.Combine(sDir, "stubs/mariadb/virtuemart.sql")).Trim.TrimEnd(";"c)}.Concat(aSeed).ToArray
-        Else
-            sConnection &= "Database=" & DATABASE & ";"
+        If _Database Is Nothing Then
+            _Database = ShopDatabase.Create(DATABASE, "virtuemart.sql")
+            Assert.True(New UnifiedShoppingCarts.GEVirtuemartVersion(PREFIX) With {._ConnectedDatabase = _Database}.CheckVersion(New RalleBex.ProgressWindow))
         End If
-        Using oConnection As New MySqlConnection(sConnection)
-            oConnection.Open()
-            Using oCommand As New MySqlCommand(String.Join(";" & vbLf, aSeed), oConnection)
-                oCommand.ExecuteNonQuery()
-            End Using
-        End Using
-        Dim oDatabase As New RalleBex.Tables.clsMYSQL_NET
-        Assert.True(oDatabase.NewConnect(New RalleBex.GEMysqlParams With {.Server = "127.0.0.1", .Port = "3306", .Database = DATABASE, .Username = "backend", .Password = "backend"}))
-        If Not _Upgraded Then
-            Assert.True(New UnifiedShoppingCarts.GEVirtuemartVersion(PREFIX) With {._ConnectedDatabase = oDatabase}.CheckVersion(New RalleBex.ProgressWindow))
-            _Upgraded = True
-        End If
-        Return oDatabase
+        ShopDatabase.Run(DATABASE, aSeed)
+        Return _Database
     End Function
 
     <Fact>
     Public Sub Products_AreReadAsItems()
         Dim oProduct As New vm_product(PREFIX) With {._ConnectedDatabase = Connect(
-            "DELETE FROM jos_virtuemart_products WHERE virtuemart_product_id = 9101",
             "INSERT INTO jos_virtuemart_products (virtuemart_product_id, product_sku, product_in_stock, product_ordered, product_weight, published) VALUES (9101, 'VM-TEST-1', 12, 0, 1.5, 1)")}
 
         Dim oItem As GEItem = oProduct.getItems(New RalleBex.GEItemParams, Nothing).Single(Function(i) i.sku = "VM-TEST-1")
@@ -59,9 +64,6 @@ Public Class VirtuemartTablesTests
     <Fact>
     Public Sub Orders_AreReadWithLinesAndAddresses()
         Dim oOrder As New vm_order(PREFIX) With {._ConnectedDatabase = Connect(
-            "DELETE FROM jos_virtuemart_orders WHERE virtuemart_order_id = 9201",
-            "DELETE FROM jos_virtuemart_order_items WHERE virtuemart_order_id = 9201",
-            "DELETE FROM jos_virtuemart_order_userinfos WHERE virtuemart_order_id = 9201",
             "INSERT INTO jos_virtuemart_orders (virtuemart_order_id, virtuemart_user_id, order_number, order_total, order_billTaxAmount, order_subtotal, order_shipment, order_shipment_tax, coupon_discount, order_status, created_on) VALUES (9201, 77, 'abc', 121, 11, 110, 10, 1, 0, 'C', '2026-01-02')",
             "INSERT INTO jos_virtuemart_order_items (virtuemart_order_id, order_item_sku, order_item_name, product_quantity, product_priceWithoutTax, product_basePriceWithTax, product_subtotal_with_tax, product_item_price) VALUES (9201, 'VM-TEST-1', 'Widget', 2, 50, 55, 110, 50)",
             "INSERT INTO jos_virtuemart_order_userinfos (virtuemart_order_id, virtuemart_user_id, address_type, first_name, last_name, email, address_1, city, zip) VALUES (9201, 77, 'BT', 'Ann', 'Lee', 'ann@example.com', '1 Hay St', 'Perth', '6000')",

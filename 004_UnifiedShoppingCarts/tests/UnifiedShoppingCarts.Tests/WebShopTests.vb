@@ -3,10 +3,10 @@ Imports Newtonsoft.Json.Linq
 
 ''' <summary>
 ''' The web shops' orders read through the program's classes from the local host stand-in
-''' (stubs/HostStandIn/start.sh, 127.0.0.1:8085), each seeded first through the host's own API.
+''' (stubs/HostStandIn/start.sh, 127.0.0.1 on HOSTSTANDIN_PORT, 8085 unless set), each seeded first through the host's own API.
 ''' </summary>
 Public Class WebShopTests
-    Private Const HOST As String = "http://127.0.0.1:8085/"
+    Private Shared ReadOnly HOST As String = "http://127.0.0.1:" & If(Environment.GetEnvironmentVariable("HOSTSTANDIN_PORT"), "8085") & "/"
 
     ''' <summary>
     ''' Posts oBody as JSON to the host and gives back what it answered.

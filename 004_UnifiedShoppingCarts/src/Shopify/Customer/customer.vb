@@ -35,7 +35,7 @@ Namespace Shopify.Customer
                 ' DoEvents keeps the form responsive while polling. Other UI events can run
                 ' re-entrantly during this loop.
                 Do While Not result.IsCompleted
-                    Task.Delay(100)
+                    Task.Delay(100).Wait()
                     Application.DoEvents()
                 Loop
                 If result.IsFaulted Then
@@ -57,7 +57,7 @@ Namespace Shopify.Customer
             ' fault the task and also end up as False.
             Dim result = StoreCustomer(grCustomer, oParams)
             Do While Not result.IsCompleted
-                Task.Delay(100)
+                Task.Delay(100).Wait()
                 Application.DoEvents()
             Loop
             If result.IsFaulted Then

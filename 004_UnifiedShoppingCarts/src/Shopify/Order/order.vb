@@ -31,7 +31,7 @@ Public Class order
             ' Pumping window messages while polling keeps the form responsive until the fetch
             ' finishes.
             Do Until oTask.IsCompleted
-                Task.Delay(100)
+                Task.Delay(100).Wait()
                 Application.DoEvents()
             Loop
             ' A faulted fetch, including one where a page failed, yields Nothing instead of a
@@ -123,7 +123,7 @@ Public Class order
     Public Function SaveRecord(grSale As GESale, bNewRecord As Boolean, oParams As GESaleParams, ByRef _LogErrors As clsErrorLogging) As Boolean
         Dim bStoreTask As Task(Of Boolean) = Storeorder(grSale, oParams)
         Do Until bStoreTask.IsCompleted
-            Task.Delay(100)
+            Task.Delay(100).Wait()
             Application.DoEvents()
         Loop
         If bStoreTask.IsFaulted = False Then

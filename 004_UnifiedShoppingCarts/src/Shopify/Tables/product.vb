@@ -24,7 +24,7 @@ Namespace Shopify.Tables
 					' DoEvents keeps the form responsive while polling. The loop ends on any
 					' completion, whether success, fault or cancel.
 					While Not (oTask.IsCompleted)
-						System.Threading.Tasks.Task.Delay(100)
+						System.Threading.Tasks.Task.Delay(100).Wait()
 						System.Windows.Forms.Application.DoEvents()
 					End While
 					' A fault returns Nothing instead of throwing. The empty Catch below also
@@ -47,7 +47,7 @@ Namespace Shopify.Tables
 		Public Function SaveRecord(ByVal grItem As GEItem, ByVal bNewRecord As Boolean, ByVal oParams As GEItemParams, ByRef _LogErrors As clsErrorLogging) As Boolean
 			Dim oTask As Task(Of Boolean) = StoreProduct(grItem, oParams)
 			While Not (oTask.IsCompleted)
-				System.Threading.Tasks.Task.Delay(100)
+				System.Threading.Tasks.Task.Delay(100).Wait()
 				System.Windows.Forms.Application.DoEvents()
 			End While
 			If oTask.IsFaulted = False Then

@@ -65,7 +65,7 @@ Namespace Splynx.Tables
             ' still returns only after the request has ended.
             Dim task = GetAllCustomers(oCriteria)
             While Not task.IsCompleted
-                System.Threading.Tasks.Task.Delay(100)
+                System.Threading.Tasks.Task.Delay(100).Wait()
                 System.Windows.Forms.Application.DoEvents()
             End While
 
@@ -88,7 +88,7 @@ Namespace Splynx.Tables
         Function SaveRecord(grCustomer As GECustomerEntity, bNewRecord As Boolean, oParams As RalleBex.GECustomerParams, ByRef _LogErrors As clsErrorLogging) As Boolean
             Dim task = StoreCustomer(grCustomer, oParams)
             While Not task.IsCompleted
-                System.Threading.Tasks.Task.Delay(100)
+                System.Threading.Tasks.Task.Delay(100).Wait()
                 System.Windows.Forms.Application.DoEvents()
             End While
 

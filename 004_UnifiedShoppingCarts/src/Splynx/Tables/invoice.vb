@@ -19,7 +19,7 @@ Namespace Splynx.Tables
             If IsNothing(_SPLynxConnection) Then Return Nothing
             Dim oTask As Task(Of List(Of InvoiceObject)) = GetAllInvoices(oCriteria)
             While Not oTask.IsCompleted
-                Task.Delay(100)
+                Task.Delay(100).Wait()
                 Application.DoEvents()
             End While
             If oTask.IsFaulted Then
@@ -40,7 +40,7 @@ Namespace Splynx.Tables
         Public Function SaveRecord(grInvoice As GESale, bNewRecord As Boolean, oParams As GESaleParams, ByRef _LogErrors As clsErrorLogging) As Boolean
             Dim sTask As Task(Of Boolean) = StoreInvoice(grInvoice, oParams)
             While Not sTask.IsCompleted
-                Task.Delay(100)
+                Task.Delay(100).Wait()
                 Application.DoEvents()
             End While
             If sTask.IsFaulted Then

@@ -20,7 +20,7 @@ Namespace Splynx.Tables
             If IsNothing(_SPLynxConnection) Then Return Nothing
             Dim oTask As Task(Of List(Of PaymentObject)) = GetAllPayments(oCriteria)
             While Not oTask.IsCompleted
-                Task.Delay(100)
+                Task.Delay(100).Wait()
                 Application.DoEvents()
             End While
             If oTask.IsFaulted Then
@@ -41,7 +41,7 @@ Namespace Splynx.Tables
         Public Function SaveRecord(grPayment As GEPayment, bNewRecord As Boolean, oParams As GEParams, ByRef _LogErrors As clsErrorLogging) As Boolean
             Dim sTask As Task(Of Boolean) = StorePayment(grPayment, oParams)
             While Not sTask.IsCompleted
-                Task.Delay(100)
+                Task.Delay(100).Wait()
                 Application.DoEvents()
             End While
             If sTask.IsFaulted Then

@@ -13,6 +13,7 @@ Imports System.Runtime.InteropServices
 <Assembly: AssemblyTrademark("")>
 
 <Assembly: ComVisible(False)>
+<Assembly: Runtime.CompilerServices.InternalsVisibleTo("Valralia.Tests")>
 
 ' Version information for an assembly consists of the following four values:
 '      Major Version, Minor Version, Build Number, Revision

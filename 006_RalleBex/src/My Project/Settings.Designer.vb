@@ -47,7 +47,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8085/services/NetSuitePort_2023_2")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://webservices.netsuite.com/services/NetSuitePort_2023_2")>  _
         Public ReadOnly Property RalleBex_com_netsuite_webservices_NetSuiteService() As String
             Get
                 Return CType(Me("RalleBex_com_netsuite_webservices_NetSuiteService"),String)

@@ -54,16 +54,19 @@ Public Class WebHostTests
 
     <Fact>
     Public Sub MyobLiveItemIsWrittenAndReadBack()
-        ' The company file is opened through the AccountRight API's own root, as a run seeds it.
-        Dim sFile = "Shop" & Guid.NewGuid.ToString("N")
+        ' The company file is opened through the AccountRight API's own root, as a run seeds it; the
+        ' options keep its Id as the data file.
+        Dim sFileId As String
         Using wc As New Net.WebClient
             wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
-            wc.UploadString("http://localhost:8080/accountright", "{""Name"":""" & sFile & """,""Username"":""Administrator"",""Password"":""""}")
+            sFileId = Newtonsoft.Json.Linq.JObject.Parse(wc.UploadString("http://localhost:8080/accountright", "{""Name"":""Shop"",""Username"":""Administrator"",""Password"":""""}"))("Id").ToString
+            wc.Headers("x-myobapi-cftoken") = Convert.ToBase64String(Text.Encoding.UTF8.GetBytes("Administrator:"))
+            wc.UploadString("http://localhost:8080/accountright/" & sFileId & "/GeneralLedger/Account", "{""DisplayID"":""4-1000"",""Name"":""Sales""}")
         End Using
         Dim db As New clsMYOBBrivodex
-        Assert.True(db.NewConnect(New GEMYOBBrivodexParams With {.Server = "localhost", .brivodex_data_file = sFile, .Username = "Administrator", .Password = ""}))
+        Assert.True(db.NewConnect(New GEMYOBBrivodexParams With {.Server = "localhost", .brivodex_data_file = sFileId, .Username = "Administrator", .Password = ""}))
 
-        Dim clItem As New CYMELIA_Brivodex.Item With {._ConnectedDatabase = db, .ItemNumber = "SKU-1", .ItemName = "Blue widget", .Sell = "Y", .Inventory = "Y", .SellingPrice = "12.5"}
+        Dim clItem As New CYMELIA_Brivodex.Item With {._ConnectedDatabase = db, .ItemNumber = "SKU-1", .ItemName = "Blue widget", .IncomeAccount = "41000", .ExpenseAccount = "", .Sell = "Y", .Inventory = "Y", .SellingPrice = "12.5"}
         Assert.True(clItem.Store())
 
         Dim oMYOB As New MYOBBrivodex.GEBrivodexAccountingSystem With {._ConnectedDatabase = db}

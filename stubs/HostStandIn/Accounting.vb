@@ -108,6 +108,8 @@ Public Module Xero
         End If
         Dim saved As New List(Of JObject)
         For Each item In incoming.ToList()
+            ' Xero reads a null field as one not sent.
+            item.Descendants().OfType(Of JProperty)().Where(Function(p) p.Value.Type = JTokenType.Null).ToList().ForEach(Sub(p) p.Remove())
             Dim wantedId = If(id, Text(item(idField)))
             Dim rec = If(wantedId Is Nothing, Nothing, records.FirstOrDefault(Function(o) String.Equals(Text(o(idField)), wantedId, StringComparison.OrdinalIgnoreCase)))
             If rec Is Nothing AndAlso wantedId IsNot Nothing AndAlso id IsNot Nothing Then

@@ -11,8 +11,9 @@ Public Class WebHostTests
 
     <Fact>
     Public Sub NetSuiteCustomerIsSearchedAndSalesOrderAdded()
-        ' As the transfer run does: the data centre domain replaces the address before "netsuite.com/".
-        Dim ns As New clsUSNetsuiteService
+        ' The service URL as a run sets it (Mono reads My.Settings from the program's config only);
+        ' then, as the transfer run does, the data centre domain replaces what stands before "netsuite.com/".
+        Dim ns As New clsUSNetsuiteService With {.Url = "http://127.0.0.1:8085/netsuite.com/services/NetSuitePort_2023_2"}
         Dim urlParts() As String = Split(ns.Url, "netsuite.com/", -1, CompareMethod.Text)
         ns.Url = ns.getDataCenterUrls("TSTDRV1").dataCenterUrls.webservicesDomain & "/" & urlParts(1)
         ns.NetsuiteConnectionOptions = New RegOptions.clsApplicationOptions.AccountingOptions.AccountingOptionsNetsuiteConnection(

@@ -9,6 +9,16 @@ Imports RalleBex.Tables.NetsuiteTables
 ''' </summary>
 Public Class WebHostTests
 
+    ''' <summary>
+    ''' Under Mono the first SOAP client (System.Web.Services) swaps the process configuration for an
+    ''' empty web one, after which appSettings read Nothing; each test puts the test's App.config back.
+    ''' </summary>
+    Public Sub New()
+        Dim cm = GetType(System.Configuration.ConfigurationManager)
+        Dim clientConfig = cm.Assembly.GetType("System.Configuration.ClientConfigurationSystem")
+        If clientConfig IsNot Nothing Then cm.GetMethod("ChangeConfigurationSystem", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)?.Invoke(Nothing, {Activator.CreateInstance(clientConfig, True)})
+    End Sub
+
     <Fact>
     Public Sub NetSuiteCustomerIsSearchedAndSalesOrderAdded()
         ' The service URL as a run sets it (Mono reads My.Settings from the program's config only);

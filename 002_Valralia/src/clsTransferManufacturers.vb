@@ -41,7 +41,7 @@ Partial Public MustInherit Class clsTransferManufacturers
 
                 If bolGlobalCancel Then Exit Try
 
-                rstMYOBManufacturer = MYOBTable.GetRecords(RalleBex.Tables.CYMELIA.ListTypes.ItemManufacturers, CStr(ManufacturerID), "", False)
+                rstMYOBManufacturer = MYOBTable.GetRecords(RalleBex.Tables.CYMELIA.ListTypes.Item, CStr(ManufacturerID), "", False)
                 If rstMYOBManufacturer.EOF Then Exit Try
 
                 ManufacturerIDList = New ArrayList
@@ -62,7 +62,7 @@ Partial Public MustInherit Class clsTransferManufacturers
                     If bolGlobalCancel Then Exit Try
 
                     If ManufacturerIDList.IndexOf(rstMYOBManufacturer.Fields("CustomListID").Value.ToString.Trim) <= 0 Then
-                        If AddItem(rstMYOBManufacturer, MYSQLDB) Then
+                        If AddGenericItem(New RalleBex.Tables.GenericEntites.GEManufacturer With {.internalIdField = rstMYOBManufacturer.Fields("CustomListID").Value.ToString.Trim, .displayNameField = rstMYOBManufacturer.Fields("CustomListText").Value.ToString.Trim}) Then
                             Succeeded += 1
                         Else
                             Failed += 1

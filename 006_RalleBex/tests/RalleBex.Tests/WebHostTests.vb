@@ -10,8 +10,8 @@ Imports RalleBex.Tables.NetsuiteTables
 Public Class WebHostTests
 
     ''' <summary>
-    ''' Under Mono the first SOAP client (System.Web.Services) swaps the process configuration for an
-    ''' empty web one, after which appSettings read Nothing; each test puts the test's App.config back.
+    ''' Under Mono, in the test runner's AppDomain (not in the program's), the first SOAP client swaps the
+    ''' configuration for an empty web one and appSettings read Nothing; each test puts App.config back.
     ''' </summary>
     Public Sub New()
         Dim cm = GetType(System.Configuration.ConfigurationManager)

@@ -1,0 +1,53 @@
+Imports MySql.Data.MySqlClient
+Imports Newtonsoft.Json.Linq
+Imports RalleBex
+
+''' <summary>
+''' What the end of a run sends: the Slack message to the stand-in webhook (stubs/HostStandIn on 127.0.0.1:8085)
+''' and the log rows to the log database (stubs/mariadb: valralia_log, backend/backend on 127.0.0.1:3306).
+''' </summary>
+Public Class LoggingTests
+
+    <Fact>
+    Public Sub SlackMessageIsRecordedByTheWebhook()
+        ' A profile of its own, chosen as the main window does, whose logging options send to Slack.
+        Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
+        Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
+        RalleBex.ModTransfer.PROFILE = Valralia.sProfile
+        Dim sLogging As String = Valralia.sProfile & "Logging"
+        Dim sWebhook As String = "http://127.0.0.1:8085/slack/valralia-tests/" & Guid.NewGuid.ToString("N")
+        Valralia.clCommon.SetRegValue({sLogging}, "log_to_slack", True)
+        Valralia.clCommon.SetRegValue({sLogging, "Slack"}, "webhook_url", sWebhook)
+        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(Valralia.PROFILE_ID)
+
+        Assert.True(Valralia.SendSlackMessage("Run finished: 2 errors"))
+
+        Using oClient As New Net.WebClient
+            Dim aPosts As JArray = JArray.Parse(oClient.DownloadString(sWebhook))
+            Assert.Equal("<!channel> Run finished: 2 errors", aPosts.Single()("body")("text").ToString)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RunLogRowIsWrittenToTheLogDatabase()
+        Dim sID As String = Guid.NewGuid.ToString("N")
+        Dim cErrorLogging As New clsErrorLogging
+        cErrorLogging.AddNotice("Valralia", "Run Transfer", sID, "EndOfRun", "")
+        ' As the end of a run connects to the separate log database of the logging options.
+        Dim clDBMySQLLog As New Tables.clsMYSQL_NET
+        clDBMySQLLog.NewConnect(New GEMysqlParams With {.Server = "127.0.0.1", .Port = "3306", .Database = "valralia_log",
+                                                        .Username = "backend", .Password = "backend"})
+        Dim cLogTable As New Valralia.cbErrorLog("valralia_errorlog", "id", "valralia_errorlog") With {._ConnectedDatabase = clDBMySQLLog}
+
+        Assert.True(cLogTable.StoreLog(cErrorLogging.LogEntries))
+
+        Using oConnection As New MySqlConnection("Server=127.0.0.1;Port=3306;Database=valralia_log;Uid=backend;Pwd=backend;SslMode=None;")
+            oConnection.Open()
+            Using oCommand As New MySqlCommand("SELECT CONCAT(Severity, ' ', ModuleName, ' ', FunctionName, ' ', Message) FROM valralia_errorlog WHERE IDNumber = @id", oConnection)
+                oCommand.Parameters.AddWithValue("@id", sID)
+                Assert.Equal("4 Valralia Run Transfer EndOfRun", oCommand.ExecuteScalar())
+            End Using
+        End Using
+    End Sub
+
+End Class

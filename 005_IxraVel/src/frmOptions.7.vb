@@ -89,6 +89,8 @@ Partial Public Class frmOptions
             Dim StringList As String = ""
 
             For Each sProfile In sProfiles
+                ' Mono's registry hands key names back in lower case; the rest of the program spells them "ProfileN".
+                sProfile = Replace(sProfile, "Profile", "Profile", Compare:=CompareMethod.Text)
                 ' Builds "display,key;" pairs. The key name is shown when no Profile_Name is
                 ' saved.
                 StringList &= clCommon.GetReg("Profiles\" & sProfile, "Profile_Name", sProfile) & "," & sProfile & ";"

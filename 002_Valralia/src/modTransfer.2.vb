@@ -381,6 +381,7 @@ Partial Module modTransfer
                             MsgBox("Unable to connect to Netsuite")
                             bHasConnectionError = True
                         Else
+                            ConnectedAccountingSystem._ConnectedDatabase = NetsuiteDB
                             pwProgressWindow.ProcessName.Text = "Connecting To Netsuite...done"
                             pwProgressWindow.AccountingConnectionImage.Image = My.Resources.plugs_connected
                             Application.DoEvents()

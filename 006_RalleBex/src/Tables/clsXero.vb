@@ -40,7 +40,9 @@ Public Class clsXero
         Dim tries As Integer = 0
 doConnect:
         Try
-            _XeroConnection = New clsUSXeroService
+            _XeroConnection = New clsUSXeroService With {.XeroConnectionOptions = New RegOptions.clsApplicationOptions.AccountingOptions.AccountingOptionsXero(PROFILE, REGKEY_OPTIONS)}
+            _XeroConnection.XeroConnectionOptions.XeroConnection.client_id = ConnectionParams.client_id
+            _XeroConnection.XeroConnectionOptions.XeroConnection.client_secret = ConnectionParams.client_secret
             Dim connected As Boolean = _XeroConnection.Connect()
 
             Return connected

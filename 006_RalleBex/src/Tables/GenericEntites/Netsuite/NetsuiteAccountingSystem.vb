@@ -380,7 +380,7 @@ Partial Public Class NetsuiteAccountingSystem
         Throw New NotImplementedException()
     End Function
     Public Overrides Function getItemPhoto(ByRef clItem As GEItem) As Boolean
-        Throw New NotImplementedException()
+        Return True
     End Function
     Public Overrides Function getSalesperson(sSalesPersonID As String, clCustomerEntity As GECustomerEntity) As GEAccountingSystem.SalesPerson
         Throw New NotImplementedException()

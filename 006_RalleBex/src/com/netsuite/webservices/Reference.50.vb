@@ -2401,6 +2401,437 @@ Namespace com.netsuite.webservices
      System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:accounting_2023_2.lists.webservices.netsuite.com")>  _
     Partial Public Class InventoryItem
         Inherits Record
+        
+        Private purchaseTaxCodeField As RecordRef
+        Private salesTaxCodeField As RecordRef
+        Private incomeAccountField As RecordRef
+        Private itemIdField As String
+        Private displayNameField As String
+        Private vendorNameField As String
+        Private departmentField As RecordRef
+        Private classField As RecordRef
+        Private locationField As RecordRef
+        Private offerSupportField As Boolean
+        Private offerSupportFieldSpecified As Boolean
+        Private useBinsField As Boolean
+        Private useBinsFieldSpecified As Boolean
+        Private salesDescriptionField As String
+        Private weightField As Double
+        Private weightFieldSpecified As Boolean
+        Private weightUnitField As ItemWeightUnit
+        Private weightUnitFieldSpecified As Boolean
+        Private costField As Double
+        Private lastPurchasePriceField As Double
+        Private quantityReorderUnitsField As Double
+        Private preferredLocationField As RecordRef
+        Private trackLandedCostField As Boolean
+        Private trackLandedCostFieldSpecified As Boolean
+        Private supplyReplenishmentMethodField As RecordRef
+        Private pricesIncludeTaxField As Boolean
+        Private pricesIncludeTaxFieldSpecified As Boolean
+        Private pricingMatrixField As PricingMatrix
+        Private storeDisplayThumbnailField As RecordRef
+        Private storeDisplayImageField As RecordRef
+        Private storeDetailedDescriptionField As String
+        Private pageTitleField As String
+        Private metaTagHtmlField As String
+        Private searchKeywordsField As String
+        Private isOnlineField As Boolean
+        Private isOnlineFieldSpecified As Boolean
+        Private itemVendorListField As ItemVendorList
+        Private vendorField As RecordRef
+        Private binNumberListField As InventoryItemBinNumberList
+        Private customFieldListField() As CustomFieldRef
+        Private internalIdField As String
+        Private externalIdField As String
+        
+        Public Property purchaseTaxCode() As RecordRef
+            Get
+                Return Me.purchaseTaxCodeField
+            End Get
+            Set
+                Me.purchaseTaxCodeField = value
+            End Set
+        End Property
+        
+        Public Property salesTaxCode() As RecordRef
+            Get
+                Return Me.salesTaxCodeField
+            End Get
+            Set
+                Me.salesTaxCodeField = value
+            End Set
+        End Property
+        
+        Public Property incomeAccount() As RecordRef
+            Get
+                Return Me.incomeAccountField
+            End Get
+            Set
+                Me.incomeAccountField = value
+            End Set
+        End Property
+        
+        Public Property itemId() As String
+            Get
+                Return Me.itemIdField
+            End Get
+            Set
+                Me.itemIdField = value
+            End Set
+        End Property
+        
+        Public Property displayName() As String
+            Get
+                Return Me.displayNameField
+            End Get
+            Set
+                Me.displayNameField = value
+            End Set
+        End Property
+        
+        Public Property vendorName() As String
+            Get
+                Return Me.vendorNameField
+            End Get
+            Set
+                Me.vendorNameField = value
+            End Set
+        End Property
+        
+        Public Property department() As RecordRef
+            Get
+                Return Me.departmentField
+            End Get
+            Set
+                Me.departmentField = value
+            End Set
+        End Property
+        
+        Public Property [class]() As RecordRef
+            Get
+                Return Me.classField
+            End Get
+            Set
+                Me.classField = value
+            End Set
+        End Property
+        
+        Public Property location() As RecordRef
+            Get
+                Return Me.locationField
+            End Get
+            Set
+                Me.locationField = value
+            End Set
+        End Property
+        
+        Public Property offerSupport() As Boolean
+            Get
+                Return Me.offerSupportField
+            End Get
+            Set
+                Me.offerSupportField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property offerSupportSpecified() As Boolean
+            Get
+                Return Me.offerSupportFieldSpecified
+            End Get
+            Set
+                Me.offerSupportFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property useBins() As Boolean
+            Get
+                Return Me.useBinsField
+            End Get
+            Set
+                Me.useBinsField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property useBinsSpecified() As Boolean
+            Get
+                Return Me.useBinsFieldSpecified
+            End Get
+            Set
+                Me.useBinsFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property salesDescription() As String
+            Get
+                Return Me.salesDescriptionField
+            End Get
+            Set
+                Me.salesDescriptionField = value
+            End Set
+        End Property
+        
+        Public Property weight() As Double
+            Get
+                Return Me.weightField
+            End Get
+            Set
+                Me.weightField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property weightSpecified() As Boolean
+            Get
+                Return Me.weightFieldSpecified
+            End Get
+            Set
+                Me.weightFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property weightUnit() As ItemWeightUnit
+            Get
+                Return Me.weightUnitField
+            End Get
+            Set
+                Me.weightUnitField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property weightUnitSpecified() As Boolean
+            Get
+                Return Me.weightUnitFieldSpecified
+            End Get
+            Set
+                Me.weightUnitFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property cost() As Double
+            Get
+                Return Me.costField
+            End Get
+            Set
+                Me.costField = value
+            End Set
+        End Property
+        
+        Public Property lastPurchasePrice() As Double
+            Get
+                Return Me.lastPurchasePriceField
+            End Get
+            Set
+                Me.lastPurchasePriceField = value
+            End Set
+        End Property
+        
+        Public Property quantityReorderUnits() As Double
+            Get
+                Return Me.quantityReorderUnitsField
+            End Get
+            Set
+                Me.quantityReorderUnitsField = value
+            End Set
+        End Property
+        
+        Public Property preferredLocation() As RecordRef
+            Get
+                Return Me.preferredLocationField
+            End Get
+            Set
+                Me.preferredLocationField = value
+            End Set
+        End Property
+        
+        Public Property trackLandedCost() As Boolean
+            Get
+                Return Me.trackLandedCostField
+            End Get
+            Set
+                Me.trackLandedCostField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property trackLandedCostSpecified() As Boolean
+            Get
+                Return Me.trackLandedCostFieldSpecified
+            End Get
+            Set
+                Me.trackLandedCostFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property supplyReplenishmentMethod() As RecordRef
+            Get
+                Return Me.supplyReplenishmentMethodField
+            End Get
+            Set
+                Me.supplyReplenishmentMethodField = value
+            End Set
+        End Property
+        
+        Public Property pricesIncludeTax() As Boolean
+            Get
+                Return Me.pricesIncludeTaxField
+            End Get
+            Set
+                Me.pricesIncludeTaxField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property pricesIncludeTaxSpecified() As Boolean
+            Get
+                Return Me.pricesIncludeTaxFieldSpecified
+            End Get
+            Set
+                Me.pricesIncludeTaxFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property pricingMatrix() As PricingMatrix
+            Get
+                Return Me.pricingMatrixField
+            End Get
+            Set
+                Me.pricingMatrixField = value
+            End Set
+        End Property
+        
+        Public Property storeDisplayThumbnail() As RecordRef
+            Get
+                Return Me.storeDisplayThumbnailField
+            End Get
+            Set
+                Me.storeDisplayThumbnailField = value
+            End Set
+        End Property
+        
+        Public Property storeDisplayImage() As RecordRef
+            Get
+                Return Me.storeDisplayImageField
+            End Get
+            Set
+                Me.storeDisplayImageField = value
+            End Set
+        End Property
+        
+        Public Property storeDetailedDescription() As String
+            Get
+                Return Me.storeDetailedDescriptionField
+            End Get
+            Set
+                Me.storeDetailedDescriptionField = value
+            End Set
+        End Property
+        
+        Public Property pageTitle() As String
+            Get
+                Return Me.pageTitleField
+            End Get
+            Set
+                Me.pageTitleField = value
+            End Set
+        End Property
+        
+        Public Property metaTagHtml() As String
+            Get
+                Return Me.metaTagHtmlField
+            End Get
+            Set
+                Me.metaTagHtmlField = value
+            End Set
+        End Property
+        
+        Public Property searchKeywords() As String
+            Get
+                Return Me.searchKeywordsField
+            End Get
+            Set
+                Me.searchKeywordsField = value
+            End Set
+        End Property
+        
+        Public Property isOnline() As Boolean
+            Get
+                Return Me.isOnlineField
+            End Get
+            Set
+                Me.isOnlineField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property isOnlineSpecified() As Boolean
+            Get
+                Return Me.isOnlineFieldSpecified
+            End Get
+            Set
+                Me.isOnlineFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property itemVendorList() As ItemVendorList
+            Get
+                Return Me.itemVendorListField
+            End Get
+            Set
+                Me.itemVendorListField = value
+            End Set
+        End Property
+        
+        Public Property vendor() As RecordRef
+            Get
+                Return Me.vendorField
+            End Get
+            Set
+                Me.vendorField = value
+            End Set
+        End Property
+        
+        Public Property binNumberList() As InventoryItemBinNumberList
+            Get
+                Return Me.binNumberListField
+            End Get
+            Set
+                Me.binNumberListField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlArrayItemAttribute("customField", [Namespace]:="urn:core_2023_2.platform.webservices.netsuite.com", IsNullable:=false)>  _
+        Public Property customFieldList() As CustomFieldRef()
+            Get
+                Return Me.customFieldListField
+            End Get
+            Set
+                Me.customFieldListField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlAttributeAttribute()>  _
+        Public Property internalId() As String
+            Get
+                Return Me.internalIdField
+            End Get
+            Set
+                Me.internalIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlAttributeAttribute()>  _
+        Public Property externalId() As String
+            Get
+                Return Me.externalIdField
+            End Get
+            Set
+                Me.externalIdField = value
+            End Set
+        End Property
     End Class
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9032.0"),  _
@@ -2409,6 +2840,17 @@ Namespace com.netsuite.webservices
      System.ComponentModel.DesignerCategoryAttribute("code"),  _
      System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:accounting_2023_2.lists.webservices.netsuite.com")>  _
     Partial Public Class InventoryItemBinNumber
+        
+        Private binNumberField As RecordRef
+        
+        Public Property binNumber() As RecordRef
+            Get
+                Return Me.binNumberField
+            End Get
+            Set
+                Me.binNumberField = value
+            End Set
+        End Property
     End Class
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9032.0"),  _
@@ -2417,6 +2859,18 @@ Namespace com.netsuite.webservices
      System.ComponentModel.DesignerCategoryAttribute("code"),  _
      System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:accounting_2023_2.lists.webservices.netsuite.com")>  _
     Partial Public Class InventoryItemBinNumberList
+        
+        Private binNumberField() As InventoryItemBinNumber
+        
+        <System.Xml.Serialization.XmlElementAttribute("binNumber")>  _
+        Public Property binNumber() As InventoryItemBinNumber()
+            Get
+                Return Me.binNumberField
+            End Get
+            Set
+                Me.binNumberField = value
+            End Set
+        End Property
     End Class
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9032.0"),  _
@@ -2435,6 +2889,376 @@ Namespace com.netsuite.webservices
      System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:accounting_2023_2.lists.webservices.netsuite.com")>  _
     Partial Public Class NonInventoryResaleItem
         Inherits Record
+        
+        Private purchaseTaxCodeField As RecordRef
+        Private salesTaxCodeField As RecordRef
+        Private incomeAccountField As RecordRef
+        Private expenseAccountField As RecordRef
+        Private itemIdField As String
+        Private displayNameField As String
+        Private vendorNameField As String
+        Private departmentField As RecordRef
+        Private classField As RecordRef
+        Private locationField As RecordRef
+        Private offerSupportField As Boolean
+        Private offerSupportFieldSpecified As Boolean
+        Private salesDescriptionField As String
+        Private copyDescriptionField As Boolean
+        Private copyDescriptionFieldSpecified As Boolean
+        Private weightField As Double
+        Private weightFieldSpecified As Boolean
+        Private weightUnitField As ItemWeightUnit
+        Private weightUnitFieldSpecified As Boolean
+        Private costField As Double
+        Private pricesIncludeTaxField As Boolean
+        Private pricesIncludeTaxFieldSpecified As Boolean
+        Private pricingMatrixField As PricingMatrix
+        Private storeDisplayThumbnailField As RecordRef
+        Private storeDisplayImageField As RecordRef
+        Private storeDetailedDescriptionField As String
+        Private pageTitleField As String
+        Private metaTagHtmlField As String
+        Private searchKeywordsField As String
+        Private isOnlineField As Boolean
+        Private isOnlineFieldSpecified As Boolean
+        Private itemVendorListField As ItemVendorList
+        Private vendorField As RecordRef
+        Private customFieldListField() As CustomFieldRef
+        Private internalIdField As String
+        Private externalIdField As String
+        
+        Public Property purchaseTaxCode() As RecordRef
+            Get
+                Return Me.purchaseTaxCodeField
+            End Get
+            Set
+                Me.purchaseTaxCodeField = value
+            End Set
+        End Property
+        
+        Public Property salesTaxCode() As RecordRef
+            Get
+                Return Me.salesTaxCodeField
+            End Get
+            Set
+                Me.salesTaxCodeField = value
+            End Set
+        End Property
+        
+        Public Property incomeAccount() As RecordRef
+            Get
+                Return Me.incomeAccountField
+            End Get
+            Set
+                Me.incomeAccountField = value
+            End Set
+        End Property
+        
+        Public Property expenseAccount() As RecordRef
+            Get
+                Return Me.expenseAccountField
+            End Get
+            Set
+                Me.expenseAccountField = value
+            End Set
+        End Property
+        
+        Public Property itemId() As String
+            Get
+                Return Me.itemIdField
+            End Get
+            Set
+                Me.itemIdField = value
+            End Set
+        End Property
+        
+        Public Property displayName() As String
+            Get
+                Return Me.displayNameField
+            End Get
+            Set
+                Me.displayNameField = value
+            End Set
+        End Property
+        
+        Public Property vendorName() As String
+            Get
+                Return Me.vendorNameField
+            End Get
+            Set
+                Me.vendorNameField = value
+            End Set
+        End Property
+        
+        Public Property department() As RecordRef
+            Get
+                Return Me.departmentField
+            End Get
+            Set
+                Me.departmentField = value
+            End Set
+        End Property
+        
+        Public Property [class]() As RecordRef
+            Get
+                Return Me.classField
+            End Get
+            Set
+                Me.classField = value
+            End Set
+        End Property
+        
+        Public Property location() As RecordRef
+            Get
+                Return Me.locationField
+            End Get
+            Set
+                Me.locationField = value
+            End Set
+        End Property
+        
+        Public Property offerSupport() As Boolean
+            Get
+                Return Me.offerSupportField
+            End Get
+            Set
+                Me.offerSupportField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property offerSupportSpecified() As Boolean
+            Get
+                Return Me.offerSupportFieldSpecified
+            End Get
+            Set
+                Me.offerSupportFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property salesDescription() As String
+            Get
+                Return Me.salesDescriptionField
+            End Get
+            Set
+                Me.salesDescriptionField = value
+            End Set
+        End Property
+        
+        Public Property copyDescription() As Boolean
+            Get
+                Return Me.copyDescriptionField
+            End Get
+            Set
+                Me.copyDescriptionField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property copyDescriptionSpecified() As Boolean
+            Get
+                Return Me.copyDescriptionFieldSpecified
+            End Get
+            Set
+                Me.copyDescriptionFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property weight() As Double
+            Get
+                Return Me.weightField
+            End Get
+            Set
+                Me.weightField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property weightSpecified() As Boolean
+            Get
+                Return Me.weightFieldSpecified
+            End Get
+            Set
+                Me.weightFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property weightUnit() As ItemWeightUnit
+            Get
+                Return Me.weightUnitField
+            End Get
+            Set
+                Me.weightUnitField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property weightUnitSpecified() As Boolean
+            Get
+                Return Me.weightUnitFieldSpecified
+            End Get
+            Set
+                Me.weightUnitFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property cost() As Double
+            Get
+                Return Me.costField
+            End Get
+            Set
+                Me.costField = value
+            End Set
+        End Property
+        
+        Public Property pricesIncludeTax() As Boolean
+            Get
+                Return Me.pricesIncludeTaxField
+            End Get
+            Set
+                Me.pricesIncludeTaxField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property pricesIncludeTaxSpecified() As Boolean
+            Get
+                Return Me.pricesIncludeTaxFieldSpecified
+            End Get
+            Set
+                Me.pricesIncludeTaxFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property pricingMatrix() As PricingMatrix
+            Get
+                Return Me.pricingMatrixField
+            End Get
+            Set
+                Me.pricingMatrixField = value
+            End Set
+        End Property
+        
+        Public Property storeDisplayThumbnail() As RecordRef
+            Get
+                Return Me.storeDisplayThumbnailField
+            End Get
+            Set
+                Me.storeDisplayThumbnailField = value
+            End Set
+        End Property
+        
+        Public Property storeDisplayImage() As RecordRef
+            Get
+                Return Me.storeDisplayImageField
+            End Get
+            Set
+                Me.storeDisplayImageField = value
+            End Set
+        End Property
+        
+        Public Property storeDetailedDescription() As String
+            Get
+                Return Me.storeDetailedDescriptionField
+            End Get
+            Set
+                Me.storeDetailedDescriptionField = value
+            End Set
+        End Property
+        
+        Public Property pageTitle() As String
+            Get
+                Return Me.pageTitleField
+            End Get
+            Set
+                Me.pageTitleField = value
+            End Set
+        End Property
+        
+        Public Property metaTagHtml() As String
+            Get
+                Return Me.metaTagHtmlField
+            End Get
+            Set
+                Me.metaTagHtmlField = value
+            End Set
+        End Property
+        
+        Public Property searchKeywords() As String
+            Get
+                Return Me.searchKeywordsField
+            End Get
+            Set
+                Me.searchKeywordsField = value
+            End Set
+        End Property
+        
+        Public Property isOnline() As Boolean
+            Get
+                Return Me.isOnlineField
+            End Get
+            Set
+                Me.isOnlineField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property isOnlineSpecified() As Boolean
+            Get
+                Return Me.isOnlineFieldSpecified
+            End Get
+            Set
+                Me.isOnlineFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property itemVendorList() As ItemVendorList
+            Get
+                Return Me.itemVendorListField
+            End Get
+            Set
+                Me.itemVendorListField = value
+            End Set
+        End Property
+        
+        Public Property vendor() As RecordRef
+            Get
+                Return Me.vendorField
+            End Get
+            Set
+                Me.vendorField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlArrayItemAttribute("customField", [Namespace]:="urn:core_2023_2.platform.webservices.netsuite.com", IsNullable:=false)>  _
+        Public Property customFieldList() As CustomFieldRef()
+            Get
+                Return Me.customFieldListField
+            End Get
+            Set
+                Me.customFieldListField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlAttributeAttribute()>  _
+        Public Property internalId() As String
+            Get
+                Return Me.internalIdField
+            End Get
+            Set
+                Me.internalIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlAttributeAttribute()>  _
+        Public Property externalId() As String
+            Get
+                Return Me.externalIdField
+            End Get
+            Set
+                Me.externalIdField = value
+            End Set
+        End Property
     End Class
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9032.0"),  _
@@ -2444,6 +3268,295 @@ Namespace com.netsuite.webservices
      System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:accounting_2023_2.lists.webservices.netsuite.com")>  _
     Partial Public Class NonInventorySaleItem
         Inherits Record
+        
+        Private salesTaxCodeField As RecordRef
+        Private incomeAccountField As RecordRef
+        Private itemIdField As String
+        Private displayNameField As String
+        Private departmentField As RecordRef
+        Private classField As RecordRef
+        Private locationField As RecordRef
+        Private offerSupportField As Boolean
+        Private offerSupportFieldSpecified As Boolean
+        Private salesDescriptionField As String
+        Private weightField As Double
+        Private weightFieldSpecified As Boolean
+        Private weightUnitField As ItemWeightUnit
+        Private weightUnitFieldSpecified As Boolean
+        Private pricesIncludeTaxField As Boolean
+        Private pricesIncludeTaxFieldSpecified As Boolean
+        Private pricingMatrixField As PricingMatrix
+        Private storeDisplayThumbnailField As RecordRef
+        Private storeDisplayImageField As RecordRef
+        Private storeDetailedDescriptionField As String
+        Private pageTitleField As String
+        Private metaTagHtmlField As String
+        Private searchKeywordsField As String
+        Private isOnlineField As Boolean
+        Private isOnlineFieldSpecified As Boolean
+        Private customFieldListField() As CustomFieldRef
+        Private internalIdField As String
+        Private externalIdField As String
+        
+        Public Property salesTaxCode() As RecordRef
+            Get
+                Return Me.salesTaxCodeField
+            End Get
+            Set
+                Me.salesTaxCodeField = value
+            End Set
+        End Property
+        
+        Public Property incomeAccount() As RecordRef
+            Get
+                Return Me.incomeAccountField
+            End Get
+            Set
+                Me.incomeAccountField = value
+            End Set
+        End Property
+        
+        Public Property itemId() As String
+            Get
+                Return Me.itemIdField
+            End Get
+            Set
+                Me.itemIdField = value
+            End Set
+        End Property
+        
+        Public Property displayName() As String
+            Get
+                Return Me.displayNameField
+            End Get
+            Set
+                Me.displayNameField = value
+            End Set
+        End Property
+        
+        Public Property department() As RecordRef
+            Get
+                Return Me.departmentField
+            End Get
+            Set
+                Me.departmentField = value
+            End Set
+        End Property
+        
+        Public Property [class]() As RecordRef
+            Get
+                Return Me.classField
+            End Get
+            Set
+                Me.classField = value
+            End Set
+        End Property
+        
+        Public Property location() As RecordRef
+            Get
+                Return Me.locationField
+            End Get
+            Set
+                Me.locationField = value
+            End Set
+        End Property
+        
+        Public Property offerSupport() As Boolean
+            Get
+                Return Me.offerSupportField
+            End Get
+            Set
+                Me.offerSupportField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property offerSupportSpecified() As Boolean
+            Get
+                Return Me.offerSupportFieldSpecified
+            End Get
+            Set
+                Me.offerSupportFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property salesDescription() As String
+            Get
+                Return Me.salesDescriptionField
+            End Get
+            Set
+                Me.salesDescriptionField = value
+            End Set
+        End Property
+        
+        Public Property weight() As Double
+            Get
+                Return Me.weightField
+            End Get
+            Set
+                Me.weightField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property weightSpecified() As Boolean
+            Get
+                Return Me.weightFieldSpecified
+            End Get
+            Set
+                Me.weightFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property weightUnit() As ItemWeightUnit
+            Get
+                Return Me.weightUnitField
+            End Get
+            Set
+                Me.weightUnitField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property weightUnitSpecified() As Boolean
+            Get
+                Return Me.weightUnitFieldSpecified
+            End Get
+            Set
+                Me.weightUnitFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property pricesIncludeTax() As Boolean
+            Get
+                Return Me.pricesIncludeTaxField
+            End Get
+            Set
+                Me.pricesIncludeTaxField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property pricesIncludeTaxSpecified() As Boolean
+            Get
+                Return Me.pricesIncludeTaxFieldSpecified
+            End Get
+            Set
+                Me.pricesIncludeTaxFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property pricingMatrix() As PricingMatrix
+            Get
+                Return Me.pricingMatrixField
+            End Get
+            Set
+                Me.pricingMatrixField = value
+            End Set
+        End Property
+        
+        Public Property storeDisplayThumbnail() As RecordRef
+            Get
+                Return Me.storeDisplayThumbnailField
+            End Get
+            Set
+                Me.storeDisplayThumbnailField = value
+            End Set
+        End Property
+        
+        Public Property storeDisplayImage() As RecordRef
+            Get
+                Return Me.storeDisplayImageField
+            End Get
+            Set
+                Me.storeDisplayImageField = value
+            End Set
+        End Property
+        
+        Public Property storeDetailedDescription() As String
+            Get
+                Return Me.storeDetailedDescriptionField
+            End Get
+            Set
+                Me.storeDetailedDescriptionField = value
+            End Set
+        End Property
+        
+        Public Property pageTitle() As String
+            Get
+                Return Me.pageTitleField
+            End Get
+            Set
+                Me.pageTitleField = value
+            End Set
+        End Property
+        
+        Public Property metaTagHtml() As String
+            Get
+                Return Me.metaTagHtmlField
+            End Get
+            Set
+                Me.metaTagHtmlField = value
+            End Set
+        End Property
+        
+        Public Property searchKeywords() As String
+            Get
+                Return Me.searchKeywordsField
+            End Get
+            Set
+                Me.searchKeywordsField = value
+            End Set
+        End Property
+        
+        Public Property isOnline() As Boolean
+            Get
+                Return Me.isOnlineField
+            End Get
+            Set
+                Me.isOnlineField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property isOnlineSpecified() As Boolean
+            Get
+                Return Me.isOnlineFieldSpecified
+            End Get
+            Set
+                Me.isOnlineFieldSpecified = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlArrayItemAttribute("customField", [Namespace]:="urn:core_2023_2.platform.webservices.netsuite.com", IsNullable:=false)>  _
+        Public Property customFieldList() As CustomFieldRef()
+            Get
+                Return Me.customFieldListField
+            End Get
+            Set
+                Me.customFieldListField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlAttributeAttribute()>  _
+        Public Property internalId() As String
+            Get
+                Return Me.internalIdField
+            End Get
+            Set
+                Me.internalIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlAttributeAttribute()>  _
+        Public Property externalId() As String
+            Get
+                Return Me.externalIdField
+            End Get
+            Set
+                Me.externalIdField = value
+            End Set
+        End Property
     End Class
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9032.0"),  _
@@ -2463,7 +3576,406 @@ Namespace com.netsuite.webservices
     Partial Public Class SerializedInventoryItem
         Inherits Record
         
+        Private purchaseTaxCodeField As RecordRef
+        Private salesTaxCodeField As RecordRef
+        Private incomeAccountField As RecordRef
+        Private itemIdField As String
+        Private displayNameField As String
+        Private vendorNameField As String
+        Private departmentField As RecordRef
+        Private classField As RecordRef
+        Private locationField As RecordRef
+        Private offerSupportField As Boolean
+        Private offerSupportFieldSpecified As Boolean
+        Private useBinsField As Boolean
+        Private useBinsFieldSpecified As Boolean
+        Private salesDescriptionField As String
+        Private weightField As Double
+        Private weightFieldSpecified As Boolean
+        Private weightUnitField As ItemWeightUnit
+        Private weightUnitFieldSpecified As Boolean
+        Private costField As Double
+        Private lastPurchasePriceField As Double
+        Private quantityReorderUnitsField As Double
+        Private preferredLocationField As RecordRef
+        Private trackLandedCostField As Boolean
+        Private trackLandedCostFieldSpecified As Boolean
+        Private supplyReplenishmentMethodField As RecordRef
+        Private pricesIncludeTaxField As Boolean
+        Private pricesIncludeTaxFieldSpecified As Boolean
+        Private pricingMatrixField As PricingMatrix
+        Private storeDisplayThumbnailField As RecordRef
+        Private storeDisplayImageField As RecordRef
+        Private storeDetailedDescriptionField As String
+        Private pageTitleField As String
+        Private metaTagHtmlField As String
+        Private searchKeywordsField As String
+        Private isOnlineField As Boolean
+        Private isOnlineFieldSpecified As Boolean
+        Private itemVendorListField As ItemVendorList
+        Private vendorField As RecordRef
+        Private binNumberListField As InventoryItemBinNumberList
+        Private internalIdField As String
+        Private externalIdField As String
         Private customFieldListField() As CustomFieldRef
+        
+        Public Property purchaseTaxCode() As RecordRef
+            Get
+                Return Me.purchaseTaxCodeField
+            End Get
+            Set
+                Me.purchaseTaxCodeField = value
+            End Set
+        End Property
+        
+        Public Property salesTaxCode() As RecordRef
+            Get
+                Return Me.salesTaxCodeField
+            End Get
+            Set
+                Me.salesTaxCodeField = value
+            End Set
+        End Property
+        
+        Public Property incomeAccount() As RecordRef
+            Get
+                Return Me.incomeAccountField
+            End Get
+            Set
+                Me.incomeAccountField = value
+            End Set
+        End Property
+        
+        Public Property itemId() As String
+            Get
+                Return Me.itemIdField
+            End Get
+            Set
+                Me.itemIdField = value
+            End Set
+        End Property
+        
+        Public Property displayName() As String
+            Get
+                Return Me.displayNameField
+            End Get
+            Set
+                Me.displayNameField = value
+            End Set
+        End Property
+        
+        Public Property vendorName() As String
+            Get
+                Return Me.vendorNameField
+            End Get
+            Set
+                Me.vendorNameField = value
+            End Set
+        End Property
+        
+        Public Property department() As RecordRef
+            Get
+                Return Me.departmentField
+            End Get
+            Set
+                Me.departmentField = value
+            End Set
+        End Property
+        
+        Public Property [class]() As RecordRef
+            Get
+                Return Me.classField
+            End Get
+            Set
+                Me.classField = value
+            End Set
+        End Property
+        
+        Public Property location() As RecordRef
+            Get
+                Return Me.locationField
+            End Get
+            Set
+                Me.locationField = value
+            End Set
+        End Property
+        
+        Public Property offerSupport() As Boolean
+            Get
+                Return Me.offerSupportField
+            End Get
+            Set
+                Me.offerSupportField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property offerSupportSpecified() As Boolean
+            Get
+                Return Me.offerSupportFieldSpecified
+            End Get
+            Set
+                Me.offerSupportFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property useBins() As Boolean
+            Get
+                Return Me.useBinsField
+            End Get
+            Set
+                Me.useBinsField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property useBinsSpecified() As Boolean
+            Get
+                Return Me.useBinsFieldSpecified
+            End Get
+            Set
+                Me.useBinsFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property salesDescription() As String
+            Get
+                Return Me.salesDescriptionField
+            End Get
+            Set
+                Me.salesDescriptionField = value
+            End Set
+        End Property
+        
+        Public Property weight() As Double
+            Get
+                Return Me.weightField
+            End Get
+            Set
+                Me.weightField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property weightSpecified() As Boolean
+            Get
+                Return Me.weightFieldSpecified
+            End Get
+            Set
+                Me.weightFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property weightUnit() As ItemWeightUnit
+            Get
+                Return Me.weightUnitField
+            End Get
+            Set
+                Me.weightUnitField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property weightUnitSpecified() As Boolean
+            Get
+                Return Me.weightUnitFieldSpecified
+            End Get
+            Set
+                Me.weightUnitFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property cost() As Double
+            Get
+                Return Me.costField
+            End Get
+            Set
+                Me.costField = value
+            End Set
+        End Property
+        
+        Public Property lastPurchasePrice() As Double
+            Get
+                Return Me.lastPurchasePriceField
+            End Get
+            Set
+                Me.lastPurchasePriceField = value
+            End Set
+        End Property
+        
+        Public Property quantityReorderUnits() As Double
+            Get
+                Return Me.quantityReorderUnitsField
+            End Get
+            Set
+                Me.quantityReorderUnitsField = value
+            End Set
+        End Property
+        
+        Public Property preferredLocation() As RecordRef
+            Get
+                Return Me.preferredLocationField
+            End Get
+            Set
+                Me.preferredLocationField = value
+            End Set
+        End Property
+        
+        Public Property trackLandedCost() As Boolean
+            Get
+                Return Me.trackLandedCostField
+            End Get
+            Set
+                Me.trackLandedCostField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property trackLandedCostSpecified() As Boolean
+            Get
+                Return Me.trackLandedCostFieldSpecified
+            End Get
+            Set
+                Me.trackLandedCostFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property supplyReplenishmentMethod() As RecordRef
+            Get
+                Return Me.supplyReplenishmentMethodField
+            End Get
+            Set
+                Me.supplyReplenishmentMethodField = value
+            End Set
+        End Property
+        
+        Public Property pricesIncludeTax() As Boolean
+            Get
+                Return Me.pricesIncludeTaxField
+            End Get
+            Set
+                Me.pricesIncludeTaxField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property pricesIncludeTaxSpecified() As Boolean
+            Get
+                Return Me.pricesIncludeTaxFieldSpecified
+            End Get
+            Set
+                Me.pricesIncludeTaxFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property pricingMatrix() As PricingMatrix
+            Get
+                Return Me.pricingMatrixField
+            End Get
+            Set
+                Me.pricingMatrixField = value
+            End Set
+        End Property
+        
+        Public Property storeDisplayThumbnail() As RecordRef
+            Get
+                Return Me.storeDisplayThumbnailField
+            End Get
+            Set
+                Me.storeDisplayThumbnailField = value
+            End Set
+        End Property
+        
+        Public Property storeDisplayImage() As RecordRef
+            Get
+                Return Me.storeDisplayImageField
+            End Get
+            Set
+                Me.storeDisplayImageField = value
+            End Set
+        End Property
+        
+        Public Property storeDetailedDescription() As String
+            Get
+                Return Me.storeDetailedDescriptionField
+            End Get
+            Set
+                Me.storeDetailedDescriptionField = value
+            End Set
+        End Property
+        
+        Public Property pageTitle() As String
+            Get
+                Return Me.pageTitleField
+            End Get
+            Set
+                Me.pageTitleField = value
+            End Set
+        End Property
+        
+        Public Property metaTagHtml() As String
+            Get
+                Return Me.metaTagHtmlField
+            End Get
+            Set
+                Me.metaTagHtmlField = value
+            End Set
+        End Property
+        
+        Public Property searchKeywords() As String
+            Get
+                Return Me.searchKeywordsField
+            End Get
+            Set
+                Me.searchKeywordsField = value
+            End Set
+        End Property
+        
+        Public Property isOnline() As Boolean
+            Get
+                Return Me.isOnlineField
+            End Get
+            Set
+                Me.isOnlineField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property isOnlineSpecified() As Boolean
+            Get
+                Return Me.isOnlineFieldSpecified
+            End Get
+            Set
+                Me.isOnlineFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property itemVendorList() As ItemVendorList
+            Get
+                Return Me.itemVendorListField
+            End Get
+            Set
+                Me.itemVendorListField = value
+            End Set
+        End Property
+        
+        Public Property vendor() As RecordRef
+            Get
+                Return Me.vendorField
+            End Get
+            Set
+                Me.vendorField = value
+            End Set
+        End Property
+        
+        Public Property binNumberList() As InventoryItemBinNumberList
+            Get
+                Return Me.binNumberListField
+            End Get
+            Set
+                Me.binNumberListField = value
+            End Set
+        End Property
         
         <System.Xml.Serialization.XmlArrayItemAttribute("customField", [Namespace]:="urn:core_2023_2.platform.webservices.netsuite.com", IsNullable:=false)>  _
         Public Property customFieldList() As CustomFieldRef()
@@ -2472,6 +3984,26 @@ Namespace com.netsuite.webservices
             End Get
             Set
                 Me.customFieldListField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlAttributeAttribute()>  _
+        Public Property internalId() As String
+            Get
+                Return Me.internalIdField
+            End Get
+            Set
+                Me.internalIdField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlAttributeAttribute()>  _
+        Public Property externalId() As String
+            Get
+                Return Me.externalIdField
+            End Get
+            Set
+                Me.externalIdField = value
             End Set
         End Property
     End Class
@@ -4634,7 +6166,7 @@ Namespace com.netsuite.webservices
     Partial Public Class CheckItem
         
         Private accountField As RecordRef
-        Private descriptionSpecifiedField As Boolean
+        Private descriptionFieldSpecified As Boolean
         
         Public Property account() As RecordRef
             Get
@@ -4648,10 +6180,10 @@ Namespace com.netsuite.webservices
         <System.Xml.Serialization.XmlIgnoreAttribute()>  _
         Public Property descriptionSpecified() As Boolean
             Get
-                Return Me.descriptionSpecifiedField
+                Return Me.descriptionFieldSpecified
             End Get
             Set
-                Me.descriptionSpecifiedField = value
+                Me.descriptionFieldSpecified = value
             End Set
         End Property
     End Class

@@ -160,6 +160,8 @@ Public Module NetSuite
     ''' <summary>RecordRef-style type name of a record: customer, salesOrder, inventoryItem.</summary>
     Private Function TypeKey(rec As XElement) As String
         Dim local = TypeOf_(rec).LocalName
+        ' RecordType spells the non-inventory items noninventoryResaleItem, noninventorySaleItem, ...
+        If local.StartsWith("NonInventory") Then Return "noninventory" & local.Substring(12)
         Return Char.ToLowerInvariant(local(0)) & local.Substring(1)
     End Function
 

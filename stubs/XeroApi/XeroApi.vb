@@ -19,7 +19,7 @@ End Namespace
 
 Public Class XeroApiPrivateSession
     ' The API address is a setting (appSettings "XeroApiUrl"); by default the local host stand-in.
-    Private Shared ReadOnly ApiUrl As String = If(Global.System.Configuration.ConfigurationManager.AppSettings("XeroApiUrl"), "http://127.0.0.1:8085/xero/api.xro/2.0/")
+    Private Shared ReadOnly ApiUrl As String = If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("XeroApiUrl")?.Value, "http://127.0.0.1:8085/xero/api.xro/2.0/")
     Private ReadOnly _UserAgent As String
     Private ReadOnly _ConsumerKey As String
     Private ReadOnly _Certificate As X509Certificate2

@@ -38,7 +38,7 @@ Namespace Services
         End Sub
 
         Public Function GetTokens(code As String) As OAuthTokens
-            Dim tokenUrl As String = ConfigurationManager.AppSettings("MYOB.OAuthTokenUrl")
+            Dim tokenUrl As String = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None).AppSettings.Settings("MYOB.OAuthTokenUrl")?.Value
             If String.IsNullOrEmpty(tokenUrl) Then tokenUrl = Environment.GetEnvironmentVariable("MYOB_OAUTH_TOKEN_URL")
             If String.IsNullOrEmpty(tokenUrl) Then
                 Throw New ApiOperationException("No sign-in server is set: give MYOB.OAuthTokenUrl in appSettings or MYOB_OAUTH_TOKEN_URL.")

@@ -2832,6 +2832,121 @@ Namespace com.netsuite.webservices
                 Me.externalIdField = value
             End Set
         End Property
+        Private storeDisplayNameField As String
+        Private storeDescriptionField As String
+        Private lastModifiedDateField As Date
+        Private lastModifiedDateFieldSpecified As Boolean
+        Private minimumQuantityField As Long
+        Private minimumQuantityFieldSpecified As Boolean
+        Private isSpecialOrderItemField As Boolean
+        Private isSpecialOrderItemFieldSpecified As Boolean
+        Private isDropShipItemField As Boolean
+        Private isDropShipItemFieldSpecified As Boolean
+        Private quantityPricingScheduleField As RecordRef
+        
+        Public Property storeDisplayName() As String
+            Get
+                Return Me.storeDisplayNameField
+            End Get
+            Set
+                Me.storeDisplayNameField = value
+            End Set
+        End Property
+        
+        Public Property storeDescription() As String
+            Get
+                Return Me.storeDescriptionField
+            End Get
+            Set
+                Me.storeDescriptionField = value
+            End Set
+        End Property
+        
+        Public Property lastModifiedDate() As Date
+            Get
+                Return Me.lastModifiedDateField
+            End Get
+            Set
+                Me.lastModifiedDateField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property lastModifiedDateSpecified() As Boolean
+            Get
+                Return Me.lastModifiedDateFieldSpecified
+            End Get
+            Set
+                Me.lastModifiedDateFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property minimumQuantity() As Long
+            Get
+                Return Me.minimumQuantityField
+            End Get
+            Set
+                Me.minimumQuantityField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property minimumQuantitySpecified() As Boolean
+            Get
+                Return Me.minimumQuantityFieldSpecified
+            End Get
+            Set
+                Me.minimumQuantityFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property isSpecialOrderItem() As Boolean
+            Get
+                Return Me.isSpecialOrderItemField
+            End Get
+            Set
+                Me.isSpecialOrderItemField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property isSpecialOrderItemSpecified() As Boolean
+            Get
+                Return Me.isSpecialOrderItemFieldSpecified
+            End Get
+            Set
+                Me.isSpecialOrderItemFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property isDropShipItem() As Boolean
+            Get
+                Return Me.isDropShipItemField
+            End Get
+            Set
+                Me.isDropShipItemField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property isDropShipItemSpecified() As Boolean
+            Get
+                Return Me.isDropShipItemFieldSpecified
+            End Get
+            Set
+                Me.isDropShipItemFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property quantityPricingSchedule() As RecordRef
+            Get
+                Return Me.quantityPricingScheduleField
+            End Get
+            Set
+                Me.quantityPricingScheduleField = value
+            End Set
+        End Property
+        
     End Class
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9032.0"),  _
@@ -3259,6 +3374,121 @@ Namespace com.netsuite.webservices
                 Me.externalIdField = value
             End Set
         End Property
+        Private storeDisplayNameField As String
+        Private storeDescriptionField As String
+        Private lastModifiedDateField As Date
+        Private lastModifiedDateFieldSpecified As Boolean
+        Private minimumQuantityField As Long
+        Private minimumQuantityFieldSpecified As Boolean
+        Private isSpecialOrderItemField As Boolean
+        Private isSpecialOrderItemFieldSpecified As Boolean
+        Private isDropShipItemField As Boolean
+        Private isDropShipItemFieldSpecified As Boolean
+        Private quantityPricingScheduleField As RecordRef
+        
+        Public Property storeDisplayName() As String
+            Get
+                Return Me.storeDisplayNameField
+            End Get
+            Set
+                Me.storeDisplayNameField = value
+            End Set
+        End Property
+        
+        Public Property storeDescription() As String
+            Get
+                Return Me.storeDescriptionField
+            End Get
+            Set
+                Me.storeDescriptionField = value
+            End Set
+        End Property
+        
+        Public Property lastModifiedDate() As Date
+            Get
+                Return Me.lastModifiedDateField
+            End Get
+            Set
+                Me.lastModifiedDateField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property lastModifiedDateSpecified() As Boolean
+            Get
+                Return Me.lastModifiedDateFieldSpecified
+            End Get
+            Set
+                Me.lastModifiedDateFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property minimumQuantity() As Long
+            Get
+                Return Me.minimumQuantityField
+            End Get
+            Set
+                Me.minimumQuantityField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property minimumQuantitySpecified() As Boolean
+            Get
+                Return Me.minimumQuantityFieldSpecified
+            End Get
+            Set
+                Me.minimumQuantityFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property isSpecialOrderItem() As Boolean
+            Get
+                Return Me.isSpecialOrderItemField
+            End Get
+            Set
+                Me.isSpecialOrderItemField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property isSpecialOrderItemSpecified() As Boolean
+            Get
+                Return Me.isSpecialOrderItemFieldSpecified
+            End Get
+            Set
+                Me.isSpecialOrderItemFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property isDropShipItem() As Boolean
+            Get
+                Return Me.isDropShipItemField
+            End Get
+            Set
+                Me.isDropShipItemField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property isDropShipItemSpecified() As Boolean
+            Get
+                Return Me.isDropShipItemFieldSpecified
+            End Get
+            Set
+                Me.isDropShipItemFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property quantityPricingSchedule() As RecordRef
+            Get
+                Return Me.quantityPricingScheduleField
+            End Get
+            Set
+                Me.quantityPricingScheduleField = value
+            End Set
+        End Property
+        
     End Class
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9032.0"),  _
@@ -3557,6 +3787,121 @@ Namespace com.netsuite.webservices
                 Me.externalIdField = value
             End Set
         End Property
+        Private storeDisplayNameField As String
+        Private storeDescriptionField As String
+        Private lastModifiedDateField As Date
+        Private lastModifiedDateFieldSpecified As Boolean
+        Private minimumQuantityField As Long
+        Private minimumQuantityFieldSpecified As Boolean
+        Private isSpecialOrderItemField As Boolean
+        Private isSpecialOrderItemFieldSpecified As Boolean
+        Private isDropShipItemField As Boolean
+        Private isDropShipItemFieldSpecified As Boolean
+        Private quantityPricingScheduleField As RecordRef
+        
+        Public Property storeDisplayName() As String
+            Get
+                Return Me.storeDisplayNameField
+            End Get
+            Set
+                Me.storeDisplayNameField = value
+            End Set
+        End Property
+        
+        Public Property storeDescription() As String
+            Get
+                Return Me.storeDescriptionField
+            End Get
+            Set
+                Me.storeDescriptionField = value
+            End Set
+        End Property
+        
+        Public Property lastModifiedDate() As Date
+            Get
+                Return Me.lastModifiedDateField
+            End Get
+            Set
+                Me.lastModifiedDateField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property lastModifiedDateSpecified() As Boolean
+            Get
+                Return Me.lastModifiedDateFieldSpecified
+            End Get
+            Set
+                Me.lastModifiedDateFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property minimumQuantity() As Long
+            Get
+                Return Me.minimumQuantityField
+            End Get
+            Set
+                Me.minimumQuantityField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property minimumQuantitySpecified() As Boolean
+            Get
+                Return Me.minimumQuantityFieldSpecified
+            End Get
+            Set
+                Me.minimumQuantityFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property isSpecialOrderItem() As Boolean
+            Get
+                Return Me.isSpecialOrderItemField
+            End Get
+            Set
+                Me.isSpecialOrderItemField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property isSpecialOrderItemSpecified() As Boolean
+            Get
+                Return Me.isSpecialOrderItemFieldSpecified
+            End Get
+            Set
+                Me.isSpecialOrderItemFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property isDropShipItem() As Boolean
+            Get
+                Return Me.isDropShipItemField
+            End Get
+            Set
+                Me.isDropShipItemField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property isDropShipItemSpecified() As Boolean
+            Get
+                Return Me.isDropShipItemFieldSpecified
+            End Get
+            Set
+                Me.isDropShipItemFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property quantityPricingSchedule() As RecordRef
+            Get
+                Return Me.quantityPricingScheduleField
+            End Get
+            Set
+                Me.quantityPricingScheduleField = value
+            End Set
+        End Property
+        
     End Class
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9032.0"),  _
@@ -4006,6 +4351,121 @@ Namespace com.netsuite.webservices
                 Me.externalIdField = value
             End Set
         End Property
+        Private storeDisplayNameField As String
+        Private storeDescriptionField As String
+        Private lastModifiedDateField As Date
+        Private lastModifiedDateFieldSpecified As Boolean
+        Private minimumQuantityField As Long
+        Private minimumQuantityFieldSpecified As Boolean
+        Private isSpecialOrderItemField As Boolean
+        Private isSpecialOrderItemFieldSpecified As Boolean
+        Private isDropShipItemField As Boolean
+        Private isDropShipItemFieldSpecified As Boolean
+        Private quantityPricingScheduleField As RecordRef
+        
+        Public Property storeDisplayName() As String
+            Get
+                Return Me.storeDisplayNameField
+            End Get
+            Set
+                Me.storeDisplayNameField = value
+            End Set
+        End Property
+        
+        Public Property storeDescription() As String
+            Get
+                Return Me.storeDescriptionField
+            End Get
+            Set
+                Me.storeDescriptionField = value
+            End Set
+        End Property
+        
+        Public Property lastModifiedDate() As Date
+            Get
+                Return Me.lastModifiedDateField
+            End Get
+            Set
+                Me.lastModifiedDateField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property lastModifiedDateSpecified() As Boolean
+            Get
+                Return Me.lastModifiedDateFieldSpecified
+            End Get
+            Set
+                Me.lastModifiedDateFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property minimumQuantity() As Long
+            Get
+                Return Me.minimumQuantityField
+            End Get
+            Set
+                Me.minimumQuantityField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property minimumQuantitySpecified() As Boolean
+            Get
+                Return Me.minimumQuantityFieldSpecified
+            End Get
+            Set
+                Me.minimumQuantityFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property isSpecialOrderItem() As Boolean
+            Get
+                Return Me.isSpecialOrderItemField
+            End Get
+            Set
+                Me.isSpecialOrderItemField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property isSpecialOrderItemSpecified() As Boolean
+            Get
+                Return Me.isSpecialOrderItemFieldSpecified
+            End Get
+            Set
+                Me.isSpecialOrderItemFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property isDropShipItem() As Boolean
+            Get
+                Return Me.isDropShipItemField
+            End Get
+            Set
+                Me.isDropShipItemField = value
+            End Set
+        End Property
+        
+        <System.Xml.Serialization.XmlIgnoreAttribute()>  _
+        Public Property isDropShipItemSpecified() As Boolean
+            Get
+                Return Me.isDropShipItemFieldSpecified
+            End Get
+            Set
+                Me.isDropShipItemFieldSpecified = value
+            End Set
+        End Property
+        
+        Public Property quantityPricingSchedule() As RecordRef
+            Get
+                Return Me.quantityPricingScheduleField
+            End Get
+            Set
+                Me.quantityPricingScheduleField = value
+            End Set
+        End Property
+        
     End Class
     
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9032.0"),  _

@@ -60,12 +60,10 @@ Public Class GEParams
 End Class
 
 ''' <summary>
-''' Base of the connection parameters: the login and the connection string built from the rest.
+''' Base of the connection parameters: the login (from geConnectionParams) and the connection string built from the rest.
 ''' </summary>
 Public Class GEDBConnectionParams
-    Inherits GEParams
-    Public Username As String
-    Public Password As String
+    Inherits geConnectionParams
 
     Public Overridable ReadOnly Property ConnectionString As String
         Get
@@ -222,8 +220,6 @@ Public Class GEWoocommerceParams
     Public Property wp_client_secret As String
     Public Property wp_oauth_token As String
     Public Property wp_oauth_secret As String
-    Public Property HTTPUsername As String
-    Public Property HTTPPassword As String
 End Class
 
 ''' <summary>

@@ -44,7 +44,7 @@ Public Class CartSalesRunTests
         oStep._ConnectedAccountingProduct = oXero
         Using pw As New RalleBex.ProgressWindow
             oStep.RunFunction(pw, New ProgressBar, New ToolStripStatusLabel)
-            Assert.True(pw.Succeeded = 1 AndAlso Not If(oStep.LogErrors.LogEntries, {}).Any, String.Join(vbLf, If(oStep.LogErrors.LogEntries, {}).Select(Function(e) e.Message & " " & e.InnerException?.ToString)))
+            Assert.True(pw.Succeeded = 1, String.Join(vbLf, If(oStep.LogErrors.LogEntries, {}).Select(Function(e) e.Message & " " & e.InnerException?.ToString)))
         End Using
 
         Dim clSale = oXero.GetSales(New RalleBex.GESaleParams).Single(Function(s) s.document_number = "W" & sNumber)

@@ -167,7 +167,7 @@ Namespace Tables.GenericEntites.Xero
             Return clCriteria
         End Function
         Public Overrides Function GetSurchargeCriteria() As List(Of String)
-            Return New List(Of String)
+            Throw New NotImplementedException()
         End Function
         Public Overrides Function PutItem(NewItem As GEItem) As Boolean
             Throw New NotImplementedException()

@@ -231,7 +231,7 @@ Public Class clsVM_to_NS_TransferOrders
 
             Dim trResults As TransferStatus = -1
 
-            Dim SearchModifiedOnID As Integer = VALRALIA_OPTIONS.Accounting.Netsuite.GetSalesOpts.invoices_to_email_saved_search_id
+            Dim SearchModifiedOnID As Integer = VALRALIA_OPTIONS.Accounting.Netsuite.GetSalesOpts.invoices_to_email_saved_search_id.GetValueOrDefault
             Dim objSale As New NetsuiteSale
             objSale._NetSuiteConnection = NETSUITE_CONNECTION
 
@@ -490,7 +490,7 @@ Public Class clsVM_to_NS_TransferOrders
             pwProgressWindow.ProcessName.Text = "Email Credits to Customers"
             Application.DoEvents()
 
-            Dim SearchModifiedOnID As Integer = VALRALIA_OPTIONS.Accounting.Netsuite.GetSalesOpts.credits_to_email_saved_search_id
+            Dim SearchModifiedOnID As Integer = VALRALIA_OPTIONS.Accounting.Netsuite.GetSalesOpts.credits_to_email_saved_search_id.GetValueOrDefault
             Dim objCredit As New NetsuiteCredit
             objCredit._NetSuiteConnection = NETSUITE_CONNECTION
 

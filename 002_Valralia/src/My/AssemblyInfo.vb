@@ -17,5 +17,5 @@ Imports System.Runtime.InteropServices
 
 ' Version information for an assembly consists of the following four values:
 '      Major Version, Minor Version, Build Number, Revision
-<Assembly: AssemblyVersion("1.0.0.0")>
-<Assembly: AssemblyFileVersion("1.0.0.0")>
+<Assembly: AssemblyVersion("4.1.0.0")>
+<Assembly: AssemblyFileVersion("4.1.0.0")>

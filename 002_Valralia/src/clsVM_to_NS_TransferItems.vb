@@ -70,7 +70,7 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
             Dim lstStockRows As List(Of StockLevelResult)
 
             ' Check SavedSearchID
-            Dim iSavedSearchID As Integer = VALRALIA_OPTIONS.Accounting.Netsuite.GetItemOpts.item_saved_search_id
+            Dim iSavedSearchID As Integer = VALRALIA_OPTIONS.Accounting.Netsuite.GetItemOpts.item_saved_search_id.GetValueOrDefault
             ' A saved search id of 0 means none has been chosen in the options.
             If iSavedSearchID = iFirstRecord Then
                 _LogErrors.AddGenericError(Nothing, "clsVM_to_NS_TransferItems", "RunFunction", ErrorSeverity.ErrorFatal, "Can't sync Items, please select your saved search for items (Options > Netsuite > Item > Item Saved Search)", "")
@@ -295,7 +295,7 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
             '==========================================================================================================
             'Setup initialization variables
             '==========================================================================================================
-            Dim iDescriptionFieldID As Integer = VALRALIA_OPTIONS.Accounting.Netsuite.GetItemOpts.website_description_field_id
+            Dim iDescriptionFieldID As Integer = VALRALIA_OPTIONS.Accounting.Netsuite.GetItemOpts.website_description_field_id.GetValueOrDefault
             Dim bGlobalSuccess As Boolean = True
             Dim VMCategory As New VM2_Category
             Dim VMManufacturer As New VM2_Manufacturer
@@ -1034,7 +1034,7 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
             dicAddOnProducts = New Dictionary(Of Integer, VM2_CustomsforAllValues)
 
             Dim iCustomID As Integer = VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetItemOpt.addon_product_field
-            Dim iSavedSearch As Integer = VALRALIA_OPTIONS.Accounting.Netsuite.GetItemOpts.addon_saved_search_id
+            Dim iSavedSearch As Integer = VALRALIA_OPTIONS.Accounting.Netsuite.GetItemOpts.addon_saved_search_id.GetValueOrDefault
 
             ' With no add-on saved search the lookup stays empty and custom fields still transfer.
             If iSavedSearch = 0 Then Return True

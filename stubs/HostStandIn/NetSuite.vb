@@ -363,13 +363,19 @@ Public Module NetSuite
                 New XElement(Core + "totalPages", pages), New XElement(Core + "pageIndex", pageIndex), New XElement(Core + "searchId", searchId), list}
     End Function
 
-    ''' <summary>A search row: every plain and reference body field of the record as a column of basic.</summary>
+    ''' <summary>A search row: every plain and reference body field of the record, and each custom field, as a column of basic.</summary>
     Private Function Row(rec As XElement, rowType As XName) As XElement
         Dim basic As New XElement(rowType.Namespace + "basic",
             New XElement(Common + "internalId", New XElement(Core + "searchValue", New XAttribute("internalId", rec.Attribute("internalId").Value))))
         If rec.Attribute("externalId") IsNot Nothing Then basic.Add(New XElement(Common + "externalId", New XElement(Core + "searchValue", New XAttribute("internalId", rec.Attribute("externalId").Value))))
         For Each f In rec.Elements()
-            If f.HasElements Then
+            If f.Name.LocalName = "customFieldList" Then
+                ' each custom field as its column: a BooleanCustomFieldRef as a SearchColumnBooleanCustomField, value as searchValue
+                basic.Add(New XElement(Common + "customFieldList", f.Elements().Select(Function(cf) New XElement(Core + "customField",
+                    New XAttribute(Xsi + "type", "platformCore:SearchColumn" & TypeOf_(cf).LocalName.Replace("FieldRef", "Field")),
+                    cf.Attributes().Where(Function(a) a.Name.LocalName = "scriptId" OrElse a.Name.LocalName = "internalId"),
+                    cf.Elements().Where(Function(v) v.Name.LocalName = "value").Select(Function(v) New XElement(Core + "searchValue", v.Attributes(), v.Nodes()))))))
+            ElseIf f.HasElements Then
                 If f.Attribute("internalId") IsNot Nothing Then
                     basic.Add(New XElement(Common + f.Name.LocalName, New XElement(Core + "searchValue", New XAttribute("internalId", f.Attribute("internalId").Value))))
                 End If

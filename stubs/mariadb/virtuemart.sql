@@ -735,3 +735,17 @@ CREATE TABLE IF NOT EXISTS `jos_virtuemart_order_histories` (
   `o_hash` TEXT NULL,
   PRIMARY KEY (`virtuemart_order_history_id`)
 );
+-- The site's SEF URLs (sh404SEF) and the site procedure that the NetSuite item step calls for each stored
+-- product (CALL _create_sef_url(id)): it writes the product's SEF URL from its slug.
+CREATE TABLE IF NOT EXISTS `jos_sh404sef_urls` (
+  `id` INT NOT NULL AUTO_INCREMENT,
+  `oldurl` VARCHAR(255) NOT NULL,
+  `newurl` VARCHAR(255) NOT NULL,
+  `dateadd` DATE NULL,
+  PRIMARY KEY (`id`),
+  UNIQUE KEY (`newurl`)
+);
+CREATE OR REPLACE PROCEDURE `_create_sef_url`(IN product_id INT)
+  REPLACE INTO `jos_sh404sef_urls` (`oldurl`, `newurl`, `dateadd`)
+  SELECT CONCAT(`slug`, '.html'), CONCAT('index.php?option=com_virtuemart&view=productdetails&virtuemart_product_id=', `virtuemart_product_id`), CURDATE()
+  FROM `jos_virtuemart_products_en_gb` WHERE `virtuemart_product_id` = product_id;

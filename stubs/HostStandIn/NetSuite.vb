@@ -143,6 +143,12 @@ Public Module NetSuite
         Dim el As New XElement(Msgs + "baseRef", New XAttribute(XNamespace.Xmlns + "rc", Core), New XAttribute(Xsi + "type", "rc:RecordRef"),
                                New XAttribute("internalId", rec.Attribute("internalId").Value), New XAttribute("type", TypeKey(rec)))
         If rec.Attribute("externalId") IsNot Nothing Then el.Add(New XAttribute("externalId", rec.Attribute("externalId").Value))
+        ' a custom record is answered with a CustomRecordRef: its record type as typeId, no type
+        If TypeKey(rec) = "customRecord" Then
+            el.SetAttributeValue(Xsi + "type", "rc:CustomRecordRef")
+            el.SetAttributeValue("type", Nothing)
+            el.SetAttributeValue("typeId", Field(rec, "recType")?.Attribute("internalId")?.Value)
+        End If
         Return el
     End Function
 
@@ -403,6 +409,8 @@ Public Module NetSuite
                 If name = "internalIdNumber" Then Return CompareAs(own, op, values.FirstOrDefault()?.Value, c.Elements().FirstOrDefault(Function(e) e.Name.LocalName = "searchValue2")?.Value)
                 Dim hit = own IsNot Nothing AndAlso wanted.Contains(own)
                 Return If(op = "noneOf", Not hit, hit)
+            Case "recType" ' CustomRecordSearchBasic: records of that custom record type only
+                Return c.Attribute("internalId") Is Nothing OrElse Field(rec, "recType")?.Attribute("internalId")?.Value = c.Attribute("internalId").Value
             Case "externalIdString"
                 Return CompareText(rec.Attribute("externalId")?.Value, op, values.FirstOrDefault()?.Value)
             Case "type"

@@ -276,7 +276,7 @@ CREATE TABLE IF NOT EXISTS `jos_virtuemart_categories` (
   `metarobot` TEXT NULL,
   `metaauthor` TEXT NULL,
   `ordering` INT NULL,
-  `field_shared` TEXT NULL,
+  `shared` TEXT NULL,
   `published` INT NULL,
   `has_children` INT NULL,
   `has_medias` INT NULL,

@@ -1,0 +1,94 @@
+Imports MySql.Data.MySqlClient
+Imports RalleBex.com.netsuite.webservices
+Imports RalleBex.Tables.GenericEntites
+
+''' <summary>
+''' The NetSuite-to-VirtueMart list steps (website categories, manufacturers, fulfilments) against the NetSuite
+''' stand-in (stubs/HostStandIn on 127.0.0.1:8085) and a VirtueMart shop of their own on the local MariaDB
+''' (stubs/mariadb/virtuemart.sql), with the shop's FTP host on 127.0.0.1:2121 (stubs/ftp/start.sh).
+''' </summary>
+Public Class NetsuiteListStepTests
+    Private Const DATABASE As String = "valralia_ns_list_tests"
+
+    <Fact>
+    Public Sub AWebsiteCategoryOfNetsuiteBecomesAVirtuemartCategory()
+        Dim iID As Integer = New Random().Next(1000, 1000000)
+        Dim oNetsuite = Setup(iID, {"Accounting", "Netsuite", "Departments"}, "dept_custom_record_id")
+        Dim sName As String = "NS Category " & iID
+
+        ' The website category as NetSuite holds it: a custom record of the profile's record type, flagged as modified.
+        Assert.True(oNetsuite.RunAdd(New CustomRecord With {.recType = New RecordRef With {.internalId = iID}, .name = sName,
+            .customFieldList = {New BooleanCustomFieldRef With {.scriptId = "custrecord_wc_modified", .value = True},
+                                New BooleanCustomFieldRef With {.scriptId = "custrecord_wc_published", .value = True},
+                                New StringCustomFieldRef With {.scriptId = "custrecord_wc_description", .value = "Tools &amp; more"}}}).status.isSuccess)
+
+        Dim oStep As New Valralia.clsVM_to_NS_TransferDepartments
+        RunStep(oStep, oNetsuite, iID)
+        Assert.Equal("Tools & more", Scalar("SELECT e.category_description FROM jos_virtuemart_categories c JOIN jos_virtuemart_categories_en_gb e ON e.virtuemart_category_id = c.virtuemart_category_id WHERE e.category_name = @name", sName))
+    End Sub
+
+    ''' <summary>A profile of NetSuite and a fresh VirtueMart shop, the list's custom record type set to iID; NetSuite connected as the run connects it.</summary>
+    Private Function Setup(iID As Integer, sSection As String(), sRecordKey As String) As RalleBex.clsUSNetsuiteService
+        Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until IO.Directory.Exists(IO.Path.Combine(sDir, "stubs/mariadb"))
+            sDir = IO.Path.GetDirectoryName(sDir.TrimEnd("/"c))
+        Loop
+        Using oConnection As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;")
+            oConnection.Open()
+            Call New MySqlCommand("DROP DATABASE IF EXISTS " & DATABASE & "; CREATE DATABASE " & DATABASE & "; USE " & DATABASE & ";" &
+                                  IO.File.ReadAllText(IO.Path.Combine(sDir, "stubs/mariadb/virtuemart.sql")), oConnection).ExecuteNonQuery()
+        End Using
+
+        Valralia.PROFILE_ID = iID
+        Valralia.sProfile = "Profiles\Profile" & iID & "\"
+        Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
+        RalleBex.ModTransfer.PROFILE = Valralia.sProfile
+        Valralia.clCommon.SetRegValue({Valralia.sProfile}, "version", "4.1")
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting"}, "accounting_product", CInt(GEAccountingSystem.AccountingSystemType.Netsuite))
+        For Each sKey In {"account_id", "auth_consumer_key", "auth_consumer_secret", "auth_token_id", "auth_token_secret"}
+            Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Netsuite", "Connection"}, sKey, "TST" & sKey)
+        Next
+        Valralia.clCommon.SetRegValue(New String() {Valralia.sProfile}.Concat(sSection).ToArray, sRecordKey, iID.ToString)
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart"}, "cart_type", 5)
+        For Each kv In New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", DATABASE}, {"username", "backend"}, {"table_prefix", "jos_"}}
+            Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart", "Virtuemart", "Connection"}, kv.Key, kv.Value)
+        Next
+        For Each kv In New Dictionary(Of String, Object) From {{"ftp_host", "127.0.0.1"}, {"ftp_port", "2121"}, {"ftp_username", "backend"}, {"use_passive", True}}
+            Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart", "Virtuemart", "FTP"}, kv.Key, kv.Value)
+        Next
+        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(iID)
+        Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetConnectionOpt.password = "backend"
+        Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart.FTP.ftp_password = "backend"
+
+        Dim oNetsuite As New RalleBex.Tables.clsNetSuite
+        oNetsuite._NetsuiteConnection = New RalleBex.clsUSNetsuiteService With {
+            .Url = "http://127.0.0.1:" & If(Environment.GetEnvironmentVariable("HOSTSTANDIN_PORT"), "8085") & "/services/NetSuitePort_2023_2",
+            .NetsuiteConnectionOptions = Valralia.VALRALIA_OPTIONS.Accounting.Netsuite.NetsuiteConnection}
+        Assert.True(oNetsuite.NewConnect(Nothing))
+        Return oNetsuite._NetsuiteConnection
+    End Function
+
+    ''' <summary>The step as RunTransfer hands it its connections and runs it.</summary>
+    Private Sub RunStep(oStep As IxraVel.clsUSTransfer, oNetsuite As RalleBex.clsUSNetsuiteService, iID As Integer)
+        Dim oMySQL As New RalleBex.Tables.clsMYSQL_NET
+        Assert.True(oMySQL.NewConnect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart._getDB))
+        Assert.True(New UnifiedShoppingCarts.GEVirtuemartVersion("jos_") With {._ConnectedDatabase = oMySQL}.CheckVersion(New RalleBex.ProgressWindow))
+        oStep.NETSUITE_CONNECTION = oNetsuite
+        oStep.JOOMLA_TABLE_HEADER = "jos_"
+        oStep.MYSQLDB = oMySQL
+        oStep.PROFILE_ID = iID
+        oStep.SetupCustomLists()
+        Dim txResult = oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
+        Assert.True(IxraVel.TransferStatus.Success = txResult, txResult & ": " & String.Join(vbLf, oStep.LogErrors.LogEntries.Select(Function(e) e.FunctionName & ": " & e.Message & " " & e.InnerException?.Message)))
+    End Sub
+
+    Private Function Scalar(sSql As String, oValue As Object) As Object
+        Using oConnection As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;Database=" & DATABASE & ";")
+            oConnection.Open()
+            Dim oCommand As New MySqlCommand(sSql, oConnection)
+            oCommand.Parameters.AddWithValue("@name", oValue)
+            Return oCommand.ExecuteScalar()
+        End Using
+    End Function
+
+End Class

@@ -27,6 +27,23 @@ Public Class NetsuiteListStepTests
         Assert.Equal("Tools & more", Scalar("SELECT e.category_description FROM jos_virtuemart_categories c JOIN jos_virtuemart_categories_en_gb e ON e.virtuemart_category_id = c.virtuemart_category_id WHERE e.category_name = @name", sName))
     End Sub
 
+    <Fact>
+    Public Sub AManufacturerOfNetsuiteBecomesAVirtuemartManufacturer()
+        Dim iID As Integer = New Random().Next(1000, 1000000)
+        Dim oNetsuite = Setup(iID, {"Accounting", "Netsuite", "Manufacturers"}, "mf_custom_record_id")
+        ' The sub-brand list, read by the same step, is another custom record type: none of its records are modified.
+        Valralia.VALRALIA_OPTIONS.Accounting.Netsuite.GetManufacturerOpts.mf_subbrand_internal_id = (iID + 1).ToString
+        Dim sName As String = "NS Maker " & iID
+
+        Assert.True(oNetsuite.RunAdd(New CustomRecord With {.recType = New RecordRef With {.internalId = iID}, .name = sName,
+            .customFieldList = {New BooleanCustomFieldRef With {.scriptId = "custrecord_mf_modified", .value = True},
+                                New BooleanCustomFieldRef With {.scriptId = "custrecord_mf_published", .value = True},
+                                New StringCustomFieldRef With {.scriptId = "custrecord_mf_web_url", .value = "https://maker.example"}}}).status.isSuccess)
+
+        RunStep(New Valralia.clsVM_to_NS_TransferManufacturers, oNetsuite, iID)
+        Assert.Equal("https://maker.example", Scalar("SELECT e.mf_url FROM jos_virtuemart_manufacturers m JOIN jos_virtuemart_manufacturers_en_gb e ON e.virtuemart_manufacturer_id = m.virtuemart_manufacturer_id WHERE e.mf_name = @name", sName))
+    End Sub
+
     ''' <summary>A profile of NetSuite and a fresh VirtueMart shop, the list's custom record type set to iID; NetSuite connected as the run connects it.</summary>
     Private Function Setup(iID As Integer, sSection As String(), sRecordKey As String) As RalleBex.clsUSNetsuiteService
         Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory

@@ -461,7 +461,7 @@ Partial Module modTransfer
                 {"NETSUITE\ns_inv_freight_item", "freight_item_id"},
                   {"NETSUITE\ns_transfer_payments", "transfer_payments"},
                   {"NETSUITE\ns_invoices_paid_invoices", "paid_invoice_search_id"},
-                  {"NETSUITE\ns_dispatch_saved_search", "dispatch_saved_search_id "}
+                  {"NETSUITE\ns_dispatch_saved_search", "dispatch_saved_search_id"}
              }
                 Return dUpgrades
             End Get

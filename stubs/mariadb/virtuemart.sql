@@ -749,3 +749,48 @@ CREATE OR REPLACE PROCEDURE `_create_sef_url`(IN product_id INT)
   REPLACE INTO `jos_sh404sef_urls` (`oldurl`, `newurl`, `dateadd`)
   SELECT CONCAT(`slug`, '.html'), CONCAT('index.php?option=com_virtuemart&view=productdetails&virtuemart_product_id=', `virtuemart_product_id`), CURDATE()
   FROM `jos_virtuemart_products_en_gb` WHERE `virtuemart_product_id` = product_id;
+-- The site's dispatch records (VM2_Sale_Dispatch, VM2_Sale_Serial): one row per invoice that NetSuite's
+-- fulfilment step copies in, and one per dispatched serial number.
+CREATE TABLE IF NOT EXISTS `jos_us_sale_dispatch` (
+  `id` INT NOT NULL AUTO_INCREMENT,
+  `external_id` INT NULL,
+  `sale_id` VARCHAR(38) NULL,
+  `cardrecordid` INT NULL,
+  `virtuemart_user_id` INT NULL,
+  `invoicenumber` VARCHAR(64) NULL,
+  `ordernumber` VARCHAR(64) NULL,
+  `webnumber` VARCHAR(64) NULL,
+  `cust_name` TEXT NULL,
+  `BillingAddress1` TEXT NULL,
+  `BillingAddress2` TEXT NULL,
+  `BillingAddress3` TEXT NULL,
+  `BillingAddress4` TEXT NULL,
+  `BillingPostcode` TEXT NULL,
+  `email` TEXT NULL,
+  `extra_emails` TEXT NULL,
+  `sale_date` DATETIME NULL,
+  `dispatch_date` DATETIME NULL,
+  `courier_tracking` TEXT NULL,
+  `boxes` INT NULL,
+  `shipping_method` TEXT NULL,
+  `shipping_address` TEXT NULL,
+  `operator_id` INT NULL,
+  `sale_status` INT NULL,
+  `total_tracked_products` INT NULL,
+  `total_products` INT NULL,
+  `total_recorded_serials` INT NULL,
+  PRIMARY KEY (`id`)
+);
+CREATE TABLE IF NOT EXISTS `jos_us_sale_serial` (
+  `id` INT NOT NULL AUTO_INCREMENT,
+  `saleid` VARCHAR(38) NULL,
+  `lineid` VARCHAR(38) NULL,
+  `myob_linenumber` INT NULL,
+  `line_offset_id` INT NULL,
+  `qty` INT NULL,
+  `sku` VARCHAR(64) NULL,
+  `description` TEXT NULL,
+  `serial_no` VARCHAR(64) NULL,
+  `extra_info` TEXT NULL,
+  PRIMARY KEY (`id`)
+);

@@ -44,6 +44,30 @@ Public Class NetsuiteListStepTests
         Assert.Equal("https://maker.example", Scalar("SELECT e.mf_url FROM jos_virtuemart_manufacturers m JOIN jos_virtuemart_manufacturers_en_gb e ON e.virtuemart_manufacturer_id = m.virtuemart_manufacturer_id WHERE e.mf_name = @name", sName))
     End Sub
 
+    <Fact>
+    Public Sub AnInvoicedOrderOfNetsuiteBecomesAVirtuemartDispatch()
+        Dim iID As Integer = New Random().Next(1000, 1000000)
+        Dim oNetsuite = Setup(iID, {"Accounting", "Netsuite", "Sales"}, "dispatch_saved_search_id")
+
+        ' The website order in NetSuite, invoiced with two parcels' tracking numbers, the invoice flagged as modified.
+        Dim oOrder As WriteResponse = oNetsuite.RunAdd(New SalesOrder With {.externalId = "W" & iID, .entity = New RecordRef With {.internalId = "7"}})
+        Dim oInvoice As WriteResponse = oNetsuite.RunAdd(New Invoice With {.entity = New RecordRef With {.internalId = "7"}, .email = "ann@example.com",
+            .createdFrom = New RecordRef With {.internalId = CType(oOrder.baseRef, RecordRef).internalId}, .linkedTrackingNumbers = "TRK" & iID & " TRK" & (iID + 1),
+            .itemList = New InvoiceItemList With {.item = {New InvoiceItem With {.item = New RecordRef With {.internalId = "9", .name = "SKU-" & iID}, .quantity = 2}}},
+            .customFieldList = {New BooleanCustomFieldRef With {.scriptId = "custbody_modified", .value = True}}})
+        Assert.True(oInvoice.status.isSuccess)
+        Dim sData As String = If(Environment.GetEnvironmentVariable("HOSTSTANDIN_DATA"), IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/HostStandIn/data"))
+        Dim sSearches As String = IO.Path.Combine(sData, "netsuite-saved-searches.xml")
+        Dim xSearches As XElement = If(IO.File.Exists(sSearches), XElement.Load(sSearches), <savedSearches/>)
+        xSearches.Add(<savedSearch internalId=<%= iID %> searchType="transaction" name="Invoices to dispatch">
+                          <internalId operator="anyOf"><searchValue internalId=<%= CType(oInvoice.baseRef, RecordRef).internalId %>/></internalId>
+                          <customFieldList><customField scriptId="custbody_modified"><searchValue>true</searchValue></customField></customFieldList></savedSearch>)
+        xSearches.Save(sSearches)
+
+        RunStep(New Valralia.clsVM_to_NS_TransferItemFulfillments, oNetsuite, iID)
+        Assert.Equal("W" & iID & "/2", Scalar("SELECT CONCAT(webnumber, '/', boxes) FROM jos_us_sale_dispatch WHERE external_id = @name", CType(oInvoice.baseRef, RecordRef).internalId))
+    End Sub
+
     ''' <summary>A profile of NetSuite and a fresh VirtueMart shop, the list's custom record type set to iID; NetSuite connected as the run connects it.</summary>
     Private Function Setup(iID As Integer, sSection As String(), sRecordKey As String) As RalleBex.clsUSNetsuiteService
         Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory

@@ -531,7 +531,7 @@ Public Class VM2_Category
     Public Function setCustomListID(ByVal iVirtuemartCategoryID As Integer, ByVal iCustomListId As Integer) As Boolean
         Try
             Dim strSQL As String
-            strSQL = "UPDATE " & SafeName(_OUTPUT_TABLE) & " SET customlistid = " & iCustomListId & " WHERE " & SafeName(_INDEX_FIELD) & " = " & iVirtuemartCategoryID & ";"
+            strSQL = "UPDATE " & SafeName(_OUTPUT_TABLE) & " SET external_id = " & iCustomListId & " WHERE " & SafeName(_INDEX_FIELD) & " = " & iVirtuemartCategoryID & ";"
 
             Return ExecuteSQL(strSQL, False)
         Catch ex As Exception
@@ -670,10 +670,10 @@ Public Class VM2_Category
                 ' of 0 in any CMS.  So err on the side of the low risk, and translate a
                 ' source parent of 0 to the proper default root category for YetAnotherCart
                 If iParentID = 0 And iExternalID > 0 Then
-                    ' The parent becomes the category whose customlistid equals iExternalID, the
+                    ' The parent becomes the category whose external_id equals iExternalID, the
                     ' value written by setCustomListID. If none is found it stays 0 and the check
                     ' below fails.
-                    iParentID = GetIDByField(iExternalID, "customlistid")
+                    iParentID = GetIDByField(iExternalID, "external_id")
                 End If
 
                 ' With a root id of 0, fail this function by returning false

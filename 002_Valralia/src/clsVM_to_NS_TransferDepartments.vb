@@ -11,7 +11,7 @@ Imports IxraVel
 
 ''' <summary>
 ''' Keeps store categories (VM2 tables) and NetSuite website-category custom records in step, in
-''' both directions, using customlistid and externalId as the links between them.
+''' both directions, using external_id and externalId as the links between them.
 ''' </summary>
 Public Class clsVM_to_NS_TransferDepartments
 
@@ -198,10 +198,10 @@ Public Class clsVM_to_NS_TransferDepartments
             With vmCategory
                 ._ConnectedDatabase = mysqldb
                 ' Val gives 0 for an empty or non-numeric externalId. The fallback then looks
-                ' the row up by the NetSuite internalId stored in customlistid.
+                ' the row up by the NetSuite internalId stored in external_id.
                 .virtuemart_category_id() = Val(nsWebsiteCategory.externalId)
                 If .virtuemart_category_id = 0 Then
-                    .virtuemart_category_id = vmCategory.GetIDByField(nsWebsiteCategory.internalId, "customlistid")
+                    .virtuemart_category_id = vmCategory.GetIDByField(nsWebsiteCategory.internalId, "external_id")
                 End If
                 ' Still 0 means a new store row. Only new rows get these defaults, so existing
                 ' rows keep their layout and products-per-row settings.
@@ -229,9 +229,9 @@ Public Class clsVM_to_NS_TransferDepartments
                 ' NetSuite.
                 .category_description() = HttpUtility.HtmlDecode(getNSCustomValue(nsWebsiteCategory, "custrecord_wc_description"))
 
-                ' customlistid is the store-side link to NetSuite. GetIDByField lookups use
+                ' external_id is the store-side link to NetSuite. GetIDByField lookups use
                 ' it, and VirtuemartCategoriesToNetsuite treats 0 as "not yet in NetSuite".
-                .customlistid() = nsWebsiteCategory.internalId
+                .external_id() = nsWebsiteCategory.internalId
 
                 .customtitle() = getNSCustomValue(nsWebsiteCategory, "custrecord_wc_website_page_title")
                 .metakey() = getNSCustomValue(nsWebsiteCategory, "custrecord_wc_website_search_keywords")
@@ -282,9 +282,9 @@ Public Class clsVM_to_NS_TransferDepartments
                 If .Store() Then
                     'Assign to the appropriate parent
                     If Not IsNothing(nsWebsiteCategory.parent) Then
-                        ' The parent is found by its NetSuite internalId through customlistid,
+                        ' The parent is found by its NetSuite internalId through external_id,
                         ' so the parent must already be in the store.
-                        .SetParentID(.GetIDByField(nsWebsiteCategory.parent.internalId, "customlistid"), nsWebsiteCategory.parent.internalId)
+                        .SetParentID(.GetIDByField(nsWebsiteCategory.parent.internalId, "external_id"), nsWebsiteCategory.parent.internalId)
                     End If
                     ' The NetSuite flag is cleared only after the row, its parent link and its
                     ' filters have all been written.
@@ -322,7 +322,7 @@ Public Class clsVM_to_NS_TransferDepartments
                         Else
                             ' The store row is already saved at this point. The flag stays
                             ' set, so the next run sends the record again and finds the row
-                            ' through customlistid.
+                            ' through external_id.
                             _LogErrors.AddGenericError(Nothing, "clsVM_to_NS_TransferDepartments", "AddNetsuiteItemToVirtuemart", ErrorSeverity.ERR_FTP, "The record was added in the website, but I the External ID was not updated in the website, (InternalID: " & nsWebsiteCategory.internalId & ")", "InternalID: " & nsWebsiteCategory.internalId)
                             Return TransferStatus.failure
                         End If
@@ -402,7 +402,7 @@ Public Class clsVM_to_NS_TransferDepartments
             vmCategory._ConnectedDatabase = MYSQLDB
             ' This first query only checks whether any unlinked categories exist. The list
             ' actually processed, at the second query, also excludes special categories.
-            Dim dt As DataTable = vmCategory.GetDataRecords("WHERE customlistid = 0", "ORDER BY p.category_parent_id, category_name")
+            Dim dt As DataTable = vmCategory.GetDataRecords("WHERE external_id = 0", "ORDER BY p.category_parent_id, category_name")
             If dt.Rows.Count > 0 Then
                 Dim oNsCats As New NameValueCollection
                 pwProgressWindow.Reset() 'Reset the counters
@@ -437,7 +437,7 @@ Public Class clsVM_to_NS_TransferDepartments
                 Dim strCustomListIDValue As String = ""
                 Dim matchLocation As Integer = 0
                 'get all VM departments that have no corresponding NS department
-                dt = vmCategory.GetDataRecords("WHERE customlistid = 0 AND cat_params NOT LIKE '%product_special_category%'", "ORDER BY p.category_parent_id, category_name")
+                dt = vmCategory.GetDataRecords("WHERE external_id = 0 AND cat_params NOT LIKE '%product_special_category%'", "ORDER BY p.category_parent_id, category_name")
                 With pwProgressWindow.ProcessTaskProgressBar
                     .Maximum = dt.Rows.Count
                     .Value = 0
@@ -504,7 +504,7 @@ Public Class clsVM_to_NS_TransferDepartments
                             'Write the department to netsuite
                             Dim wrResponse As WriteResponse = NETSUITE_CONNECTION.RunAdd(crDepartment)
                             ' The new id goes into both lookups so that children later in this
-                            ' loop find their parent. The store's customlistid is not set
+                            ' loop find their parent. The store's external_id is not set
                             ' here. A later run finds the pair in arrayDepartments and writes
                             ' it on the match path above.
                             If wrResponse.status.isSuccess Then

@@ -1469,8 +1469,8 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
                                 ProductCategory._ConnectedDatabase = MYSQLDB
                                 With ProductCategory
                                     .product_id = clProduct.virtuemart_product_id
-                                    ' Categories are matched through the customlistid column.
-                                    .category_id = clCategory.GetIDByField(nsCategory.internalId, "customlistid")
+                                    ' Categories are matched through the external_id column (customlistid before 3.0.3.9.1).
+                                    .category_id = clCategory.GetIDByField(nsCategory.internalId, "external_id")
                                     If Not .Store(False) Then
                                         _LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.ErrorCritical, "Unable To add category " & .category_id & " To product " & clProduct.product_sku)
                                     End If

@@ -245,7 +245,7 @@ Public Class VMCategory
     End Property
 
     Protected _customlistid As String
-    Public Overridable Property customlistid() As String
+    Public Overridable Property external_id() As String
         Get
             Return _customlistid
         End Get
@@ -284,11 +284,11 @@ Public Class VMCategory
 
 
     ''' <summary>
-    ''' Returns 0 when no category has that customlistid. With several matches, the first row
+    ''' Returns 0 when no category has that external_id. With several matches, the first row
     ''' returned wins. The result is an Integer boxed as Object.
     ''' </summary>
     Public Overridable Function GetRecordID(ByVal customlistid As Integer) As Object
-        Dim sql As String = "SELECT " & SafeName(_INDEX_FIELD) & " AS id from " & SafeName(_INPUT_TABLE) & " WHERE customlistid = " & customlistid & ";"
+        Dim sql As String = "SELECT " & SafeName(_INDEX_FIELD) & " AS id from " & SafeName(_INPUT_TABLE) & " WHERE external_id = " & customlistid & ";"
 
         Dim returnvalue As Object
         Dim rs As ADODB.Recordset

@@ -11,20 +11,24 @@ Public Class NetsuiteListStepTests
     Private Const DATABASE As String = "valralia_ns_list_tests"
 
     <Fact>
-    Public Sub AWebsiteCategoryOfNetsuiteBecomesAVirtuemartCategory()
+    Public Sub WebsiteCategoriesOfNetsuiteBecomeVirtuemartCategoriesUnderTheirParent()
         Dim iID As Integer = New Random().Next(1000, 1000000)
         Dim oNetsuite = Setup(iID, {"Accounting", "Netsuite", "Departments"}, "dept_custom_record_id")
-        Dim sName As String = "NS Category " & iID
 
-        ' The website category as NetSuite holds it: a custom record of the profile's record type, flagged as modified.
-        Assert.True(oNetsuite.RunAdd(New CustomRecord With {.recType = New RecordRef With {.internalId = iID}, .name = sName,
-            .customFieldList = {New BooleanCustomFieldRef With {.scriptId = "custrecord_wc_modified", .value = True},
-                                New BooleanCustomFieldRef With {.scriptId = "custrecord_wc_published", .value = True},
-                                New StringCustomFieldRef With {.scriptId = "custrecord_wc_description", .value = "Tools &amp; more"}}}).status.isSuccess)
+        ' The website categories as NetSuite holds them: custom records of the profile's record type, flagged as
+        ' modified, the second one under the first.
+        Dim oParent As RecordRef = Nothing
+        For Each sName In {"NS Parent " & iID, "NS Child " & iID}
+            Dim oResponse = oNetsuite.RunAdd(New CustomRecord With {.recType = New RecordRef With {.internalId = iID}, .name = sName, .parent = oParent,
+                .customFieldList = {New BooleanCustomFieldRef With {.scriptId = "custrecord_wc_modified", .value = True},
+                                    New BooleanCustomFieldRef With {.scriptId = "custrecord_wc_published", .value = True}}})
+            Assert.True(oResponse.status.isSuccess)
+            oParent = New RecordRef With {.internalId = CType(oResponse.baseRef, CustomRecordRef).internalId}
+        Next
 
-        Dim oStep As New Valralia.clsVM_to_NS_TransferDepartments
-        RunStep(oStep, oNetsuite, iID)
-        Assert.Equal("Tools & more", Scalar("SELECT e.category_description FROM jos_virtuemart_categories c JOIN jos_virtuemart_categories_en_gb e ON e.virtuemart_category_id = c.virtuemart_category_id WHERE e.category_name = @name", sName))
+        RunStep(New Valralia.clsVM_to_NS_TransferDepartments, oNetsuite, iID)
+        Assert.Equal("NS Parent " & iID, Scalar("SELECT p.category_name FROM jos_virtuemart_categories_en_gb c JOIN jos_virtuemart_category_categories x ON x.category_child_id = c.virtuemart_category_id " &
+                                               "JOIN jos_virtuemart_categories_en_gb p ON p.virtuemart_category_id = x.category_parent_id WHERE c.category_name = @name", "NS Child " & iID))
     End Sub
 
     <Fact>

@@ -53,7 +53,7 @@ Namespace Tables
         'Prevent Reserved Words from being attributed as fields.
         Protected Overrides ReadOnly Property SAFE_FIELD_NAMES As Object
             Get
-                ' Each comma-separated name is trimmed, mapped back to its column name (UndoMapFieldName) and passed through SafeName, e.g. "id,
+                ' Each comma-separated name is trimmed and passed through SafeName, e.g. "id,
                 ' name" gives the two escaped names joined by a single comma. If anything throws,
                 ' the raw list is returned unchanged.
                 Try
@@ -61,9 +61,9 @@ Namespace Tables
                     Dim sFields As String() = _FIELD_NAMES.Split(",")
                     For Each sField As String In sFields
                         If sReturn = "" Then
-                            sReturn = SafeName(UndoMapFieldName(sField.Trim))
+                            sReturn = SafeName(sField.Trim)
                         Else
-                            sReturn &= "," & SafeName(UndoMapFieldName(sField.Trim))
+                            sReturn &= "," & SafeName(sField.Trim)
                         End If
                     Next
                     Return sReturn

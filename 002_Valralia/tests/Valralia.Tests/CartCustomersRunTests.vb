@@ -1,0 +1,56 @@
+Imports Newtonsoft.Json.Linq
+Imports RalleBex.Tables
+Imports RalleBex.Tables.GenericEntites
+
+''' <summary>
+''' The customers and tax steps of a run for a web shop, against the host stand-in
+''' (stubs/HostStandIn on 127.0.0.1:8085).
+''' </summary>
+Public Class CartCustomersRunTests
+
+    <Fact>
+    Public Sub WooCommerceCustomerBecomesXeroContact()
+        ' The customer and an order of theirs, seeded through the shop's own API under a status of its own.
+        Dim sStatus = "ccr" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim sLast = "Lee" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim iCustomer As Integer
+        Using wc As New Net.WebClient
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            iCustomer = JObject.Parse(wc.UploadString("http://127.0.0.1:8085/woo/wp-json/wc/v3/customers", "{""first_name"": ""Ada"", ""last_name"": """ & sLast & """, ""email"": ""ada@example.com"", ""role"": ""customer"", ""billing"": {""company"": """", ""phone"": ""0299990000"", ""email"": ""ada@example.com"", ""address_1"": ""1 Quay St"", ""city"": ""Sydney""}, ""shipping"": {""first_name"": ""Ada"", ""last_name"": """ & sLast & """, ""address_1"": ""1 Quay St""}, ""meta_data"": []}"))("id")
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            wc.UploadString("http://127.0.0.1:8085/woo/wp-json/wc/v3/orders", "{""status"": """ & sStatus & """, ""customer_id"": " & iCustomer & ", ""billing"": {""first_name"": ""Ada"", ""last_name"": """ & sLast & """}, ""shipping"": {""first_name"": ""Ada""}, ""shipping_total"": ""0.00"", ""shipping_tax"": ""0.00"", ""total"": ""0.00"", ""total_tax"": ""0.00"", ""meta_data"": [], ""line_items"": []}")
+        End Using
+
+        ' The profile: WooCommerce with Xero, customer cards headed "W".
+        Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
+        Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
+        Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
+        Valralia.clCommon.SetRegValue({Valralia.sProfile}, "version", "4.1")
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting"}, "accounting_product", CInt(GEAccountingSystem.AccountingSystemType.Xero))
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Xero", "General"}, "id_header", "W")
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Xero", "Sales"}, "cash_customer_id", "")
+        Dim sCart = {"Profiles", "Profile" & Valralia.PROFILE_ID, "ShoppingCart"}
+        Valralia.clCommon.SetRegValue(sCart, "cart_type", CInt(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.WooCommerce))
+        For Each sKey In {"api_key", "wp_client_key", "wp_client_secret", "wp_oauth_token", "wp_oauth_secret"}
+            Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Connection"}).ToArray, sKey, If(sKey = "api_key", "ck", ""))
+        Next
+        Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Connection"}).ToArray, "api_url", "http://127.0.0.1:8085/woo/wp-json/wc/v3/")
+        Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Sales"}).ToArray, "order_status", sStatus)
+
+        ' As RunTransfer does: the options, the cart's connection and the cart's customers step.
+        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(Valralia.PROFILE_ID)
+        Assert.True(Valralia.WooCommerceConnection.NewConnect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Woocommerce._getCon))
+        Dim oXero As New Xero.XeroAccountingSystem With {._ConnectedDatabase = New clsXero With {._XeroConnection = New RalleBex.clsUSXeroService With {.accessToken = Guid.NewGuid.ToString("N"), .tenantID = Guid.NewGuid.ToString}}}
+        Dim oStep = New Valralia.GenericTransfers.Woocommerce.GCWooCommerce().getCustomerClass
+        oStep._ConnectedAccountingProduct = oXero
+        Using pw As New RalleBex.ProgressWindow
+            oStep.RunFunction(pw, New ProgressBar, New ToolStripStatusLabel)
+            Assert.True(pw.Succeeded = 1, String.Join(vbLf, If(oStep.LogErrors.LogEntries, {}).Select(Function(e) e.Message & " " & e.InnerException?.ToString)))
+        End Using
+
+        Dim clCard = oXero.GetCustomers(New RalleBex.GECustomerParams).Single(Function(c) c.last_name = sLast)
+        Assert.Equal("W" & Right("0000000" & iCustomer, 7), clCard.entity_number)
+        Assert.Equal("Ada", clCard.first_name)
+    End Sub
+
+End Class

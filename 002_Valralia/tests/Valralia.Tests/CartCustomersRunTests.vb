@@ -70,7 +70,8 @@ Public Class CartCustomersRunTests
         ShopCommand("", "DROP DATABASE IF EXISTS " & SHOP_DATABASE & "; CREATE DATABASE " & SHOP_DATABASE).ExecuteNonQuery()
         ShopCommand(SHOP_DATABASE, IO.File.ReadAllText(IO.Path.Combine(sDir, "stubs/mariadb/virtuemart.sql"))).ExecuteNonQuery()
         ShopCommand("MYOB", "DELETE FROM TaxCodes WHERE TaxCodeID = '24001'; INSERT INTO TaxCodes (TaxCodeID, TaxCode, TaxCodeDescription, TaxPercentageRate) VALUES ('24001', 'T24', 'Goods tax 24', '12.5')").ExecuteNonQuery()
-        ShopCommand(SHOP_DATABASE, "INSERT INTO jos_virtuemart_vendors (virtuemart_vendor_id, vendor_name, vendor_currency) VALUES (1, 'Shop', 47)").ExecuteNonQuery()
+        ' The shop's vendor, and two tax rules made by hand in the shop (linked to no tax code).
+        ShopCommand(SHOP_DATABASE, "INSERT INTO jos_virtuemart_vendors (virtuemart_vendor_id, vendor_name, vendor_currency) VALUES (1, 'Shop', 47); INSERT INTO jos_virtuemart_calcs (calc_name, calc_value, calc_value_mathop, calc_kind, published) VALUES ('VAT', 20, '+%', 'VatTax', 1), ('Eco', 1, '+', 'Tax', 1)").ExecuteNonQuery()
 
         Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
         Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"

@@ -300,8 +300,8 @@ Namespace Virtuemart.V2
                     ' culture. "7.5" gives 7.5, and text that does not start with a number gives
                     ' 0.
                     grTax.tax_percentage_rate = Val(oRow("calc_value"))
-                    ' ToString turns a database null into an empty string rather than failing.
-                    grTax.externalIdField = oRow("external_id").ToString
+                    ' A rule linked to no tax code (null external_id) keeps externalIdField unset.
+                    If Not IsDBNull(oRow("external_id")) Then grTax.externalIdField = oRow("external_id").ToString
 
                     ' Dates are only set when IsDate accepts the column value. A null or malformed
                     ' date leaves the field unset instead of aborting the row.

@@ -6,11 +6,12 @@ Public Enum QuantityStockOnHandOptions
     'A: MYOB's available figure
     stock_available = 0
     Available_After_Committed = 0
+    ' the level the stock step worked out from the profile's choice, which it keeps as the available figure
+    SendSOHToWebsite = 0
     'H
     stock_on_hand = 1
     On_Hand = 1
     On_Hand_Only = 1
-    SendSOHToWebsite = 1
     'O: on hand less sold on orders
     stock_on_hand_less_committed = 2
     On_Hand_Less_Sold_on_Orders = 2

@@ -609,7 +609,7 @@ Namespace GenericTransfers.Woocommerce
                     ' TRANSFER_SUCCESSFUL. Any failed item sets TRANSFER_FAILED, and later
                     ' successes do not reset it.
                     Dim eRunStatus As TransferStatus = TransferStatus.TRANSFER_SUCCESSFUL_WITH_WARNING
-                    Dim oParams As New GEItemParams With {.qty_stock_on_hand = QuantityStockOnHandOptions.stock_available, .qty_breaks_are_variations = VALRALIA_OPTIONS.ShoppingCart.Current.Items.qty_breaks_are_variations}
+                    Dim oParams As New GEItemParams With {.qty_stock_on_hand = QuantityStockOnHandOptions.SendSOHToWebsite, .qty_breaks_are_variations = VALRALIA_OPTIONS.ShoppingCart.Current.Items.qty_breaks_are_variations}
 
                     pwProgressWindow.ProcessTask.Text = "Updating child stock levels...(" & clProductsToUpdate.Count & " records)"
                     Application.DoEvents()
@@ -661,7 +661,7 @@ Namespace GenericTransfers.Woocommerce
                     If clProductsToUpdate.Count = 0 Then Return TransferStatus.TRANSFER_SUCCESSFUL
 
                     Dim eRunStatus As TransferStatus = TransferStatus.TRANSFER_SUCCESSFUL_WITH_WARNING
-                    Dim oParams As New GEItemParams With {.qty_stock_on_hand = QuantityStockOnHandOptions.stock_available, .qty_breaks_are_variations = VALRALIA_OPTIONS.ShoppingCart.Current.Items.qty_breaks_are_variations}
+                    Dim oParams As New GEItemParams With {.qty_stock_on_hand = QuantityStockOnHandOptions.SendSOHToWebsite, .qty_breaks_are_variations = VALRALIA_OPTIONS.ShoppingCart.Current.Items.qty_breaks_are_variations}
 
 
                     lblStatusLabel.Text = "Updating product stock levels...(" & clProductsToUpdate.Count & " records)"
@@ -676,8 +676,8 @@ Namespace GenericTransfers.Woocommerce
                         lblStatusLabel.Text = "Updating product stock level (" & clItem.sku & ")"
                         Application.DoEvents()
 
-                        ' False marks an update to an existing shop product. stock_available
-                        ' makes the save carry the level the base step put in quantityAvailableField.
+                        ' False marks an update to an existing shop product. SendSOHToWebsite
+                        ' makes the save carry stock on hand.
                         If Not client.SaveRecord(clItem, False, oParams, _LogErrors) Then
                             eRunStatus = TransferStatus.TRANSFER_FAILED
                             pwProgressWindow.Failed += 1

@@ -1,0 +1,113 @@
+Imports MySql.Data.MySqlClient
+Imports Newtonsoft.Json.Linq
+Imports RalleBex.Tables
+Imports RalleBex.Tables.GenericEntites
+
+''' <summary>
+''' The customers and tax steps of a run for a web shop, against the host stand-in
+''' (stubs/HostStandIn on 127.0.0.1:8085).
+''' </summary>
+Public Class CartCustomersRunTests
+
+    <Fact>
+    Public Sub WooCommerceCustomerBecomesXeroContact()
+        ' The customer and an order of theirs, seeded through the shop's own API under a status of its own.
+        Dim sStatus = "ccr" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim sLast = "Lee" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim iCustomer As Integer
+        Using wc As New Net.WebClient
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            iCustomer = JObject.Parse(wc.UploadString("http://127.0.0.1:8085/woo/wp-json/wc/v3/customers", "{""first_name"": ""Ada"", ""last_name"": """ & sLast & """, ""email"": ""ada@example.com"", ""role"": ""customer"", ""billing"": {""company"": """", ""phone"": ""0299990000"", ""email"": ""ada@example.com"", ""address_1"": ""1 Quay St"", ""city"": ""Sydney""}, ""shipping"": {""first_name"": ""Ada"", ""last_name"": """ & sLast & """, ""address_1"": ""1 Quay St""}, ""meta_data"": []}"))("id")
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            wc.UploadString("http://127.0.0.1:8085/woo/wp-json/wc/v3/orders", "{""status"": """ & sStatus & """, ""customer_id"": " & iCustomer & ", ""billing"": {""first_name"": ""Ada"", ""last_name"": """ & sLast & """}, ""shipping"": {""first_name"": ""Ada""}, ""shipping_total"": ""0.00"", ""shipping_tax"": ""0.00"", ""total"": ""0.00"", ""total_tax"": ""0.00"", ""meta_data"": [], ""line_items"": []}")
+        End Using
+
+        ' The profile: WooCommerce with Xero, customer cards headed "W".
+        Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
+        Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
+        Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
+        Valralia.clCommon.SetRegValue({Valralia.sProfile}, "version", "4.1")
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting"}, "accounting_product", CInt(GEAccountingSystem.AccountingSystemType.Xero))
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Xero", "General"}, "id_header", "W")
+        Dim sCart = {"Profiles", "Profile" & Valralia.PROFILE_ID, "ShoppingCart"}
+        Valralia.clCommon.SetRegValue(sCart, "cart_type", CInt(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.WooCommerce))
+        For Each sKey In {"api_key", "wp_client_key", "wp_client_secret", "wp_oauth_token", "wp_oauth_secret"}
+            Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Connection"}).ToArray, sKey, If(sKey = "api_key", "ck", ""))
+        Next
+        Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Connection"}).ToArray, "api_url", "http://127.0.0.1:8085/woo/wp-json/wc/v3/")
+        Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Sales"}).ToArray, "order_status", sStatus)
+
+        ' As the main window (clearing the cancel flag) and RunTransfer do: the options, the cart's connection and the cart's customers step.
+        Valralia.bolGlobalCancel = False
+        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(Valralia.PROFILE_ID)
+        Assert.True(Valralia.WooCommerceConnection.NewConnect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Woocommerce._getCon))
+        Dim oXero As New Xero.XeroAccountingSystem With {._ConnectedDatabase = New clsXero With {._XeroConnection = New RalleBex.clsUSXeroService With {.accessToken = Guid.NewGuid.ToString("N"), .tenantID = Guid.NewGuid.ToString}}}
+        Dim oStep = New Valralia.GenericTransfers.Woocommerce.GCWooCommerce().getCustomerClass
+        oStep._ConnectedAccountingProduct = oXero
+        Using pw As New RalleBex.ProgressWindow
+            oStep.RunFunction(pw, New ProgressBar, New ToolStripStatusLabel)
+            Assert.True(pw.Succeeded = 1, String.Join(vbLf, If(oStep.LogErrors.LogEntries, {}).Select(Function(e) e.Message & " " & e.InnerException?.ToString)))
+        End Using
+
+        Dim clCard = oXero.GetCustomers(New RalleBex.GECustomerParams).Single(Function(c) c.last_name = sLast)
+        Assert.Equal("W" & Right("0000000" & iCustomer, 7), clCard.entity_number)
+        Assert.Equal("Ada", clCard.first_name)
+    End Sub
+
+    <Fact>
+    Public Sub TheTaxStepPutsTheMYOBTaxCodeIntoVirtuemart()
+        ' VirtueMart on a database of its own made from stubs/mariadb/virtuemart.sql; MYOB 19 (Classic) holds the tax code.
+        Const SHOP_DATABASE As String = "valralia_cart_tax_tests"
+        Dim ShopCommand = Function(sDatabase As String, sSQL As String)
+                              Dim con As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;Database=" & sDatabase & ";")
+                              con.Open()
+                              Return New MySqlCommand(sSQL, con)
+                          End Function
+        Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until IO.File.Exists(IO.Path.Combine(sDir, "stubs/mariadb/virtuemart.sql"))
+            sDir = IO.Path.GetDirectoryName(sDir.TrimEnd("/"c))
+        Loop
+        ShopCommand("", "DROP DATABASE IF EXISTS " & SHOP_DATABASE & "; CREATE DATABASE " & SHOP_DATABASE).ExecuteNonQuery()
+        ShopCommand(SHOP_DATABASE, IO.File.ReadAllText(IO.Path.Combine(sDir, "stubs/mariadb/virtuemart.sql"))).ExecuteNonQuery()
+        ShopCommand("MYOB", "DELETE FROM TaxCodes WHERE TaxCodeID = '24001'; INSERT INTO TaxCodes (TaxCodeID, TaxCode, TaxCodeDescription, TaxPercentageRate) VALUES ('24001', 'T24', 'Goods tax 24', '12.5')").ExecuteNonQuery()
+        ' The shop's vendor, and two tax rules made by hand in the shop (linked to no tax code).
+        ShopCommand(SHOP_DATABASE, "INSERT INTO jos_virtuemart_vendors (virtuemart_vendor_id, vendor_name, vendor_currency) VALUES (1, 'Shop', 47); INSERT INTO jos_virtuemart_calcs (calc_name, calc_value, calc_value_mathop, calc_kind, published) VALUES ('VAT', 20, '+%', 'VatTax', 1), ('Eco', 1, '+', 'Tax', 1)").ExecuteNonQuery()
+
+        Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
+        Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
+        Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
+        Dim SetReg = Sub(sPath As String, sKey As String, oValue As Object) Valralia.clCommon.SetRegValue((Valralia.sProfile & sPath).Split("\"c), sKey, oValue)
+        SetReg("", "version", "4.1")
+        SetReg("Accounting", "accounting_product", CInt(GEAccountingSystem.AccountingSystemType.MYOBClassic))
+        For Each kv In New Dictionary(Of String, String) From {{"driver", "MYOB ODBC"}, {"data_file", "MYOB"}, {"username", "backend"}, {"password", "backend"}}
+            SetReg("Accounting\MYOB19\Connection", kv.Key, kv.Value)
+        Next
+        SetReg("ShoppingCart", "cart_type", CInt(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Virtuemart))
+        For Each kv In New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", SHOP_DATABASE}, {"username", "backend"}, {"password", "backend"}, {"table_prefix", "jos_"}}
+            SetReg("ShoppingCart\Virtuemart\Connection", kv.Key, kv.Value)
+        Next
+        SetReg("Transfers", "enable_tax", True)
+        ' As the main window sets them when it opens the profile and starts a run.
+        Valralia.ConnectedAccountingSystem = New MYOB19.MYOB19AccountingSystem
+        Valralia.bolGlobalCancel = False
+
+        ' The run's message boxes and its warnings window are closed as they open; the warnings are kept.
+        Dim sWarnings As String = ""
+        Using pw As New RalleBex.ProgressWindow, lsv As New ComponentOwl.BetterListView.BetterListView, tmrClose As New Timer With {.Interval = 200}, tmrDelay As New Timer
+            AddHandler tmrClose.Tick, Sub()
+                                          For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot pw AndAlso x.Modal).ToList
+                                              If TypeOf f Is IxraVel.frmWarnings Then sWarnings &= DirectCast(f, IxraVel.frmWarnings).OutputErrors.OutputErrorsToString(99999)
+                                              f.Close()
+                                          Next
+                                      End Sub
+            tmrClose.Start()
+            Valralia.RunTransfer(pw, New ProgressBar, lsv, New ToolStripStatusLabel, False, False, tmrDelay)
+        End Using
+
+        Dim rdCalc = ShopCommand(SHOP_DATABASE, "SELECT calc_name, calc_descr, calc_value, calc_value_mathop FROM jos_virtuemart_calcs WHERE external_id = '24001'").ExecuteReader()
+        Assert.True(rdCalc.Read(), sWarnings)
+        Assert.Equal({"T24", "Goods tax 24", "12.5", "+%"}, {rdCalc(0), rdCalc(1), CDbl(rdCalc(2)).ToString(Globalization.CultureInfo.InvariantCulture), rdCalc(3)}.Select(Function(o) CStr(o)))
+        Assert.Equal("", sWarnings)
+    End Sub
+
+End Class

@@ -385,6 +385,14 @@ Public Module NetSuite
                 basic.Add(New XElement(Common + f.Name.LocalName, New XElement(Core + "searchValue", f.Value)))
             End If
         Next
+        If rowType.LocalName = "ItemSearchRow" Then
+            ' an item's stock (all locations): the sum of the inventory adjustment lines' adjustQtyBy for it
+            Dim onHand = Records.SelectMany(Function(x) x.Descendants().Where(Function(e) e.Name.LocalName = "adjustQtyBy" AndAlso
+                Field(e.Parent, "item")?.Attribute("internalId")?.Value = rec.Attribute("internalId").Value)).Sum(Function(e) Double.Parse(e.Value, CultureInfo.InvariantCulture))
+            For Each column In {"locationQuantityOnHand", "locationQuantityAvailable"}
+                basic.Add(New XElement(Common + column, New XElement(Core + "searchValue", onHand.ToString(CultureInfo.InvariantCulture))))
+            Next
+        End If
         Return New XElement(Core + "searchRow", New XAttribute(XNamespace.Xmlns + "rt", rowType.NamespaceName), New XAttribute(Xsi + "type", "rt:" & rowType.LocalName), basic)
     End Function
 

@@ -409,6 +409,7 @@ CREATE TABLE IF NOT EXISTS `jos_virtuemart_products` (
   `product_url` TEXT NULL,
   `product_in_stock` INT NULL,
   `product_ordered` INT NOT NULL DEFAULT 0,
+  `product_backordered` INT NOT NULL DEFAULT 0,
   `product_stockhandle` TEXT NULL,
   `product_available_date` DATETIME NULL,
   `product_availability` TEXT NULL,
@@ -749,3 +750,11 @@ CREATE OR REPLACE PROCEDURE `_create_sef_url`(IN product_id INT)
   REPLACE INTO `jos_sh404sef_urls` (`oldurl`, `newurl`, `dateadd`)
   SELECT CONCAT(`slug`, '.html'), CONCAT('index.php?option=com_virtuemart&view=productdetails&virtuemart_product_id=', `virtuemart_product_id`), CURDATE()
   FROM `jos_virtuemart_products_en_gb` WHERE `virtuemart_product_id` = product_id;
+-- The site's record of each product's last sale (one row per SKU, the stock left then), which the NetSuite
+-- stock step reads so that a sale of the last hour is not overwritten by older stock figures.
+CREATE TABLE IF NOT EXISTS `_last_product_sale` (
+  `product_sku` VARCHAR(64) NOT NULL,
+  `products_available` INT NOT NULL DEFAULT 0,
+  `last_sale_date` DATETIME NULL,
+  PRIMARY KEY (`product_sku`)
+);

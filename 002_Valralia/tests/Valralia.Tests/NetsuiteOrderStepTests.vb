@@ -103,7 +103,7 @@ Public Class NetsuiteOrderStepTests
     End Sub
 
     ''' <summary>Runs each statement with the given parameter values; returns the last one's first value.</summary>
-    Private Shared Function RunSql(sDatabase As String, dValues As Dictionary(Of String, Object), ParamArray aSQL() As String) As Object
+    Friend Shared Function RunSql(sDatabase As String, dValues As Dictionary(Of String, Object), ParamArray aSQL() As String) As Object
         Dim oResult As Object = Nothing
         Using oConnection As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;Database=" & sDatabase & ";")
             oConnection.Open()

@@ -1,0 +1,96 @@
+Imports MySql.Data.MySqlClient
+Imports RalleBex.com.netsuite.webservices
+Imports RalleBex.Tables
+Imports RalleBex.Tables.GenericEntites
+
+''' <summary>
+''' The VirtueMart-to-NetSuite customer and stock steps, each on a VirtueMart shop of its own (local MariaDB,
+''' stubs/mariadb/virtuemart.sql) and the NetSuite stand-in (stubs/HostStandIn on 127.0.0.1:8085, saved
+''' searches from netsuite-saved-searches.xml in its data folder).
+''' </summary>
+Public Class NetsuiteCustomerStockStepTests
+
+    <Fact>
+    Public Sub NetsuiteStockBecomesTheProductsStock()
+        Dim iID As Integer = New Random().Next(2000000, 2900000)
+        Dim sSku As String = "NSSTOCK-" & iID
+        Dim oShop = NewProfileAndShop(iID, "valralia_ns_stock_tests", {{"Items", "inventory_saved_search_id", iID}, {"Items", "non_inventory_saved_search_id", iID + 1},
+                                                                       {"Items", "kit_saved_search_id", iID + 2}, {"Items", "stock_inbound_shipment_eta_search_id", 0}})
+        NetsuiteOrderStepTests.RunSql("valralia_ns_stock_tests", New Dictionary(Of String, Object) From {{"@sku", sSku}, {"@id", iID}},
+               "INSERT INTO jos_virtuemart_products (product_sku, product_in_stock, published, product_parent_id, external_id) VALUES (@sku, 0, 1, 0, @id)")
+
+        ' The item in NetSuite, its stock brought in by an inventory adjustment; the saved searches the options name.
+        Dim ns = ConnectNetsuite()
+        Dim sItemId = CType(ns.RunAdd(New InventoryItem With {.itemId = sSku, .displayName = "Stock " & sSku}).baseRef, RecordRef).internalId
+        Assert.True(ns.RunAdd(New InventoryAdjustment With {.memo = "Count " & sSku, .account = New RecordRef With {.internalId = "1"}, .inventoryList = New InventoryAdjustmentInventoryList With {
+            .inventory = {New InventoryAdjustmentInventory With {.item = New RecordRef With {.internalId = sItemId}, .location = New RecordRef With {.internalId = "1"}, .adjustQtyBy = 7, .adjustQtyBySpecified = True}}}}).status.isSuccess)
+        AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="item" name="Website stock"><itemId operator="is"><searchValue><%= sSku %></searchValue></itemId></savedSearch>,
+                         <savedSearch internalId=<%= iID + 1 %> searchType="item" name="Website non-stock items"><itemId operator="is"><searchValue><%= sSku %>-NONINV</searchValue></itemId></savedSearch>,
+                         <savedSearch internalId=<%= iID + 2 %> searchType="item" name="Website kits"><itemId operator="is"><searchValue><%= sSku %>-KIT</searchValue></itemId></savedSearch>)
+
+        Dim oStep As New Valralia.clsVM_to_NS_TransferStock With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
+        oStep.SetupCustomLists()
+        Dim txResult = oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
+        Assert.True(IxraVel.TransferStatus.Success = txResult, LogText(oStep))
+        Assert.Equal(7, CInt(NetsuiteOrderStepTests.RunSql("valralia_ns_stock_tests", New Dictionary(Of String, Object) From {{"@sku", sSku}}, "SELECT product_in_stock FROM jos_virtuemart_products WHERE product_sku = @sku")))
+    End Sub
+
+    ''' <summary>A NetSuite profile on a VirtueMart shop made afresh in sDatabase; aOptions are {NetSuite section, name, value}.</summary>
+    Private Shared Function NewProfileAndShop(iID As Integer, sDatabase As String, aOptions As Object(,)) As clsMYSQL_NET
+        NetsuiteOrderStepTests.RunSql("", Nothing, "DROP DATABASE IF EXISTS " & sDatabase, "CREATE DATABASE " & sDatabase)
+        NetsuiteOrderStepTests.RunSql(sDatabase, Nothing, IO.File.ReadAllText(IO.Path.Combine(RepoDir(), "stubs/mariadb/virtuemart.sql")))
+
+        Valralia.PROFILE_ID = iID
+        Valralia.sProfile = "Profiles\Profile" & iID & "\"
+        Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
+        RalleBex.ModTransfer.PROFILE = Valralia.sProfile
+        Valralia.clCommon.SetRegValue({Valralia.sProfile}, "version", "4.1")
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting"}, "accounting_product", CInt(GEAccountingSystem.AccountingSystemType.Netsuite))
+        For Each sKey In {"account_id", "auth_consumer_key", "auth_consumer_secret", "auth_token_id", "auth_token_secret"}
+            Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Netsuite", "Connection"}, sKey, "TST" & sKey)
+        Next
+        For i = 0 To aOptions.GetUpperBound(0)
+            Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Netsuite", CStr(aOptions(i, 0))}, CStr(aOptions(i, 1)), aOptions(i, 2))
+        Next
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart"}, "cart_type", 5)
+        For Each kv In New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", sDatabase}, {"username", "backend"}, {"table_prefix", "jos_"}}
+            Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart", "Virtuemart", "Connection"}, kv.Key, kv.Value)
+        Next
+        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(iID)
+        Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetConnectionOpt.password = "backend"
+
+        Dim oShop As New clsMYSQL_NET
+        Assert.True(oShop.NewConnect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart._getDB))
+        Assert.True(New UnifiedShoppingCarts.GEVirtuemartVersion("jos_") With {._ConnectedDatabase = oShop}.CheckVersion(New RalleBex.ProgressWindow))
+        Return oShop
+    End Function
+
+    Private Shared Function ConnectNetsuite() As RalleBex.clsUSNetsuiteService
+        Dim oNetsuite As New clsNetSuite With {._NetsuiteConnection = New RalleBex.clsUSNetsuiteService With {
+            .Url = "http://127.0.0.1:" & If(Environment.GetEnvironmentVariable("HOSTSTANDIN_PORT"), "8085") & "/services/NetSuitePort_2023_2",
+            .NetsuiteConnectionOptions = Valralia.VALRALIA_OPTIONS.Accounting.Netsuite.NetsuiteConnection}}
+        Assert.True(oNetsuite.NewConnect(Nothing))
+        Return oNetsuite._NetsuiteConnection
+    End Function
+
+    ''' <summary>Adds saved searches to the stand-in's netsuite-saved-searches.xml, keeping the others.</summary>
+    Private Shared Sub AddSavedSearches(ParamArray xAdded As XElement())
+        Dim sSearches As String = IO.Path.Combine(If(Environment.GetEnvironmentVariable("HOSTSTANDIN_DATA"), IO.Path.Combine(RepoDir(), "stubs/HostStandIn/data")), "netsuite-saved-searches.xml")
+        Dim xSearches As XElement = If(IO.File.Exists(sSearches), XElement.Load(sSearches), <savedSearches/>)
+        xSearches.Add(xAdded)
+        xSearches.Save(sSearches)
+    End Sub
+
+    Private Shared Function RepoDir() As String
+        Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until IO.Directory.Exists(IO.Path.Combine(sDir, "stubs/mariadb"))
+            sDir = IO.Path.GetDirectoryName(sDir.TrimEnd("/"c))
+        Loop
+        Return sDir
+    End Function
+
+    Private Shared Function LogText(oStep As IxraVel.clsUSTransfer) As String
+        Return String.Join(vbLf, If(oStep.LogErrors.LogEntries, {}).Select(Function(e) e.FunctionName & ": " & e.Message & " " & e.Explanation & " " & e.InnerException?.ToString))
+    End Function
+
+End Class

@@ -213,6 +213,11 @@ Public Module NetSuite
         End Select
         Dim incoming = Detach(op.Element(Msgs + "record"))
         If TypeOf_(incoming) Is Nothing Then Throw New NsError("INVALID_RCRD_TYPE", "The record has no xsi:type.")
+        ' each new address book entry gets its own internalId, as NetSuite numbers the entries it keeps
+        For Each entry In incoming.Descendants().Where(Function(e) e.Name.LocalName = "addressbook" AndAlso Field(e, "internalId") Is Nothing).ToList()
+            _NextId += 1
+            entry.Add(New XElement(entry.Name.Namespace + "internalId", _NextId))
+        Next
         Dim ext = incoming.Attribute("externalId")?.Value
         Dim id = incoming.Attribute("internalId")?.Value
         Dim same = Function(x As XElement) TypeOf_(x) = TypeOf_(incoming)

@@ -11,6 +11,41 @@ Imports RalleBex.Tables.GenericEntites
 Public Class NetsuiteCustomerStockStepTests
 
     <Fact>
+    Public Sub WebsiteCustomerBecomesANetsuiteCustomer()
+        Dim iID As Integer = New Random().Next(2000000, 2900000)
+        Dim oShop = NewProfileAndShop(iID, "valralia_ns_customer_tests", {{"Customers", "customer_saved_search_id", iID}, {"Customers", "tax_code_id", 5},
+                                                                          {"Customers", "customer_invoice_delivery", "E"}, {"General", "id_header", "W"}})
+        For Each aValue In {({"Transfers"}, "vendor_country", "Australia"), ({"ShoppingCart", "Virtuemart", "Customers"}, "industry_id", 0),
+                            ({"ShoppingCart", "Virtuemart", "Customers"}, "account_shoppergroup_id", 0), ({"ShoppingCart", "Virtuemart", "Sales"}, "order_status", "C")}
+            Valralia.clCommon.SetRegValue({Valralia.sProfile}.Concat(aValue.Item1).ToArray, aValue.Item2, aValue.Item3)
+        Next
+        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(iID)
+        ' A registered customer: the Joomla user and the billing address of the shop's customer form.
+        Dim dValues As New Dictionary(Of String, Object) From {{"@user", iID}, {"@email", "kim" & iID & "@example.com"}}
+        NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues,
+            "INSERT INTO jos_virtuemart_countries (virtuemart_country_id, country_name, country_2_code, country_3_code, published) VALUES (13, 'Australia', 'AU', 'AUS', 1)",
+            "INSERT INTO jos_users (id, name, username, email, block) VALUES (@user, 'Kim Ng', @email, @email, 0)",
+            "INSERT INTO jos_virtuemart_userinfos (virtuemart_user_id, address_type, first_name, last_name, company, address_1, city, zip, virtuemart_country_id, phone_1, created_by, modified_by) " &
+            "VALUES (@user, 'BT', 'Kim', 'Ng', 'Ng Supplies', '2 Rose St', 'Perth', '6000', 13, '0890001111', @user, @user)")
+        ' The customer saved search that the options name (NetSuite's customers for the website): none yet.
+        AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="customer" name="Website customers"><entityId operator="is"><searchValue>WEB-<%= iID %></searchValue></entityId></savedSearch>)
+
+        Dim ns = ConnectNetsuite()
+        Dim oStep As New Valralia.clsVM_to_NS_TransferCustomers With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
+        oStep.SetupCustomLists()
+        oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
+        ' The step ends by calling the site's own procedure update_child_addresses, which this shop does not hold.
+        Assert.True(oStep.LogErrors.LogEntries.All(Function(e) e.InnerException?.Message.Contains("update_child_addresses does not exist")), LogText(oStep))
+
+        ' Read back from NetSuite by the external id the step gives it, and its id kept on the website user.
+        Dim oCustomer As Customer = New NetsuiteTables.NetsuiteCustomer With {._NetSuiteConnection = ns}.getCustomer(New RecordRef With {.externalId = "W" & Right("0000000" & iID, 7), .type = RecordType.customer, .typeSpecified = True})
+        Assert.Equal("Ng Supplies", oCustomer.companyName)
+        Assert.Equal("2 Rose St", oCustomer.addressbookList.addressbook.Single.addressbookAddress.addr1)
+        Assert.Equal(oCustomer.internalId, NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues, "SELECT ns_cust_external_id FROM jos_users WHERE id = @user").ToString)
+        Assert.Equal(oCustomer.addressbookList.addressbook.Single.internalId, NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues, "SELECT ns_cust_address_external_id FROM jos_virtuemart_userinfos WHERE virtuemart_user_id = @user").ToString)
+    End Sub
+
+    <Fact>
     Public Sub NetsuiteStockBecomesTheProductsStock()
         Dim iID As Integer = New Random().Next(2000000, 2900000)
         Dim sSku As String = "NSSTOCK-" & iID

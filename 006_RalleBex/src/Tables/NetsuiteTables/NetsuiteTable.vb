@@ -67,7 +67,7 @@ Namespace Tables.NetsuiteTables
         End Function
 
         ''' <summary>
-        ''' Nothing when the search fails or finds no rows.
+        ''' Nothing when the search fails; no rows give an empty array.
         ''' </summary>
         Protected Function GetSavedSearchRows(ByVal nsSearch As SearchRecord, ByVal iMaxPages As Integer) As SearchRow()
             Dim iRetry As Integer = 0
@@ -93,7 +93,6 @@ Namespace Tables.NetsuiteTables
                         response = _NetSuiteConnection.RunSearchMoreWithId(response.searchId, iPage)
                         If Not response.status.isSuccess Then Exit Do
                     Loop
-                    If lRows.Count = 0 Then Return Nothing
                     Return lRows.ToArray
                 Catch ex As Exception
                     If iRetry > 2 Or clNSErrorHandler.HandleNetsuiteError(ex.Message) = clsNSErrorHandler.NetsuiteErrorHandling.Fail Then

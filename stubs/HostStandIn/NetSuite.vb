@@ -213,6 +213,11 @@ Public Module NetSuite
         End Select
         Dim incoming = Detach(op.Element(Msgs + "record"))
         If TypeOf_(incoming) Is Nothing Then Throw New NsError("INVALID_RCRD_TYPE", "The record has no xsi:type.")
+        ' each new address book entry gets its own internalId, as NetSuite numbers the entries it keeps
+        For Each entry In incoming.Descendants().Where(Function(e) e.Name.LocalName = "addressbook" AndAlso Field(e, "internalId") Is Nothing).ToList()
+            _NextId += 1
+            entry.Add(New XElement(entry.Name.Namespace + "internalId", _NextId))
+        Next
         Dim ext = incoming.Attribute("externalId")?.Value
         Dim id = incoming.Attribute("internalId")?.Value
         Dim same = Function(x As XElement) TypeOf_(x) = TypeOf_(incoming)
@@ -385,6 +390,14 @@ Public Module NetSuite
                 basic.Add(New XElement(Common + f.Name.LocalName, New XElement(Core + "searchValue", f.Value)))
             End If
         Next
+        If rowType.LocalName = "ItemSearchRow" Then
+            ' an item's stock (all locations): the sum of the inventory adjustment lines' adjustQtyBy for it
+            Dim onHand = Records.SelectMany(Function(x) x.Descendants().Where(Function(e) e.Name.LocalName = "adjustQtyBy" AndAlso
+                Field(e.Parent, "item")?.Attribute("internalId")?.Value = rec.Attribute("internalId").Value)).Sum(Function(e) Double.Parse(e.Value, CultureInfo.InvariantCulture))
+            For Each column In {"locationQuantityOnHand", "locationQuantityAvailable"}
+                basic.Add(New XElement(Common + column, New XElement(Core + "searchValue", onHand.ToString(CultureInfo.InvariantCulture))))
+            Next
+        End If
         Return New XElement(Core + "searchRow", New XAttribute(XNamespace.Xmlns + "rt", rowType.NamespaceName), New XAttribute(Xsi + "type", "rt:" & rowType.LocalName), basic)
     End Function
 

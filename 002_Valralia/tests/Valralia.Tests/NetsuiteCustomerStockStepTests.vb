@@ -1,0 +1,131 @@
+Imports MySql.Data.MySqlClient
+Imports RalleBex.com.netsuite.webservices
+Imports RalleBex.Tables
+Imports RalleBex.Tables.GenericEntites
+
+''' <summary>
+''' The VirtueMart-to-NetSuite customer and stock steps, each on a VirtueMart shop of its own (local MariaDB,
+''' stubs/mariadb/virtuemart.sql) and the NetSuite stand-in (stubs/HostStandIn on 127.0.0.1:8085, saved
+''' searches from netsuite-saved-searches.xml in its data folder).
+''' </summary>
+Public Class NetsuiteCustomerStockStepTests
+
+    <Fact>
+    Public Sub WebsiteCustomerBecomesANetsuiteCustomer()
+        Dim iID As Integer = New Random().Next(2000000, 2900000)
+        Dim oShop = NewProfileAndShop(iID, "valralia_ns_customer_tests", {{"Customers", "customer_saved_search_id", iID}, {"Customers", "tax_code_id", 5},
+                                                                          {"Customers", "customer_invoice_delivery", "E"}, {"General", "id_header", "W"}})
+        For Each aValue In {({"Transfers"}, "vendor_country", "Australia"), ({"ShoppingCart", "Virtuemart", "Customers"}, "industry_id", 0),
+                            ({"ShoppingCart", "Virtuemart", "Customers"}, "account_shoppergroup_id", 0), ({"ShoppingCart", "Virtuemart", "Sales"}, "order_status", "C")}
+            Valralia.clCommon.SetRegValue({Valralia.sProfile}.Concat(aValue.Item1).ToArray, aValue.Item2, aValue.Item3)
+        Next
+        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(iID)
+        ' A registered customer: the Joomla user and the billing address of the shop's customer form.
+        Dim dValues As New Dictionary(Of String, Object) From {{"@user", iID}, {"@email", "kim" & iID & "@example.com"}}
+        NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues,
+            "INSERT INTO jos_virtuemart_countries (virtuemart_country_id, country_name, country_2_code, country_3_code, published) VALUES (13, 'Australia', 'AU', 'AUS', 1)",
+            "INSERT INTO jos_users (id, name, username, email, block) VALUES (@user, 'Kim Ng', @email, @email, 0)",
+            "INSERT INTO jos_virtuemart_userinfos (virtuemart_user_id, address_type, first_name, last_name, company, address_1, city, zip, virtuemart_country_id, phone_1, created_by, modified_by) " &
+            "VALUES (@user, 'BT', 'Kim', 'Ng', 'Ng Supplies', '2 Rose St', 'Perth', '6000', 13, '0890001111', @user, @user)")
+        ' The customer saved search that the options name (NetSuite's customers for the website): none yet.
+        AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="customer" name="Website customers"><entityId operator="is"><searchValue>WEB-<%= iID %></searchValue></entityId></savedSearch>)
+
+        Dim ns = ConnectNetsuite()
+        Dim oStep As New Valralia.clsVM_to_NS_TransferCustomers With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
+        oStep.SetupCustomLists()
+        oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
+        ' The step ends by calling the site's own procedure update_child_addresses, which this shop does not hold.
+        Assert.True(oStep.LogErrors.LogEntries.All(Function(e) e.InnerException?.Message.Contains("update_child_addresses does not exist")), LogText(oStep))
+
+        ' Read back from NetSuite by the external id the step gives it, and its id kept on the website user.
+        Dim oCustomer As Customer = New NetsuiteTables.NetsuiteCustomer With {._NetSuiteConnection = ns}.getCustomer(New RecordRef With {.externalId = "W" & Right("0000000" & iID, 7), .type = RecordType.customer, .typeSpecified = True})
+        Assert.Equal("Ng Supplies", oCustomer.companyName)
+        Assert.Equal("2 Rose St", oCustomer.addressbookList.addressbook.Single.addressbookAddress.addr1)
+        Assert.Equal(oCustomer.internalId, NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues, "SELECT ns_cust_external_id FROM jos_users WHERE id = @user").ToString)
+        Assert.Equal(oCustomer.addressbookList.addressbook.Single.internalId, NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues, "SELECT ns_cust_address_external_id FROM jos_virtuemart_userinfos WHERE virtuemart_user_id = @user").ToString)
+    End Sub
+
+    <Fact>
+    Public Sub NetsuiteStockBecomesTheProductsStock()
+        Dim iID As Integer = New Random().Next(2000000, 2900000)
+        Dim sSku As String = "NSSTOCK-" & iID
+        Dim oShop = NewProfileAndShop(iID, "valralia_ns_stock_tests", {{"Items", "inventory_saved_search_id", iID}, {"Items", "non_inventory_saved_search_id", iID + 1},
+                                                                       {"Items", "kit_saved_search_id", iID + 2}, {"Items", "stock_inbound_shipment_eta_search_id", 0}})
+        NetsuiteOrderStepTests.RunSql("valralia_ns_stock_tests", New Dictionary(Of String, Object) From {{"@sku", sSku}, {"@id", iID}},
+               "INSERT INTO jos_virtuemart_products (product_sku, product_in_stock, published, product_parent_id, external_id) VALUES (@sku, 0, 1, 0, @id)")
+
+        ' The item in NetSuite, its stock brought in by an inventory adjustment; the saved searches the options name.
+        Dim ns = ConnectNetsuite()
+        Dim sItemId = CType(ns.RunAdd(New InventoryItem With {.itemId = sSku, .displayName = "Stock " & sSku}).baseRef, RecordRef).internalId
+        Assert.True(ns.RunAdd(New InventoryAdjustment With {.memo = "Count " & sSku, .account = New RecordRef With {.internalId = "1"}, .inventoryList = New InventoryAdjustmentInventoryList With {
+            .inventory = {New InventoryAdjustmentInventory With {.item = New RecordRef With {.internalId = sItemId}, .location = New RecordRef With {.internalId = "1"}, .adjustQtyBy = 7, .adjustQtyBySpecified = True}}}}).status.isSuccess)
+        AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="item" name="Website stock"><itemId operator="is"><searchValue><%= sSku %></searchValue></itemId></savedSearch>,
+                         <savedSearch internalId=<%= iID + 1 %> searchType="item" name="Website non-stock items"><itemId operator="is"><searchValue><%= sSku %>-NONINV</searchValue></itemId></savedSearch>,
+                         <savedSearch internalId=<%= iID + 2 %> searchType="item" name="Website kits"><itemId operator="is"><searchValue><%= sSku %>-KIT</searchValue></itemId></savedSearch>)
+
+        Dim oStep As New Valralia.clsVM_to_NS_TransferStock With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
+        oStep.SetupCustomLists()
+        Dim txResult = oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
+        Assert.True(IxraVel.TransferStatus.Success = txResult, LogText(oStep))
+        Assert.Equal(7, CInt(NetsuiteOrderStepTests.RunSql("valralia_ns_stock_tests", New Dictionary(Of String, Object) From {{"@sku", sSku}}, "SELECT product_in_stock FROM jos_virtuemart_products WHERE product_sku = @sku")))
+    End Sub
+
+    ''' <summary>A NetSuite profile on a VirtueMart shop made afresh in sDatabase; aOptions are {NetSuite section, name, value}.</summary>
+    Private Shared Function NewProfileAndShop(iID As Integer, sDatabase As String, aOptions As Object(,)) As clsMYSQL_NET
+        NetsuiteOrderStepTests.RunSql("", Nothing, "DROP DATABASE IF EXISTS " & sDatabase, "CREATE DATABASE " & sDatabase)
+        NetsuiteOrderStepTests.RunSql(sDatabase, Nothing, IO.File.ReadAllText(IO.Path.Combine(RepoDir(), "stubs/mariadb/virtuemart.sql")))
+
+        Valralia.PROFILE_ID = iID
+        Valralia.sProfile = "Profiles\Profile" & iID & "\"
+        Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
+        RalleBex.ModTransfer.PROFILE = Valralia.sProfile
+        Valralia.clCommon.SetRegValue({Valralia.sProfile}, "version", "4.1")
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting"}, "accounting_product", CInt(GEAccountingSystem.AccountingSystemType.Netsuite))
+        For Each sKey In {"account_id", "auth_consumer_key", "auth_consumer_secret", "auth_token_id", "auth_token_secret"}
+            Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Netsuite", "Connection"}, sKey, "TST" & sKey)
+        Next
+        For i = 0 To aOptions.GetUpperBound(0)
+            Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Netsuite", CStr(aOptions(i, 0))}, CStr(aOptions(i, 1)), aOptions(i, 2))
+        Next
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart"}, "cart_type", 5)
+        For Each kv In New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", sDatabase}, {"username", "backend"}, {"table_prefix", "jos_"}}
+            Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart", "Virtuemart", "Connection"}, kv.Key, kv.Value)
+        Next
+        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(iID)
+        Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetConnectionOpt.password = "backend"
+
+        Dim oShop As New clsMYSQL_NET
+        Assert.True(oShop.NewConnect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart._getDB))
+        Assert.True(New UnifiedShoppingCarts.GEVirtuemartVersion("jos_") With {._ConnectedDatabase = oShop}.CheckVersion(New RalleBex.ProgressWindow))
+        Return oShop
+    End Function
+
+    Private Shared Function ConnectNetsuite() As RalleBex.clsUSNetsuiteService
+        Dim oNetsuite As New clsNetSuite With {._NetsuiteConnection = New RalleBex.clsUSNetsuiteService With {
+            .Url = "http://127.0.0.1:" & If(Environment.GetEnvironmentVariable("HOSTSTANDIN_PORT"), "8085") & "/services/NetSuitePort_2023_2",
+            .NetsuiteConnectionOptions = Valralia.VALRALIA_OPTIONS.Accounting.Netsuite.NetsuiteConnection}}
+        Assert.True(oNetsuite.NewConnect(Nothing))
+        Return oNetsuite._NetsuiteConnection
+    End Function
+
+    ''' <summary>Adds saved searches to the stand-in's netsuite-saved-searches.xml, keeping the others.</summary>
+    Private Shared Sub AddSavedSearches(ParamArray xAdded As XElement())
+        Dim sSearches As String = IO.Path.Combine(If(Environment.GetEnvironmentVariable("HOSTSTANDIN_DATA"), IO.Path.Combine(RepoDir(), "stubs/HostStandIn/data")), "netsuite-saved-searches.xml")
+        Dim xSearches As XElement = If(IO.File.Exists(sSearches), XElement.Load(sSearches), <savedSearches/>)
+        xSearches.Add(xAdded)
+        xSearches.Save(sSearches)
+    End Sub
+
+    Private Shared Function RepoDir() As String
+        Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until IO.Directory.Exists(IO.Path.Combine(sDir, "stubs/mariadb"))
+            sDir = IO.Path.GetDirectoryName(sDir.TrimEnd("/"c))
+        Loop
+        Return sDir
+    End Function
+
+    Private Shared Function LogText(oStep As IxraVel.clsUSTransfer) As String
+        Return String.Join(vbLf, If(oStep.LogErrors.LogEntries, {}).Select(Function(e) e.FunctionName & ": " & e.Message & " " & e.Explanation & " " & e.InnerException?.ToString))
+    End Function
+
+End Class

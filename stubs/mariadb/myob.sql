@@ -1316,8 +1316,11 @@ CREATE TABLE IF NOT EXISTS `Sales` (
   `OutstandingBalance` DECIMAL(15,2) NULL,
   `TotalDeposits` DECIMAL(15,2) NULL,
   `TermsID` INT NULL,
-  `TotalTax` DECIMAL(15,2) NULL
+  `TotalTax` DECIMAL(15,2) NULL,
+  `Date` DATETIME NULL
 );
+-- The sale date that the sales step's search reads ([Date] >= ...), on databases made before it was here.
+ALTER TABLE `Sales` ADD COLUMN IF NOT EXISTS `Date` DATETIME NULL;
 CREATE TABLE IF NOT EXISTS `SalesHistory` (
   `SalesHistoryID` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
   `CardRecordID` INT NULL,

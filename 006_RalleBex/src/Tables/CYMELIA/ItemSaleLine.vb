@@ -312,7 +312,7 @@ Public Class ItemSaleLine
                 ' False. Without a list, any SKU is accepted.
                 If Not IsNothing(oParams.SkuList) Then
                     If Not oParams.SkuList.ContainsKey(oWebsiteOrderItem.sku) Then
-                        __LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unable to find SKU in MYOB", "Sku: " & CStr(oWebsiteOrderItem.sku))
+                        MyBase.__LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unable to find SKU in MYOB", "Sku: " & CStr(oWebsiteOrderItem.sku))
                         Return False
                     End If
 

@@ -1,0 +1,100 @@
+Imports MySql.Data.MySqlClient
+Imports RalleBex.Tables.GenericEntites
+
+''' <summary>
+''' The sales step of a sync run from a SQL shop (its own MariaDB database made from stubs/mariadb/*.sql) into
+''' MYOB AccountRight 19 (Classic: the ODBC stand-in over the MariaDB database MYOB), through RunTransfer.
+''' </summary>
+Public Class SqlShopSalesRunTests
+
+    ' A command on a database of the local MariaDB (the shop's, or MYOB's under its ODBC stand-in).
+    Private Shared Function ShopCommand(sDatabase As String, sSQL As String, ParamArray values() As Object) As MySqlCommand
+        Dim con As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;Database=" & sDatabase & ";AllowUserVariables=true")
+        con.Open()
+        Dim cmd As New MySqlCommand(sSQL, con)
+        For i = 0 To values.Length - 1
+            cmd.Parameters.AddWithValue("@p" & i, values(i))
+        Next
+        Return cmd
+    End Function
+
+    ' A fresh shop database from its schema file; in MYOB, a customer card under the id the sales step gives the
+    ' buyer and the item sold.
+    Private Shared Sub NewShop(sDatabase As String, sSchema As String, sCardID As String, sSku As String)
+        Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until IO.File.Exists(IO.Path.Combine(sDir, "stubs/mariadb", sSchema))
+            sDir = IO.Path.GetDirectoryName(sDir.TrimEnd("/"c))
+        Loop
+        ShopCommand("", "DROP DATABASE IF EXISTS " & sDatabase & "; CREATE DATABASE " & sDatabase).ExecuteNonQuery()
+        ShopCommand(sDatabase, IO.File.ReadAllText(IO.Path.Combine(sDir, "stubs/mariadb", sSchema))).ExecuteNonQuery()
+        ShopCommand("MYOB", "DELETE FROM Customers WHERE CardIdentification = @p0; INSERT INTO Customers (CardRecordID, CardIdentification, Name, LastName) VALUES (@p1, @p0, 'Sale Buyer', 'Buyer')", sCardID, New Random().Next(300000, 399999)).ExecuteNonQuery()
+        ShopCommand("MYOB", "DELETE FROM Items WHERE ItemNumber = @p0; INSERT INTO Items (ItemID, ItemNumber, ItemName, IsInactive, ItemIsSold, ItemIsInventoried) VALUES (@p1, @p0, 'Sale jar', 'N', 'Y', 'Y')", sSku, New Random().Next(300000, 399999)).ExecuteNonQuery()
+    End Sub
+
+    ' A profile for the shop with MYOB Classic and the sales step alone; RunTransfer with its dialogs closed as they
+    ' open. Returns the warnings the run showed.
+    Private Shared Function RunSales(iCartType As Integer, sCart As String, oConnection As Dictionary(Of String, String), sOrderStatus As String) As String
+        Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
+        Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
+        Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
+        Dim SetReg = Sub(sPath As String, sKey As String, oValue As Object) Valralia.clCommon.SetRegValue((Valralia.sProfile & sPath).Split("\"c), sKey, oValue)
+        SetReg("", "version", "4.1")
+        SetReg("Accounting", "accounting_product", CInt(GEAccountingSystem.AccountingSystemType.MYOBClassic))
+        For Each kv In New Dictionary(Of String, String) From {{"driver", "MYOB ODBC"}, {"data_file", "MYOB"}, {"username", "backend"}, {"password", "backend"}}
+            SetReg("Accounting\MYOB19\Connection", kv.Key, kv.Value)
+        Next
+        SetReg("Accounting\MYOB19\General", "id_header", "W")
+        SetReg("ShoppingCart", "cart_type", iCartType)
+        For Each kv In oConnection
+            SetReg("ShoppingCart\" & sCart & "\Connection", kv.Key, kv.Value)
+        Next
+        SetReg("ShoppingCart\" & sCart & "\Sales", "order_status", sOrderStatus)
+        SetReg("ShoppingCart\" & sCart & "\Sales", "transferred_status", "S")
+        SetReg("Transfers", "enable_sales", True)
+        ' As the sync options window saves it: no currency for the sales.
+        SetReg("Transfers", "currency_code", "")
+        Valralia.ConnectedAccountingSystem = New MYOB19.MYOB19AccountingSystem
+        Valralia.bolGlobalCancel = False
+
+        Dim sWarnings As String = ""
+        Using pw As New RalleBex.ProgressWindow, lsv As New ComponentOwl.BetterListView.BetterListView, tmrClose As New Timer With {.Interval = 200}, tmrDelay As New Timer
+            AddHandler tmrClose.Tick, Sub()
+                                          For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot pw AndAlso x.Modal).ToList
+                                              If TypeOf f Is IxraVel.frmWarnings Then sWarnings &= DirectCast(f, IxraVel.frmWarnings).OutputErrors.OutputErrorsToString(99999)
+                                              f.Close()
+                                          Next
+                                      End Sub
+            tmrClose.Start()
+            Valralia.RunTransfer(pw, New ProgressBar, lsv, New ToolStripStatusLabel, False, False, tmrDelay)
+        End Using
+        Return sWarnings
+    End Function
+
+    ' The import row MYOB took for the sale with this customer's PO number (the run numbers MYOB sales from it).
+    Private Shared Function ImportedSale(sPONumber As String) As DataRow
+        Dim oRows As New DataTable
+        oRows.Load(ShopCommand("MYOB", "SELECT * FROM Import_Item_Sales WHERE CustomersNumber = @p0", sPONumber).ExecuteReader())
+        Return oRows.Rows.Cast(Of DataRow).SingleOrDefault
+    End Function
+
+    <Fact>
+    Public Sub VirtuemartOrderBecomesMYOBClassicSale()
+        Const SHOP_DATABASE As String = "valralia_sql_sales_vm_tests"
+        Dim iUser = New Random().Next(3100000, 3199999)
+        NewShop(SHOP_DATABASE, "virtuemart.sql", "W" & iUser, "VMS-1")
+        Dim sOrderNumber = "VM" & New Random().Next(100000, 999999)
+        ShopCommand(SHOP_DATABASE, "INSERT INTO jos_virtuemart_orders (virtuemart_order_id, virtuemart_user_id, order_number, order_total, order_subtotal, order_billTaxAmount, order_shipment, order_shipment_tax, order_status, created_on) VALUES (7, @p0, @p1, 22, 22, 2, 0, 0, 'C', NOW());" &
+                    "INSERT INTO jos_virtuemart_order_userinfos (virtuemart_order_id, virtuemart_user_id, address_type, first_name, last_name, email, address_1, city, zip) VALUES (7, @p0, 'BT', 'Sale', 'Buyer', 'buyer@example.com', '1 Quay St', 'Sydney', '2000');" &
+                    "INSERT INTO jos_virtuemart_order_items (virtuemart_order_id, order_item_sku, order_item_name, product_quantity, product_priceWithoutTax, product_basePriceWithTax, product_subtotal_with_tax, product_item_price) VALUES (7, 'VMS-1', 'Sale jar', 2, 10, 11, 22, 10)",
+                    iUser, sOrderNumber).ExecuteNonQuery()
+
+        Dim sWarnings = RunSales(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Virtuemart, "Virtuemart",
+                                 New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", SHOP_DATABASE}, {"username", "backend"}, {"password", "backend"}, {"table_prefix", "jos_"}}, "C")
+
+        Dim oRow = ImportedSale(sOrderNumber)
+        Assert.True(oRow IsNot Nothing, sWarnings)
+        Assert.Equal({"VMS-1", "2"}, {CStr(oRow("ItemNumber")), CStr(oRow("Quantity"))})
+        Assert.Equal("", sWarnings)
+    End Sub
+
+End Class

@@ -18,22 +18,24 @@ Public Class SqlShopSalesRunTests
         Return cmd
     End Function
 
-    ' A fresh shop database from its schema file; in MYOB, a customer card under the id the sales step gives the
-    ' buyer and the item sold.
-    Private Shared Sub NewShop(sDatabase As String, sSchema As String, sCardID As String, sSku As String)
+    ' A fresh shop database from its schema file; in MYOB, the item sold and a card for the shop's customer under the
+    ' id the sales step looks for (the header and seven digits), without the sales imported for it on earlier runs.
+    Private Shared Sub NewShop(sDatabase As String, sSchema As String, iCustomer As Integer, sSku As String)
         Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until IO.File.Exists(IO.Path.Combine(sDir, "stubs/mariadb", sSchema))
             sDir = IO.Path.GetDirectoryName(sDir.TrimEnd("/"c))
         Loop
         ShopCommand("", "DROP DATABASE IF EXISTS " & sDatabase & "; CREATE DATABASE " & sDatabase).ExecuteNonQuery()
         ShopCommand(sDatabase, IO.File.ReadAllText(IO.Path.Combine(sDir, "stubs/mariadb", sSchema))).ExecuteNonQuery()
-        ShopCommand("MYOB", "DELETE FROM Customers WHERE CardIdentification = @p0; INSERT INTO Customers (CardRecordID, CardIdentification, Name, LastName) VALUES (@p1, @p0, 'Sale Buyer', 'Buyer')", sCardID, New Random().Next(300000, 399999)).ExecuteNonQuery()
-        ShopCommand("MYOB", "DELETE FROM Items WHERE ItemNumber = @p0; INSERT INTO Items (ItemID, ItemNumber, ItemName, IsInactive, ItemIsSold, ItemIsInventoried) VALUES (@p1, @p0, 'Sale jar', 'N', 'Y', 'Y')", sSku, New Random().Next(300000, 399999)).ExecuteNonQuery()
+        ShopCommand("MYOB", "DELETE FROM Customers WHERE CardRecordID = @p0; DELETE FROM Import_Item_Sales WHERE CardRecordId = @p0;" &
+                    "INSERT INTO Customers (CardRecordID, CardIdentification, Name, LastName, SalespersonID, ShippingMethodID, InvoiceDeliveryID) VALUES (@p0, @p1, 'Sale Buyer', 'Buyer', 0, 0, 'P');" &
+                    "DELETE FROM Items WHERE ItemNumber = @p2; INSERT INTO Items (ItemID, ItemNumber, ItemName, IsInactive, ItemIsSold, ItemIsInventoried) VALUES (@p0, @p2, 'Sale jar', 'N', 'Y', 'Y')",
+                    iCustomer, "W" & iCustomer, sSku).ExecuteNonQuery()
     End Sub
 
     ' A profile for the shop with MYOB Classic and the sales step alone; RunTransfer with its dialogs closed as they
     ' open. Returns the warnings the run showed.
-    Private Shared Function RunSales(iCartType As Integer, sCart As String, oConnection As Dictionary(Of String, String), sOrderStatus As String) As String
+    Private Shared Function RunSales(iCartType As Integer, sCart As String, oConnection As Dictionary(Of String, String), sOrderStatus As String, sTransferredStatus As String) As String
         Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
         Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
         Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
@@ -49,7 +51,7 @@ Public Class SqlShopSalesRunTests
             SetReg("ShoppingCart\" & sCart & "\Connection", kv.Key, kv.Value)
         Next
         SetReg("ShoppingCart\" & sCart & "\Sales", "order_status", sOrderStatus)
-        SetReg("ShoppingCart\" & sCart & "\Sales", "transferred_status", "S")
+        SetReg("ShoppingCart\" & sCart & "\Sales", "transferred_status", sTransferredStatus)
         SetReg("Transfers", "enable_sales", True)
         ' As the sync options window saves it: no currency for the sales.
         SetReg("Transfers", "currency_code", "")
@@ -80,8 +82,8 @@ Public Class SqlShopSalesRunTests
     <Fact>
     Public Sub VirtuemartOrderBecomesMYOBClassicSale()
         Const SHOP_DATABASE As String = "valralia_sql_sales_vm_tests"
-        Dim iUser = New Random().Next(3100000, 3199999)
-        NewShop(SHOP_DATABASE, "virtuemart.sql", "W" & iUser, "VMS-1")
+        Const iUser As Integer = 7310001
+        NewShop(SHOP_DATABASE, "virtuemart.sql", iUser, "VMS-1")
         Dim sOrderNumber = "VM" & New Random().Next(100000, 999999)
         ShopCommand(SHOP_DATABASE, "INSERT INTO jos_virtuemart_orders (virtuemart_order_id, virtuemart_user_id, order_number, order_total, order_subtotal, order_billTaxAmount, order_shipment, order_shipment_tax, order_status, created_on) VALUES (7, @p0, @p1, 22, 22, 2, 0, 0, 'C', NOW());" &
                     "INSERT INTO jos_virtuemart_order_userinfos (virtuemart_order_id, virtuemart_user_id, address_type, first_name, last_name, email, address_1, city, zip) VALUES (7, @p0, 'BT', 'Sale', 'Buyer', 'buyer@example.com', '1 Quay St', 'Sydney', '2000');" &
@@ -89,11 +91,32 @@ Public Class SqlShopSalesRunTests
                     iUser, sOrderNumber).ExecuteNonQuery()
 
         Dim sWarnings = RunSales(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Virtuemart, "Virtuemart",
-                                 New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", SHOP_DATABASE}, {"username", "backend"}, {"password", "backend"}, {"table_prefix", "jos_"}}, "C")
+                                 New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", SHOP_DATABASE}, {"username", "backend"}, {"password", "backend"}, {"table_prefix", "jos_"}}, "C", "S")
 
         Dim oRow = ImportedSale(sOrderNumber)
         Assert.True(oRow IsNot Nothing, sWarnings)
         Assert.Equal({"VMS-1", "2"}, {CStr(oRow("ItemNumber")), CStr(oRow("Quantity"))})
+        Assert.Equal("", sWarnings)
+    End Sub
+
+    <Fact>
+    Public Sub ZenCartOrderBecomesMYOBClassicSale()
+        Const SHOP_DATABASE As String = "valralia_sql_sales_zc_tests"
+        Const iCustomer As Integer = 7320001
+        NewShop(SHOP_DATABASE, "zencart.sql", iCustomer, "ZCS-1")
+        ' The step numbers the sale from the header and the order id.
+        Dim iOrder = New Random().Next(1000000, 9999999)
+        ShopCommand(SHOP_DATABASE, "INSERT INTO zen_orders (orders_id, customers_id, customers_name, delivery_street_address, delivery_suburb, delivery_city, delivery_postcode, delivery_country, shipping_method, date_purchased, orders_status, order_total) VALUES (@p0, @p1, 'Sale Buyer', '1 Quay St', '', 'Sydney', '2000', 'Australia', 'Post', NOW(), 2, 33);" &
+                    "INSERT INTO zen_orders_products (orders_id, products_id, products_model, products_name, products_price, final_price, products_tax, products_quantity) VALUES (@p0, 5, 'ZCS-1', 'Sale jar', 10, 10, 10, 3);" &
+                    "INSERT INTO zen_orders_total (orders_id, class, value) VALUES (@p0, 'ot_subtotal', 30), (@p0, 'ot_tax', 3), (@p0, 'ot_total', 33)",
+                    iOrder, iCustomer).ExecuteNonQuery()
+
+        Dim sWarnings = RunSales(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Zencart, "Zencart",
+                                 New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", SHOP_DATABASE}, {"username", "backend"}, {"password", "backend"}, {"table_prefix", "zen_"}}, "2", "3")
+
+        Dim oRow = ImportedSale("W" & iOrder)
+        Assert.True(oRow IsNot Nothing, sWarnings)
+        Assert.Equal({"ZCS-1", "3"}, {CStr(oRow("ItemNumber")), CStr(oRow("Quantity"))})
         Assert.Equal("", sWarnings)
     End Sub
 

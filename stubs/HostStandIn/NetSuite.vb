@@ -248,11 +248,12 @@ Public Module NetSuite
             Return Ref(incoming)
         End If
         If existing Is Nothing Then Throw New NsError("RCRD_DSNT_EXIST", "That record does not exist.")
-        ' update: the fields sent replace the stored ones; the rest stay
+        ' update: the fields sent (and an external id) replace the stored ones; the rest stay
         For Each f In incoming.Elements().ToList()
             Field(existing, f.Name.LocalName)?.Remove()
             existing.Add(f)
         Next
+        If ext IsNot Nothing Then existing.SetAttributeValue("externalId", ext)
         SetField(existing, TypeOf_(existing).Namespace + "lastModifiedDate", DateTime.UtcNow.ToString("yyyy-MM-dd'T'HH:mm:ss'Z'"))
         Return Ref(existing)
     End Function
@@ -396,6 +397,12 @@ Public Module NetSuite
                 basic.Add(New XElement(Common + f.Name.LocalName, New XElement(Core + "searchValue", f.Value)))
             End If
         Next
+        If rowType.LocalName = "TransactionSearchRow" AndAlso Field(rec, "amount") Is Nothing Then
+            ' a transaction's amount column: its total, else the sum of its item lines' amounts
+            Dim lines = If(Field(rec, "itemList")?.Elements().Select(Function(l) Field(l, "amount")).Where(Function(a) a IsNot Nothing), Enumerable.Empty(Of XElement)())
+            Dim total = If(Field(rec, "total")?.Value, lines.Sum(Function(a) Double.Parse(a.Value, CultureInfo.InvariantCulture)).ToString(CultureInfo.InvariantCulture))
+            basic.Add(New XElement(Common + "amount", New XElement(Core + "searchValue", total)))
+        End If
         If rowType.LocalName = "ItemSearchRow" Then
             ' an item's stock (all locations): the sum of the inventory adjustment lines' adjustQtyBy for it
             Dim onHand = Records.SelectMany(Function(x) x.Descendants().Where(Function(e) e.Name.LocalName = "adjustQtyBy" AndAlso

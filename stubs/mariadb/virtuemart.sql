@@ -803,3 +803,40 @@ CREATE TABLE IF NOT EXISTS `_last_product_sale` (
   `last_sale_date` DATETIME NULL,
   PRIMARY KEY (`product_sku`)
 );
+-- The site's purchase receipts (clsPurchase_Receive, clsPurchase_Serial): one row per NetSuite item receipt that
+-- the receipt step copies in, and one per received serial number with its bin.
+CREATE TABLE IF NOT EXISTS `jos_us_purchase_receive` (
+  `id` INT NOT NULL AUTO_INCREMENT,
+  `purchase_id` INT NULL,
+  `receipt_number` VARCHAR(64) NULL,
+  `purchasenumber` VARCHAR(64) NULL,
+  `supplier_inv_no` VARCHAR(64) NULL,
+  `supplier_name` TEXT NULL,
+  `purchase_date` DATETIME NULL,
+  `receive_date` DATETIME NULL,
+  `receipt_external_id` INT NULL,
+  `receipt_no` VARCHAR(64) NULL,
+  `purchase_status` INT NULL,
+  `total_products` INT NULL,
+  `total_tracked_products` INT NULL,
+  `total_recorded_serials` INT NULL,
+  `ignore_incomplete` INT NULL,
+  PRIMARY KEY (`id`)
+);
+CREATE TABLE IF NOT EXISTS `jos_us_purchase_serial` (
+  `id` INT NOT NULL AUTO_INCREMENT,
+  `typeid` INT NULL,
+  `purchaseid` INT NULL,
+  `lineid` INT NULL,
+  `myob_linenumber` INT NULL,
+  `line_offset_id` INT NULL,
+  `bin_external_id` INT NULL,
+  `bin_number` VARCHAR(64) NULL,
+  `sku` VARCHAR(64) NULL,
+  `description` TEXT NULL,
+  `serial_no` VARCHAR(64) NULL,
+  `full_serial_no` VARCHAR(64) NULL,
+  `external_id` INT NULL,
+  `extra_info` TEXT NULL,
+  PRIMARY KEY (`id`)
+);

@@ -600,6 +600,8 @@ Public MustInherit Class GenericTable
 
             If Not rstRecordset.EOF Then
 
+                ' An empty table (MAX is NULL): the first id.
+                If IsDBNull(rstRecordset.Fields("LastValue").Value) Then Return "1"
                 If IsNumeric(rstRecordset.Fields("LastValue").Value) Then
                     Return (Val(rstRecordset.Fields("LastValue").Value) + 1).ToString
                 Else

@@ -79,6 +79,23 @@ Public Class NetsuiteReceiptPaymentStepTests
         Assert.True(oBack.customFieldList.OfType(Of BooleanCustomFieldRef).Single(Function(f) f.scriptId = "custbody_payment_transferred").value)
     End Sub
 
+    <Fact>
+    Public Sub ADashboardSearchIsCountedUnderItsNetsuiteName()
+        Dim iID As Integer = New Random().Next(1000, 1000000)
+        Dim oNetsuite = Setup(iID)
+        With Valralia.VALRALIA_OPTIONS.Accounting.Netsuite.Dashboard
+            .dashboard_item_search_ids = ""
+            .dashboard_transaction_search_ids = iID.ToString
+        End With
+        Dim sOrder As String = CType(oNetsuite.RunAdd(New SalesOrder With {.externalId = "D" & iID, .entity = New RecordRef With {.internalId = "7"}}).baseRef, RecordRef).internalId
+        AddSavedSearch(<savedSearch internalId=<%= iID %> searchType="transaction" name=<%= "Open orders " & iID %>>
+                           <internalId operator="anyOf"><searchValue internalId=<%= sOrder %>/></internalId></savedSearch>)
+
+        Dim oStep As New Valralia.clsVM_to_NS_DashboardReports
+        Assert.Equal(IxraVel.TransferStatus.Success, RunStep(oStep, oNetsuite, iID))
+        Assert.Equal("1", oStep.LogErrors.LogEntries.Single(Function(e) e.FunctionName = "Dashboard: Open orders " & iID).Explanation)
+    End Sub
+
     ''' <summary>A profile of NetSuite and a fresh VirtueMart shop brought up to the program's version; NetSuite connected as the run connects it.</summary>
     Private Function Setup(iID As Integer) As RalleBex.clsUSNetsuiteService
         Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory

@@ -639,7 +639,7 @@ Public Class clsVM_to_NS_TransferPricing
     Protected Function AddNetsuitePrice(ByRef clItemPrice As VMProductPrice,
                                     ByVal clProductPriceInput As ProductPriceInput) As Boolean
         Try
-            If VALRALIA_OPTIONS.Transfers.currency_code = "" Then
+            If _CURRENCY_CODE = "" Then
                 Dim oVM2Currencies As New VM2_Currencies
                 oVM2Currencies._ConnectedDatabase = MYSQLDB
                 _CURRENCY_CODE = oVM2Currencies.getID(VALRALIA_OPTIONS.Transfers.currency_code)
@@ -647,7 +647,7 @@ Public Class clsVM_to_NS_TransferPricing
             With clItemPrice
                 .product_id = clProductPriceInput.VirtuemartProductID
                 .product_price = clProductPriceInput.ExPrice
-                .product_currency = VALRALIA_OPTIONS.Transfers.currency_code
+                .product_currency = _CURRENCY_CODE
                 .product_price_edate = 0
                 .c_date = 0
                 .mdate = 0

@@ -71,7 +71,7 @@ Public Class NetsuiteCustomerStockStepTests
     End Sub
 
     ''' <summary>A NetSuite profile on a VirtueMart shop made afresh in sDatabase; aOptions are {NetSuite section, name, value}.</summary>
-    Private Shared Function NewProfileAndShop(iID As Integer, sDatabase As String, aOptions As Object(,)) As clsMYSQL_NET
+    Friend Shared Function NewProfileAndShop(iID As Integer, sDatabase As String, aOptions As Object(,)) As clsMYSQL_NET
         NetsuiteOrderStepTests.RunSql("", Nothing, "DROP DATABASE IF EXISTS " & sDatabase, "CREATE DATABASE " & sDatabase)
         NetsuiteOrderStepTests.RunSql(sDatabase, Nothing, IO.File.ReadAllText(IO.Path.Combine(RepoDir(), "stubs/mariadb/virtuemart.sql")))
 
@@ -100,7 +100,7 @@ Public Class NetsuiteCustomerStockStepTests
         Return oShop
     End Function
 
-    Private Shared Function ConnectNetsuite() As RalleBex.clsUSNetsuiteService
+    Friend Shared Function ConnectNetsuite() As RalleBex.clsUSNetsuiteService
         Dim oNetsuite As New clsNetSuite With {._NetsuiteConnection = New RalleBex.clsUSNetsuiteService With {
             .Url = "http://127.0.0.1:" & If(Environment.GetEnvironmentVariable("HOSTSTANDIN_PORT"), "8085") & "/services/NetSuitePort_2023_2",
             .NetsuiteConnectionOptions = Valralia.VALRALIA_OPTIONS.Accounting.Netsuite.NetsuiteConnection}}
@@ -124,7 +124,7 @@ Public Class NetsuiteCustomerStockStepTests
         Return sDir
     End Function
 
-    Private Shared Function LogText(oStep As IxraVel.clsUSTransfer) As String
+    Friend Shared Function LogText(oStep As IxraVel.clsUSTransfer) As String
         Return String.Join(vbLf, If(oStep.LogErrors.LogEntries, {}).Select(Function(e) e.FunctionName & ": " & e.Message & " " & e.Explanation & " " & e.InnerException?.ToString))
     End Function
 

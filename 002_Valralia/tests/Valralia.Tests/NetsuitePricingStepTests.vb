@@ -1,0 +1,49 @@
+Imports RalleBex.com.netsuite.webservices
+
+''' <summary>
+''' The NetSuite-to-VirtueMart pricing steps on a VirtueMart shop of their own (local MariaDB, stubs/mariadb/virtuemart.sql)
+''' and the NetSuite stand-in (stubs/HostStandIn on 127.0.0.1:8085); set up as NetsuiteCustomerStockStepTests sets up its steps.
+''' </summary>
+Public Class NetsuitePricingStepTests
+    Private Const DATABASE As String = "valralia_ns_pricing_tests"
+
+    <Fact>
+    Public Sub NetsuiteQuantityPricesBecomeTheProductsPrices()
+        Dim iID As Integer = New Random().Next(3000000, 3900000)
+        Dim sSku As String = "NSPRICE-" & iID
+        ' The options' special schedule is another schedule than the item's, so the item's price levels are carried as they are.
+        Dim oShop = NetsuiteCustomerStockStepTests.NewProfileAndShop(iID, DATABASE, {{"Items", "special_qty_schedule", CStr(iID + 1)}})
+        Dim dValues As New Dictionary(Of String, Object) From {{"@sku", sSku}}
+        NetsuiteOrderStepTests.RunSql(DATABASE, dValues,
+            "INSERT INTO jos_virtuemart_shoppergroups (shopper_group_name, published) VALUES ('Wholesale', 1)",
+            "INSERT INTO jos_virtuemart_currencies (virtuemart_currency_id, currency_code_3, published) VALUES (47, 'AUD', 1)",
+            "INSERT INTO jos_virtuemart_products (product_sku, published, product_parent_id) VALUES (@sku, 1, 0)")
+        ' The shop's currency as the sync options name it.
+        Valralia.VALRALIA_OPTIONS.Transfers.currency_code = "AUD"
+
+        ' The price level and the online item in NetSuite, its wholesale prices from 1 and from 10 units.
+        Dim ns = NetsuiteCustomerStockStepTests.ConnectNetsuite()
+        Dim sLevelId = CType(ns.RunAdd(New PriceLevel With {.name = "Wholesale"}).baseRef, RecordRef).internalId
+        Assert.True(ns.RunAdd(New InventoryItem With {.itemId = sSku, .isOnline = True, .isOnlineSpecified = True, .quantityPricingSchedule = New RecordRef With {.internalId = CStr(iID + 2)},
+            .customFieldList = {New BooleanCustomFieldRef With {.scriptId = "custitem_call_for_pricing", .value = False}},
+            .pricingMatrix = New PricingMatrix With {.pricing = {New Pricing With {.currency = New RecordRef With {.internalId = "1"}, .priceLevel = New RecordRef With {.internalId = sLevelId, .name = "Wholesale"},
+                .priceList = {New Price With {.value = 20, .valueSpecified = True, .quantity = 1, .quantitySpecified = True}, New Price With {.value = 18, .valueSpecified = True, .quantity = 10, .quantitySpecified = True}}}}}}).status.isSuccess)
+
+        Dim oStep As New Valralia.clsVM_to_NS_TransferPricing With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
+        oStep.SetupCustomLists()
+        ' As an automatic run, asking nothing before the prices are carried (set back after: the main window ends the program on it).
+        Valralia.bolAutomatic = True
+        Dim txResult As IxraVel.TransferStatus
+        Try
+            txResult = oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
+        Finally
+            Valralia.bolAutomatic = False
+        End Try
+        Assert.True(IxraVel.TransferStatus.Success = txResult, NetsuiteCustomerStockStepTests.LogText(oStep))
+        Assert.Equal("Wholesale 1-9 20.00 47; Wholesale 10-99999 18.00 47", NetsuiteOrderStepTests.RunSql(DATABASE, dValues,
+            "SELECT GROUP_CONCAT(g.shopper_group_name, ' ', r.price_quantity_start, '-', r.price_quantity_end, ' ', FORMAT(r.product_price, 2), ' ', r.product_currency ORDER BY r.price_quantity_start SEPARATOR '; ') " &
+            "FROM jos_virtuemart_product_prices r JOIN jos_virtuemart_products p ON p.virtuemart_product_id = r.virtuemart_product_id " &
+            "JOIN jos_virtuemart_shoppergroups g ON g.virtuemart_shoppergroup_id = r.virtuemart_shoppergroup_id WHERE p.product_sku = @sku"))
+    End Sub
+
+End Class

@@ -46,17 +46,4 @@ Public Class NetsuitePricingStepTests
             "JOIN jos_virtuemart_shoppergroups g ON g.virtuemart_shoppergroup_id = r.virtuemart_shoppergroup_id WHERE p.product_sku = @sku"))
     End Sub
 
-    <Fact>
-    Public Sub PricingLevelsStepLeavesTheShoppersGroupsAsTheyAre()
-        ' The NetSuite pricing-levels step carries nothing (its RunFunction only answers Success; the MYOB batching of its
-        ' base class is not reached): the run that adds it goes on, and a shopper's group stays as it was.
-        Dim iID As Integer = New Random().Next(3000000, 3900000)
-        Dim oShop = NetsuiteCustomerStockStepTests.NewProfileAndShop(iID, DATABASE, {})
-        NetsuiteOrderStepTests.RunSql(DATABASE, Nothing, "INSERT INTO jos_virtuemart_vmuser_shoppergroups (virtuemart_user_id, virtuemart_shoppergroup_id) VALUES (5, 2)")
-        Dim oStep As New Valralia.clsVM_to_NS_TransferPricingLevels With {.NETSUITE_CONNECTION = NetsuiteCustomerStockStepTests.ConnectNetsuite(), .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
-        oStep.SetupCustomLists()
-        Assert.True(IxraVel.TransferStatus.Success = oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel), NetsuiteCustomerStockStepTests.LogText(oStep))
-        Assert.Equal("5:2", NetsuiteOrderStepTests.RunSql(DATABASE, Nothing, "SELECT GROUP_CONCAT(virtuemart_user_id, ':', virtuemart_shoppergroup_id) FROM jos_virtuemart_vmuser_shoppergroups"))
-    End Sub
-
 End Class

@@ -9,7 +9,7 @@ Public Class SqlShopSalesRunTests
 
     ' A command on a database of the local MariaDB (the shop's, or MYOB's under its ODBC stand-in).
     Private Shared Function ShopCommand(sDatabase As String, sSQL As String, ParamArray values() As Object) As MySqlCommand
-        Dim con As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;Database=" & sDatabase & ";AllowUserVariables=true")
+        Dim con As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;Database=" & sDatabase & "")
         con.Open()
         Dim cmd As New MySqlCommand(sSQL, con)
         For i = 0 To values.Length - 1

@@ -370,6 +370,7 @@ Public Module Myob
                 created("URI") = resourceUri & "/" & CStr(created("UID"))
                 created("RowVersion") = Store.NextId("myob/rowversion").ToString()
                 created("LastModified") = Now()
+                FillLinks(CStr(file("Id")), created)
                 If (routeText.StartsWith("Sale/", StringComparison.OrdinalIgnoreCase) OrElse routeText.StartsWith("Purchase/", StringComparison.OrdinalIgnoreCase)) AndAlso
                    Text(created("Number")) Is Nothing AndAlso Not routeText.EndsWith("Payment", StringComparison.OrdinalIgnoreCase) Then
                     created("Number") = Store.NextId("myob/" & CStr(file("Id")) & "/number/" & route(0)).ToString("00000000")
@@ -391,6 +392,7 @@ Public Module Myob
                 replaced("URI") = rec("URI")
                 replaced("RowVersion") = Store.NextId("myob/rowversion").ToString()
                 replaced("LastModified") = Now()
+                FillLinks(CStr(file("Id")), replaced)
                 records(records.IndexOf(rec)) = replaced
                 r.Send(200, "application/json", New Byte() {}, New Dictionary(Of String, String) From {{"Location", CStr(replaced("URI"))}})
             Case "DELETE"
@@ -403,6 +405,23 @@ Public Module Myob
             Case Else
                 Errors(r, 405, "Method not allowed")
         End Select
+    End Sub
+
+    ''' <summary>
+    ''' As the API answers links ({"UID"} of a customer, item, tax code, ...): with the linked record's
+    ''' DisplayID, Number, Code and Name (a card's company name, or "LastName, FirstName").
+    ''' </summary>
+    Private Sub FillLinks(fileId As String, record As JObject)
+        For Each link In record.Descendants().OfType(Of JObject)().Where(Function(o) o("UID") IsNot Nothing).ToList()
+            Dim uid = Text(link("UID"))
+            Dim target = Store.Records("myob/routes").Where(Function(x) CStr(x("cf")) = fileId).
+                SelectMany(Function(x) Store.Records("myob/" & fileId & "/" & CStr(x("route")).ToLowerInvariant())).FirstOrDefault(Function(o) Text(o("UID")) = uid)
+            If target Is Nothing Then Continue For
+            For Each field In {"DisplayID", "Number", "Code", "Name"}
+                If link(field) Is Nothing AndAlso target(field) IsNot Nothing Then link(field) = target(field)
+            Next
+            If link("Name") Is Nothing Then link("Name") = If(Text(target("CompanyName")), (Text(target("LastName")) & ", " & Text(target("FirstName"))).Trim(","c, " "c))
+        Next
     End Sub
 
     Private Function Listed(cf As JObject, baseUrl As String) As JObject

@@ -1,0 +1,105 @@
+Imports Newtonsoft.Json.Linq
+Imports RalleBex.Tables
+Imports RalleBex.Tables.GenericEntites
+
+''' <summary>
+''' Steps of a run between the REST shops and MYOB AccountRight Live, against the host stand-in
+''' (stubs/HostStandIn: the shops on 127.0.0.1:8085, MYOB's local route on localhost:8080).
+''' </summary>
+Public Class RestShopRunTests
+
+    ' A company file of its own in the MYOB stand-in, with the records given (route, JSON body).
+    Private Shared Function NewCompanyFile(ParamArray records As String()()) As String
+        Using wc As New Net.WebClient
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            Dim sFileId = JObject.Parse(wc.UploadString("http://localhost:8080/accountright", "{""Name"":""Rest" & Guid.NewGuid.ToString("N") & """,""Username"":""Administrator"",""Password"":""""}"))("Id").ToString
+            wc.Headers("x-myobapi-cftoken") = Convert.ToBase64String(Text.Encoding.UTF8.GetBytes("Administrator:"))
+            For Each r In records
+                wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+                wc.UploadString("http://localhost:8080/accountright/" & sFileId & "/" & r(0), r(1))
+            Next
+            Return sFileId
+        End Using
+    End Function
+
+    ' A new profile with MYOB AccountRight Live (the company file given) and the cart given.
+    Private Shared Sub NewProfile(sFileId As String, eCart As UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes)
+        Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
+        Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
+        Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
+        SetReg("", "version", "4.1")
+        SetReg("Accounting", "accounting_product", CInt(GEAccountingSystem.AccountingSystemType.MYOBBrivodex))
+        For Each kv In New Dictionary(Of String, String) From {{"data_location", "localhost"}, {"data_file", sFileId}, {"username", "Administrator"}, {"password", ""}}
+            SetReg("Accounting\MYOBBrivodex\Connection", kv.Key, kv.Value)
+        Next
+        SetReg("ShoppingCart", "cart_type", CInt(eCart))
+        ' As the option form saves an empty currency box.
+        SetReg("Transfers", "currency_code", "")
+    End Sub
+
+    Private Shared Sub SetReg(sPath As String, sKey As String, oValue As Object)
+        Valralia.clCommon.SetRegValue((Valralia.sProfile & sPath).TrimEnd("\"c).Split("\"c), sKey, oValue)
+    End Sub
+
+    ' As RunTransfer does: the options, then MYOB AccountRight Live's connection and accounting system.
+    Private Shared Function ConnectMYOB() As MYOBBrivodex.GEBrivodexAccountingSystem
+        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(Valralia.PROFILE_ID)
+        Dim oCon = Valralia.VALRALIA_OPTIONS.Accounting.MYOBBrivodex.MYOBBrivodexConnection
+        Dim db As New clsMYOBBrivodex
+        Assert.True(db.NewConnect(New RalleBex.GEMYOBBrivodexParams With {.DataLocations = oCon.data_location, .brivodex_data_file = oCon.data_file, .Username = oCon.username, .Password = oCon.password, .Server = oCon.data_location}))
+        Return New MYOBBrivodex.GEBrivodexAccountingSystem With {._ConnectedDatabase = db}
+    End Function
+
+    Private Shared Function RunStep(oStep As IxraVel.clsUSTransfer, oMYOB As MYOBBrivodex.GEBrivodexAccountingSystem) As RalleBex.ProgressWindow
+        oStep.MYOBDB = oMYOB._ConnectedDatabase
+        oStep._ConnectedAccountingProduct = oMYOB
+        oStep.PROFILE_ID = Valralia.PROFILE_ID
+        Dim pw As New RalleBex.ProgressWindow
+        oStep.RunFunction(pw, New ProgressBar, New ToolStripStatusLabel)
+        Return pw
+    End Function
+
+    <Fact>
+    Public Sub Magento2OrderIsWrittenAsMYOBLiveSale()
+        Dim iCustomer = New Random().Next(1000, 9999)
+        Dim sSku = "M2S-" & iCustomer
+        Dim sFileId = NewCompanyFile(
+            {"GeneralLedger/TaxCode", "{""Code"":""GST"",""Rate"":10,""Type"":""GST_VAT""}"},
+            {"Inventory/Item", "{""Number"":""" & sSku & """,""Name"":""Jar"",""IsActive"":true,""IsSold"":true,""IsInventoried"":true,""QuantityOnHand"":20}"},
+            {"Contact/Customer", "{""DisplayID"":""W000" & iCustomer & """,""LastName"":""Ng"",""FirstName"":""Cy"",""IsIndividual"":true,""IsActive"":true}"})
+
+        ' The order and its invoice, seeded through the shop's own API under a status of its own.
+        Dim sStatus = "m2s" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim sInvoice As String
+        Using wc As New Net.WebClient
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            Dim oOrder = JObject.Parse(wc.UploadString("http://127.0.0.1:8085/magento2/rest/V1/orders", "{""entity"": {""status"": """ & sStatus & """, ""store_id"": 1, ""customer_id"": " & iCustomer & ", ""billing_address"": {""firstname"": ""Cy"", ""lastname"": ""Ng"", ""street"": [""1 Main St""], ""city"": ""Perth"", ""postcode"": ""6000"", ""country_id"": ""AU"", ""email"": ""cy@example.com"", ""telephone"": ""08 1234""}, ""items"": [{""item_id"": 1, ""sku"": """ & sSku & """, ""original_price"": 2.5}], ""extension_attributes"": {""shipping_assignments"": [{""shipping"": {""address"": {""firstname"": ""Cy"", ""lastname"": ""Ng"", ""street"": [""1 Main St""], ""city"": ""Perth"", ""postcode"": ""6000""}}}]}, ""payment"": {""method"": ""checkmo"", ""amount_paid"": 11, ""additional_information"": []}}}"))
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            sInvoice = JObject.Parse(wc.UploadString("http://127.0.0.1:8085/magento2/rest/V1/invoices", "{""entity"": {""order_id"": " & CStr(oOrder("entity_id")) & ", ""created_at"": """ & Now.ToString("yyyy-MM-dd HH:mm:ss") & """, ""subtotal"": 10, ""subtotal_incl_tax"": 11, ""grand_total"": 11, ""tax_amount"": 1, ""shipping_amount"": 0, ""shipping_incl_tax"": 0, ""shipping_tax_amount"": 0, ""items"": [{""sku"": """ & sSku & """, ""name"": ""Jar"", ""qty"": 4, ""price"": 2.5, ""price_incl_tax"": 2.75, ""row_total"": 10, ""row_total_incl_tax"": 11, ""order_item_id"": 1}]}}"))("increment_id").ToString
+        End Using
+
+        ' The profile: Magento 2 with MYOB AccountRight Live, invoice numbers from the cart.
+        NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Magento2)
+        SetReg("Accounting\MYOBBrivodex\General", "id_header", "W")
+        SetReg("Accounting\MYOBBrivodex\Sales", "invoice_numbers", "C")
+        SetReg("Accounting\MYOBBrivodex\Customers", "cust_taxcode", "GST")
+        For Each kv In New Dictionary(Of String, String) From {{"api_url", "http://127.0.0.1:8085/magento2/"}, {"api_token", "t"}, {"store_id", "1"}}
+            SetReg("ShoppingCart\Magento2\Connection", kv.Key, kv.Value)
+        Next
+        SetReg("ShoppingCart\Magento2\Sales", "order_status", sStatus)
+        SetReg("ShoppingCart\Magento2\Sales", "transferred_status", "complete")
+
+        Dim oMYOB = ConnectMYOB()
+        Assert.True(Valralia.Magento2Conn.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Magento2._getCon))
+        Dim oStep = New Valralia.GenericTransfers.Magento.V2.GCMagentoV2().getSaleClass
+        oStep.MAGENTO_CONNECTION = Valralia.Magento2Conn
+        Using pw = RunStep(oStep, oMYOB)
+            Assert.True(pw.Succeeded = 1, String.Join(vbLf, If(oStep.LogErrors.LogEntries, {}).Select(Function(e) e.Message & " " & e.IDNumber & " " & e.InnerException?.ToString)))
+        End Using
+
+        Dim clSale = oMYOB.GetSales(New RalleBex.GESaleParams).Single()
+        Assert.Equal("W" & Right(sInvoice, 7), clSale.document_number)
+        Assert.Equal({sSku, "10"}, {clSale.item_list.Single.sku, CStr(clSale.item_list.Single.tax_exclusive_total)})
+    End Sub
+
+End Class

@@ -376,6 +376,13 @@ Public Module Myob
                     created("Number") = Store.NextId("myob/" & CStr(file("Id")) & "/number/" & route(0)).ToString("00000000")
                 End If
                 records.Add(created)
+                If routeText.Equals("Inventory/Item", StringComparison.OrdinalIgnoreCase) Then
+                    ' the item's price matrix, under the item's UID, every level at the base selling price
+                    Dim price = If(Lookup(created, "SellingDetails.BaseSellingPrice"), New JValue(0))
+                    Dim levels As New JObject(From c In "ABCDEF" Select New JProperty("Level" & c, price))
+                    Store.Records("myob/" & CStr(file("Id")) & "/inventory/itempricematrix").Add(New JObject From {{"UID", created("UID")}, {"Item", New JObject From {{"UID", created("UID")}, {"Number", created("Number")}}},
+                        {"SellingPrices", New JArray(New JObject From {{"QuantityOver", 0}, {"Levels", levels}})}, {"RowVersion", created("RowVersion")}})
+                End If
                 r.Send(201, "application/json", New Byte() {}, New Dictionary(Of String, String) From {{"Location", CStr(created("URI"))}})
             Case "PUT"
                 If rec Is Nothing Then

@@ -333,7 +333,10 @@ Public Module Magento2
         End If
         Select Case r.Method
             Case "GET"
-                If id Is Nothing AndAlso r.Query.AllKeys.Any(Function(k) k IsNot Nothing AndAlso k.StartsWith("searchCriteria")) Then
+                If id Is Nothing AndAlso (resource.StartsWith("store/") OrElse resource = "directory/countries") Then
+                    ' lists that the API answers as a bare array, not as a search result
+                    r.Json(200, New JArray(Store.Records(key)))
+                ElseIf id Is Nothing AndAlso r.Query.AllKeys.Any(Function(k) k IsNot Nothing AndAlso k.StartsWith("searchCriteria")) Then
                     Search(r, Store.Records(key))
                 ElseIf id Is Nothing AndAlso resource = "categories" Then
                     r.Json(200, CategoryTree())

@@ -33,6 +33,8 @@ Public Class RestShopRunTests
             SetReg("Accounting\MYOBBrivodex\Connection", kv.Key, kv.Value)
         Next
         SetReg("ShoppingCart", "cart_type", CInt(eCart))
+        ' The profile's folder for the caches, as the main window makes it.
+        IO.Directory.CreateDirectory(Valralia.VALRALIA_TEMP_PATH & "\" & Valralia.sProfile)
         ' As the option form saves an empty currency box.
         SetReg("Transfers", "currency_code", "")
     End Sub
@@ -50,13 +52,18 @@ Public Class RestShopRunTests
         Return New MYOBBrivodex.GEBrivodexAccountingSystem With {._ConnectedDatabase = db}
     End Function
 
-    Private Shared Function RunStep(oStep As IxraVel.clsUSTransfer, oMYOB As MYOBBrivodex.GEBrivodexAccountingSystem) As RalleBex.ProgressWindow
+    ' As RunTransfer hands a step its connections and profile and runs it; the step's status.
+    Private Shared Function RunStep(oStep As IxraVel.clsUSTransfer, oMYOB As MYOBBrivodex.GEBrivodexAccountingSystem, pw As RalleBex.ProgressWindow) As Integer
         oStep.MYOBDB = oMYOB._ConnectedDatabase
         oStep._ConnectedAccountingProduct = oMYOB
+        oStep.MAGENTO_CONNECTION = Valralia.Magento2Conn
         oStep.PROFILE_ID = Valralia.PROFILE_ID
-        Dim pw As New RalleBex.ProgressWindow
-        oStep.RunFunction(pw, New ProgressBar, New ToolStripStatusLabel)
-        Return pw
+        oStep.SetupCustomLists()
+        Return oStep.RunFunction(pw, New ProgressBar, New ToolStripStatusLabel)
+    End Function
+
+    Private Shared Function LogOf(oStep As IxraVel.clsUSTransfer) As String
+        Return String.Join(vbLf, If(oStep.LogErrors.LogEntries, {}).Select(Function(e) e.Message & " " & e.IDNumber & " " & e.InnerException?.ToString))
     End Function
 
     <Fact>
@@ -92,14 +99,48 @@ Public Class RestShopRunTests
         Dim oMYOB = ConnectMYOB()
         Assert.True(Valralia.Magento2Conn.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Magento2._getCon))
         Dim oStep = New Valralia.GenericTransfers.Magento.V2.GCMagentoV2().getSaleClass
-        oStep.MAGENTO_CONNECTION = Valralia.Magento2Conn
-        Using pw = RunStep(oStep, oMYOB)
-            Assert.True(pw.Succeeded = 1, String.Join(vbLf, If(oStep.LogErrors.LogEntries, {}).Select(Function(e) e.Message & " " & e.IDNumber & " " & e.InnerException?.ToString)))
+        Using pw As New RalleBex.ProgressWindow
+            RunStep(oStep, oMYOB, pw)
+            Assert.True(pw.Succeeded = 1, LogOf(oStep))
         End Using
 
         Dim clSale = oMYOB.GetSales(New RalleBex.GESaleParams).Single()
         Assert.Equal("W" & Right(sInvoice, 7), clSale.document_number)
         Assert.Equal({sSku, "10"}, {clSale.item_list.Single.sku, CStr(clSale.item_list.Single.tax_exclusive_total)})
+    End Sub
+
+    <Fact>
+    Public Sub MYOBLiveItemIsWrittenAsMagento2Product()
+        Dim sSku = "M2I-" & New Random().Next(100000, 999999)
+        ' The item in MYOB, in the category list (custom list 3 in this profile), 6 on hand.
+        Dim sFileId = NewCompanyFile(
+            {"Inventory/Item", "{""Number"":""" & sSku & """,""Name"":""Blue jar"",""IsActive"":true,""IsSold"":true,""IsInventoried"":true,""QuantityOnHand"":6,""QuantityAvailable"":6,""CustomList3"":{""Label"":""Category"",""Value"":""Jars""},""SellingDetails"":{""BaseSellingPrice"":12.5}}"})
+
+        ' The shop's website, which the real shop has from its set-up.
+        Using wc As New Net.WebClient
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            wc.UploadString("http://127.0.0.1:8085/magento2/rest/V1/store/websites", "{""website"": {""code"": ""base"", ""name"": ""Main Website""}}")
+        End Using
+
+        ' The profile: MYOB AccountRight Live with Magento 2, on the website "base".
+        NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Magento2)
+        SetReg("Accounting\MYOBBrivodex\Items", "custom_list_3", 1)
+        SetReg("Accounting\MYOBBrivodex\Items", "default_price_level", "PLA")
+        For Each kv In New Dictionary(Of String, String) From {{"api_url", "http://127.0.0.1:8085/magento2/"}, {"api_token", "t"}, {"store_id", "1"}, {"website_id", "base"}}
+            SetReg("ShoppingCart\Magento2\Connection", kv.Key, kv.Value)
+        Next
+
+        Dim oMYOB = ConnectMYOB()
+        Assert.True(Valralia.Magento2Conn.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Magento2._getCon))
+        Dim oStep = New Valralia.GenericTransfers.Magento.V2.GCMagentoV2().getItemClass
+        Using pw As New RalleBex.ProgressWindow
+            Assert.True(RunStep(oStep, oMYOB, pw) = -1, LogOf(oStep))
+        End Using
+
+        Using wc As New Net.WebClient
+            Dim oSaved = JObject.Parse(wc.DownloadString("http://127.0.0.1:8085/magento2/rest/V1/products/" & sSku))
+            Assert.Equal({"Blue jar", "12.5", "6"}, {CStr(oSaved("name")), CStr(oSaved("price")), CStr(oSaved("extension_attributes")("stock_item")("qty"))})
+        End Using
     End Sub
 
 End Class

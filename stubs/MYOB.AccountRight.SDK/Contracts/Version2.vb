@@ -10,6 +10,7 @@ Namespace Contracts.Version2
 
     ''' <summary>A custom field, custom list or identifier value on a card.</summary>
     Public Class Identifier
+        Public Property Label As String
         Public Property Value As String
     End Class
 

@@ -1191,7 +1191,7 @@ Namespace GenericTransfers.Magento.V2
                     Dim websiteid_attrib_code As String = GetCustomFieldNumberID("Website ID")
 
                     Dim bNewRecord As Boolean = oParams.NewRecord
-                    Dim bUpdateExisting As Boolean = oParams.ExistingCategories
+                    Dim bUpdateExisting As Boolean = oParams.UpdateCategoriesOnExisting
 
 
                     If IsNothing(varCategoryIDList) Then

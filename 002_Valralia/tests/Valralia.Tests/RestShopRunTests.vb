@@ -53,10 +53,10 @@ Public Class RestShopRunTests
     End Function
 
     ' As RunTransfer hands a step its connections and profile and runs it; the step's status.
-    Private Shared Function RunStep(oStep As IxraVel.clsUSTransfer, oMYOB As MYOBBrivodex.GEBrivodexAccountingSystem, pw As RalleBex.ProgressWindow) As Integer
+    Private Shared Function RunStep(oStep As IxraVel.clsUSTransfer, oMYOB As MYOBBrivodex.GEBrivodexAccountingSystem, oShop As Object, pw As RalleBex.ProgressWindow) As Integer
         oStep.MYOBDB = oMYOB._ConnectedDatabase
         oStep._ConnectedAccountingProduct = oMYOB
-        oStep.MAGENTO_CONNECTION = Valralia.Magento2Conn
+        oStep.MAGENTO_CONNECTION = oShop
         oStep.PROFILE_ID = Valralia.PROFILE_ID
         oStep.SetupCustomLists()
         Return oStep.RunFunction(pw, New ProgressBar, New ToolStripStatusLabel)
@@ -100,7 +100,7 @@ Public Class RestShopRunTests
         Assert.True(Valralia.Magento2Conn.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Magento2._getCon))
         Dim oStep = New Valralia.GenericTransfers.Magento.V2.GCMagentoV2().getSaleClass
         Using pw As New RalleBex.ProgressWindow
-            RunStep(oStep, oMYOB, pw)
+            RunStep(oStep, oMYOB, Valralia.Magento2Conn, pw)
             Assert.True(pw.Succeeded = 1, LogOf(oStep))
         End Using
 
@@ -134,7 +134,7 @@ Public Class RestShopRunTests
         Assert.True(Valralia.Magento2Conn.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Magento2._getCon))
         Dim oStep = New Valralia.GenericTransfers.Magento.V2.GCMagentoV2().getItemClass
         Using pw As New RalleBex.ProgressWindow
-            Assert.True(RunStep(oStep, oMYOB, pw) = -1, LogOf(oStep))
+            Assert.True(RunStep(oStep, oMYOB, Valralia.Magento2Conn, pw) = IxraVel.TransferStatus.Success, LogOf(oStep))
         End Using
 
         Using wc As New Net.WebClient

@@ -143,4 +143,63 @@ Public Class RestShopRunTests
         End Using
     End Sub
 
+    ' An XML-RPC call to the Magento 1 stand-in (values as JSON); the answer's first value.
+    Private Shared Function Rpc(sMethod As String, ParamArray args As JToken()) As String
+        Dim ToXml As Func(Of JToken, XElement) = Nothing
+        ToXml = Function(t) New XElement("value", If(t.Type = JTokenType.Object, New XElement("struct", CType(t, JObject).Properties.Select(Function(p) New XElement("member", New XElement("name", p.Name), ToXml(p.Value)))),
+                                                  If(t.Type = JTokenType.Array, New XElement("array", New XElement("data", t.Select(Function(x) ToXml(x)))), New XElement("string", CStr(t)))))
+        Dim xCall As New XElement("methodCall", New XElement("methodName", sMethod), New XElement("params", args.Select(Function(a) New XElement("param", ToXml(a)))))
+        Using wc As New Net.WebClient
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "text/xml"
+            Return XDocument.Parse(wc.UploadString("http://127.0.0.1:8085/magento1/api/xmlrpc/", xCall.ToString)).Descendants("value").First.Value
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub Magento1OrderIsWrittenAsMYOBLiveSale()
+        Dim sSku = "M1S-" & New Random().Next(100000, 999999)
+        ' The order with its customer and invoice, seeded through the shop's own API under a status of its own.
+        Dim sStatus = "m1s" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim sSession = Rpc("login", "user", "key")
+        Dim sStore = Rpc("call", sSession, "store.create", New JArray(JObject.Parse("{""code"": ""default"", ""website_id"": ""base""}")))
+        Dim sCustomer = Rpc("call", sSession, "customer.create", New JArray(JObject.Parse("{""email"": ""cy@example.com"", ""firstname"": ""Cy"", ""lastname"": ""Ng""}")))
+        Dim sAddress = Rpc("call", sSession, "customer_address.create", New JArray(sCustomer, JObject.Parse("{""firstname"": ""Cy"", ""lastname"": ""Ng"", ""city"": ""Perth""}")))
+        Rpc("call", sSession, "customer.update", New JArray(sCustomer, New JObject From {{"default_billing", sAddress}}))
+        Dim sOrder = Rpc("call", sSession, "sales_order.create", New JArray(JObject.Parse("{""status"": """ & sStatus & """, ""customer_id"": """ & sCustomer & """, ""street"": ""1 Main St"", ""city"": ""Perth"", ""postcode"": ""6000"", ""shipping_amount"": ""0"", ""shipping_tax_amount"": ""0"", ""tax_invoiced"": ""1"", ""shipping_address"": {""firstname"": ""Cy"", ""lastname"": ""Ng"", ""street"": ""1 Main St"", ""city"": ""Perth"", ""postcode"": ""6000""}, ""items"": [{""sku"": """ & sSku & """, ""name"": ""Jar"", ""qty_invoiced"": ""4"", ""price"": ""2.5"", ""price_incl_tax"": ""2.75"", ""row_total"": ""10"", ""row_total_incl_tax"": ""11""}]}")))
+        ' The invoice with every field the shop answers (empty where this sale has none).
+        Dim oInvoice As New JObject(GetType(UnifiedShoppingCarts.Magento.V1.mg_invoice).GetProperties.Select(Function(p) New JProperty(p.Name, If(p.PropertyType.IsArray, CType(New JArray, JToken), ""))))
+        oInvoice.Merge(JObject.Parse("{""store_id"": """ & sStore & """, ""subtotal"": ""10"", ""subtotal_incl_tax"": ""11"", ""grand_total"": ""11"", ""shipping_tax_amount"": ""0"", ""created_at"": """ & Now.ToUniversalTime.ToString("yyyy-MM-dd HH:mm:ss") & """}"))
+        oInvoice.Remove("order_id") : oInvoice.Remove("increment_id") : oInvoice.Remove("invoice_id")
+        Dim sInvoice = Rpc("call", sSession, "sales_order_invoice.create", New JArray(sOrder, oInvoice))
+        Dim sFileId = NewCompanyFile(
+            {"GeneralLedger/TaxCode", "{""Code"":""GST"",""Rate"":10,""Type"":""GST_VAT""}"},
+            {"Inventory/Item", "{""Number"":""" & sSku & """,""Name"":""Jar"",""IsActive"":true,""IsSold"":true,""IsInventoried"":true,""QuantityOnHand"":20}"},
+            {"Contact/Customer", "{""DisplayID"":""W" & Right("0000000" & sCustomer, 7) & """,""LastName"":""Ng"",""FirstName"":""Cy"",""IsIndividual"":true,""IsActive"":true}"})
+
+        ' The profile: Magento 1 with MYOB AccountRight Live, invoice numbers from the cart.
+        NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Magento1)
+        SetReg("Accounting\MYOBBrivodex\General", "id_header", "W")
+        SetReg("Accounting\MYOBBrivodex\Sales", "invoice_numbers", "C")
+        SetReg("Accounting\MYOBBrivodex\Customers", "cust_taxcode", "GST")
+        SetReg("ShoppingCart\Magento1\Connection", "api_url", "http://127.0.0.1:8085/magento1/api/xmlrpc/")
+        SetReg("ShoppingCart\Magento1\Connection", "api_username", "user")
+        SetReg("ShoppingCart\Magento1\Connection", "website_id", "base")
+        ' The API key as the option form keeps it, encrypted.
+        SetReg("ShoppingCart\Magento1\Connection", "api_password", New PrisaVel.Crypting With {.RegistryKey = "HKEY_CURRENT_USER"}.encrypt_string("key", Valralia.REGKEY_OPTIONS))
+        SetReg("ShoppingCart\Magento1\Sales", "order_status", sStatus)
+        SetReg("ShoppingCart\Magento1\Sales", "transferred_status", "complete")
+
+        Dim oMYOB = ConnectMYOB()
+        Dim oShop As New UnifiedShoppingCarts.Magento.V1.mg_connection
+        Assert.True(oShop.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Magento1._getCon))
+        Dim oStep = New Valralia.GenericTransfers.Magento.V1.GCMagentoV1().getSaleClass
+        Using pw As New RalleBex.ProgressWindow
+            RunStep(oStep, oMYOB, oShop, pw)
+            Assert.True(pw.Succeeded = 1, LogOf(oStep))
+        End Using
+
+        Dim clSale = oMYOB.GetSales(New RalleBex.GESaleParams).Single()
+        Assert.Equal({"W" & Right(sInvoice, 7), sSku}, {clSale.document_number, clSale.item_list.Single.sku})
+    End Sub
+
 End Class

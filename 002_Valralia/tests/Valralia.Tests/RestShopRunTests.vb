@@ -71,7 +71,7 @@ Public Class RestShopRunTests
         Dim iCustomer = New Random().Next(1000, 9999)
         Dim sSku = "M2S-" & iCustomer
         Dim sFileId = NewCompanyFile(
-            {"GeneralLedger/TaxCode", "{""Code"":""GST"",""Rate"":10,""Type"":""GST_VAT""}"},
+            {"GeneralLedger/TaxCode", "{""Code"":""GST"",""Rate"":10,""Type"":3}"},
             {"Inventory/Item", "{""Number"":""" & sSku & """,""Name"":""Jar"",""IsActive"":true,""IsSold"":true,""IsInventoried"":true,""QuantityOnHand"":20}"},
             {"Contact/Customer", "{""DisplayID"":""W000" & iCustomer & """,""LastName"":""Ng"",""FirstName"":""Cy"",""IsIndividual"":true,""IsActive"":true}"})
 
@@ -172,7 +172,7 @@ Public Class RestShopRunTests
         oInvoice.Remove("order_id") : oInvoice.Remove("increment_id") : oInvoice.Remove("invoice_id")
         Dim sInvoice = Rpc("call", sSession, "sales_order_invoice.create", New JArray(sOrder, oInvoice))
         Dim sFileId = NewCompanyFile(
-            {"GeneralLedger/TaxCode", "{""Code"":""GST"",""Rate"":10,""Type"":""GST_VAT""}"},
+            {"GeneralLedger/TaxCode", "{""Code"":""GST"",""Rate"":10,""Type"":3}"},
             {"Inventory/Item", "{""Number"":""" & sSku & """,""Name"":""Jar"",""IsActive"":true,""IsSold"":true,""IsInventoried"":true,""QuantityOnHand"":20}"},
             {"Contact/Customer", "{""DisplayID"":""W" & Right("0000000" & sCustomer, 7) & """,""LastName"":""Ng"",""FirstName"":""Cy"",""IsIndividual"":true,""IsActive"":true}"})
 

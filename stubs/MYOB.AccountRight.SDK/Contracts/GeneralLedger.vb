@@ -64,22 +64,11 @@ Namespace Contracts.Version2.GeneralLedger
         Public Property Number As String
     End Class
 
-    Public Enum TaxCodeType
-        Consolidated
-        ImportDuty
-        SalesTax
-        GST_VAT
-        InputTaxed
-        LuxuryCarTax
-        WithholdingsTax
-        NoABN_TFN
-    End Enum
-
     Public Class TaxCode
         Public Property UID As Guid
         Public Property Code As String
         Public Property Description As String
-        Public Property Type As TaxCodeType?
+        Public Property Type As Integer?
         Public Property Rate As Decimal
         Public Property Created As DateTime?
         Public Property LastModified As DateTime?

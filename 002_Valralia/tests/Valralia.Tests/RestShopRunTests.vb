@@ -9,7 +9,7 @@ Imports RalleBex.Tables.GenericEntites
 Public Class RestShopRunTests
 
     ' A company file of its own in the MYOB stand-in, with the records given (route, JSON body).
-    Private Shared Function NewCompanyFile(ParamArray records As String()()) As String
+    Friend Shared Function NewCompanyFile(ParamArray records As String()()) As String
         Using wc As New Net.WebClient
             wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
             Dim sFileId = JObject.Parse(wc.UploadString("http://localhost:8080/accountright", "{""Name"":""Rest" & Guid.NewGuid.ToString("N") & """,""Username"":""Administrator"",""Password"":""""}"))("Id").ToString
@@ -23,7 +23,7 @@ Public Class RestShopRunTests
     End Function
 
     ' A new profile with MYOB AccountRight Live (the company file given) and the cart given.
-    Private Shared Sub NewProfile(sFileId As String, eCart As UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes)
+    Friend Shared Sub NewProfile(sFileId As String, eCart As UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes)
         Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
         Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
         Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
@@ -39,12 +39,12 @@ Public Class RestShopRunTests
         SetReg("Transfers", "currency_code", "")
     End Sub
 
-    Private Shared Sub SetReg(sPath As String, sKey As String, oValue As Object)
+    Friend Shared Sub SetReg(sPath As String, sKey As String, oValue As Object)
         Valralia.clCommon.SetRegValue((Valralia.sProfile & sPath).TrimEnd("\"c).Split("\"c), sKey, oValue)
     End Sub
 
     ' As RunTransfer does: the options, then MYOB AccountRight Live's connection and accounting system.
-    Private Shared Function ConnectMYOB() As MYOBBrivodex.GEBrivodexAccountingSystem
+    Friend Shared Function ConnectMYOB() As MYOBBrivodex.GEBrivodexAccountingSystem
         Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(Valralia.PROFILE_ID)
         Dim oCon = Valralia.VALRALIA_OPTIONS.Accounting.MYOBBrivodex.MYOBBrivodexConnection
         Dim db As New clsMYOBBrivodex
@@ -53,7 +53,7 @@ Public Class RestShopRunTests
     End Function
 
     ' As RunTransfer hands a step its connections and profile and runs it; the step's status.
-    Private Shared Function RunStep(oStep As IxraVel.clsUSTransfer, oMYOB As MYOBBrivodex.GEBrivodexAccountingSystem, oShop As Object, pw As RalleBex.ProgressWindow) As Integer
+    Friend Shared Function RunStep(oStep As IxraVel.clsUSTransfer, oMYOB As MYOBBrivodex.GEBrivodexAccountingSystem, oShop As Object, pw As RalleBex.ProgressWindow) As Integer
         oStep.MYOBDB = oMYOB._ConnectedDatabase
         oStep._ConnectedAccountingProduct = oMYOB
         oStep.MAGENTO_CONNECTION = oShop
@@ -62,7 +62,7 @@ Public Class RestShopRunTests
         Return oStep.RunFunction(pw, New ProgressBar, New ToolStripStatusLabel)
     End Function
 
-    Private Shared Function LogOf(oStep As IxraVel.clsUSTransfer) As String
+    Friend Shared Function LogOf(oStep As IxraVel.clsUSTransfer) As String
         Return String.Join(vbLf, If(oStep.LogErrors.LogEntries, {}).Select(Function(e) e.Message & " " & e.IDNumber & " " & e.InnerException?.ToString))
     End Function
 

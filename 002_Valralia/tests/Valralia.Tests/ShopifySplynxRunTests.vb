@@ -1,0 +1,88 @@
+Imports Newtonsoft.Json.Linq
+
+''' <summary>
+''' Sales steps of a run from Shopify and from Splynx into MYOB AccountRight Live, against the host
+''' stand-in (stubs/HostStandIn); the set-up is RestShopRunTests'.
+''' </summary>
+Public Class ShopifySplynxRunTests
+
+    ' A POST of the JSON given to the stand-in's path (with the authorisation header given); the answer.
+    Private Shared Function Post(sPath As String, sJson As String, Optional sAuth As String = Nothing) As JObject
+        Using wc As New Net.WebClient
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            If sAuth IsNot Nothing Then wc.Headers(Net.HttpRequestHeader.Authorization) = sAuth
+            Return JObject.Parse(wc.UploadString("http://127.0.0.1:8085/" & sPath, sJson))
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub ShopifyOrderIsWrittenAsMYOBLiveSale()
+        Dim iCustomer = New Random().Next(1000000, 9999999)
+        Dim sSku = "SHS-" & iCustomer
+        ' The unfulfilled order, seeded through the shop's own API.
+        Dim oOrder = Post("shopify/admin/api/2024-01/orders.json", "{""order"": {""customer"": {""id"": " & iCustomer & ", ""first_name"": ""Cy"", ""last_name"": ""Ng"", ""email"": ""cy@example.com"", ""default_address"": {""address1"": ""1 Main St"", ""city"": ""Perth"", ""zip"": ""6000"", ""country_code"": ""AU""}}, ""line_items"": [{""sku"": """ & sSku & """, ""name"": ""Jar"", ""quantity"": 4, ""price"": ""2.50"", ""tax_lines"": [{""rate"": 0.1, ""price"": ""1.00""}]}], ""shipping_lines"": [], ""tax_lines"": [{""rate"": 0.1, ""price"": ""1.00""}]}}")("order")
+        Dim sFileId = RestShopRunTests.NewCompanyFile(
+            {"GeneralLedger/TaxCode", "{""Code"":""GST"",""Rate"":10,""Type"":3}"},
+            {"Inventory/Item", "{""Number"":""" & sSku & """,""Name"":""Jar"",""IsActive"":true,""IsSold"":true,""IsInventoried"":true,""QuantityOnHand"":20}"},
+            {"Contact/Customer", "{""DisplayID"":""W" & iCustomer & """,""LastName"":""Ng"",""FirstName"":""Cy"",""IsIndividual"":true,""IsActive"":true}"})
+
+        ' The profile: Shopify with MYOB AccountRight Live, invoice numbers from the cart.
+        RestShopRunTests.NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Shopify)
+        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\General", "id_header", "W")
+        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\Sales", "invoice_numbers", "C")
+        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\Customers", "cust_taxcode", "GST")
+        RestShopRunTests.SetReg("ShoppingCart\Shopify\Connection", "api_url", "http://127.0.0.1:8085/shopify")
+        RestShopRunTests.SetReg("ShoppingCart\Shopify\Connection", "token", "t")
+
+        Dim oMYOB = RestShopRunTests.ConnectMYOB()
+        Assert.True(Valralia.ShopifyConnection.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Shopify._getCon))
+        Dim oStep = New Valralia.GenericTransfers.Shopify.GCShopify().getSaleClass
+        Using pw As New RalleBex.ProgressWindow
+            RestShopRunTests.RunStep(oStep, oMYOB, Nothing, pw)
+        End Using
+
+        ' Other orders in the shared shop may be written too: this order's sale alone is checked.
+        Dim sNumber = "W" & Right("0000000" & CStr(oOrder("order_number")), 7)
+        Dim clSale = oMYOB.GetSales(New RalleBex.GESaleParams).SingleOrDefault(Function(s) s.document_number = sNumber)
+        Assert.True(clSale IsNot Nothing, RestShopRunTests.LogOf(oStep))
+        Assert.Equal({sSku, "10"}, {clSale.item_list.Single.sku, CStr(clSale.item_list.Single.tax_exclusive_total)})
+    End Sub
+
+    <Fact>
+    Public Sub SplynxInvoiceIsWrittenAsMYOBLiveSale()
+        Dim iCustomer = New Random().Next(1000000, 9999999)
+        Dim sSku = "SPX-" & iCustomer
+        Dim sNumber = New Random().Next(1000000, 9999999).ToString
+        ' The invoice, seeded through the billing platform's own API.
+        Dim sToken = CStr(Post("splynx/api/2.0/admin/auth/tokens", "{""auth_type"": ""admin"", ""login"": ""admin"", ""password"": ""secret""}")("access_token"))
+        Post("splynx/api/2.0/admin/finance/invoices", "{""customer_id"": " & iCustomer & ", ""number"": """ & sNumber & """, ""status"": ""not_paid"", ""date_created"": """ & Now.ToString("yyyy-MM-dd") & """, ""items"": [{""description"": ""[" & sSku & "] Fibre 100"", ""quantity"": 1, ""price"": 80, ""tax"": 10, ""period_from"": """ & Now.ToString("yyyy-MM-01") & """, ""period_to"": """ & Now.ToString("yyyy-MM-dd") & """}]}",
+             "Splynx-EA (access_token=" & sToken & ")")
+        Dim sFileId = RestShopRunTests.NewCompanyFile(
+            {"GeneralLedger/TaxCode", "{""Code"":""GST"",""Rate"":10,""Type"":3}"},
+            {"Inventory/Item", "{""Number"":""" & sSku & """,""Name"":""Fibre 100"",""IsActive"":true,""IsSold"":true,""IsInventoried"":false}"},
+            {"Contact/Customer", "{""DisplayID"":""W" & iCustomer & """,""CompanyName"":""Ng Pty"",""IsIndividual"":false,""IsActive"":true}"})
+
+        ' The profile: Splynx with MYOB AccountRight Live, invoice numbers from the platform.
+        RestShopRunTests.NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.SPLynx)
+        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\General", "id_header", "W")
+        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\Sales", "invoice_numbers", "C")
+        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\Customers", "cust_taxcode", "GST")
+        RestShopRunTests.SetReg("ShoppingCart\SPLynx\Connection", "url", "http://127.0.0.1:8085/splynx")
+        RestShopRunTests.SetReg("ShoppingCart\SPLynx\Connection", "login", "admin")
+        ' The password as the option form keeps it, encrypted.
+        RestShopRunTests.SetReg("ShoppingCart\SPLynx\Connection", "password", New PrisaVel.Crypting With {.RegistryKey = "HKEY_CURRENT_USER"}.encrypt_string("secret", Valralia.REGKEY_OPTIONS))
+
+        Dim oMYOB = RestShopRunTests.ConnectMYOB()
+        Assert.True(Valralia.SPLynxConnection.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.SPLynx._getCon))
+        Dim oStep = New Valralia.GenericTransfers.SPLynx.GCSPLynx().getSaleClass
+        Using pw As New RalleBex.ProgressWindow
+            RestShopRunTests.RunStep(oStep, oMYOB, Nothing, pw)
+        End Using
+
+        ' Other invoices in the shared platform may be written too: this invoice's sale alone is checked.
+        Dim clSale = oMYOB.GetSales(New RalleBex.GESaleParams).SingleOrDefault(Function(s) s.document_number = "W" & sNumber)
+        Assert.True(clSale IsNot Nothing, RestShopRunTests.LogOf(oStep))
+        Assert.Equal({sSku, "80"}, {clSale.item_list.Single.sku, CStr(clSale.item_list.Single.tax_exclusive_total)})
+    End Sub
+
+End Class

@@ -1,7 +1,8 @@
 Imports Newtonsoft.Json.Linq
+Imports RalleBex.Tables.GenericEntites
 
 ''' <summary>
-''' Sales steps of a run from Shopify and from Splynx into MYOB AccountRight Live, against the host
+''' Sales and customers steps of a run from Shopify and from Splynx into MYOB AccountRight Live, against the host
 ''' stand-in (stubs/HostStandIn); the set-up is RestShopRunTests'.
 ''' </summary>
 Public Class ShopifySplynxRunTests
@@ -15,6 +16,27 @@ Public Class ShopifySplynxRunTests
         End Using
     End Function
 
+    ' A profile with MYOB AccountRight Live (the company file given) and the cart given: cards and
+    ' invoice numbers headed "W" from the cart, tax code GST.
+    Private Shared Sub NewProfile(sFileId As String, eCart As UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes)
+        RestShopRunTests.NewProfile(sFileId, eCart)
+        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\General", "id_header", "W")
+        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\Sales", "invoice_numbers", "C")
+        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\Customers", "cust_taxcode", "GST")
+        If eCart = UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Shopify Then
+            RestShopRunTests.SetReg("ShoppingCart\Shopify\Connection", "api_url", "http://127.0.0.1:8085/shopify")
+            RestShopRunTests.SetReg("ShoppingCart\Shopify\Connection", "token", "t")
+        End If
+    End Sub
+
+    ' As RunTransfer runs a step with MYOB AccountRight Live; the step's log.
+    Private Shared Function RunStep(oStep As IxraVel.clsUSTransfer, oMYOB As MYOBBrivodex.GEBrivodexAccountingSystem) As String
+        Using pw As New RalleBex.ProgressWindow
+            RestShopRunTests.RunStep(oStep, oMYOB, Nothing, pw)
+        End Using
+        Return RestShopRunTests.LogOf(oStep)
+    End Function
+
     <Fact>
     Public Sub ShopifyOrderIsWrittenAsMYOBLiveSale()
         Dim iCustomer = New Random().Next(1000000, 9999999)
@@ -26,25 +48,18 @@ Public Class ShopifySplynxRunTests
             {"Inventory/Item", "{""Number"":""" & sSku & """,""Name"":""Jar"",""IsActive"":true,""IsSold"":true,""IsInventoried"":true,""QuantityOnHand"":20}"},
             {"Contact/Customer", "{""DisplayID"":""W" & iCustomer & """,""LastName"":""Ng"",""FirstName"":""Cy"",""IsIndividual"":true,""IsActive"":true}"})
 
-        ' The profile: Shopify with MYOB AccountRight Live, invoice numbers from the cart.
-        RestShopRunTests.NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Shopify)
-        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\General", "id_header", "W")
-        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\Sales", "invoice_numbers", "C")
-        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\Customers", "cust_taxcode", "GST")
-        RestShopRunTests.SetReg("ShoppingCart\Shopify\Connection", "api_url", "http://127.0.0.1:8085/shopify")
-        RestShopRunTests.SetReg("ShoppingCart\Shopify\Connection", "token", "t")
+        ' The profile: Shopify with MYOB AccountRight Live.
+        NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Shopify)
 
         Dim oMYOB = RestShopRunTests.ConnectMYOB()
         Assert.True(Valralia.ShopifyConnection.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Shopify._getCon))
         Dim oStep = New Valralia.GenericTransfers.Shopify.GCShopify().getSaleClass
-        Using pw As New RalleBex.ProgressWindow
-            RestShopRunTests.RunStep(oStep, oMYOB, Nothing, pw)
-        End Using
+        Dim sLog = RunStep(oStep, oMYOB)
 
         ' Other orders in the shared shop may be written too: this order's sale alone is checked.
         Dim sNumber = "W" & Right("0000000" & CStr(oOrder("order_number")), 7)
         Dim clSale = oMYOB.GetSales(New RalleBex.GESaleParams).SingleOrDefault(Function(s) s.document_number = sNumber)
-        Assert.True(clSale IsNot Nothing, RestShopRunTests.LogOf(oStep))
+        Assert.True(clSale IsNot Nothing, sLog)
         Assert.Equal({sSku, "10"}, {clSale.item_list.Single.sku, CStr(clSale.item_list.Single.tax_exclusive_total)})
     End Sub
 
@@ -62,11 +77,8 @@ Public Class ShopifySplynxRunTests
             {"Inventory/Item", "{""Number"":""" & sSku & """,""Name"":""Fibre 100"",""IsActive"":true,""IsSold"":true,""IsInventoried"":false}"},
             {"Contact/Customer", "{""DisplayID"":""W" & iCustomer & """,""CompanyName"":""Ng Pty"",""IsIndividual"":false,""IsActive"":true}"})
 
-        ' The profile: Splynx with MYOB AccountRight Live, invoice numbers from the platform.
-        RestShopRunTests.NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.SPLynx)
-        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\General", "id_header", "W")
-        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\Sales", "invoice_numbers", "C")
-        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\Customers", "cust_taxcode", "GST")
+        ' The profile: Splynx with MYOB AccountRight Live.
+        NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.SPLynx)
         RestShopRunTests.SetReg("ShoppingCart\SPLynx\Connection", "url", "http://127.0.0.1:8085/splynx")
         RestShopRunTests.SetReg("ShoppingCart\SPLynx\Connection", "login", "admin")
         ' The password as the option form keeps it, encrypted.
@@ -75,14 +87,34 @@ Public Class ShopifySplynxRunTests
         Dim oMYOB = RestShopRunTests.ConnectMYOB()
         Assert.True(Valralia.SPLynxConnection.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.SPLynx._getCon))
         Dim oStep = New Valralia.GenericTransfers.SPLynx.GCSPLynx().getSaleClass
-        Using pw As New RalleBex.ProgressWindow
-            RestShopRunTests.RunStep(oStep, oMYOB, Nothing, pw)
-        End Using
+        Dim sLog = RunStep(oStep, oMYOB)
 
         ' Other invoices in the shared platform may be written too: this invoice's sale alone is checked.
         Dim clSale = oMYOB.GetSales(New RalleBex.GESaleParams).SingleOrDefault(Function(s) s.document_number = "W" & sNumber)
-        Assert.True(clSale IsNot Nothing, RestShopRunTests.LogOf(oStep))
+        Assert.True(clSale IsNot Nothing, sLog)
         Assert.Equal({sSku, "80"}, {clSale.item_list.Single.sku, CStr(clSale.item_list.Single.tax_exclusive_total)})
+    End Sub
+
+    <Fact>
+    Public Sub ShopifyCustomerBecomesMYOBLiveCard()
+        Dim sLast = "Lee" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        ' The customer, seeded through the shop's own API.
+        Dim iCustomer = CLng(Post("shopify/admin/api/2024-01/customers.json", "{""customer"": {""first_name"": ""Ada"", ""last_name"": """ & sLast & """, ""email"": ""ada@example.com"", ""addresses"": [{""default"": true, ""address1"": ""1 Quay St"", ""city"": ""Sydney"", ""zip"": ""2000"", ""company"": """"}]}}")("customer")("id"))
+        Dim sFileId = RestShopRunTests.NewCompanyFile({"GeneralLedger/TaxCode", "{""Code"":""GST"",""Rate"":10,""Type"":3}"})
+
+        ' The profile: Shopify with MYOB AccountRight Live, all the shop's customers (as the option form saves that choice).
+        NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Shopify)
+        RestShopRunTests.SetReg("ShoppingCart\Shopify\Customers", "sync_all_customers", "True")
+
+        Valralia.bolGlobalCancel = False
+        Dim oMYOB = RestShopRunTests.ConnectMYOB()
+        Assert.True(Valralia.ShopifyConnection.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Shopify._getCon))
+        Dim oStep = New Valralia.GenericTransfers.Shopify.GCShopify().getCustomerClass
+        Dim sLog = RunStep(oStep, oMYOB)
+
+        Dim clCard = oMYOB.GetCustomers(New RalleBex.GECustomerParams).SingleOrDefault(Function(c) c.last_name = sLast)
+        Assert.True(clCard IsNot Nothing, sLog)
+        Assert.Equal({"W" & iCustomer, "Sydney"}, {clCard.entity_number, clCard.billing_address.city_name})
     End Sub
 
 End Class

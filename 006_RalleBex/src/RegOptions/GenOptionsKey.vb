@@ -42,6 +42,9 @@ Public Class GenOptionsKey
                     oValue = CBool(oValue)
                 ElseIf tValue Is GetType(Date) Then
                     oValue = CDate(oValue)
+                ElseIf tValue IsNot GetType(String) AndAlso {"True", "False"}.Contains(CStr(oValue), StringComparer.OrdinalIgnoreCase) Then
+                    'a yes/no list saves True or False; a whole-number option takes it as VB does (True is -1)
+                    oValue = Convert.ChangeType(CInt(CBool(oValue)), tValue, Globalization.CultureInfo.InvariantCulture)
                 Else
                     oValue = Convert.ChangeType(oValue, tValue, Globalization.CultureInfo.InvariantCulture)
                 End If

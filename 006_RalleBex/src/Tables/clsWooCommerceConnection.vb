@@ -70,7 +70,7 @@ Namespace Tables
 
                     ' Success requires the system-status call to return a value. Building the
                     ' RestAPI object alone does not count as connected.
-                    If IsNothing(wc.SystemStatus.GetAll) Then Return False
+                    If IsNothing(wc.SystemStatus.GetAll.Result) Then Return False
                     Return True
 
                 Catch ex As Exception
@@ -111,7 +111,7 @@ Namespace Tables
                         Return False
                     End If
 
-                    If IsNothing(wc.SystemStatus.GetAll) Then Return False
+                    If IsNothing(wc.SystemStatus.GetAll.Result) Then Return False
 
                     Return True
 

@@ -8,7 +8,7 @@ Imports RalleBex.Tables.GenericEntites
 Public Class SqlShopSalesRunTests
 
     ' A command on a database of the local MariaDB (the shop's, or MYOB's under its ODBC stand-in).
-    Private Shared Function ShopCommand(sDatabase As String, sSQL As String, ParamArray values() As Object) As MySqlCommand
+    Friend Shared Function ShopCommand(sDatabase As String, sSQL As String, ParamArray values() As Object) As MySqlCommand
         Dim con As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;Database=" & sDatabase & "")
         con.Open()
         Dim cmd As New MySqlCommand(sSQL, con)
@@ -20,7 +20,7 @@ Public Class SqlShopSalesRunTests
 
     ' A fresh shop database from its schema file; in MYOB, the item sold and a card for the shop's customer under the
     ' id the sales step looks for (the header and seven digits), without the sales imported for it on earlier runs.
-    Private Shared Sub NewShop(sDatabase As String, sSchema As String, iCustomer As Integer, sSku As String)
+    Friend Shared Sub NewShop(sDatabase As String, sSchema As String, iCustomer As Integer, sSku As String)
         Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until IO.File.Exists(IO.Path.Combine(sDir, "stubs/mariadb", sSchema))
             sDir = IO.Path.GetDirectoryName(sDir.TrimEnd("/"c))
@@ -35,7 +35,7 @@ Public Class SqlShopSalesRunTests
 
     ' A profile for the shop with MYOB Classic and the sales step alone; RunTransfer with its dialogs closed as they
     ' open. Returns the warnings the run showed.
-    Private Shared Function RunSales(iCartType As Integer, sCart As String, oConnection As Dictionary(Of String, String), sOrderStatus As String, sTransferredStatus As String) As String
+    Friend Shared Function RunSales(iCartType As Integer, sCart As String, oConnection As Dictionary(Of String, String), sOrderStatus As String, sTransferredStatus As String) As String
         Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
         Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
         Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
@@ -73,7 +73,7 @@ Public Class SqlShopSalesRunTests
     End Function
 
     ' The import row MYOB took for the sale with this customer's PO number (the run numbers MYOB sales from it).
-    Private Shared Function ImportedSale(sPONumber As String) As DataRow
+    Friend Shared Function ImportedSale(sPONumber As String) As DataRow
         Dim oRows As New DataTable
         oRows.Load(ShopCommand("MYOB", "SELECT * FROM Import_Item_Sales WHERE CustomersNumber = @p0", sPONumber).ExecuteReader())
         Return oRows.Rows.Cast(Of DataRow).SingleOrDefault

@@ -654,8 +654,8 @@ Public Class ShoppingCartOptions
     End Class
 
     ''' <summary>
-    ''' Opencart options. The connection holds database fields, but _getDB returns Nothing and there
-    ''' is no _getCon.
+    ''' Opencart options. _getDB builds the MySQL parameters from the connection, as Zencart's does;
+    ''' there is no _getCon.
     ''' </summary>
     Public Class ShoppingCartOptionsOpencart
         Inherits ShoppingCartOptionsBase
@@ -701,7 +701,16 @@ Public Class ShoppingCartOptions
 
         Public Overrides ReadOnly Property _getDB As GEMysqlParams
             Get
-                Return Nothing
+                Return New GEMysqlParams With {
+                    .Database = OpencartConnection.database,
+                    .Driver = OpencartConnection.driver,
+                    .Password = OpencartConnection.password,
+                    .PFXCertificate = OpencartConnection.pfx_cert,
+                    .Port = OpencartConnection.port,
+                    .Server = OpencartConnection.server,
+                    .SSLConnect = OpencartConnection.use_ssl,
+                    .Username = OpencartConnection.username
+                }
             End Get
         End Property
 

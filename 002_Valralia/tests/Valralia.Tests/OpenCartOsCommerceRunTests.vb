@@ -1,0 +1,29 @@
+''' <summary>
+''' Sync runs through RunTransfer between MYOB AccountRight 19 (Classic: the ODBC stand-in over the MariaDB database
+''' MYOB) and OpenCart or osCommerce, each on a MariaDB database of its own made from stubs/mariadb/*.sql (the set-up
+''' of SqlShopSalesRunTests).
+''' </summary>
+Public Class OpenCartOsCommerceRunTests
+
+    <Fact>
+    Public Sub OpencartOrderBecomesMYOBClassicSale()
+        Const SHOP_DATABASE As String = "valralia_sql_sales_oc_tests"
+        Const iCustomer As Integer = 7330001
+        SqlShopSalesRunTests.NewShop(SHOP_DATABASE, "opencart.sql", iCustomer, "OCS-1")
+        ' The step numbers the sale from the header and the order id.
+        Dim iOrder = New Random().Next(1000000, 9999999)
+        SqlShopSalesRunTests.ShopCommand(SHOP_DATABASE, "INSERT INTO oc_order (order_id, customer_id, firstname, lastname, email, shipping_address_1, shipping_address_2, shipping_city, shipping_postcode, shipping_country, shipping_method, total, order_status_id, date_added) VALUES (@p0, @p1, 'Sale', 'Buyer', 'buyer@example.com', '1 Quay St', '', 'Sydney', '2000', 'Australia', 'Post', 44, 2, NOW());" &
+                    "INSERT INTO oc_order_product (order_id, product_id, name, model, quantity, price, total, tax) VALUES (@p0, 5, 'Sale jar', 'OCS-1', 4, 10, 40, 4);" &
+                    "INSERT INTO oc_order_total (order_id, code, value) VALUES (@p0, 'sub_total', 40), (@p0, 'tax', 4), (@p0, 'total', 44)",
+                    iOrder, iCustomer).ExecuteNonQuery()
+
+        Dim sWarnings = SqlShopSalesRunTests.RunSales(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Opencart, "Opencart",
+                                 New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", SHOP_DATABASE}, {"username", "backend"}, {"password", "backend"}, {"table_prefix", "oc_"}}, "2", "3")
+
+        Dim oRow = SqlShopSalesRunTests.ImportedSale("W" & iOrder)
+        Assert.True(oRow IsNot Nothing, sWarnings)
+        Assert.Equal({"OCS-1", "4"}, {CStr(oRow("ItemNumber")), CStr(oRow("Quantity"))})
+        Assert.Equal("", sWarnings)
+    End Sub
+
+End Class

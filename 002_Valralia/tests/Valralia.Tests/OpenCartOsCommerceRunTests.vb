@@ -26,4 +26,24 @@ Public Class OpenCartOsCommerceRunTests
         Assert.Equal("", sWarnings)
     End Sub
 
+    <Fact>
+    Public Sub OscommerceOrderBecomesMYOBClassicSale()
+        Const SHOP_DATABASE As String = "valralia_sql_sales_os_tests"
+        Const iCustomer As Integer = 7340001
+        SqlShopSalesRunTests.NewShop(SHOP_DATABASE, "oscommerce.sql", iCustomer, "OSS-1")
+        Dim iOrder = New Random().Next(1000000, 9999999)
+        SqlShopSalesRunTests.ShopCommand(SHOP_DATABASE, "INSERT INTO orders (orders_id, customers_id, customers_name, delivery_street_address, delivery_suburb, delivery_city, delivery_postcode, delivery_country, shipping_method, date_purchased, orders_status, order_total) VALUES (@p0, @p1, 'Sale Buyer', '1 Quay St', '', 'Sydney', '2000', 'Australia', 'Post', NOW(), 2, 55);" &
+                    "INSERT INTO orders_products (orders_products_id, orders_id, products_id, products_model, products_name, products_price, final_price, products_tax, products_quantity) VALUES (1, @p0, 5, 'OSS-1', 'Sale jar', 10, 10, 10, 5);" &
+                    "INSERT INTO orders_total (orders_id, class, value) VALUES (@p0, 'ot_subtotal', 50), (@p0, 'ot_tax', 5), (@p0, 'ot_total', 55)",
+                    iOrder, iCustomer).ExecuteNonQuery()
+
+        Dim sWarnings = SqlShopSalesRunTests.RunSales(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.OsCommerce, "OsCommerce",
+                                 New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", SHOP_DATABASE}, {"username", "backend"}, {"password", "backend"}, {"table_prefix", ""}}, "2", "3")
+
+        Dim oRow = SqlShopSalesRunTests.ImportedSale("W" & iOrder)
+        Assert.True(oRow IsNot Nothing, sWarnings)
+        Assert.Equal({"OSS-1", "5"}, {CStr(oRow("ItemNumber")), CStr(oRow("Quantity"))})
+        Assert.Equal("", sWarnings)
+    End Sub
+
 End Class

@@ -46,4 +46,21 @@ Public Class OpenCartOsCommerceRunTests
         Assert.Equal("", sWarnings)
     End Sub
 
+    <Fact>
+    Public Sub TheStockStepPutsTheMYOBQuantityIntoOpencart()
+        Const SHOP_DATABASE As String = "valralia_stock_oc_tests"
+        SqlShopSalesRunTests.NewShop(SHOP_DATABASE, "opencart.sql", 7350001, "OCK-1")
+        ' In MYOB 17 of the item, in the category list; in the shop, its product with 3 and off.
+        SqlShopSalesRunTests.ShopCommand("MYOB", "UPDATE Items SET CustomList3ID = 1, SellTaxCodeID = 0, QuantityOnHand = '17', QuantityAvailable = '17' WHERE ItemNumber = @p0", "OCK-1").ExecuteNonQuery()
+        SqlShopSalesRunTests.ShopCommand(SHOP_DATABASE, "INSERT INTO oc_product (sku, model, quantity, status) VALUES (@p0, @p0, 3, 0)", "OCK-1").ExecuteNonQuery()
+
+        Dim sWarnings = SqlShopSalesRunTests.RunSales(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Opencart, "Opencart",
+                                 New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", SHOP_DATABASE}, {"username", "backend"}, {"password", "backend"}, {"table_prefix", "oc_"}}, "", "", "enable_stock")
+
+        Dim oProduct As New DataTable
+        oProduct.Load(SqlShopSalesRunTests.ShopCommand(SHOP_DATABASE, "SELECT quantity, status FROM oc_product WHERE sku = @p0", "OCK-1").ExecuteReader())
+        Assert.True({17, 1}.SequenceEqual({CInt(oProduct.Rows(0)("quantity")), CInt(oProduct.Rows(0)("status"))}), sWarnings)
+        Assert.Equal("", sWarnings)
+    End Sub
+
 End Class

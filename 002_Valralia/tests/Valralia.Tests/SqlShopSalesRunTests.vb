@@ -33,9 +33,10 @@ Public Class SqlShopSalesRunTests
                     iCustomer, "W" & iCustomer, sSku).ExecuteNonQuery()
     End Sub
 
-    ' A profile for the shop with MYOB Classic and the sales step alone; RunTransfer with its dialogs closed as they
-    ' open. Returns the warnings the run showed.
-    Friend Shared Function RunSales(iCartType As Integer, sCart As String, oConnection As Dictionary(Of String, String), sOrderStatus As String, sTransferredStatus As String) As String
+    ' A profile for the shop with MYOB Classic and the sales step alone (or another step, such as enable_stock; the
+    ' item categories are custom list 3); RunTransfer with its dialogs closed as they open. Returns the warnings the
+    ' run showed.
+    Friend Shared Function RunSales(iCartType As Integer, sCart As String, oConnection As Dictionary(Of String, String), sOrderStatus As String, sTransferredStatus As String, Optional sStep As String = "enable_sales") As String
         Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
         Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
         Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
@@ -52,7 +53,8 @@ Public Class SqlShopSalesRunTests
         Next
         SetReg("ShoppingCart\" & sCart & "\Sales", "order_status", sOrderStatus)
         SetReg("ShoppingCart\" & sCart & "\Sales", "transferred_status", sTransferredStatus)
-        SetReg("Transfers", "enable_sales", True)
+        SetReg("Accounting\MYOB19\Items", "custom_list_3", 1)
+        SetReg("Transfers", sStep, True)
         ' As the sync options window saves it: no currency for the sales.
         SetReg("Transfers", "currency_code", "")
         Valralia.ConnectedAccountingSystem = New MYOB19.MYOB19AccountingSystem

@@ -8,7 +8,7 @@ Imports RalleBex.Tables.GenericEntites
 Public Class SqlShopSalesRunTests
 
     ' A command on a database of the local MariaDB (the shop's, or MYOB's under its ODBC stand-in).
-    Private Shared Function ShopCommand(sDatabase As String, sSQL As String, ParamArray values() As Object) As MySqlCommand
+    Friend Shared Function ShopCommand(sDatabase As String, sSQL As String, ParamArray values() As Object) As MySqlCommand
         Dim con As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;Database=" & sDatabase & "")
         con.Open()
         Dim cmd As New MySqlCommand(sSQL, con)
@@ -20,7 +20,7 @@ Public Class SqlShopSalesRunTests
 
     ' A fresh shop database from its schema file; in MYOB, the item sold and a card for the shop's customer under the
     ' id the sales step looks for (the header and seven digits), without the sales imported for it on earlier runs.
-    Private Shared Sub NewShop(sDatabase As String, sSchema As String, iCustomer As Integer, sSku As String)
+    Friend Shared Sub NewShop(sDatabase As String, sSchema As String, iCustomer As Integer, sSku As String)
         Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until IO.File.Exists(IO.Path.Combine(sDir, "stubs/mariadb", sSchema))
             sDir = IO.Path.GetDirectoryName(sDir.TrimEnd("/"c))
@@ -33,9 +33,10 @@ Public Class SqlShopSalesRunTests
                     iCustomer, "W" & iCustomer, sSku).ExecuteNonQuery()
     End Sub
 
-    ' A profile for the shop with MYOB Classic and the sales step alone; RunTransfer with its dialogs closed as they
-    ' open. Returns the warnings the run showed.
-    Private Shared Function RunSales(iCartType As Integer, sCart As String, oConnection As Dictionary(Of String, String), sOrderStatus As String, sTransferredStatus As String) As String
+    ' A profile for the shop with MYOB Classic and the sales step alone (or another step, such as enable_stock; the
+    ' item categories are custom list 3); RunTransfer with its dialogs closed as they open. Returns the warnings the
+    ' run showed.
+    Friend Shared Function RunSales(iCartType As Integer, sCart As String, oConnection As Dictionary(Of String, String), sOrderStatus As String, sTransferredStatus As String, Optional sStep As String = "enable_sales") As String
         Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
         Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
         Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
@@ -52,7 +53,8 @@ Public Class SqlShopSalesRunTests
         Next
         SetReg("ShoppingCart\" & sCart & "\Sales", "order_status", sOrderStatus)
         SetReg("ShoppingCart\" & sCart & "\Sales", "transferred_status", sTransferredStatus)
-        SetReg("Transfers", "enable_sales", True)
+        SetReg("Accounting\MYOB19\Items", "custom_list_3", 1)
+        SetReg("Transfers", sStep, True)
         ' As the sync options window saves it: no currency for the sales.
         SetReg("Transfers", "currency_code", "")
         Valralia.ConnectedAccountingSystem = New MYOB19.MYOB19AccountingSystem
@@ -73,7 +75,7 @@ Public Class SqlShopSalesRunTests
     End Function
 
     ' The import row MYOB took for the sale with this customer's PO number (the run numbers MYOB sales from it).
-    Private Shared Function ImportedSale(sPONumber As String) As DataRow
+    Friend Shared Function ImportedSale(sPONumber As String) As DataRow
         Dim oRows As New DataTable
         oRows.Load(ShopCommand("MYOB", "SELECT * FROM Import_Item_Sales WHERE CustomersNumber = @p0", sPONumber).ExecuteReader())
         Return oRows.Rows.Cast(Of DataRow).SingleOrDefault

@@ -58,53 +58,17 @@ Public Class CartCustomersRunTests
     Public Sub TheTaxStepPutsTheMYOBTaxCodeIntoVirtuemart()
         ' VirtueMart on a database of its own made from stubs/mariadb/virtuemart.sql; MYOB 19 (Classic) holds the tax code.
         Const SHOP_DATABASE As String = "valralia_cart_tax_tests"
-        Dim ShopCommand = Function(sDatabase As String, sSQL As String)
-                              Dim con As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;Database=" & sDatabase & ";")
-                              con.Open()
-                              Return New MySqlCommand(sSQL, con)
-                          End Function
-        Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until IO.File.Exists(IO.Path.Combine(sDir, "stubs/mariadb/virtuemart.sql"))
-            sDir = IO.Path.GetDirectoryName(sDir.TrimEnd("/"c))
-        Loop
-        ShopCommand("", "DROP DATABASE IF EXISTS " & SHOP_DATABASE & "; CREATE DATABASE " & SHOP_DATABASE).ExecuteNonQuery()
-        ShopCommand(SHOP_DATABASE, IO.File.ReadAllText(IO.Path.Combine(sDir, "stubs/mariadb/virtuemart.sql"))).ExecuteNonQuery()
-        ShopCommand("MYOB", "DELETE FROM TaxCodes WHERE TaxCodeID = '24001'; INSERT INTO TaxCodes (TaxCodeID, TaxCode, TaxCodeDescription, TaxPercentageRate) VALUES ('24001', 'T24', 'Goods tax 24', '12.5')").ExecuteNonQuery()
+        SqlShopSalesRunTests.NewShopDatabase(SHOP_DATABASE, "virtuemart.sql")
+        SqlShopSalesRunTests.ShopCommand("MYOB", "DELETE FROM TaxCodes WHERE TaxCodeID = '24001'; INSERT INTO TaxCodes (TaxCodeID, TaxCode, TaxCodeDescription, TaxPercentageRate) VALUES ('24001', 'T24', 'Goods tax 24', '12.5')").ExecuteNonQuery()
         ' The shop's vendor, and two tax rules made by hand in the shop (linked to no tax code).
-        ShopCommand(SHOP_DATABASE, "INSERT INTO jos_virtuemart_vendors (virtuemart_vendor_id, vendor_name, vendor_currency) VALUES (1, 'Shop', 47); INSERT INTO jos_virtuemart_calcs (calc_name, calc_value, calc_value_mathop, calc_kind, published) VALUES ('VAT', 20, '+%', 'VatTax', 1), ('Eco', 1, '+', 'Tax', 1)").ExecuteNonQuery()
+        SqlShopSalesRunTests.ShopCommand(SHOP_DATABASE, "INSERT INTO jos_virtuemart_vendors (virtuemart_vendor_id, vendor_name, vendor_currency) VALUES (1, 'Shop', 47); INSERT INTO jos_virtuemart_calcs (calc_name, calc_value, calc_value_mathop, calc_kind, published) VALUES ('VAT', 20, '+%', 'VatTax', 1), ('Eco', 1, '+', 'Tax', 1)").ExecuteNonQuery()
 
-        Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
-        Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
-        Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
-        Dim SetReg = Sub(sPath As String, sKey As String, oValue As Object) Valralia.clCommon.SetRegValue((Valralia.sProfile & sPath).Split("\"c), sKey, oValue)
-        SetReg("", "version", "4.1")
-        SetReg("Accounting", "accounting_product", CInt(GEAccountingSystem.AccountingSystemType.MYOBClassic))
-        For Each kv In New Dictionary(Of String, String) From {{"driver", "MYOB ODBC"}, {"data_file", "MYOB"}, {"username", "backend"}, {"password", "backend"}}
-            SetReg("Accounting\MYOB19\Connection", kv.Key, kv.Value)
-        Next
-        SetReg("ShoppingCart", "cart_type", CInt(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Virtuemart))
-        For Each kv In New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", SHOP_DATABASE}, {"username", "backend"}, {"password", "backend"}, {"table_prefix", "jos_"}}
-            SetReg("ShoppingCart\Virtuemart\Connection", kv.Key, kv.Value)
-        Next
+        Dim SetReg = SqlShopSalesRunTests.NewMYOBClassicProfile(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Virtuemart, "Virtuemart", SqlShopSalesRunTests.ShopConnection(SHOP_DATABASE, "jos_"))
         SetReg("Transfers", "enable_tax", True)
-        ' As the main window sets them when it opens the profile and starts a run.
-        Valralia.ConnectedAccountingSystem = New MYOB19.MYOB19AccountingSystem
-        Valralia.bolGlobalCancel = False
 
-        ' The run's message boxes and its warnings window are closed as they open; the warnings are kept.
-        Dim sWarnings As String = ""
-        Using pw As New RalleBex.ProgressWindow, lsv As New ComponentOwl.BetterListView.BetterListView, tmrClose As New Timer With {.Interval = 200}, tmrDelay As New Timer
-            AddHandler tmrClose.Tick, Sub()
-                                          For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x IsNot pw AndAlso x.Modal).ToList
-                                              If TypeOf f Is IxraVel.frmWarnings Then sWarnings &= DirectCast(f, IxraVel.frmWarnings).OutputErrors.OutputErrorsToString(99999)
-                                              f.Close()
-                                          Next
-                                      End Sub
-            tmrClose.Start()
-            Valralia.RunTransfer(pw, New ProgressBar, lsv, New ToolStripStatusLabel, False, False, tmrDelay)
-        End Using
+        Dim sWarnings = SqlShopSalesRunTests.RunTransferClosingDialogs()
 
-        Dim rdCalc = ShopCommand(SHOP_DATABASE, "SELECT calc_name, calc_descr, calc_value, calc_value_mathop FROM jos_virtuemart_calcs WHERE external_id = '24001'").ExecuteReader()
+        Dim rdCalc = SqlShopSalesRunTests.ShopCommand(SHOP_DATABASE, "SELECT calc_name, calc_descr, calc_value, calc_value_mathop FROM jos_virtuemart_calcs WHERE external_id = '24001'").ExecuteReader()
         Assert.True(rdCalc.Read(), sWarnings)
         Assert.Equal({"T24", "Goods tax 24", "12.5", "+%"}, {rdCalc(0), rdCalc(1), CDbl(rdCalc(2)).ToString(Globalization.CultureInfo.InvariantCulture), rdCalc(3)}.Select(Function(o) CStr(o)))
         Assert.Equal("", sWarnings)

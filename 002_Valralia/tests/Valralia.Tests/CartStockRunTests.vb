@@ -28,22 +28,10 @@ Public Class CartStockRunTests
         End Using
 
         ' The profile: MYOB Classic with WooCommerce, stock levels as MYOB's quantity on hand.
-        Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
-        Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
-        Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
-        Dim SetReg = Sub(sPath As String, sKey As String, oValue As Object) Valralia.clCommon.SetRegValue((Valralia.sProfile & sPath).Split("\"c), sKey, oValue)
-        SetReg("", "version", "4.1")
-        SetReg("Accounting", "accounting_product", CInt(GEAccountingSystem.AccountingSystemType.MYOBClassic))
-        For Each kv In New Dictionary(Of String, String) From {{"driver", "MYOB ODBC"}, {"data_file", "MYOB"}, {"username", "backend"}, {"password", "backend"}}
-            SetReg("Accounting\MYOB19\Connection", kv.Key, kv.Value)
-        Next
+        Dim SetReg = SqlShopSalesRunTests.NewMYOBClassicProfile(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.WooCommerce, "WooCommerce", New Dictionary(Of String, String) From {
+            {"api_key", "ck"}, {"wp_client_key", ""}, {"wp_client_secret", ""}, {"wp_oauth_token", ""}, {"wp_oauth_secret", ""}, {"api_url", "http://127.0.0.1:8085/woo/wp-json/wc/v3/"}})
         SetReg("Accounting\MYOB19\Items", "custom_list_3", 1)
         SetReg("Accounting\MYOB19\Items", "qty_stock_on_hand", CInt(RalleBex.QuantityStockOnHandOptions.stock_on_hand))
-        SetReg("ShoppingCart", "cart_type", CInt(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.WooCommerce))
-        For Each sKey In {"api_key", "wp_client_key", "wp_client_secret", "wp_oauth_token", "wp_oauth_secret"}
-            SetReg("ShoppingCart\WooCommerce\Connection", sKey, If(sKey = "api_key", "ck", ""))
-        Next
-        SetReg("ShoppingCart\WooCommerce\Connection", "api_url", "http://127.0.0.1:8085/woo/wp-json/wc/v3/")
 
         ' As RunTransfer does: the options, both connections and the cart's stock step.
         Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(Valralia.PROFILE_ID)

@@ -70,8 +70,8 @@ Public Class NetsuiteCustomerStockStepTests
         Assert.Equal(7, CInt(NetsuiteOrderStepTests.RunSql("valralia_ns_stock_tests", New Dictionary(Of String, Object) From {{"@sku", sSku}}, "SELECT product_in_stock FROM jos_virtuemart_products WHERE product_sku = @sku")))
     End Sub
 
-    ''' <summary>A NetSuite profile on a VirtueMart shop made afresh in sDatabase; aOptions are {NetSuite section, name, value}.</summary>
-    Friend Shared Function NewProfileAndShop(iID As Integer, sDatabase As String, aOptions As Object(,)) As clsMYSQL_NET
+    ''' <summary>A NetSuite profile on a VirtueMart shop made afresh in sDatabase; aOptions are {NetSuite section, name, value}; with bFtp, the shop's FTP host for images.</summary>
+    Friend Shared Function NewProfileAndShop(iID As Integer, sDatabase As String, aOptions As Object(,), Optional bFtp As Boolean = False) As clsMYSQL_NET
         NetsuiteOrderStepTests.RunSql("", Nothing, "DROP DATABASE IF EXISTS " & sDatabase, "CREATE DATABASE " & sDatabase)
         NetsuiteOrderStepTests.RunSql(sDatabase, Nothing, IO.File.ReadAllText(IO.Path.Combine(RepoDir(), "stubs/mariadb/virtuemart.sql")))
 
@@ -91,8 +91,15 @@ Public Class NetsuiteCustomerStockStepTests
         For Each kv In New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", sDatabase}, {"username", "backend"}, {"table_prefix", "jos_"}}
             Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart", "Virtuemart", "Connection"}, kv.Key, kv.Value)
         Next
+        If bFtp Then
+            For Each kv In New Dictionary(Of String, Object) From {{"ftp_host", "127.0.0.1"}, {"ftp_port", "2121"}, {"ftp_username", "backend"}, {"use_passive", True}}
+                Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart", "Virtuemart", "FTP"}, kv.Key, kv.Value)
+            Next
+        End If
         Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(iID)
+        ' The passwords as the options form would have saved them.
         Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetConnectionOpt.password = "backend"
+        If bFtp Then Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart.FTP.ftp_password = "backend"
 
         Dim oShop As New clsMYSQL_NET
         Assert.True(oShop.NewConnect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart._getDB))
@@ -109,7 +116,7 @@ Public Class NetsuiteCustomerStockStepTests
     End Function
 
     ''' <summary>Adds saved searches to the stand-in's netsuite-saved-searches.xml, keeping the others.</summary>
-    Private Shared Sub AddSavedSearches(ParamArray xAdded As XElement())
+    Friend Shared Sub AddSavedSearches(ParamArray xAdded As XElement())
         Dim sSearches As String = IO.Path.Combine(If(Environment.GetEnvironmentVariable("HOSTSTANDIN_DATA"), IO.Path.Combine(RepoDir(), "stubs/HostStandIn/data")), "netsuite-saved-searches.xml")
         Dim xSearches As XElement = If(IO.File.Exists(sSearches), XElement.Load(sSearches), <savedSearches/>)
         xSearches.Add(xAdded)

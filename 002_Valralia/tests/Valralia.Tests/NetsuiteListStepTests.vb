@@ -9,11 +9,12 @@ Imports RalleBex.Tables.GenericEntites
 ''' </summary>
 Public Class NetsuiteListStepTests
     Private Const DATABASE As String = "valralia_ns_list_tests"
+    Private _MySQL As RalleBex.Tables.clsMYSQL_NET
 
     <Fact>
     Public Sub WebsiteCategoriesOfNetsuiteBecomeVirtuemartCategoriesUnderTheirParent()
         Dim iID As Integer = New Random().Next(1000, 1000000)
-        Dim oNetsuite = Setup(iID, {"Accounting", "Netsuite", "Departments"}, "dept_custom_record_id")
+        Dim oNetsuite = Setup(iID, "Departments", "dept_custom_record_id")
 
         ' The website categories as NetSuite holds them: custom records of the profile's record type, flagged as
         ' modified, the second one under the first.
@@ -34,7 +35,7 @@ Public Class NetsuiteListStepTests
     <Fact>
     Public Sub AManufacturerOfNetsuiteBecomesAVirtuemartManufacturer()
         Dim iID As Integer = New Random().Next(1000, 1000000)
-        Dim oNetsuite = Setup(iID, {"Accounting", "Netsuite", "Manufacturers"}, "mf_custom_record_id")
+        Dim oNetsuite = Setup(iID, "Manufacturers", "mf_custom_record_id")
         ' The sub-brand list, read by the same step, is another custom record type: none of its records are modified.
         Valralia.VALRALIA_OPTIONS.Accounting.Netsuite.GetManufacturerOpts.mf_subbrand_internal_id = (iID + 1).ToString
         Dim sName As String = "NS Maker " & iID
@@ -51,7 +52,7 @@ Public Class NetsuiteListStepTests
     <Fact>
     Public Sub AnInvoicedOrderOfNetsuiteBecomesAVirtuemartDispatch()
         Dim iID As Integer = New Random().Next(1000, 1000000)
-        Dim oNetsuite = Setup(iID, {"Accounting", "Netsuite", "Sales"}, "dispatch_saved_search_id")
+        Dim oNetsuite = Setup(iID, "Sales", "dispatch_saved_search_id")
 
         ' The website order in NetSuite, invoiced with two parcels' tracking numbers, the invoice flagged as modified.
         Dim oOrder As WriteResponse = oNetsuite.RunAdd(New SalesOrder With {.externalId = "W" & iID, .entity = New RecordRef With {.internalId = "7"}})
@@ -60,67 +61,25 @@ Public Class NetsuiteListStepTests
             .itemList = New InvoiceItemList With {.item = {New InvoiceItem With {.item = New RecordRef With {.internalId = "9", .name = "SKU-" & iID}, .quantity = 2}}},
             .customFieldList = {New BooleanCustomFieldRef With {.scriptId = "custbody_modified", .value = True}}})
         Assert.True(oInvoice.status.isSuccess)
-        Dim sData As String = If(Environment.GetEnvironmentVariable("HOSTSTANDIN_DATA"), IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/HostStandIn/data"))
-        Dim sSearches As String = IO.Path.Combine(sData, "netsuite-saved-searches.xml")
-        Dim xSearches As XElement = If(IO.File.Exists(sSearches), XElement.Load(sSearches), <savedSearches/>)
-        xSearches.Add(<savedSearch internalId=<%= iID %> searchType="transaction" name="Invoices to dispatch">
-                          <internalId operator="anyOf"><searchValue internalId=<%= CType(oInvoice.baseRef, RecordRef).internalId %>/></internalId>
-                          <customFieldList><customField scriptId="custbody_modified"><searchValue>true</searchValue></customField></customFieldList></savedSearch>)
-        xSearches.Save(sSearches)
+        NetsuiteCustomerStockStepTests.AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="transaction" name="Invoices to dispatch">
+                                                            <internalId operator="anyOf"><searchValue internalId=<%= CType(oInvoice.baseRef, RecordRef).internalId %>/></internalId>
+                                                            <customFieldList><customField scriptId="custbody_modified"><searchValue>true</searchValue></customField></customFieldList></savedSearch>)
 
         RunStep(New Valralia.clsVM_to_NS_TransferItemFulfillments, oNetsuite, iID)
         Assert.Equal("W" & iID & "/2", Scalar("SELECT CONCAT(webnumber, '/', boxes) FROM jos_us_sale_dispatch WHERE external_id = @name", CType(oInvoice.baseRef, RecordRef).internalId))
     End Sub
 
-    ''' <summary>A profile of NetSuite and a fresh VirtueMart shop, the list's custom record type set to iID; NetSuite connected as the run connects it.</summary>
-    Private Function Setup(iID As Integer, sSection As String(), sRecordKey As String) As RalleBex.clsUSNetsuiteService
-        Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until IO.Directory.Exists(IO.Path.Combine(sDir, "stubs/mariadb"))
-            sDir = IO.Path.GetDirectoryName(sDir.TrimEnd("/"c))
-        Loop
-        Using oConnection As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;")
-            oConnection.Open()
-            Call New MySqlCommand("DROP DATABASE IF EXISTS " & DATABASE & "; CREATE DATABASE " & DATABASE & "; USE " & DATABASE & ";" &
-                                  IO.File.ReadAllText(IO.Path.Combine(sDir, "stubs/mariadb/virtuemart.sql")), oConnection).ExecuteNonQuery()
-        End Using
-
-        Valralia.PROFILE_ID = iID
-        Valralia.sProfile = "Profiles\Profile" & iID & "\"
-        Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
-        RalleBex.ModTransfer.PROFILE = Valralia.sProfile
-        Valralia.clCommon.SetRegValue({Valralia.sProfile}, "version", "4.1")
-        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting"}, "accounting_product", CInt(GEAccountingSystem.AccountingSystemType.Netsuite))
-        For Each sKey In {"account_id", "auth_consumer_key", "auth_consumer_secret", "auth_token_id", "auth_token_secret"}
-            Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Netsuite", "Connection"}, sKey, "TST" & sKey)
-        Next
-        Valralia.clCommon.SetRegValue(New String() {Valralia.sProfile}.Concat(sSection).ToArray, sRecordKey, iID.ToString)
-        Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart"}, "cart_type", 5)
-        For Each kv In New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", DATABASE}, {"username", "backend"}, {"table_prefix", "jos_"}}
-            Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart", "Virtuemart", "Connection"}, kv.Key, kv.Value)
-        Next
-        For Each kv In New Dictionary(Of String, Object) From {{"ftp_host", "127.0.0.1"}, {"ftp_port", "2121"}, {"ftp_username", "backend"}, {"use_passive", True}}
-            Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart", "Virtuemart", "FTP"}, kv.Key, kv.Value)
-        Next
-        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(iID)
-        Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetConnectionOpt.password = "backend"
-        Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart.FTP.ftp_password = "backend"
-
-        Dim oNetsuite As New RalleBex.Tables.clsNetSuite
-        oNetsuite._NetsuiteConnection = New RalleBex.clsUSNetsuiteService With {
-            .Url = "http://127.0.0.1:" & If(Environment.GetEnvironmentVariable("HOSTSTANDIN_PORT"), "8085") & "/services/NetSuitePort_2023_2",
-            .NetsuiteConnectionOptions = Valralia.VALRALIA_OPTIONS.Accounting.Netsuite.NetsuiteConnection}
-        Assert.True(oNetsuite.NewConnect(Nothing))
-        Return oNetsuite._NetsuiteConnection
+    ''' <summary>A profile of NetSuite and a fresh VirtueMart shop brought up to the program's version, the list's custom record type set to iID; NetSuite connected as the run connects it.</summary>
+    Private Function Setup(iID As Integer, sSection As String, sRecordKey As String) As RalleBex.clsUSNetsuiteService
+        _MySQL = NetsuiteCustomerStockStepTests.NewProfileAndShop(iID, DATABASE, {{sSection, sRecordKey, iID.ToString}}, True)
+        Return NetsuiteCustomerStockStepTests.ConnectNetsuite()
     End Function
 
     ''' <summary>The step as RunTransfer hands it its connections and runs it.</summary>
     Private Sub RunStep(oStep As IxraVel.clsUSTransfer, oNetsuite As RalleBex.clsUSNetsuiteService, iID As Integer)
-        Dim oMySQL As New RalleBex.Tables.clsMYSQL_NET
-        Assert.True(oMySQL.NewConnect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart._getDB))
-        Assert.True(New UnifiedShoppingCarts.GEVirtuemartVersion("jos_") With {._ConnectedDatabase = oMySQL}.CheckVersion(New RalleBex.ProgressWindow))
         oStep.NETSUITE_CONNECTION = oNetsuite
         oStep.JOOMLA_TABLE_HEADER = "jos_"
-        oStep.MYSQLDB = oMySQL
+        oStep.MYSQLDB = _MySQL
         oStep.PROFILE_ID = iID
         oStep.SetupCustomLists()
         Dim txResult = oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)

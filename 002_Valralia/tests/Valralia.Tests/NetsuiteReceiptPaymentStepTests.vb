@@ -40,7 +40,7 @@ Public Class NetsuiteReceiptPaymentStepTests
             .customFieldList = {New BooleanCustomFieldRef With {.scriptId = "custbody_modified", .value = True}}})
         Assert.True(oReceipt.status.isSuccess)
         Dim sReceipt As String = CType(oReceipt.baseRef, RecordRef).internalId
-        AddSavedSearch(<savedSearch internalId=<%= iID %> searchType="transaction" name="Receipts to copy">
+        NetsuiteCustomerStockStepTests.AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="transaction" name="Receipts to copy">
                            <internalId operator="anyOf"><searchValue internalId=<%= sReceipt %>/></internalId></savedSearch>)
 
         ' No serial search is set, so the last stage reports NOT_ENABLED (and nothing failed).
@@ -68,9 +68,9 @@ Public Class NetsuiteReceiptPaymentStepTests
         Assert.True(oInvoice.status.isSuccess)
         Dim sInvoice As String = CType(oInvoice.baseRef, RecordRef).internalId
         Scalar("INSERT INTO jos_virtuemart_orders (order_number, order_total, order_payment, external_id) VALUES (@serial, 36.5, 0, @name)", sOrder, "W" & iID)
-        AddSavedSearch(<savedSearch internalId=<%= iID %> searchType="transaction" name="Paid invoices">
+        NetsuiteCustomerStockStepTests.AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="transaction" name="Paid invoices">
                            <internalId operator="anyOf"><searchValue internalId=<%= sInvoice %>/></internalId></savedSearch>)
-        AddSavedSearch(<savedSearch internalId=<%= iID + 1 %> searchType="transaction" name="Partly paid invoices">
+        NetsuiteCustomerStockStepTests.AddSavedSearches(<savedSearch internalId=<%= iID + 1 %> searchType="transaction" name="Partly paid invoices">
                            <internalId operator="anyOf"><searchValue internalId="0"/></internalId></savedSearch>)
 
         Assert.Equal(IxraVel.TransferStatus.Success, RunStep(New Valralia.clsVM_to_NS_TransferPayments, oNetsuite, iID))
@@ -88,7 +88,7 @@ Public Class NetsuiteReceiptPaymentStepTests
             .dashboard_transaction_search_ids = iID.ToString
         End With
         Dim sOrder As String = CType(oNetsuite.RunAdd(New SalesOrder With {.externalId = "D" & iID, .entity = New RecordRef With {.internalId = "7"}}).baseRef, RecordRef).internalId
-        AddSavedSearch(<savedSearch internalId=<%= iID %> searchType="transaction" name=<%= "Open orders " & iID %>>
+        NetsuiteCustomerStockStepTests.AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="transaction" name=<%= "Open orders " & iID %>>
                            <internalId operator="anyOf"><searchValue internalId=<%= sOrder %>/></internalId></savedSearch>)
 
         Dim oStep As New Valralia.clsVM_to_NS_DashboardReports
@@ -98,52 +98,9 @@ Public Class NetsuiteReceiptPaymentStepTests
 
     ''' <summary>A profile of NetSuite and a fresh VirtueMart shop brought up to the program's version; NetSuite connected as the run connects it.</summary>
     Private Function Setup(iID As Integer) As RalleBex.clsUSNetsuiteService
-        Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until IO.Directory.Exists(IO.Path.Combine(sDir, "stubs/mariadb"))
-            sDir = IO.Path.GetDirectoryName(sDir.TrimEnd("/"c))
-        Loop
-        Using oConnection As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;")
-            oConnection.Open()
-            Call New MySqlCommand("DROP DATABASE IF EXISTS " & DATABASE & "; CREATE DATABASE " & DATABASE & "; USE " & DATABASE & ";" &
-                                  IO.File.ReadAllText(IO.Path.Combine(sDir, "stubs/mariadb/virtuemart.sql")), oConnection).ExecuteNonQuery()
-        End Using
-
-        Valralia.PROFILE_ID = iID
-        Valralia.sProfile = "Profiles\Profile" & iID & "\"
-        Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
-        RalleBex.ModTransfer.PROFILE = Valralia.sProfile
-        Valralia.clCommon.SetRegValue({Valralia.sProfile}, "version", "4.1")
-        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting"}, "accounting_product", CInt(GEAccountingSystem.AccountingSystemType.Netsuite))
-        For Each sKey In {"account_id", "auth_consumer_key", "auth_consumer_secret", "auth_token_id", "auth_token_secret"}
-            Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Netsuite", "Connection"}, sKey, "TST" & sKey)
-        Next
-        Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart"}, "cart_type", 5)
-        For Each kv In New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", DATABASE}, {"username", "backend"}, {"table_prefix", "jos_"}}
-            Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart", "Virtuemart", "Connection"}, kv.Key, kv.Value)
-        Next
-        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(iID)
-        Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetConnectionOpt.password = "backend"
-
-        _MySQL = New RalleBex.Tables.clsMYSQL_NET
-        Assert.True(_MySQL.NewConnect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart._getDB))
-        Assert.True(New UnifiedShoppingCarts.GEVirtuemartVersion("jos_") With {._ConnectedDatabase = _MySQL}.CheckVersion(New RalleBex.ProgressWindow))
-
-        Dim oNetsuite As New RalleBex.Tables.clsNetSuite
-        oNetsuite._NetsuiteConnection = New RalleBex.clsUSNetsuiteService With {
-            .Url = "http://127.0.0.1:" & If(Environment.GetEnvironmentVariable("HOSTSTANDIN_PORT"), "8085") & "/services/NetSuitePort_2023_2",
-            .NetsuiteConnectionOptions = Valralia.VALRALIA_OPTIONS.Accounting.Netsuite.NetsuiteConnection}
-        Assert.True(oNetsuite.NewConnect(Nothing))
-        Return oNetsuite._NetsuiteConnection
+        _MySQL = NetsuiteCustomerStockStepTests.NewProfileAndShop(iID, DATABASE, New Object(-1, -1) {})
+        Return NetsuiteCustomerStockStepTests.ConnectNetsuite()
     End Function
-
-    ''' <summary>Adds a saved search to the stand-in's netsuite-saved-searches.xml, keeping the others.</summary>
-    Private Sub AddSavedSearch(xSearch As XElement)
-        Dim sData As String = If(Environment.GetEnvironmentVariable("HOSTSTANDIN_DATA"), IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/HostStandIn/data"))
-        Dim sSearches As String = IO.Path.Combine(sData, "netsuite-saved-searches.xml")
-        Dim xSearches As XElement = If(IO.File.Exists(sSearches), XElement.Load(sSearches), <savedSearches/>)
-        xSearches.Add(xSearch)
-        xSearches.Save(sSearches)
-    End Sub
 
     ''' <summary>The step as RunTransfer hands it its connections and runs it; its log goes to the console.</summary>
     Private Function RunStep(oStep As IxraVel.clsUSTransfer, oNetsuite As RalleBex.clsUSNetsuiteService, iID As Integer) As IxraVel.TransferStatus

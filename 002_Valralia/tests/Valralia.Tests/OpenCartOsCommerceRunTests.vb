@@ -18,7 +18,7 @@ Public Class OpenCartOsCommerceRunTests
                     iOrder, iCustomer).ExecuteNonQuery()
 
         Dim sWarnings = SqlShopSalesRunTests.RunSales(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Opencart, "Opencart",
-                                 New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", SHOP_DATABASE}, {"username", "backend"}, {"password", "backend"}, {"table_prefix", "oc_"}}, "2", "3")
+                                 SqlShopSalesRunTests.ShopConnection(SHOP_DATABASE, "oc_"), "2", "3")
 
         Dim oRow = SqlShopSalesRunTests.ImportedSale("W" & iOrder)
         Assert.True(oRow IsNot Nothing, sWarnings)
@@ -38,7 +38,7 @@ Public Class OpenCartOsCommerceRunTests
                     iOrder, iCustomer).ExecuteNonQuery()
 
         Dim sWarnings = SqlShopSalesRunTests.RunSales(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.OsCommerce, "OsCommerce",
-                                 New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", SHOP_DATABASE}, {"username", "backend"}, {"password", "backend"}, {"table_prefix", ""}}, "2", "3")
+                                 SqlShopSalesRunTests.ShopConnection(SHOP_DATABASE, ""), "2", "3")
 
         Dim oRow = SqlShopSalesRunTests.ImportedSale("W" & iOrder)
         Assert.True(oRow IsNot Nothing, sWarnings)
@@ -55,7 +55,7 @@ Public Class OpenCartOsCommerceRunTests
         SqlShopSalesRunTests.ShopCommand(SHOP_DATABASE, "INSERT INTO oc_product (sku, model, quantity, status) VALUES (@p0, @p0, 3, 0)", "OCK-1").ExecuteNonQuery()
 
         Dim sWarnings = SqlShopSalesRunTests.RunSales(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Opencart, "Opencart",
-                                 New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", SHOP_DATABASE}, {"username", "backend"}, {"password", "backend"}, {"table_prefix", "oc_"}}, "", "", "enable_stock")
+                                 SqlShopSalesRunTests.ShopConnection(SHOP_DATABASE, "oc_"), "", "", "enable_stock")
 
         Dim oProduct As New DataTable
         oProduct.Load(SqlShopSalesRunTests.ShopCommand(SHOP_DATABASE, "SELECT quantity, status FROM oc_product WHERE sku = @p0", "OCK-1").ExecuteReader())

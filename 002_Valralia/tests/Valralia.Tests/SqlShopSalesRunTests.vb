@@ -18,45 +18,53 @@ Public Class SqlShopSalesRunTests
         Return cmd
     End Function
 
-    ' A fresh shop database from its schema file; in MYOB, the item sold and a card for the shop's customer under the
-    ' id the sales step looks for (the header and seven digits), without the sales imported for it on earlier runs.
-    Friend Shared Sub NewShop(sDatabase As String, sSchema As String, iCustomer As Integer, sSku As String)
+    ' A fresh shop database from its schema file in stubs/mariadb.
+    Friend Shared Sub NewShopDatabase(sDatabase As String, sSchema As String)
         Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until IO.File.Exists(IO.Path.Combine(sDir, "stubs/mariadb", sSchema))
             sDir = IO.Path.GetDirectoryName(sDir.TrimEnd("/"c))
         Loop
         ShopCommand("", "DROP DATABASE IF EXISTS " & sDatabase & "; CREATE DATABASE " & sDatabase).ExecuteNonQuery()
         ShopCommand(sDatabase, IO.File.ReadAllText(IO.Path.Combine(sDir, "stubs/mariadb", sSchema))).ExecuteNonQuery()
+    End Sub
+
+    ' A fresh shop database from its schema file; in MYOB, the item sold and a card for the shop's customer under the
+    ' id the sales step looks for (the header and seven digits), without the sales imported for it on earlier runs.
+    Friend Shared Sub NewShop(sDatabase As String, sSchema As String, iCustomer As Integer, sSku As String)
+        NewShopDatabase(sDatabase, sSchema)
         ShopCommand("MYOB", "DELETE FROM Customers WHERE CardRecordID = @p0; DELETE FROM Import_Item_Sales WHERE CardRecordId = @p0;" &
                     "INSERT INTO Customers (CardRecordID, CardIdentification, Name, LastName, SalespersonID, ShippingMethodID, InvoiceDeliveryID) VALUES (@p0, @p1, 'Sale Buyer', 'Buyer', 0, 0, 'P');" &
                     "DELETE FROM Items WHERE ItemNumber = @p2; INSERT INTO Items (ItemID, ItemNumber, ItemName, IsInactive, ItemIsSold, ItemIsInventoried) VALUES (@p0, @p2, 'Sale jar', 'N', 'Y', 'Y')",
                     iCustomer, "W" & iCustomer, sSku).ExecuteNonQuery()
     End Sub
 
-    ' A profile for the shop with MYOB Classic and the sales step alone (or another step, such as enable_stock; the
-    ' item categories are custom list 3); RunTransfer with its dialogs closed as they open. Returns the warnings the
-    ' run showed.
-    Friend Shared Function RunSales(iCartType As Integer, sCart As String, oConnection As Dictionary(Of String, String), sOrderStatus As String, sTransferredStatus As String, Optional sStep As String = "enable_sales") As String
+    ' The connection settings of a shop on a database of its own on the local MariaDB.
+    Friend Shared Function ShopConnection(sDatabase As String, sPrefix As String) As Dictionary(Of String, String)
+        Return New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", sDatabase}, {"username", "backend"}, {"password", "backend"}, {"table_prefix", sPrefix}}
+    End Function
+
+    ' A new profile of MYOB Classic with the shop sCart (of type iCartType) and its connection settings. Returns the
+    ' setter for the profile's other settings (a path under the profile, a name, a value).
+    Friend Shared Function NewMYOBClassicProfile(iCartType As Integer, sCart As String, oConnection As Dictionary(Of String, String)) As Action(Of String, String, Object)
         Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
         Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
         Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
-        Dim SetReg = Sub(sPath As String, sKey As String, oValue As Object) Valralia.clCommon.SetRegValue((Valralia.sProfile & sPath).Split("\"c), sKey, oValue)
+        Dim SetReg As Action(Of String, String, Object) = Sub(sPath As String, sKey As String, oValue As Object) Valralia.clCommon.SetRegValue((Valralia.sProfile & sPath).Split("\"c), sKey, oValue)
         SetReg("", "version", "4.1")
         SetReg("Accounting", "accounting_product", CInt(GEAccountingSystem.AccountingSystemType.MYOBClassic))
         For Each kv In New Dictionary(Of String, String) From {{"driver", "MYOB ODBC"}, {"data_file", "MYOB"}, {"username", "backend"}, {"password", "backend"}}
             SetReg("Accounting\MYOB19\Connection", kv.Key, kv.Value)
         Next
-        SetReg("Accounting\MYOB19\General", "id_header", "W")
         SetReg("ShoppingCart", "cart_type", iCartType)
         For Each kv In oConnection
             SetReg("ShoppingCart\" & sCart & "\Connection", kv.Key, kv.Value)
         Next
-        SetReg("ShoppingCart\" & sCart & "\Sales", "order_status", sOrderStatus)
-        SetReg("ShoppingCart\" & sCart & "\Sales", "transferred_status", sTransferredStatus)
-        SetReg("Accounting\MYOB19\Items", "custom_list_3", 1)
-        SetReg("Transfers", sStep, True)
-        ' As the sync options window saves it: no currency for the sales.
-        SetReg("Transfers", "currency_code", "")
+        Return SetReg
+    End Function
+
+    ' RunTransfer on the profile as the main window starts it (MYOB Classic connected, the cancel flag cleared), the
+    ' run's message boxes and its warnings window closed as they open. Returns the warnings the run showed.
+    Friend Shared Function RunTransferClosingDialogs() As String
         Valralia.ConnectedAccountingSystem = New MYOB19.MYOB19AccountingSystem
         Valralia.bolGlobalCancel = False
 
@@ -72,6 +80,21 @@ Public Class SqlShopSalesRunTests
             Valralia.RunTransfer(pw, New ProgressBar, lsv, New ToolStripStatusLabel, False, False, tmrDelay)
         End Using
         Return sWarnings
+    End Function
+
+    ' A profile for the shop with MYOB Classic and the sales step alone (or another step, such as enable_stock; the
+    ' item categories are custom list 3); RunTransfer with its dialogs closed as they open. Returns the warnings the
+    ' run showed.
+    Friend Shared Function RunSales(iCartType As Integer, sCart As String, oConnection As Dictionary(Of String, String), sOrderStatus As String, sTransferredStatus As String, Optional sStep As String = "enable_sales") As String
+        Dim SetReg = NewMYOBClassicProfile(iCartType, sCart, oConnection)
+        SetReg("Accounting\MYOB19\General", "id_header", "W")
+        SetReg("ShoppingCart\" & sCart & "\Sales", "order_status", sOrderStatus)
+        SetReg("ShoppingCart\" & sCart & "\Sales", "transferred_status", sTransferredStatus)
+        SetReg("Accounting\MYOB19\Items", "custom_list_3", 1)
+        SetReg("Transfers", sStep, True)
+        ' As the sync options window saves it: no currency for the sales.
+        SetReg("Transfers", "currency_code", "")
+        Return RunTransferClosingDialogs()
     End Function
 
     ' The import row MYOB took for the sale with this customer's PO number (the run numbers MYOB sales from it).
@@ -93,7 +116,7 @@ Public Class SqlShopSalesRunTests
                     iUser, sOrderNumber).ExecuteNonQuery()
 
         Dim sWarnings = RunSales(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Virtuemart, "Virtuemart",
-                                 New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", SHOP_DATABASE}, {"username", "backend"}, {"password", "backend"}, {"table_prefix", "jos_"}}, "C", "S")
+                                 ShopConnection(SHOP_DATABASE, "jos_"), "C", "S")
 
         Dim oRow = ImportedSale(sOrderNumber)
         Assert.True(oRow IsNot Nothing, sWarnings)
@@ -114,7 +137,7 @@ Public Class SqlShopSalesRunTests
                     iOrder, iCustomer).ExecuteNonQuery()
 
         Dim sWarnings = RunSales(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Zencart, "Zencart",
-                                 New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", SHOP_DATABASE}, {"username", "backend"}, {"password", "backend"}, {"table_prefix", "zen_"}}, "2", "3")
+                                 ShopConnection(SHOP_DATABASE, "zen_"), "2", "3")
 
         Dim oRow = ImportedSale("W" & iOrder)
         Assert.True(oRow IsNot Nothing, sWarnings)

@@ -23,31 +23,11 @@ Public Class CartCustomersRunTests
         End Using
 
         ' The profile: WooCommerce with Xero, customer cards headed "W".
-        Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
-        Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
-        Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
-        Valralia.clCommon.SetRegValue({Valralia.sProfile}, "version", "4.1")
-        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting"}, "accounting_product", CInt(GEAccountingSystem.AccountingSystemType.Xero))
-        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Xero", "General"}, "id_header", "W")
-        Dim sCart = {"Profiles", "Profile" & Valralia.PROFILE_ID, "ShoppingCart"}
-        Valralia.clCommon.SetRegValue(sCart, "cart_type", CInt(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.WooCommerce))
-        For Each sKey In {"api_key", "wp_client_key", "wp_client_secret", "wp_oauth_token", "wp_oauth_secret"}
-            Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Connection"}).ToArray, sKey, If(sKey = "api_key", "ck", ""))
-        Next
-        Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Connection"}).ToArray, "api_url", "http://127.0.0.1:8085/woo/wp-json/wc/v3/")
-        Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Sales"}).ToArray, "order_status", sStatus)
+        NewWooCommerceXeroProfile(sStatus)
 
         ' As the main window (clearing the cancel flag) and RunTransfer do: the options, the cart's connection and the cart's customers step.
         Valralia.bolGlobalCancel = False
-        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(Valralia.PROFILE_ID)
-        Assert.True(Valralia.WooCommerceConnection.NewConnect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Woocommerce._getCon))
-        Dim oXero As New Xero.XeroAccountingSystem With {._ConnectedDatabase = New clsXero With {._XeroConnection = New RalleBex.clsUSXeroService With {.accessToken = Guid.NewGuid.ToString("N"), .tenantID = Guid.NewGuid.ToString}}}
-        Dim oStep = New Valralia.GenericTransfers.Woocommerce.GCWooCommerce().getCustomerClass
-        oStep._ConnectedAccountingProduct = oXero
-        Using pw As New RalleBex.ProgressWindow
-            oStep.RunFunction(pw, New ProgressBar, New ToolStripStatusLabel)
-            Assert.True(pw.Succeeded = 1, String.Join(vbLf, If(oStep.LogErrors.LogEntries, {}).Select(Function(e) e.Message & " " & e.InnerException?.ToString)))
-        End Using
+        Dim oXero = RunWithXero(Function(oCart) oCart.getCustomerClass)
 
         Dim clCard = oXero.GetCustomers(New RalleBex.GECustomerParams).Single(Function(c) c.last_name = sLast)
         Assert.Equal("W" & Right("0000000" & iCustomer, 7), clCard.entity_number)
@@ -73,5 +53,38 @@ Public Class CartCustomersRunTests
         Assert.Equal({"T24", "Goods tax 24", "12.5", "+%"}, {rdCalc(0), rdCalc(1), CDbl(rdCalc(2)).ToString(Globalization.CultureInfo.InvariantCulture), rdCalc(3)}.Select(Function(o) CStr(o)))
         Assert.Equal("", sWarnings)
     End Sub
+
+    ''' <summary>A profile of the stand-in's WooCommerce shop (its orders of status sStatus) with Xero, customer cards headed "W"; returns the cart's registry path.</summary>
+    Friend Shared Function NewWooCommerceXeroProfile(sStatus As String) As String()
+        Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
+        Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
+        Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
+        Valralia.clCommon.SetRegValue({Valralia.sProfile}, "version", "4.1")
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting"}, "accounting_product", CInt(GEAccountingSystem.AccountingSystemType.Xero))
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Xero", "General"}, "id_header", "W")
+        Dim sCart = {"Profiles", "Profile" & Valralia.PROFILE_ID, "ShoppingCart"}
+        Valralia.clCommon.SetRegValue(sCart, "cart_type", CInt(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.WooCommerce))
+        For Each sKey In {"api_key", "wp_client_key", "wp_client_secret", "wp_oauth_token", "wp_oauth_secret"}
+            Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Connection"}).ToArray, sKey, If(sKey = "api_key", "ck", ""))
+        Next
+        Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Connection"}).ToArray, "api_url", "http://127.0.0.1:8085/woo/wp-json/wc/v3/")
+        Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Sales"}).ToArray, "order_status", sStatus)
+        Return sCart
+    End Function
+
+    ''' <summary>As RunTransfer does: the options, the cart's connection and the cart's step, with the Xero connection as its sign-in leaves it
+    ''' (a token and the chosen organisation); the step must succeed once. Returns that Xero.</summary>
+    Friend Shared Function RunWithXero(GetStep As Func(Of Valralia.GenericTransfers.Woocommerce.GCWooCommerce, IxraVel.clsUSTransfer)) As Xero.XeroAccountingSystem
+        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(Valralia.PROFILE_ID)
+        Assert.True(Valralia.WooCommerceConnection.NewConnect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Woocommerce._getCon))
+        Dim oXero As New Xero.XeroAccountingSystem With {._ConnectedDatabase = New clsXero With {._XeroConnection = New RalleBex.clsUSXeroService With {.accessToken = Guid.NewGuid.ToString("N"), .tenantID = Guid.NewGuid.ToString}}}
+        Dim oStep = GetStep(New Valralia.GenericTransfers.Woocommerce.GCWooCommerce())
+        oStep._ConnectedAccountingProduct = oXero
+        Using pw As New RalleBex.ProgressWindow
+            oStep.RunFunction(pw, New ProgressBar, New ToolStripStatusLabel)
+            Assert.True(pw.Succeeded = 1, String.Join(vbLf, If(oStep.LogErrors.LogEntries, {}).Select(Function(e) e.Message & " " & e.InnerException?.ToString)))
+        End Using
+        Return oXero
+    End Function
 
 End Class

@@ -1,5 +1,3 @@
-Imports MySql.Data.MySqlClient
-Imports RalleBex.Tables.GenericEntites
 
 ''' <summary>
 ''' The items step of a sync run from MYOB AccountRight 19 (Classic: the ODBC stand-in over the MariaDB database MYOB)

@@ -19,33 +19,12 @@ Public Class CartSalesRunTests
         End Using
 
         ' The profile: WooCommerce with Xero, invoice numbers from the cart.
-        Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
-        Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
-        Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
-        Valralia.clCommon.SetRegValue({Valralia.sProfile}, "version", "4.1")
-        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting"}, "accounting_product", CInt(GEAccountingSystem.AccountingSystemType.Xero))
-        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Xero", "General"}, "id_header", "W")
+        Dim sCart = CartCustomersRunTests.NewWooCommerceXeroProfile(sStatus)
         Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Xero", "Sales"}, "invoice_numbers", "C")
-        Dim sCart = {"Profiles", "Profile" & Valralia.PROFILE_ID, "ShoppingCart"}
-        Valralia.clCommon.SetRegValue(sCart, "cart_type", CInt(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.WooCommerce))
-        For Each sKey In {"api_key", "wp_client_key", "wp_client_secret", "wp_oauth_token", "wp_oauth_secret"}
-            Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Connection"}).ToArray, sKey, If(sKey = "api_key", "ck", ""))
-        Next
-        Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Connection"}).ToArray, "api_url", "http://127.0.0.1:8085/woo/wp-json/wc/v3/")
-        Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Sales"}).ToArray, "order_status", sStatus)
         Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Sales"}).ToArray, "transferred_status", "completed")
 
-        ' As RunTransfer does: the options, the cart's connection and the cart's sales step; the
-        ' Xero connection as its sign-in leaves it (a token and the chosen organisation).
-        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(Valralia.PROFILE_ID)
-        Assert.True(Valralia.WooCommerceConnection.NewConnect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Woocommerce._getCon))
-        Dim oXero As New Xero.XeroAccountingSystem With {._ConnectedDatabase = New clsXero With {._XeroConnection = New RalleBex.clsUSXeroService With {.accessToken = Guid.NewGuid.ToString("N"), .tenantID = Guid.NewGuid.ToString}}}
-        Dim oStep = New Valralia.GenericTransfers.Woocommerce.GCWooCommerce().getSaleClass
-        oStep._ConnectedAccountingProduct = oXero
-        Using pw As New RalleBex.ProgressWindow
-            oStep.RunFunction(pw, New ProgressBar, New ToolStripStatusLabel)
-            Assert.True(pw.Succeeded = 1, String.Join(vbLf, If(oStep.LogErrors.LogEntries, {}).Select(Function(e) e.Message & " " & e.InnerException?.ToString)))
-        End Using
+        ' As RunTransfer does: the options, the cart's connection and the cart's sales step.
+        Dim oXero = CartCustomersRunTests.RunWithXero(Function(oCart) oCart.getSaleClass)
 
         Dim clSale = oXero.GetSales(New RalleBex.GESaleParams).Single(Function(s) s.document_number = "W" & sNumber)
         Assert.Equal(10.0, clSale.sale_exclusive_total)

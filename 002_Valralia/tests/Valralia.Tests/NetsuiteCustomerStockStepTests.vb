@@ -123,7 +123,7 @@ Public Class NetsuiteCustomerStockStepTests
         xSearches.Save(sSearches)
     End Sub
 
-    Private Shared Function RepoDir() As String
+    Friend Shared Function RepoDir() As String
         Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until IO.Directory.Exists(IO.Path.Combine(sDir, "stubs/mariadb"))
             sDir = IO.Path.GetDirectoryName(sDir.TrimEnd("/"c))

@@ -1,6 +1,5 @@
 Imports MySql.Data.MySqlClient
 Imports RalleBex.com.netsuite.webservices
-Imports RalleBex.Tables.GenericEntites
 
 ''' <summary>
 ''' The NetSuite-to-VirtueMart item step against the NetSuite stand-in (stubs/HostStandIn on 127.0.0.1:8085,

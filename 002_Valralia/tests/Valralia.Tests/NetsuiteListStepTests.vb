@@ -1,6 +1,4 @@
-Imports MySql.Data.MySqlClient
 Imports RalleBex.com.netsuite.webservices
-Imports RalleBex.Tables.GenericEntites
 
 ''' <summary>
 ''' The NetSuite-to-VirtueMart list steps (website categories, manufacturers, fulfilments) against the NetSuite
@@ -87,12 +85,7 @@ Public Class NetsuiteListStepTests
     End Sub
 
     Private Function Scalar(sSql As String, oValue As Object) As Object
-        Using oConnection As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;Database=" & DATABASE & ";")
-            oConnection.Open()
-            Dim oCommand As New MySqlCommand(sSql, oConnection)
-            oCommand.Parameters.AddWithValue("@name", oValue)
-            Return oCommand.ExecuteScalar()
-        End Using
+        Return NetsuiteOrderStepTests.RunSql(DATABASE, New Dictionary(Of String, Object) From {{"@name", oValue}}, sSql)
     End Function
 
 End Class

@@ -58,12 +58,8 @@ Public Class NetsuiteOrderStepTests
         xSearches.Save(sSearches)
 
         ' The shop: made afresh, brought up to the program's version, then one order placed.
-        Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until IO.File.Exists(IO.Path.Combine(sDir, "stubs/mariadb/virtuemart.sql"))
-            sDir = IO.Path.GetDirectoryName(sDir.TrimEnd("/"c))
-        Loop
         RunSql("", Nothing, "DROP DATABASE IF EXISTS " & DATABASE, "CREATE DATABASE " & DATABASE)
-        RunSql(DATABASE, Nothing, IO.File.ReadAllText(IO.Path.Combine(sDir, "stubs/mariadb/virtuemart.sql")))
+        RunSql(DATABASE, Nothing, IO.File.ReadAllText(IO.Path.Combine(NetsuiteCustomerStockStepTests.RepoDir(), "stubs/mariadb/virtuemart.sql")))
         Dim oShop As New clsMYSQL_NET
         Assert.True(oShop.NewConnect(New RalleBex.GEMysqlParams With {.Server = "127.0.0.1", .Port = "3306", .Database = DATABASE, .Username = "backend", .Password = "backend"}))
         Assert.True(New UnifiedShoppingCarts.GEVirtuemartVersion("jos_") With {._ConnectedDatabase = oShop}.CheckVersion(New RalleBex.ProgressWindow))

@@ -1,6 +1,4 @@
-Imports MySql.Data.MySqlClient
 Imports RalleBex.com.netsuite.webservices
-Imports RalleBex.Tables.GenericEntites
 
 ''' <summary>
 ''' The NetSuite-to-VirtueMart item receipt and payment steps against the NetSuite stand-in (stubs/HostStandIn on
@@ -115,13 +113,7 @@ Public Class NetsuiteReceiptPaymentStepTests
     End Function
 
     Private Function Scalar(sSql As String, oValue As Object, Optional oSerial As Object = Nothing) As Object
-        Using oConnection As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;Database=" & DATABASE & ";")
-            oConnection.Open()
-            Dim oCommand As New MySqlCommand(sSql, oConnection)
-            oCommand.Parameters.AddWithValue("@name", oValue)
-            oCommand.Parameters.AddWithValue("@serial", oSerial)
-            Return oCommand.ExecuteScalar()
-        End Using
+        Return NetsuiteOrderStepTests.RunSql(DATABASE, New Dictionary(Of String, Object) From {{"@name", oValue}, {"@serial", oSerial}}, sSql)
     End Function
 
 End Class

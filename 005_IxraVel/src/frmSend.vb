@@ -88,8 +88,8 @@ Public Class frmSend
             ' easier to send an Smtp client that needs host, user and password
             ' - use that as we don't rely on html/formmail a server which has previously been problematic
             ' The server comes from the ErrorReportSmtpHost and ErrorReportSmtpPort app settings when set.
-            Dim client As New System.Net.Mail.SmtpClient(If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("ErrorReportSmtpHost")?.Value, "smtp.vendor.example"))
-            client.Port = If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("ErrorReportSmtpPort")?.Value, "26")
+            Dim client As New System.Net.Mail.SmtpClient(If(RalleBex.ModTransfer.AppSetting("ErrorReportSmtpHost"), "smtp.vendor.example"))
+            client.Port = If(RalleBex.ModTransfer.AppSetting("ErrorReportSmtpPort"), "26")
             Dim basicAuthenticationInfo As New System.Net.NetworkCredential("errors@vendor.example", "<smtp-password>")
             client.Credentials = basicAuthenticationInfo
             client.Send(mail)

@@ -17,6 +17,15 @@ Public Module ModTransfer
         If Not String.IsNullOrWhiteSpace(sCompanyName) Then Return sCompanyName.Trim
         Return (sFirstName & " " & sLastName).Trim
     End Function
+
+    ''' <summary>
+    ''' A setting of the program's appSettings, or Nothing. It is read from the config file itself:
+    ''' under Mono the first SOAP client (NetSuite) swaps ConfigurationManager.AppSettings for the
+    ''' empty web configuration.
+    ''' </summary>
+    Public Function AppSetting(sKey As String) As String
+        Return Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings(sKey)?.Value
+    End Function
 End Module
 
 ''' <summary>

@@ -31,7 +31,7 @@ Public Class Version
 
 
             ' Spaces are stripped from the application name before it goes into the query string.
-            Dim oRequest = System.Net.WebRequest.Create(If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("UpdateServerUrl")?.Value, "https://www.northwindsoftware.example/updates/") & sSubfolder & "version.php?app=" & sApplication.Replace(" ", ""))
+            Dim oRequest = System.Net.WebRequest.Create(If(ModTransfer.AppSetting("UpdateServerUrl"), "https://www.northwindsoftware.example/updates/") & sSubfolder & "version.php?app=" & sApplication.Replace(" ", ""))
 
             Dim oResponse = oRequest.GetResponse()
             Dim oStream = oResponse.GetResponseStream()
@@ -81,7 +81,7 @@ Public Class Version
             ' force TLS on webrequests
             Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls12
 
-            Dim url = If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("LicenceServerUrl")?.Value, "https://www.northwindsoftware.example/") & "index.php?option=com_us_office&task=latestsupportedversion&controller=authenticate"
+            Dim url = If(ModTransfer.AppSetting("LicenceServerUrl"), "https://www.northwindsoftware.example/") & "index.php?option=com_us_office&task=latestsupportedversion&controller=authenticate"
 
 
             Dim postData As String = "expirydate=" & System.Web.HttpUtility.UrlEncode(clCommon.MYSQLDate(dSupportDate))

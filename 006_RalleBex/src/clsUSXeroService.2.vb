@@ -52,7 +52,7 @@ Partial Public Class clsUSXeroService
 
             ' The offline_access scope makes the token reply include a refresh_token, which
             ' Connect relies on.
-            Process.Start(If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("XeroLoginUrl")?.Value, "https://login.xero.com/identity/") & $"connect/authorize?response_type=code&state={oauthState}&client_id={XeroConnectionOptions.XeroConnection.client_id}&scope=offline_access%20openid%20profile%20email%20accounting.settings%20accounting.transactions%20accounting.contacts&redirect_uri=" & sUrl)
+            Process.Start(If(ModTransfer.AppSetting("XeroLoginUrl"), "https://login.xero.com/identity/") & $"connect/authorize?response_type=code&state={oauthState}&client_id={XeroConnectionOptions.XeroConnection.client_id}&scope=offline_access%20openid%20profile%20email%20accounting.settings%20accounting.transactions%20accounting.contacts&redirect_uri=" & sUrl)
 
             'handle the callback in an async process
             Do While listener.IsListening
@@ -83,7 +83,7 @@ Partial Public Class clsUSXeroService
 
             'swap code for auth tokens
             Dim sAuth = "Basic " & getBase64Encoded()
-            Dim client = New RestClient(If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("XeroIdentityUrl")?.Value, "https://identity.xero.com/") & "connect/token")
+            Dim client = New RestClient(If(ModTransfer.AppSetting("XeroIdentityUrl"), "https://identity.xero.com/") & "connect/token")
             Dim request = New RestRequest("", RestSharp.Method.Post)
             request.AddHeader("authorization", sAuth)
             request.AddHeader("Content-Type", "application/x-www-form-urlencoded")
@@ -109,7 +109,7 @@ Partial Public Class clsUSXeroService
             'Get a tenant to work with
             Try
                 ' The connections list needs only the bearer token, without a tenant header.
-                client = New RestClient(If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("XeroConnectionsUrl")?.Value, "https://api.xero.com/connections"))
+                client = New RestClient(If(ModTransfer.AppSetting("XeroConnectionsUrl"), "https://api.xero.com/connections"))
                 request = New RestRequest("", RestSharp.Method.Get)
                 request.AddHeader("Authorization", "Bearer " & accessToken)
                 request.AddHeader("Content-Type", "application/json")

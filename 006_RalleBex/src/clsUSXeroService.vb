@@ -44,7 +44,7 @@ Partial Public Class clsUSXeroService
     End Function
 
     Public Function getItems()
-        Dim Url = If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("XeroApiUrl")?.Value, "https://api.xero.com/api.xro/2.0/") & "Items"
+        Dim Url = If(ModTransfer.AppSetting("XeroApiUrl"), "https://api.xero.com/api.xro/2.0/") & "Items"
         Dim client = New RestClient(Url)
         Dim request = New RestRequest("", RestSharp.Method.Get)
         request.AddHeader("Authorization", "Bearer " & accessToken)
@@ -62,7 +62,7 @@ Partial Public Class clsUSXeroService
     Public Function getInvoices() As List(Of GESale)
         Try
             Dim result As New List(Of GESale)
-            Dim Url = If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("XeroApiUrl")?.Value, "https://api.xero.com/api.xro/2.0/") & "Invoices"
+            Dim Url = If(ModTransfer.AppSetting("XeroApiUrl"), "https://api.xero.com/api.xro/2.0/") & "Invoices"
             Dim client = New RestClient(Url)
             Dim request = New RestRequest("", RestSharp.Method.Get)
             request.AddHeader("Authorization", "Bearer " & accessToken)
@@ -92,7 +92,7 @@ Partial Public Class clsUSXeroService
     ''' </summary>
     Public Function putInvoice(clOrder As Tables.XeroTables.Invoice) As Boolean
         Try
-            Dim URL As String = If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("XeroApiUrl")?.Value, "https://api.xero.com/api.xro/2.0/") & "Invoices"
+            Dim URL As String = If(ModTransfer.AppSetting("XeroApiUrl"), "https://api.xero.com/api.xro/2.0/") & "Invoices"
 
             Dim client = New RestClient(URL)
             Dim request = New RestRequest("", RestSharp.Method.Post)
@@ -144,7 +144,7 @@ Partial Public Class clsUSXeroService
     ''' </summary>
     Public Function getContacts() As List(Of GECustomerEntity)
         Try
-            Dim Contacts As TopList = getRecords(If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("XeroApiUrl")?.Value, "https://api.xero.com/api.xro/2.0/") & "Contacts")
+            Dim Contacts As TopList = getRecords(If(ModTransfer.AppSetting("XeroApiUrl"), "https://api.xero.com/api.xro/2.0/") & "Contacts")
 
             Dim result As New List(Of GECustomerEntity)
             For Each Contact In Contacts.contacts
@@ -158,7 +158,7 @@ Partial Public Class clsUSXeroService
     End Function
 
     Public Function putContact(clContact As Tables.XeroTables.Contact) As Boolean
-        Return PutRecord(clContact, If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("XeroApiUrl")?.Value, "https://api.xero.com/api.xro/2.0/") & "Contacts")
+        Return PutRecord(clContact, If(ModTransfer.AppSetting("XeroApiUrl"), "https://api.xero.com/api.xro/2.0/") & "Contacts")
     End Function
 
     ''' <summary>
@@ -253,7 +253,7 @@ Partial Public Class clsUSXeroService
     ''' </summary>
     Public Function getOfflineAccessCodeandRefreshToken() As Boolean
         Dim sAuth = "Basic " & getBase64Encoded()
-        Dim client = New RestClient(If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("XeroIdentityUrl")?.Value, "https://identity.xero.com/") & "connect/token")
+        Dim client = New RestClient(If(ModTransfer.AppSetting("XeroIdentityUrl"), "https://identity.xero.com/") & "connect/token")
         Dim request = New RestRequest("", RestSharp.Method.Post)
         request.AddHeader("authorization", sAuth)
         request.AddHeader("Content-Type", "application/x-www-form-urlencoded")

@@ -30,7 +30,7 @@ Namespace Tables
                 _configuration = New ApiConfiguration("YOUR_MYOB_API_KEY", _
                                                 "YOUR_MYOB_API_SECRET", _
                                                 "http://desktop", _
-                                                If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("MYOBApiUrl")?.Value, "https://api.myob.com/accountright"), _
+                                                If(ModTransfer.AppSetting("MYOBApiUrl"), "https://api.myob.com/accountright"), _
                                                 True, _
                                                 Nothing)
                 Return True
@@ -62,7 +62,7 @@ Namespace Tables
                     _configuration = New ApiConfiguration("YOUR_MYOB_API_KEY", _
                                                           "YOUR_MYOB_API_SECRET", _
                                                           "http://desktop", _
-                                                          If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("MYOBApiUrl")?.Value, "https://api.myob.com/accountright"), _
+                                                          If(ModTransfer.AppSetting("MYOBApiUrl"), "https://api.myob.com/accountright"), _
                                                           True, _
                                                           Nothing)
 
@@ -120,7 +120,7 @@ Namespace Tables
         ''' </summary>
         Public Overridable Function ForceDisconnect()
             Try
-                Dim myHttpWebRequestXX As System.Net.HttpWebRequest = System.Net.HttpWebRequest.Create(New Uri(If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("MYOBSecureUrl")?.Value, "https://secure.myob.com/") & "oauth2/Account/LogOff"))
+                Dim myHttpWebRequestXX As System.Net.HttpWebRequest = System.Net.HttpWebRequest.Create(New Uri(If(ModTransfer.AppSetting("MYOBSecureUrl"), "https://secure.myob.com/") & "oauth2/Account/LogOff"))
                 myHttpWebRequestXX.Method = "Get"
                 Dim myHttpWebResponseXX As System.Net.HttpWebResponse = CType(myHttpWebRequestXX.GetResponse(), System.Net.HttpWebResponse)
 
@@ -156,7 +156,7 @@ Namespace Tables
                     _configuration = New ApiConfiguration("YOUR_MYOB_API_KEY", _
                                                           "YOUR_MYOB_API_SECRET", _
                                                           "http://desktop", _
-                                                          If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("MYOBApiUrl")?.Value, "https://api.myob.com/accountright"), _
+                                                          If(ModTransfer.AppSetting("MYOBApiUrl"), "https://api.myob.com/accountright"), _
                                                           True, _
                                                           Nothing)
 

@@ -29,7 +29,7 @@ Namespace Tables
                 _configuration = New ApiConfiguration("YOUR_MYOB_API_KEY", _
                                                 "YOUR_MYOB_API_SECRET", _
                                                 "http://desktop", _
-                                                If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("MYOBApiUrl")?.Value, "https://api.myob.com/accountright"), _
+                                                If(ModTransfer.AppSetting("MYOBApiUrl"), "https://api.myob.com/accountright"), _
                                                 True, _
                                                 Nothing)
                 Return True

@@ -369,7 +369,7 @@ Public Class users : Inherits MYSQL_Table
             ServicePointManager.Expect100Continue = True
             ' This sets the protocol for every request in the process, not just this one.
             ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12
-            Dim url As String = If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("LicenceServerUrl")?.Value, "https://www.cartvendor.example/") & "index.php?option=com_us_office&task=authenticate&controller=authenticate"
+            Dim url As String = If(RalleBex.ModTransfer.AppSetting("LicenceServerUrl"), "https://www.cartvendor.example/") & "index.php?option=com_us_office&task=authenticate&controller=authenticate"
             Dim postData As [String] = "username=" & System.Web.HttpUtility.UrlEncode(sUsername) & "&password=" + System.Web.HttpUtility.UrlEncode(sPassword)
             Dim byteArray As Byte() = Encoding.UTF8.GetBytes(postData)
 

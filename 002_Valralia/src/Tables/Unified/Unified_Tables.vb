@@ -1064,7 +1064,7 @@ Public Class rsmembership_membership_subscribers
             ' connection in the process is limited to TLS 1.2 and uses Expect: 100-continue.
             Net.ServicePointManager.Expect100Continue = True
             Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls12
-            sURL = If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("LicenceServerUrl")?.Value, "https://www.contoso-software.example/") & "index.php?option=com_us_office&task=assignsubscription&controller=authenticate"
+            sURL = If(RalleBex.ModTransfer.AppSetting("LicenceServerUrl"), "https://www.contoso-software.example/") & "index.php?option=com_us_office&task=assignsubscription&controller=authenticate"
             ' Each value is URL-encoded so that "&", "=" or spaces in a machine name cannot split
             ' the form into extra fields.
             sFields = "machine=" & System.Web.HttpUtility.UrlEncode(sMachineName) & "&application=" & System.Web.HttpUtility.UrlEncode(sApplicationID) & "&userid=" & System.Web.HttpUtility.UrlEncode(Me.user_id.Value) & "&id=" & System.Web.HttpUtility.UrlEncode(Me.id.Value)
@@ -1132,7 +1132,7 @@ Public Class rsmembership_membership_subscribers
 
             Net.ServicePointManager.Expect100Continue = True
             Net.ServicePointManager.SecurityProtocol = Net.SecurityProtocolType.Tls12
-            sURL = If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("LicenceServerUrl")?.Value, "https://www.contoso-software.example/") & "index.php?option=com_us_office&task=setnotes&controller=authenticate"
+            sURL = If(RalleBex.ModTransfer.AppSetting("LicenceServerUrl"), "https://www.contoso-software.example/") & "index.php?option=com_us_office&task=setnotes&controller=authenticate"
             sFields = "userid=" & System.Web.HttpUtility.UrlEncode(Me.user_id.Value) & "&id=" & System.Web.HttpUtility.UrlEncode(Me.id.Value) & "&notes=" & System.Web.HttpUtility.UrlEncode(sNotes)
             aPostData = System.Text.Encoding.UTF8.GetBytes(sFields)
 

@@ -3,7 +3,7 @@ Imports MYOB.AccountRight.SDK
 Namespace Helpers.MYOB_Brivodex
     Public Module MYOBOAuthLogin
 
-        Private ReadOnly csOAuthServer As String = If(Global.System.Configuration.ConfigurationManager.OpenExeConfiguration(Global.System.Configuration.ConfigurationUserLevel.None).AppSettings.Settings("MYOBSecureUrl")?.Value, "https://secure.myob.com/") & "oauth2/account/authorize/"
+        Private ReadOnly csOAuthServer As String = If(ModTransfer.AppSetting("MYOBSecureUrl"), "https://secure.myob.com/") & "oauth2/account/authorize/"
         Private Const csOAuthScope As String = "CompanyFile"
         Public MYOB_CODE As String = ""
         Private _MYOB_USERNAME As String = ""

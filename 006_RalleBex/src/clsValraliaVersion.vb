@@ -94,7 +94,7 @@ Public Class clsValraliaVersion
             newVersion.revision = oCurrentVersion.Revision
             newVersion.release_date = Now
             If newVersion.Store Then
-                Return Now
+                Return newVersion.release_date
 
             Else
                 ' Nothing for a Date is Date.MinValue, so callers see 1 January year 1 when

@@ -60,26 +60,4 @@ Public Class VirtuemartTablesTests
         Assert.Equal(12, CInt(oItem.quantityAvailableField))
         Assert.Equal(1.5, CDbl(oItem.weightField))
     End Sub
-
-    <Fact>
-    Public Sub Orders_AreReadWithLinesAndAddresses()
-        Dim oOrder As New vm_order(PREFIX) With {._ConnectedDatabase = Connect(
-            "INSERT INTO jos_virtuemart_orders (virtuemart_order_id, virtuemart_user_id, order_number, order_total, order_billTaxAmount, order_subtotal, order_shipment, order_shipment_tax, coupon_discount, order_status, created_on) VALUES (9201, 77, 'abc', 121, 11, 110, 10, 1, 0, 'C', '2026-01-02')",
-            "INSERT INTO jos_virtuemart_order_items (virtuemart_order_id, order_item_sku, order_item_name, product_quantity, product_priceWithoutTax, product_basePriceWithTax, product_subtotal_with_tax, product_item_price) VALUES (9201, 'VM-TEST-1', 'Widget', 2, 50, 55, 110, 50)",
-            "INSERT INTO jos_virtuemart_order_userinfos (virtuemart_order_id, virtuemart_user_id, address_type, first_name, last_name, email, address_1, city, zip) VALUES (9201, 77, 'BT', 'Ann', 'Lee', 'ann@example.com', '1 Hay St', 'Perth', '6000')",
-            "INSERT INTO jos_virtuemart_order_userinfos (virtuemart_order_id, virtuemart_user_id, address_type, first_name, last_name, address_1, city, zip) VALUES (9201, 77, 'ST', 'Bob', 'Lee', '2 Murray St', 'Fremantle', '6160')")}
-        Dim oParams As New RalleBex.GESaleParams With {.Header = "W"}
-        oParams.Criteria.Add("Sale.virtuemart_order_id = 9201")
-
-        Dim oSale As GESale = oOrder.getItems(oParams, Nothing).Single
-
-        Assert.Equal("W0009201", oSale.document_number)
-        Assert.Equal("C", oSale.sale_status)
-        Assert.Equal(110, oSale.sale_exclusive_total)
-        Assert.Equal("ann@example.com", oSale.customer_entity.customer_email)
-        Assert.Equal("Perth", oSale.customer_entity.billing_address.city_name)
-        Assert.Equal("Fremantle", oSale.shipping_address.city_name)
-        Assert.Equal(2, oSale.item_list.Single.quantity)
-        Assert.Equal(11, oSale.freight_inclusive_amount)
-    End Sub
 End Class

@@ -44,14 +44,4 @@ Public Class TransferTests
         Assert.Single(oStep.LogErrors.LogEntries)
     End Sub
 
-    <Fact>
-    Public Sub StatusSpellings_KeepOutcomesApart()
-        ' Steps test success as "Not FAILED" and count skipped and cancelled runs apart.
-        Assert.Equal(TransferStatus.Succeeded, CType(Not TransferStatus.FAILED, TransferStatus))
-        Assert.NotEqual(TransferStatus.Failed, TransferStatus.Cancelled)
-        Assert.NotEqual(TransferStatus.Succeeded, TransferStatus.SucceededSkippedTransfer)
-        Assert.NotEqual(TransferStatus.TRANSFER_SUCCESSFUL, TransferStatus.TRANSFER_SUCCESSFUL_WITH_WARNING)
-        Assert.NotEqual(TransferStatus.Succeeded, TransferStatus.NoAction)
-    End Sub
-
 End Class

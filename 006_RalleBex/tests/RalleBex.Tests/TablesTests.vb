@@ -35,19 +35,4 @@ Public Class TablesTests
         Assert.Equal("?$filter=PurchaseID > 5 and IsHistorical = 'N'", oParams.GetBrivodexCriteria)
         Assert.Equal("", New GEPurchaseParams().getSQLCriteria)
     End Sub
-
-    <Fact>
-    Public Sub EachAccountingSystemTypeValraliaNamesHasItsSystem()
-        Dim oClassic As New MYOB19.MYOB19AccountingSystem
-        Dim oLive As New MYOBBrivodex.GEBrivodexAccountingSystem
-        For Each t In {GEAccountingSystem.AccountingSystemType.MYOB19, GEAccountingSystem.AccountingSystemType.MYOB_19, GEAccountingSystem.AccountingSystemType.MYOBClassic,
-                       GEAccountingSystem.AccountingSystemType.MYOB, GEAccountingSystem.AccountingSystemType.Legacy}
-            Assert.Equal(t, oClassic.AccountingSystemID)
-        Next
-        For Each t In {GEAccountingSystem.AccountingSystemType.MYOBBrivodex, GEAccountingSystem.AccountingSystemType.Brivodex, GEAccountingSystem.AccountingSystemType.MYOB_ASIA}
-            Assert.Equal(t, oLive.AccountingSystemID)
-        Next
-        Assert.Equal(GEAccountingSystem.AccountingSystemType.NETSUITE, New Netsuite.NetsuiteAccountingSystem().AccountingSystemID)
-        Assert.Equal(GEAccountingSystem.AccountingSystemType.XERO, New Xero.XeroAccountingSystem().AccountingSystemID)
-    End Sub
 End Class

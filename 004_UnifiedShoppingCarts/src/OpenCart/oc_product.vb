@@ -140,7 +140,11 @@ Public Class oc_product
     ''' </summary>
     Public Function SetStock() As Boolean
         Try
-            Return ExecuteSQL("UPDATE " & SafeName(_OUTPUT_TABLE) & " SET quantity = " & Val(quantity) & ", status = " & Val(status) & " WHERE " & SafeName(_INDEX_FIELD) & " = " & Val(product_id) & ";")
+            Using cmd As New MySql.Data.MySqlClient.MySqlCommand("UPDATE " & SafeName(_OUTPUT_TABLE) & " SET quantity = @quantity, status = @status WHERE " & SafeName(_INDEX_FIELD) & " = @id;", _ConnectedDatabase._Connection_V2)
+                cmd.Parameters.AddWithValue("@quantity", Val(quantity)) : cmd.Parameters.AddWithValue("@status", Val(status)) : cmd.Parameters.AddWithValue("@id", Val(product_id))
+                cmd.ExecuteNonQuery()
+                Return True
+            End Using
         Catch ex As Exception
             Return False
         End Try

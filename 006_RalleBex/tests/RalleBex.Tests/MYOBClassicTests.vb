@@ -58,7 +58,7 @@ Public Class MYOBClassicTests
     Public Sub SaleIsWrittenToTheItemSalesImport()
         Exec("DELETE FROM Customers WHERE CardIdentification = ?", "CUST01")
         Exec("DELETE FROM Import_Item_Sales WHERE CustomersNumber = ?", "PO-77")
-        Exec("INSERT INTO Customers (CardRecordID, CardIdentification, Name) VALUES (?, ?, ?)", 9200, "CUST01", "Test Customer")
+        Exec("INSERT INTO Customers (CardRecordID, CardIdentification, Name, SalespersonID, ShippingMethodID, InvoiceDeliveryID) VALUES (?, ?, ?, 0, 0, 'P')", 9200, "CUST01", "Test Customer")
         Dim oSystem = Connect()
         Dim oSale As New GESale With {
             .document_number = "W0000077", .cust_po_number = "PO-77", .sale_date = New Date(2026, 3, 4), .freight_tax_code = "GST",

@@ -1,7 +1,8 @@
 #!/usr/bin/env bash
 # Local stand-in hosts: starts Debian's MariaDB on 127.0.0.1:3306, makes the user the runs connect with
 # (backend / backend) and loads the databases from the schema files beside this script:
-#   virtuemart (VirtueMart 2/3, prefix jos_), opencart (oc_), oscommerce (no prefix), zencart (zen_),
+#   virtuemart (VirtueMart 2/3, prefix jos_), virtuemart_netsuite (the same as a NetSuite profile pairs it),
+#   opencart (oc_), oscommerce (no prefix), zencart (zen_),
 #   MYOB (MYOB AccountRight 19 as its ODBC driver shows it) and valralia_log (the run log, also in each shop).
 # Then it sets up the ODBC stand-ins for MYOB Classic and Fairscan. Safe to run again: nothing is dropped.
 set -e
@@ -24,6 +25,7 @@ load() {
   for f in "$@"; do mysql -uroot "$db" < "$here/$f"; done
 }
 load virtuemart virtuemart.sql log.sql
+load virtuemart_netsuite virtuemart.sql virtuemart_netsuite.sql log.sql
 load opencart opencart.sql log.sql
 load oscommerce oscommerce.sql log.sql
 load zencart zencart.sql log.sql

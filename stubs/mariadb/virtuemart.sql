@@ -33,6 +33,13 @@ CREATE TABLE IF NOT EXISTS `jos_usergroups` (
   `title` TEXT NULL,
   PRIMARY KEY (`id`)
 );
+-- Joomla's articles: the VirtueMart options list them as description templates, the NetSuite item step reads one's text.
+CREATE TABLE IF NOT EXISTS `jos_content` (
+  `id` INT NOT NULL AUTO_INCREMENT,
+  `title` TEXT NULL,
+  `introtext` TEXT NULL,
+  PRIMARY KEY (`id`)
+);
 CREATE TABLE IF NOT EXISTS `jos_virtuemart_vmusers` (
   `virtuemart_user_id` VARCHAR(255) NOT NULL,
   `virtuemart_vendor_id` VARCHAR(255) NULL,

@@ -4,8 +4,8 @@ Imports RalleBex.Tables
 Imports RalleBex.Tables.GenericEntites
 
 ''' <summary>
-''' The VirtueMart-to-NetSuite customer and stock steps, each on a VirtueMart shop of its own (local MariaDB,
-''' stubs/mariadb/virtuemart.sql) and the NetSuite stand-in (stubs/HostStandIn on 127.0.0.1:8085, saved
+''' The VirtueMart-to-NetSuite customer and stock steps, each on a VirtueMart site of its own (local MariaDB,
+''' stubs/mariadb/virtuemart.sql and virtuemart_netsuite.sql) and the NetSuite stand-in (stubs/HostStandIn on 127.0.0.1:8085, saved
 ''' searches from netsuite-saved-searches.xml in its data folder).
 ''' </summary>
 Public Class NetsuiteCustomerStockStepTests
@@ -70,10 +70,17 @@ Public Class NetsuiteCustomerStockStepTests
         Assert.Equal(7, CInt(NetsuiteOrderStepTests.RunSql("valralia_ns_stock_tests", New Dictionary(Of String, Object) From {{"@sku", sSku}}, "SELECT product_in_stock FROM jos_virtuemart_products WHERE product_sku = @sku")))
     End Sub
 
-    ''' <summary>A NetSuite profile on a VirtueMart shop made afresh in sDatabase; aOptions are {NetSuite section, name, value}; with bFtp, the shop's FTP host for images.</summary>
-    Friend Shared Function NewProfileAndShop(iID As Integer, sDatabase As String, aOptions As Object(,), Optional bFtp As Boolean = False) As clsMYSQL_NET
+    ''' <summary>A VirtueMart site made afresh in sDatabase as a NetSuite profile pairs it (stubs/mariadb/virtuemart.sql, virtuemart_netsuite.sql).</summary>
+    Friend Shared Sub NewNetsuiteSite(sDatabase As String)
         NetsuiteOrderStepTests.RunSql("", Nothing, "DROP DATABASE IF EXISTS " & sDatabase, "CREATE DATABASE " & sDatabase)
-        NetsuiteOrderStepTests.RunSql(sDatabase, Nothing, IO.File.ReadAllText(IO.Path.Combine(RepoDir(), "stubs/mariadb/virtuemart.sql")))
+        For Each sSchema In {"virtuemart.sql", "virtuemart_netsuite.sql"}
+            NetsuiteOrderStepTests.RunSql(sDatabase, Nothing, IO.File.ReadAllText(IO.Path.Combine(RepoDir(), "stubs/mariadb", sSchema)))
+        Next
+    End Sub
+
+    ''' <summary>A NetSuite profile on a VirtueMart site made afresh in sDatabase; aOptions are {NetSuite section, name, value}; with bFtp, the shop's FTP host for images.</summary>
+    Friend Shared Function NewProfileAndShop(iID As Integer, sDatabase As String, aOptions As Object(,), Optional bFtp As Boolean = False) As clsMYSQL_NET
+        NewNetsuiteSite(sDatabase)
 
         Valralia.PROFILE_ID = iID
         Valralia.sProfile = "Profiles\Profile" & iID & "\"
@@ -103,7 +110,6 @@ Public Class NetsuiteCustomerStockStepTests
 
         Dim oShop As New clsMYSQL_NET
         Assert.True(oShop.NewConnect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart._getDB))
-        Assert.True(New UnifiedShoppingCarts.GEVirtuemartVersion("jos_") With {._ConnectedDatabase = oShop}.CheckVersion(New RalleBex.ProgressWindow))
         Return oShop
     End Function
 

@@ -4,7 +4,7 @@ Imports RalleBex.com.netsuite.webservices
 ''' <summary>
 ''' The NetSuite-to-VirtueMart item step against the NetSuite stand-in (stubs/HostStandIn on 127.0.0.1:8085,
 ''' saved searches from netsuite-saved-searches.xml in its data folder) and a VirtueMart shop of its own on the
-''' local MariaDB (stubs/mariadb/virtuemart.sql), its images' FTP host on 127.0.0.1:2121 (stubs/ftp/start.sh).
+''' local MariaDB (stubs/mariadb/virtuemart.sql, virtuemart_netsuite.sql), its images' FTP host on 127.0.0.1:2121 (stubs/ftp/start.sh).
 ''' </summary>
 Public Class NetsuiteItemStepTests
     Private Const DATABASE As String = "valralia_ns_items_tests"

@@ -3,7 +3,7 @@ Imports RalleBex.com.netsuite.webservices
 ''' <summary>
 ''' The NetSuite-to-VirtueMart list steps (website categories, manufacturers, fulfilments) against the NetSuite
 ''' stand-in (stubs/HostStandIn on 127.0.0.1:8085) and a VirtueMart shop of their own on the local MariaDB
-''' (stubs/mariadb/virtuemart.sql), with the shop's FTP host on 127.0.0.1:2121 (stubs/ftp/start.sh).
+''' (stubs/mariadb/virtuemart.sql, virtuemart_netsuite.sql), with the shop's FTP host on 127.0.0.1:2121 (stubs/ftp/start.sh).
 ''' </summary>
 Public Class NetsuiteListStepTests
     Private Const DATABASE As String = "valralia_ns_list_tests"

@@ -4,8 +4,8 @@ Imports RalleBex.Tables
 Imports RalleBex.Tables.NetsuiteTables
 
 ''' <summary>
-''' The VirtueMart-to-NetSuite order step on a shop database of its own (local MariaDB, schema
-''' stubs/mariadb/virtuemart.sql) and the NetSuite stand-in (stubs/HostStandIn on 127.0.0.1:8085).
+''' The VirtueMart-to-NetSuite order step on a site database of its own (local MariaDB, schema
+''' stubs/mariadb/virtuemart.sql and virtuemart_netsuite.sql) and the NetSuite stand-in (stubs/HostStandIn on 127.0.0.1:8085).
 ''' </summary>
 Public Class NetsuiteOrderStepTests
     Private Const DATABASE As String = "valralia_ns_order_tests"
@@ -57,12 +57,10 @@ Public Class NetsuiteOrderStepTests
                           <customFieldList><customField scriptId="custbody_modified"><searchValue>true</searchValue></customField></customFieldList></savedSearch>)
         xSearches.Save(sSearches)
 
-        ' The shop: made afresh, brought up to the program's version, then one order placed.
-        RunSql("", Nothing, "DROP DATABASE IF EXISTS " & DATABASE, "CREATE DATABASE " & DATABASE)
-        RunSql(DATABASE, Nothing, IO.File.ReadAllText(IO.Path.Combine(NetsuiteCustomerStockStepTests.RepoDir(), "stubs/mariadb/virtuemart.sql")))
+        ' The site: made afresh as a NetSuite profile pairs it, then one order placed.
+        NetsuiteCustomerStockStepTests.NewNetsuiteSite(DATABASE)
         Dim oShop As New clsMYSQL_NET
         Assert.True(oShop.NewConnect(New RalleBex.GEMysqlParams With {.Server = "127.0.0.1", .Port = "3306", .Database = DATABASE, .Username = "backend", .Password = "backend"}))
-        Assert.True(New UnifiedShoppingCarts.GEVirtuemartVersion("jos_") With {._ConnectedDatabase = oShop}.CheckVersion(New RalleBex.ProgressWindow))
         Dim dValues As New Dictionary(Of String, Object) From {{"@order", iOrder}, {"@user", iUser}, {"@number", sOrderNumber}, {"@sku", sSku}}
         RunSql(DATABASE, dValues,
             "INSERT INTO jos_virtuemart_orders (virtuemart_order_id, virtuemart_user_id, order_number, order_total, order_billTaxAmount, order_subtotal, order_shipment, order_shipment_tax, coupon_discount, order_status, created_on) VALUES (@order, @user, @number, 22, 2, 20, 0, 0, 0, 'C', '2026-03-04 05:06:07')",

@@ -2,7 +2,7 @@ Imports RalleBex.com.netsuite.webservices
 
 ''' <summary>
 ''' The NetSuite-to-VirtueMart item receipt and payment steps against the NetSuite stand-in (stubs/HostStandIn on
-''' 127.0.0.1:8085) and a VirtueMart shop of their own on the local MariaDB (stubs/mariadb/virtuemart.sql).
+''' 127.0.0.1:8085) and a VirtueMart shop of their own on the local MariaDB (stubs/mariadb/virtuemart.sql, virtuemart_netsuite.sql).
 ''' </summary>
 Public Class NetsuiteReceiptPaymentStepTests
     Private Const DATABASE As String = "valralia_ns_receipt_tests"

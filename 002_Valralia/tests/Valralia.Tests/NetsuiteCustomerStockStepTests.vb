@@ -110,6 +110,8 @@ Public Class NetsuiteCustomerStockStepTests
 
         Dim oShop As New clsMYSQL_NET
         Assert.True(oShop.NewConnect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart._getDB))
+        ' Made the shared MySQL connection, as the run's version check of the site (DBVersionControl) makes it.
+        Call New RalleBex.Common.clsMYSQLNetConnection().BindDB(oShop)
         Return oShop
     End Function
 

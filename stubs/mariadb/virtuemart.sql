@@ -414,7 +414,7 @@ CREATE TABLE IF NOT EXISTS `jos_virtuemart_products` (
   `product_height` DECIMAL(10,4) NULL,
   `product_lwh_uom` TEXT NULL,
   `product_url` TEXT NULL,
-  `product_in_stock` INT NULL,
+  `product_in_stock` INT NULL DEFAULT 0,
   `product_ordered` INT NOT NULL DEFAULT 0,
   `product_backordered` INT NOT NULL DEFAULT 0,
   `product_stockhandle` TEXT NULL,

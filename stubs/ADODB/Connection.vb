@@ -73,7 +73,9 @@ Public Class Connection
     Public Function OpenSchema(Schema As SchemaEnum, Optional Restrictions As Object = Nothing) As Recordset
         Dim sCollection As String = If(Schema = SchemaEnum.adSchemaColumns, "Columns", "Tables")
         Dim tbl As DataTable
-        If Restrictions Is Nothing Then
+        If sCollection = "Tables" AndAlso TypeOf _db Is System.Data.Odbc.OdbcConnection Then
+            tbl = OdbcTables(If(CType(Restrictions, String()), {}))
+        ElseIf Restrictions Is Nothing Then
             tbl = _db.GetSchema(sCollection)
         Else
             tbl = _db.GetSchema(sCollection, CType(Restrictions, String()))
@@ -81,6 +83,48 @@ Public Class Connection
         Dim rs As New Recordset
         rs.Load(tbl)
         Return rs
+    End Function
+
+    ' The tables of an ODBC connection as ADO lists them, from the driver's catalog function SQLTables: Mono's
+    ' System.Data.Odbc has no schema metadata (its GetSchema throws).
+    Private Function OdbcTables(aRestrictions As String()) As DataTable
+        Dim tbl As New DataTable
+        For Each sColumn In {"TABLE_CATALOG", "TABLE_SCHEMA", "TABLE_NAME", "TABLE_TYPE"}
+            tbl.Columns.Add(sColumn)
+        Next
+        Dim oHandle = _db.GetType.GetProperty("ConnectionHandle", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(_db)
+        Dim hStmt As IntPtr
+        If SQLAllocHandle(3, CType(oHandle, Runtime.InteropServices.SafeHandle).DangerousGetHandle, hStmt) <> 0 Then Throw New InvalidOperationException("SQLAllocHandle failed")
+        Try
+            Dim r = Function(i As Integer) If(aRestrictions.Length > i, aRestrictions(i), Nothing)
+            If SQLTables(hStmt, r(0), -3, r(1), -3, r(2), -3, r(3), -3) < 0 Then Throw New InvalidOperationException("SQLTables failed")
+            Dim aBuffer(1023) As Byte
+            Dim iFetch As Short = SQLFetch(hStmt)
+            Do While iFetch = 0 OrElse iFetch = 1
+                Dim aRow(3) As Object
+                For i = 0 To 3
+                    Dim iLength As IntPtr
+                    SQLGetData(hStmt, CUShort(i + 1), 1, aBuffer, New IntPtr(aBuffer.Length), iLength)
+                    aRow(i) = If(iLength.ToInt64 < 0, CObj(DBNull.Value), Text.Encoding.UTF8.GetString(aBuffer, 0, CInt(Math.Min(iLength.ToInt64, aBuffer.Length - 1))))
+                Next
+                tbl.Rows.Add(aRow)
+                iFetch = SQLFetch(hStmt)
+            Loop
+        Finally
+            SQLFreeHandle(3, hStmt)
+        End Try
+        Return tbl
+    End Function
+
+    <Runtime.InteropServices.DllImport("odbc32.dll")> Private Shared Function SQLAllocHandle(iType As Short, hInput As IntPtr, ByRef hOutput As IntPtr) As Short
+    End Function
+    <Runtime.InteropServices.DllImport("odbc32.dll", CharSet:=Runtime.InteropServices.CharSet.Ansi)> Private Shared Function SQLTables(hStmt As IntPtr, sCatalog As String, iCatalog As Short, sSchema As String, iSchema As Short, sTable As String, iTable As Short, sType As String, iType As Short) As Short
+    End Function
+    <Runtime.InteropServices.DllImport("odbc32.dll")> Private Shared Function SQLFetch(hStmt As IntPtr) As Short
+    End Function
+    <Runtime.InteropServices.DllImport("odbc32.dll")> Private Shared Function SQLGetData(hStmt As IntPtr, iColumn As UShort, iType As Short, aBuffer As Byte(), iBuffer As IntPtr, ByRef iLength As IntPtr) As Short
+    End Function
+    <Runtime.InteropServices.DllImport("odbc32.dll")> Private Shared Function SQLFreeHandle(iType As Short, hHandle As IntPtr) As Short
     End Function
 
     Public Function BeginTrans() As Integer

@@ -76,7 +76,7 @@ Namespace GenericTransfers
 
         Public Overrides Function RunFunction(ByRef pwProgressWindow As ProgressWindow, ByRef FormProgressBar As ProgressBar, ByRef lblStatusLabel As ToolStripStatusLabel) As TransferStatus
             Try
-                Dim iStatus As TransferStatus
+                Dim iStatus As TransferStatus = -1
 
                 iStatus = RunReverseTransfer(pwProgressWindow, FormProgressBar, lblStatusLabel, iStatus)
 

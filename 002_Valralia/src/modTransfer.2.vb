@@ -42,9 +42,6 @@ Partial Module modTransfer
             dCurrentSync = Now 'Set the current sync back
             Dim cLogTable As cbErrorLog = Nothing
             Try
-                ' A value the current culture cannot parse falls through to the fixed invariant
-                ' format below. If that also fails, dLastSync keeps whatever it held before.
-                dLastSync = DateTime.Parse(clCommon.GetRegValue({sProfile, "General"}, "LastSync", Nothing))
                 If VALRALIA_OPTIONS.Logging.log_to_db And Not IsNothing(MYSQLDB) Then
                     cLogTable = New cbErrorLog("valralia_errorlog", "id", "valralia_errorlog") With {
                         ._ConnectedDatabase = MYSQLDB
@@ -52,6 +49,9 @@ Partial Module modTransfer
                     pwProgressWindow.DBLog = cLogTable
                     pwProgressWindow.DBLogFrequency = 5
                 End If
+                ' A value the current culture cannot parse falls through to the fixed invariant
+                ' format below. If that also fails, dLastSync keeps whatever it held before.
+                dLastSync = DateTime.Parse(clCommon.GetRegValue({sProfile, "General"}, "LastSync", Nothing))
             Catch ex As Exception
                 Try
                     ' Fixed format is day/month/year, 12-hour time with AM/PM, then the UTC

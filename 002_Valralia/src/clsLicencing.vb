@@ -28,7 +28,7 @@ Public Class clsLicencing
 
     Public ReadOnly Property IsExpired() As Boolean
         Get
-            Return _IsExpired
+            Return If(_IsExpired, True)
         End Get
     End Property
 

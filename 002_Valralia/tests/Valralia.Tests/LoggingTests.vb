@@ -29,6 +29,26 @@ Public Class LoggingTests
     End Sub
 
     <Fact>
+    Public Sub FirstRunOfAProfileWritesItsLogRow()
+        ' A VirtueMart profile with MYOB Classic that has not run yet (no LastSync), logging to the log database, its
+        ' options loaded as the main window loads them.
+        SqlShopSalesRunTests.NewShopDatabase("valralia_first_run_log_tests", "virtuemart.sql")
+        Dim SetReg = SqlShopSalesRunTests.NewMYOBClassicProfile(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Virtuemart, "Virtuemart",
+                                                                 SqlShopSalesRunTests.ShopConnection("valralia_first_run_log_tests", "jos_"))
+        SetReg("Logging", "log_to_db", True)
+        For Each kv In SqlShopSalesRunTests.ShopConnection("valralia_log", "")
+            SetReg("Logging\MySQL", kv.Key, kv.Value)
+        Next
+        SetReg("Logging\MySQL", "use_mysql_db", True)
+        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(Valralia.PROFILE_ID)
+        Dim iLast = SqlShopSalesRunTests.ShopCommand("valralia_log", "SELECT COALESCE(MAX(id), 0) FROM valralia_errorlog").ExecuteScalar()
+
+        Dim sWarnings = SqlShopSalesRunTests.RunTransferClosingDialogs()
+
+        Assert.True(1 = SqlShopSalesRunTests.ShopCommand("valralia_log", "SELECT COUNT(*) FROM valralia_errorlog WHERE id > @p0 AND IDNumber = 'EndOfRun'", iLast).ExecuteScalar(), sWarnings)
+    End Sub
+
+    <Fact>
     Public Sub RunLogRowIsWrittenToTheLogDatabase()
         Dim sID As String = Guid.NewGuid.ToString("N")
         Dim cErrorLogging As New clsErrorLogging

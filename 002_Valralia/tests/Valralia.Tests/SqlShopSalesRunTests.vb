@@ -62,6 +62,9 @@ Public Class SqlShopSalesRunTests
         Return SetReg
     End Function
 
+    ' The image each row of the run's step list ended with (ChangeStep: 2 done, 5 failed).
+    Friend Shared StepImages As Integer()
+
     ' RunTransfer on the profile as the main window starts it (MYOB Classic connected, the cancel flag cleared), the
     ' run's message boxes and its warnings window closed as they open. Returns the warnings the run showed.
     Friend Shared Function RunTransferClosingDialogs() As String
@@ -78,6 +81,7 @@ Public Class SqlShopSalesRunTests
                                       End Sub
             tmrClose.Start()
             Valralia.RunTransfer(pw, New ProgressBar, lsv, New ToolStripStatusLabel, False, False, tmrDelay)
+            StepImages = lsv.Items.Cast(Of ListViewItem).Select(Function(i) i.ImageIndex).ToArray
         End Using
         Return sWarnings
     End Function
@@ -122,6 +126,9 @@ Public Class SqlShopSalesRunTests
         Assert.True(oRow IsNot Nothing, sWarnings)
         Assert.Equal({"VMS-1", "2"}, {CStr(oRow("ItemNumber")), CStr(oRow("Quantity"))})
         Assert.Equal("", sWarnings)
+        ' The Sales row reads done, and the clean run stores its date.
+        Assert.Equal(2, StepImages.Last)
+        Assert.NotEqual("", Valralia.clCommon.GetRegValue({Valralia.sProfile, "General"}, "LastSync", ""))
     End Sub
 
     <Fact>

@@ -6,7 +6,11 @@
 ' come from netsuite-saved-searches.xml in the data folder, which a run sets, e.g.
 '   <savedSearches><savedSearch internalId="108" scriptId="customsearch_so" searchType="transaction" name="Orders">
 '     <type operator="anyOf"><searchValue>_salesOrder</searchValue></type></savedSearch></savedSearches>
-' (criteria as in a SearchBasic, matched by element name).
+' (criteria as in a SearchBasic, matched by element name). The access tokens of an account come from
+' netsuite-tokens.xml there, e.g. <tokens><token account="TSTDRV1" consumerKey="ck" consumerSecret="cs"
+' tokenId="ti" tokenSecret="ts"/></tokens>: a token passport for a listed account must be signed with one
+' of its tokens (HMAC-SHA256 of account&consumerKey&token&nonce&timestamp under consumerSecret&tokenSecret),
+' else the call fails as an invalid login; an account not listed there takes any passport.
 Imports System.Globalization
 
 Public Module NetSuite
@@ -57,6 +61,11 @@ Public Module NetSuite
         If action = "" Then action = op.Name.LocalName
         Dim header = env.Root.Element(Soap + "Header")
         Dim prefs = header?.Elements().FirstOrDefault(Function(e) e.Name.LocalName = "searchPreferences")
+        Dim passport = header?.Elements().FirstOrDefault(Function(e) e.Name.LocalName = "tokenPassport")
+        If passport IsNot Nothing AndAlso Not SignedByAToken(passport) Then
+            SoapFault(r, "soapenv:Server.userException", "Invalid login attempt.")
+            Return
+        End If
         Dim answer As XElement
         Select Case action
             Case "add", "update", "upsert", "delete", "attach"
@@ -101,6 +110,22 @@ Public Module NetSuite
             New XElement(Soap + "Body", New XElement(Soap + "Fault", New XElement("faultcode", code), New XElement("faultstring", message))))
         r.Text(500, "<?xml version=""1.0"" encoding=""utf-8""?>" & doc.ToString(SaveOptions.DisableFormatting), "text/xml; charset=utf-8")
     End Sub
+
+    ''' <summary>Whether a token passport is signed with a token of its account (any passport when the account has none listed).</summary>
+    Private Function SignedByAToken(passport As XElement) As Boolean
+        Dim part = Function(name As String) If(passport.Elements().FirstOrDefault(Function(e) e.Name.LocalName = name)?.Value, "")
+        Dim file = Path.Combine(DataDir, "netsuite-tokens.xml")
+        If Not IO.File.Exists(file) Then Return True
+        Dim tokens = XDocument.Load(file).Root.Elements().Where(Function(t) t.Attribute("account")?.Value = part("account")).ToList()
+        If tokens.Count = 0 Then Return True
+        Dim signed = String.Join("&", {"account", "consumerKey", "token", "nonce", "timestamp"}.Select(part))
+        Return tokens.Any(Function(t)
+                              If t.Attribute("consumerKey")?.Value <> part("consumerKey") OrElse t.Attribute("tokenId")?.Value <> part("token") Then Return False
+                              Using hmac As New Security.Cryptography.HMACSHA256(Encoding.ASCII.GetBytes(t.Attribute("consumerSecret")?.Value & "&" & t.Attribute("tokenSecret")?.Value))
+                                  Return Convert.ToBase64String(hmac.ComputeHash(Encoding.ASCII.GetBytes(signed))) = part("signature")
+                              End Using
+                          End Function)
+    End Function
 
     ' ---- answers ----
 
@@ -530,7 +555,7 @@ Public Module NetSuite
     End Function
 
     Private Function SavedSearchList(record As XElement) As IEnumerable(Of XElement)
-        Dim type = record?.Elements().FirstOrDefault(Function(e) e.Name.LocalName = "searchType")?.Value
+        Dim type = If(record?.Attribute("searchType")?.Value, record?.Elements().FirstOrDefault(Function(e) e.Name.LocalName = "searchType")?.Value)
         Dim list = SavedSearches().Where(Function(s) type Is Nothing OrElse String.Equals(s.Attribute("searchType")?.Value, type, StringComparison.OrdinalIgnoreCase)).ToList()
         Dim refs As New XElement(Core + "recordRefList")
         For Each s In list

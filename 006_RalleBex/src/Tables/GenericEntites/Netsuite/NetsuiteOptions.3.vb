@@ -61,7 +61,7 @@ Namespace Tables.GenericEntites.Netsuite
                ' is always off for this connection.
                Dim clonnect As New GENetsuiteParams With {
                      .Email = clCommon.GetRegValue(wsRegKey, "email", ""),
-                     .AccountID = clCommon.GetRegValue(wsRegKey, "accountid", ""),
+                     .AccountID = clCommon.GetRegValue(wsRegKey, "account_id", ""),
                      .SandboxMode = False
                   }
                ' If the connection fails, no list on the form is filled.
@@ -362,10 +362,11 @@ Namespace Tables.GenericEntites.Netsuite
                      _count = 0
 
 
-                     ' A fresh object, so the log read below holds only the errors from this tax
-                     ' code fetch.
+                     ' The shared log is emptied, so the log read below holds only the errors
+                     ' from this tax code fetch.
                      _netSuiteSalesTaxItem = New NetsuiteTables.NetsuiteSalesTaxCode()
                      _netSuiteSalesTaxItem._NetSuiteConnection = NetsuiteDB._NetsuiteConnection
+                     _netSuiteSalesTaxItem.LogErrors.ResetLog()
 
                      Dim _netsuite_sales_tax_code_item As List(Of RalleBex.com.netsuite.webservices.SalesTaxItem) = _netSuiteSalesTaxItem.getItems({}, True)
                      If Not IsNothing(_netsuite_sales_tax_code_item) Then

@@ -20,16 +20,15 @@ Partial Public Class NetsuiteOptions
     ' Options
     Protected _APPLICATION_OPTIONS As RegOptions.clsApplicationOptions
     'Local options form objects.
-    Dim FormObjects As OptionsFormObjects
+    Dim FormObjects As New OptionsFormObjects With {.CancelButton = btnCancel, .OKButton = btnOK, .FullForm = Me, .FirstPanel = grpPanel1}
     'NetSuite db object to make queries
-    Dim NetsuiteDB As clsNetSuite
+    Dim NetsuiteDB As New clsNetSuite
     'User set Accounting options if user edits NS options before M2 options.
-    Dim AccountProduct As AccountingProductOptions
+    Dim AccountProduct As AccountingProductOptions = AccountingProductOptions.Netsuite
     ''' <summary>
-    ''' Only declared here, so it stays Nothing until something assigns it. Its String keys compare
-    ''' case-sensitively unless the dictionary is built with a comparer.
+    ''' The lists already fetched, by search type. Its String keys compare case-sensitively.
     ''' </summary>
-    Protected dicSearchTypes As Dictionary(Of String, Object)
+    Protected dicSearchTypes As New Dictionary(Of String, Object)
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer

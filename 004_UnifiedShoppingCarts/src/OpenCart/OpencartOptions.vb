@@ -92,6 +92,7 @@ Partial Public Class OpencartOptions
             FormObjects.FirstPanel = grpPanel1
             SetupPanels(FormObjects, OPTIONS_TOTAL_PANELS)
             Me.CenterToParent()
+            clCommon.LoadSQLDrivers(driver)
             ' This must run before ConnectMYSQL, because it builds SQLCombos and the Yes/No lists.
             LoadFormFields()
             ' The Departments, Items and Sales panels stay hidden unless the stored connection
@@ -112,7 +113,6 @@ Partial Public Class OpencartOptions
         Dim sSection() As String = {_PROFILE_PATH, "ShoppingCart", Me.Tag.ToString, grpPanel1.Tag.ToString}
         Dim clCombo As New PrisaVel.ComboBoxLists
         Try
-            clCommon.LoadSQLDrivers(driver)
             AddToComboList("use_ssl", _
                            "0" & "|" & "No" & "|" & "False" & "," & _
                            "1" & "|" & "Yes" & "|" & "True")
@@ -128,9 +128,8 @@ Partial Public Class OpencartOptions
             Dim sSQL As String = ""
             Try
                 Dim sPrefix As String = ""
-                ' The prefix comes from the saved settings once, at load, and not from the
-                ' table_prefix textbox. A prefix typed into the textbox is not used by these
-                ' queries until the form is loaded again.
+                ' The prefix comes from the saved settings, at load and again when Test has
+                ' saved the table_prefix textbox.
                 sPrefix = "|" & "SELECT order_status_id AS id, name FROM " & clCommon.GetRegValue(sSection, _
                                             "table_prefix", _
                                              "") & "order_status"
@@ -239,8 +238,9 @@ Partial Public Class OpencartOptions
     End Function
     Private Sub cmdTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdTest.Click
         Try
-            ' Save first so that ConnectMYSQL reads what is currently typed.
+            ' Save first so that ConnectMYSQL and the lists' SQL read what is currently typed.
             SaveFormControlValues(Me)
+            LoadFormFields()
             Dim bShowpanels As Boolean = Me.ConnectMYSQL
             Call Me.showDetailPanels(bShowpanels)
             If bShowpanels Then

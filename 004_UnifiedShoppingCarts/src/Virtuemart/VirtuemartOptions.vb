@@ -96,6 +96,7 @@ Partial Public Class VirtuemartOptions
             SetupPanels(FormObjects, OPTIONS_TOTAL_PANELS)
             CenterToParent()
 
+            clCommon.LoadSQLDrivers(driver)
             LoadFormFields()
             ' LoadFormFields must run first because it builds SQLCombos. The saved values are
             ' loaded after the combos are filled so that stored selections can match their items.
@@ -118,7 +119,6 @@ Partial Public Class VirtuemartOptions
         Dim clsComboItems As New PrisaVel.ComboBoxLists
 
         Try
-            clCommon.LoadSQLDrivers(driver)
             ' Each comma-separated item is "index|text|value". Where the value is parsed with
             ' Boolean.Parse, it must be "True" or "False".
             AddToComboList("virtuemart_version", "0|Virtuemart 2.x|2,1|Virtuemart 3.x|3")
@@ -294,8 +294,10 @@ Partial Public Class VirtuemartOptions
     Private Sub cmdTest_Click(sender As System.Object, e As System.EventArgs) Handles cmdTest.Click
         Dim bSuccess As Boolean
         Try
-            ' Settings are saved first because ConnectMYSQL reads them from storage.
+            ' Settings are saved first because ConnectMYSQL reads them from storage, and the
+            ' lists' SQL is built again from the saved table prefix.
             SaveFormControlValues(Me)
+            LoadFormFields()
             ' The module-wide prefix is taken from the text box as typed, without the filtering
             ' used in LoadFormFields.
             modVirtuemart.JOOMLA_TABLE_HEADER = table_prefix.Text

@@ -87,6 +87,7 @@ Public Class ZencartOptions
             SetupPanels(FormObjects, OPTIONS_TOTAL_PANELS)
 
             Me.CenterToParent()
+            clCommon.LoadSQLDrivers(driver)
             LoadFormFields()
             ' This runs before LoadFormControlValues, so the status lists already hold their
             ' database rows when saved selections are applied. A failed connection hides the item
@@ -107,8 +108,6 @@ Public Class ZencartOptions
         Dim profile_section() As String = {_PROFILE_PATH, "ShoppingCart", Me.Tag.ToString, grpPanel1.Tag.ToString}
         Dim combos As New ComboBoxLists
         Try
-            clCommon.LoadSQLDrivers(driver)
-
             ' Entries are separated by commas and fields within an entry by pipes.
             AddToComboList("use_ssl", "0|No|False,1|Yes|True")
             AddToComboList("use_passive", "0|No|False,1|Yes|True")
@@ -118,8 +117,8 @@ Public Class ZencartOptions
             Dim connectionList As String = ""
             Try
                 Dim presql As String = ""
-                ' The prefix comes from the profile as stored when the form loads, and the query
-                ' text is fixed at that point.
+                ' The prefix comes from the profile as stored when the form loads or Test has
+                ' saved it.
                 presql = "|SELECT orders_status_id AS id, orders_status_name as name FROM " & clCommon.GetRegValue(profile_section, "table_prefix", "") & "orders_status"
                 ' Each entry has the form control|SQL|placeholder|id|name, and entries are joined
                 ' by "}". Example: "order_status|SELECT ... FROM zen_orders_status||id|name". The
@@ -223,8 +222,10 @@ Public Class ZencartOptions
         Try
             Dim bSuccess As Boolean
             ' ConnectMYSQL reads the connection settings from the stored profile, not from the
-            ' text boxes, so the typed values must be saved before testing.
+            ' text boxes, so the typed values must be saved before testing, and the lists' SQL
+            ' is built again from them.
             SaveFormControlValues(Me)
+            LoadFormFields()
             ' Sets a shared module value from the typed prefix, and it stays set after this form
             ' closes.
             modVirtuemart.JOOMLA_TABLE_HEADER = table_prefix.Text

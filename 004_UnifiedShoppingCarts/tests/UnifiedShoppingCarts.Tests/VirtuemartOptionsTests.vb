@@ -31,11 +31,10 @@ Public Class VirtuemartOptionsTests
     End Sub
 
     <Fact>
-    Public Sub Test_FillsTheOrderStatusListFromTheShop()
+    Public Sub Test_OnANewProfileFillsTheOrderStatusListFromTheShop()
         CreateShop()
-        Dim sProfile As String = "UscTests\"
-        ' The form builds its lists' queries from the saved prefix when it opens.
-        Call New PrisaVel.clsPrisaVel(False).SetRegValue({sProfile, "ShoppingCart", "Virtuemart", "Connection"}, "table_prefix", TABLE_PREFIX)
+        ' A new profile: nothing saved yet, the table prefix is typed with the rest.
+        Dim sProfile As String = "UscTests\" & Guid.NewGuid.ToString("N") & "\"
         Dim iMessages As Integer = 0
         Using oForm As New VirtuemartOptions With {.PROFILE_PATH = sProfile}, oTimer As New Timer With {.Interval = 200}
             ' Each message box the form opens is counted and closed.

@@ -119,7 +119,7 @@ Public Class clsValraliaOptions
         Protected _ProfilePath As String
 
         Protected _enable_custom As Boolean
-        Protected _custom_path As String = ""
+        Protected _custom_path As String
         Protected _custom_properties As List(Of GenOptionsKey)
         Public Property custom_path() As String
             Get

@@ -1169,7 +1169,7 @@ Public Class clsApplicationOptions
       Dim _invoice_gst_inclusive As Boolean
       Dim _invoice_numbers As String
       Dim _category_text As String
-      Dim _cash_customer_id As String = ""
+      Dim _cash_customer_id As String
       Dim _cash_customer As Integer
       Dim _customer_po_number As String
       Dim _default_location As String

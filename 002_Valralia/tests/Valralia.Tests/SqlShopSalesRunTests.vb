@@ -83,9 +83,9 @@ Public Class SqlShopSalesRunTests
     End Function
 
     ' A profile for the shop with MYOB Classic and the sales step alone (or another step, such as enable_stock; the
-    ' item categories are custom list 3); RunTransfer with its dialogs closed as they open. Returns the warnings the
-    ' run showed.
-    Friend Shared Function RunSales(iCartType As Integer, sCart As String, oConnection As Dictionary(Of String, String), sOrderStatus As String, sTransferredStatus As String, Optional sStep As String = "enable_sales") As String
+    ' item categories are custom list 3), and what BeforeRun sets with the profile's setter; RunTransfer with its dialogs
+    ' closed as they open. Returns the warnings the run showed.
+    Friend Shared Function RunSales(iCartType As Integer, sCart As String, oConnection As Dictionary(Of String, String), sOrderStatus As String, sTransferredStatus As String, Optional sStep As String = "enable_sales", Optional BeforeRun As Action(Of Action(Of String, String, Object)) = Nothing) As String
         Dim SetReg = NewMYOBClassicProfile(iCartType, sCart, oConnection)
         SetReg("Accounting\MYOB19\General", "id_header", "W")
         SetReg("ShoppingCart\" & sCart & "\Sales", "order_status", sOrderStatus)
@@ -94,6 +94,7 @@ Public Class SqlShopSalesRunTests
         SetReg("Transfers", sStep, True)
         ' As the sync options window saves it: no currency for the sales.
         SetReg("Transfers", "currency_code", "")
+        BeforeRun?.Invoke(SetReg)
         Return RunTransferClosingDialogs()
     End Function
 
@@ -104,16 +105,22 @@ Public Class SqlShopSalesRunTests
         Return oRows.Rows.Cast(Of DataRow).SingleOrDefault
     End Function
 
+    ' A confirmed ('C') order of the VirtueMart customer iUser for two of the item VMS-1. Returns its number.
+    Friend Shared Function NewVirtuemartOrder(sDatabase As String, iUser As Integer) As String
+        Dim sOrderNumber = "VM" & New Random().Next(100000, 999999)
+        ShopCommand(sDatabase, "INSERT INTO jos_virtuemart_orders (virtuemart_order_id, virtuemart_user_id, order_number, order_total, order_subtotal, order_billTaxAmount, order_shipment, order_shipment_tax, order_status, created_on) VALUES (7, @p0, @p1, 22, 22, 2, 0, 0, 'C', NOW());" &
+                    "INSERT INTO jos_virtuemart_order_userinfos (virtuemart_order_id, virtuemart_user_id, address_type, first_name, last_name, email, address_1, city, zip) VALUES (7, @p0, 'BT', 'Sale', 'Buyer', 'buyer@example.com', '1 Quay St', 'Sydney', '2000');" &
+                    "INSERT INTO jos_virtuemart_order_items (virtuemart_order_id, order_item_sku, order_item_name, product_quantity, product_priceWithoutTax, product_basePriceWithTax, product_subtotal_with_tax, product_item_price) VALUES (7, 'VMS-1', 'Sale jar', 2, 10, 11, 22, 10)",
+                    iUser, sOrderNumber).ExecuteNonQuery()
+        Return sOrderNumber
+    End Function
+
     <Fact>
     Public Sub VirtuemartOrderBecomesMYOBClassicSale()
         Const SHOP_DATABASE As String = "valralia_sql_sales_vm_tests"
         Const iUser As Integer = 7310001
         NewShop(SHOP_DATABASE, "virtuemart.sql", iUser, "VMS-1")
-        Dim sOrderNumber = "VM" & New Random().Next(100000, 999999)
-        ShopCommand(SHOP_DATABASE, "INSERT INTO jos_virtuemart_orders (virtuemart_order_id, virtuemart_user_id, order_number, order_total, order_subtotal, order_billTaxAmount, order_shipment, order_shipment_tax, order_status, created_on) VALUES (7, @p0, @p1, 22, 22, 2, 0, 0, 'C', NOW());" &
-                    "INSERT INTO jos_virtuemart_order_userinfos (virtuemart_order_id, virtuemart_user_id, address_type, first_name, last_name, email, address_1, city, zip) VALUES (7, @p0, 'BT', 'Sale', 'Buyer', 'buyer@example.com', '1 Quay St', 'Sydney', '2000');" &
-                    "INSERT INTO jos_virtuemart_order_items (virtuemart_order_id, order_item_sku, order_item_name, product_quantity, product_priceWithoutTax, product_basePriceWithTax, product_subtotal_with_tax, product_item_price) VALUES (7, 'VMS-1', 'Sale jar', 2, 10, 11, 22, 10)",
-                    iUser, sOrderNumber).ExecuteNonQuery()
+        Dim sOrderNumber = NewVirtuemartOrder(SHOP_DATABASE, iUser)
 
         Dim sWarnings = RunSales(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Virtuemart, "Virtuemart",
                                  ShopConnection(SHOP_DATABASE, "jos_"), "C", "S")

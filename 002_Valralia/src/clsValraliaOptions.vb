@@ -119,7 +119,7 @@ Public Class clsValraliaOptions
         Protected _ProfilePath As String
 
         Protected _enable_custom As Boolean
-        Protected _custom_path As String
+        Protected _custom_path As String = ""
         Protected _custom_properties As List(Of GenOptionsKey)
         Public Property custom_path() As String
             Get
@@ -167,6 +167,7 @@ Public Class clsValraliaOptions
         ''' </summary>
         Public Sub New(ByVal sProfilePath As String)
             MyBase.New(New String() {sProfilePath, "Custom"}, REGKEY_OPTIONS)
+            LoadValues() 'again, over the field initializers
             _custom_properties = New List(Of GenOptionsKey)
             _ProfilePath = sProfilePath
             _custom_properties = New List(Of GenOptionsKey)

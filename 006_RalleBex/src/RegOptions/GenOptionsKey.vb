@@ -4,11 +4,12 @@ Namespace RegOptions
 ''' <summary>
 ''' Base of every option section. A section is one registry key under the application's key (path
 ''' joined by PrisaVel), and each public settable property of the derived class is one value of
-''' that key, of the same name. The values are read when the section is built; a missing text value
-''' reads as "", and any other missing value, or one that does not convert to the property's type,
-''' leaves the property as it was. Properties whose name holds "password" are stored encrypted with
-''' the section's encryption settings, as the option forms save them. A derived class's field
-''' initializers run after this loading and would overwrite the loaded values, so option fields have none.
+''' that key, of the same name. The values are read when the section is built; a missing value, or
+''' one that does not convert to the property's type, leaves the property as it was. Properties
+''' whose name holds "password" are stored encrypted with the section's encryption settings, as
+''' the option forms save them. Visual Basic runs a derived class's field initializers after this
+''' constructor, over the loaded values, so a class whose option fields have initializers calls
+''' LoadValues again in its own constructor.
 ''' </summary>
 Public Class GenOptionsKey
     Protected _path As String()
@@ -33,7 +34,6 @@ Public Class GenOptionsKey
             If Not (tValue.IsPrimitive OrElse tValue.IsEnum OrElse tValue Is GetType(String) OrElse tValue Is GetType(Decimal) OrElse tValue Is GetType(Date)) Then Continue For
             Try
                 Dim oValue As Object = clCommon.GetRegValue(_path, pProperty.Name, Nothing)
-                If IsNothing(oValue) AndAlso tValue Is GetType(String) Then pProperty.SetValue(Me, "", Nothing)
                 If IsNothing(oValue) Then Continue For
                 If InStr(pProperty.Name, "password", CompareMethod.Text) > 0 AndAlso Not IsNothing(_encryption) Then
                     oValue = clCrypting.decrypt_string(CStr(oValue), _encryption)

@@ -1169,7 +1169,7 @@ Public Class clsApplicationOptions
       Dim _invoice_gst_inclusive As Boolean
       Dim _invoice_numbers As String
       Dim _category_text As String
-      Dim _cash_customer_id As String
+      Dim _cash_customer_id As String = ""
       Dim _cash_customer As Integer
       Dim _customer_po_number As String
       Dim _default_location As String
@@ -1432,6 +1432,7 @@ Public Class clsApplicationOptions
       End Property
       Public Sub New(ByVal path As String())
         MyBase.New(path, REGKEY_OPTIONS)
+        LoadValues() 'again, over the field initializers
       End Sub
     End Class
     Public Class AccountingOptionsNetsuiteSaleOptions

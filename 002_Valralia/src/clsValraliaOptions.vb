@@ -167,6 +167,7 @@ Public Class clsValraliaOptions
         ''' </summary>
         Public Sub New(ByVal sProfilePath As String)
             MyBase.New(New String() {sProfilePath, "Custom"}, REGKEY_OPTIONS)
+            LoadValues() 'again, over the field initializers
             _custom_properties = New List(Of GenOptionsKey)
             _ProfilePath = sProfilePath
             _custom_properties = New List(Of GenOptionsKey)

@@ -7,7 +7,9 @@ Namespace RegOptions
 ''' that key, of the same name. The values are read when the section is built; a missing value, or
 ''' one that does not convert to the property's type, leaves the property as it was. Properties
 ''' whose name holds "password" are stored encrypted with the section's encryption settings, as
-''' the option forms save them.
+''' the option forms save them. Visual Basic runs a derived class's field initializers after this
+''' constructor, over the loaded values, so a class whose option fields have initializers calls
+''' LoadValues again in its own constructor.
 ''' </summary>
 Public Class GenOptionsKey
     Protected _path As String()

@@ -1432,6 +1432,7 @@ Public Class clsApplicationOptions
       End Property
       Public Sub New(ByVal path As String())
         MyBase.New(path, REGKEY_OPTIONS)
+        LoadValues() 'again, over the field initializers
       End Sub
     End Class
     Public Class AccountingOptionsNetsuiteSaleOptions

@@ -51,6 +51,8 @@ Public Class frmSelectAccounting
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
         ' Saved as an integer, the form clsApplicationOptions reads it back in.
         clCommon.SetRegValue(sRegKey, "accounting_product", CInt(SelectedAccountingSystem))
+        ' Reloaded, as AccountingOptionsClick does, so the options hold the chosen system's section.
+        VALRALIA_OPTIONS = New clsValraliaOptions(PROFILE_ID)
         Select Case SelectedAccountingSystem
             Case GEAccountingSystem.AccountingSystemType.AccountrightClassic
                 ConnectedAccountingSystem = New RalleBex.Tables.GenericEntites.MYOB19.MYOB19AccountingSystem

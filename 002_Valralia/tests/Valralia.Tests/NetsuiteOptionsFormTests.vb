@@ -43,6 +43,21 @@ Public Class NetsuiteOptionsFormTests
         Assert.Equal({"Unhandled Error loading Netsuite Items, Unable to Tax list", "Unhandled Error loading Netsuite Items, Unhandled Error"}, ShowOptions())
     End Sub
 
+    <Fact>
+    Public Sub NetsuiteChosenInTheChooserOpensItsOptionsWithNoBox()
+        Dim iID As Integer = NewNetsuiteProfile()
+        ' The profile was on Xero when the program started.
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting"}, "accounting_product", CInt(RalleBex.Tables.GenericEntites.GEAccountingSystem.AccountingSystemType.Xero))
+        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(iID)
+        Using f As New Valralia.frmSelectAccounting
+            f.Show()
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.Controls.Find("picAccountingNetsuite", True)(0), {EventArgs.Empty})
+            CType(f.Controls.Find("btnOK", True)(0), Button).PerformClick()
+        End Using
+
+        Assert.Empty(ShowOptions(Sub(f) Assert.NotEqual(0, CType(f.Controls.Find("auth_type", True)(0), ComboBox).Items.Count)))
+    End Sub
+
     ''' <summary>A NetSuite profile of its own account (on a VirtueMart shop, as the step tests make it).</summary>
     Private Shared Function NewNetsuiteProfile() As Integer
         Dim oSettings As Configuration.ApplicationSettingsBase = Type.GetType("RalleBex.My.MySettings, RalleBex").GetProperty("Default").GetValue(Nothing)

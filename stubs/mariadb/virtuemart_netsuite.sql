@@ -25,3 +25,13 @@ ALTER TABLE `jos_virtuemart_shoppergroups` ADD COLUMN IF NOT EXISTS `external_id
 ALTER TABLE `jos_virtuemart_userfield_values` ADD COLUMN IF NOT EXISTS `external_id` VARCHAR(38) NULL;
 ALTER TABLE `jos_virtuemart_shipmentmethods` ADD COLUMN IF NOT EXISTS `external_id` INT NOT NULL;
 ALTER TABLE `jos_virtuemart_paymentmethods` ADD COLUMN IF NOT EXISTS `external_id` VARCHAR(38) NULL;
+-- The site's procedure that the NetSuite customer step calls last (clsVM_to_NS_TransferCustomers.UpdateChildAddresses):
+-- each sub-account's billing address (primary_user_id names its primary account) is brought in line with its
+-- primary account's.
+CREATE OR REPLACE PROCEDURE `update_child_addresses`()
+  UPDATE `jos_virtuemart_userinfos` AS Child
+  JOIN `jos_virtuemart_userinfos` AS Parent ON Parent.`virtuemart_user_id` = Child.`primary_user_id` AND Parent.`address_type` = 'BT'
+  SET Child.`company` = Parent.`company`, Child.`address_1` = Parent.`address_1`, Child.`address_2` = Parent.`address_2`,
+    Child.`city` = Parent.`city`, Child.`zip` = Parent.`zip`, Child.`virtuemart_state_id` = Parent.`virtuemart_state_id`,
+    Child.`virtuemart_country_id` = Parent.`virtuemart_country_id`
+  WHERE Child.`address_type` = 'BT' AND Child.`primary_user_id` > 0 AND Child.`primary_user_id` <> Child.`virtuemart_user_id`;

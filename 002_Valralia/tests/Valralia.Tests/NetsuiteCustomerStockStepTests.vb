@@ -26,16 +26,18 @@ Public Class NetsuiteCustomerStockStepTests
             "INSERT INTO jos_virtuemart_countries (virtuemart_country_id, country_name, country_2_code, country_3_code, published) VALUES (13, 'Australia', 'AU', 'AUS', 1)",
             "INSERT INTO jos_users (id, name, username, email, block) VALUES (@user, 'Kim Ng', @email, @email, 0)",
             "INSERT INTO jos_virtuemart_userinfos (virtuemart_user_id, address_type, first_name, last_name, company, address_1, city, zip, virtuemart_country_id, phone_1, created_by, modified_by) " &
-            "VALUES (@user, 'BT', 'Kim', 'Ng', 'Ng Supplies', '2 Rose St', 'Perth', '6000', 13, '0890001111', @user, @user)")
+            "VALUES (@user, 'BT', 'Kim', 'Ng', 'Ng Supplies', '2 Rose St', 'Perth', '6000', 13, '0890001111', @user, @user)",
+            "INSERT INTO jos_virtuemart_userinfos (virtuemart_user_id, address_type, first_name, address_1, city, primary_user_id, created_by, modified_by) " &
+            "VALUES (@user + 1, 'BT', 'Lou', '9 Old Rd', 'Albany', @user, 0, 0)")
         ' The customer saved search that the options name (NetSuite's customers for the website): none yet.
         AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="customer" name="Website customers"><entityId operator="is"><searchValue>WEB-<%= iID %></searchValue></entityId></savedSearch>)
 
         Dim ns = ConnectNetsuite()
         Dim oStep As New Valralia.clsVM_to_NS_TransferCustomers With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
         oStep.SetupCustomLists()
-        oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
-        ' The step ends by calling the site's own procedure update_child_addresses, which this shop does not hold.
-        Assert.True(oStep.LogErrors.LogEntries.All(Function(e) e.InnerException?.Message.Contains("update_child_addresses does not exist")), LogText(oStep))
+        Assert.True(IxraVel.TransferStatus.Success = oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel), LogText(oStep))
+        ' The site's update_child_addresses, called last, gives the sub-account its primary account's address.
+        Assert.Equal("2 Rose St", NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues, "SELECT address_1 FROM jos_virtuemart_userinfos WHERE virtuemart_user_id = @user + 1"))
 
         ' Read back from NetSuite by the external id the step gives it, and its id kept on the website user.
         Dim oCustomer As Customer = New NetsuiteTables.NetsuiteCustomer With {._NetSuiteConnection = ns}.getCustomer(New RecordRef With {.externalId = "W" & Right("0000000" & iID, 7), .type = RecordType.customer, .typeSpecified = True})

@@ -404,7 +404,7 @@ Public Module NetSuite
     Private Function Row(rec As XElement, rowType As XName) As XElement
         Dim basic As New XElement(rowType.Namespace + "basic",
             New XElement(Common + "internalId", New XElement(Core + "searchValue", New XAttribute("internalId", rec.Attribute("internalId").Value))))
-        If rec.Attribute("externalId") IsNot Nothing Then basic.Add(New XElement(Common + "externalId", New XElement(Core + "searchValue", New XAttribute("internalId", rec.Attribute("externalId").Value))))
+        If rec.Attribute("externalId") IsNot Nothing Then basic.Add(New XElement(Common + "externalId", New XElement(Core + "searchValue", New XAttribute("externalId", rec.Attribute("externalId").Value))))
         For Each f In rec.Elements()
             If f.Name.LocalName = "customFieldList" Then
                 ' each custom field as its column: a BooleanCustomFieldRef as a SearchColumnBooleanCustomField, value as searchValue

@@ -94,6 +94,10 @@ Public Class NetsuiteOrderStepTests
         Assert.Equal(2, oOrder.itemList.item.Single.quantity)
         Assert.Equal(20, oOrder.itemList.item.Single.amount)
         Assert.Equal(oOrder.internalId, RunSql(DATABASE, dValues, "SELECT external_id FROM jos_virtuemart_orders WHERE virtuemart_order_id = @order").ToString)
+
+        ' The next run finds the order in NetSuite's saved search and sets it to the transferred status.
+        oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
+        Assert.Equal("S", RunSql(DATABASE, dValues, "SELECT order_status FROM jos_virtuemart_orders WHERE virtuemart_order_id = @order"))
     End Sub
 
     ''' <summary>Runs each statement with the given parameter values; returns the last one's first value.</summary>

@@ -794,7 +794,7 @@ LoopEnd:
             If writeResponse.status.isSuccess Then
                 If (bAddresses) Then
                     Dim nsContactRef As New com.netsuite.webservices.RecordRef
-                    nsContactRef.internalId = clContact.internalId
+                    nsContactRef.internalId = CType(writeResponse.baseRef, com.netsuite.webservices.RecordRef).internalId
                     nsContactRef.type = com.netsuite.webservices.RecordType.contact
                     nsContactRef.typeSpecified = True
                     foundContact = nsContact.getItem(nsContactRef)

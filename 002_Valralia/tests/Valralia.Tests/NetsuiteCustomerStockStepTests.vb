@@ -27,8 +27,9 @@ Public Class NetsuiteCustomerStockStepTests
             "INSERT INTO jos_users (id, name, username, email, block) VALUES (@user, 'Kim Ng', @email, @email, 0)",
             "INSERT INTO jos_virtuemart_userinfos (virtuemart_user_id, address_type, first_name, last_name, company, address_1, city, zip, virtuemart_country_id, phone_1, created_by, modified_by) " &
             "VALUES (@user, 'BT', 'Kim', 'Ng', 'Ng Supplies', '2 Rose St', 'Perth', '6000', 13, '0890001111', @user, @user)",
-            "INSERT INTO jos_virtuemart_userinfos (virtuemart_user_id, address_type, first_name, address_1, city, primary_user_id, created_by, modified_by) " &
-            "VALUES (@user + 1, 'BT', 'Lou', '9 Old Rd', 'Albany', @user, 0, 0)")
+            "INSERT INTO jos_users (id, name, username, email, block) VALUES (@user + 1, 'Lou Ng', CONCAT('lou', @email), CONCAT('lou', @email), 0)",
+            "INSERT INTO jos_virtuemart_userinfos (virtuemart_user_id, address_type, first_name, last_name, address_1, city, primary_user_id, created_by, modified_by) " &
+            "VALUES (@user + 1, 'BT', 'Lou', 'Ng', '9 Old Rd', 'Albany', @user, @user, @user)")
         ' The customer saved search that the options name (NetSuite's customers for the website): none yet.
         AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="customer" name="Website customers"><entityId operator="is"><searchValue>WEB-<%= iID %></searchValue></entityId></savedSearch>)
 
@@ -36,7 +37,8 @@ Public Class NetsuiteCustomerStockStepTests
         Dim oStep As New Valralia.clsVM_to_NS_TransferCustomers With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
         oStep.SetupCustomLists()
         Assert.True(IxraVel.TransferStatus.Success = oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel), LogText(oStep))
-        ' The site's update_child_addresses, called last, gives the sub-account its primary account's address.
+        ' The sub-account, sent as a contact, keeps its NetSuite id; the site's update_child_addresses, called last, gives it its primary account's address.
+        Assert.NotEqual(0, CInt(NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues, "SELECT ns_contact_external_id FROM jos_users WHERE id = @user + 1")))
         Assert.Equal("2 Rose St", NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues, "SELECT address_1 FROM jos_virtuemart_userinfos WHERE virtuemart_user_id = @user + 1"))
 
         ' Read back from NetSuite by the external id the step gives it, and its id kept on the website user.

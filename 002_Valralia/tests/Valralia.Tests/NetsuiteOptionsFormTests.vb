@@ -22,7 +22,10 @@ Public Class NetsuiteOptionsFormTests
                                       End Sub)
 
         Assert.Empty(lstMessages)
+        ' The next open fetches the lists again: a saved search added since then is listed.
+        NetsuiteCustomerStockStepTests.AddSavedSearches(<savedSearch internalId=<%= iID + 1 %> searchType="customer" name=<%= "Customers " & iID + 1 %>/>)
         ShowOptions(Sub(f)
+                        Assert.Contains("Customers " & iID + 1, CType(f.Controls.Find("customer_saved_search_id", True)(0), ComboBox).Items.Cast(Of Object).Select(Function(i) i.ToString))
                         Assert.Equal(sTaxCode, f.Controls.Find("tax_code_id", True)(0).Text)
                         Assert.Equal("/srv/specs", f.Controls.Find("specs_path", True)(0).Text)
                     End Sub)
@@ -46,6 +49,7 @@ Public Class NetsuiteOptionsFormTests
     <Fact>
     Public Sub NetsuiteChosenInTheChooserOpensItsOptionsWithNoBox()
         Dim iID As Integer = NewNetsuiteProfile()
+        Assert.True(NetsuiteCustomerStockStepTests.ConnectNetsuite().RunAdd(New SalesTaxItem With {.itemId = "GST-" & iID, .rate = "10%"}).status.isSuccess)
         ' The profile was on Xero when the program started.
         Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting"}, "accounting_product", CInt(RalleBex.Tables.GenericEntites.GEAccountingSystem.AccountingSystemType.Xero))
         Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(iID)

@@ -82,6 +82,8 @@ Partial Public Class NetsuiteOptions
                               Me.Tag.ToString,
                               Me.grpPanel1.Tag.ToString}
 
+        ' Starts from an empty ComboItemList, so only this load's entries are present.
+        ComboItemList.Clear()
         LoadNetsuiteDetails()
     End Sub
 

@@ -5,7 +5,7 @@ Public Class frmOptions
     Inherits Form
 
     Public Sub New()
-        Dim grpStamp As New GroupBox With {.Tag = "Stamp", .Text = "Stamp"}
+        Dim grpStamp As New GroupBox With {.Name = "grpStamp", .Tag = "Stamp", .Text = "Stamp"}
         grpStamp.Controls.Add(New Label With {.Tag = "Stamp", .Text = "Stamp"})
         grpStamp.Controls.Add(New TextBox With {.Name = "stamp_text", .Top = 30})
         Controls.Add(grpStamp)

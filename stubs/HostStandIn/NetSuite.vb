@@ -384,7 +384,7 @@ Public Module NetSuite
         Dim run As SearchRun = Nothing
         If searchId Is Nothing OrElse Not Searches.TryGetValue(searchId, run) Then Throw New NsError("INVALID_SEARCH", "The search id is not known or has expired.")
         Dim pages = CInt(Math.Ceiling(run.Results.Count / run.PageSize))
-        If pageIndex < 1 OrElse (pages > 0 AndAlso pageIndex > pages) Then Throw New NsError("INVALID_PAGE_INDEX", "Page " & pageIndex & " is outside 1.." & pages)
+        If pageIndex < 1 OrElse (pages > 0 AndAlso pageIndex > pages) Then Throw New NsError("INVALID_SEARCH_PAGE_INDEX", "Page " & pageIndex & " is outside 1.." & pages)
         Dim items = run.Results.Skip((pageIndex - 1) * run.PageSize).Take(run.PageSize)
         Dim list As XElement
         If run.Rows Then

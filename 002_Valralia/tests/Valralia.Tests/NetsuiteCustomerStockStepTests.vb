@@ -74,6 +74,16 @@ Public Class NetsuiteCustomerStockStepTests
         Assert.Equal(7, CInt(NetsuiteOrderStepTests.RunSql("valralia_ns_stock_tests", New Dictionary(Of String, Object) From {{"@sku", sSku}}, "SELECT product_in_stock FROM jos_virtuemart_products WHERE product_sku = @sku")))
     End Sub
 
+    <Fact>
+    Public Sub UnknownStockSavedSearchLogsNetsuitesCodeAndMessage()
+        Dim iID As Integer = New Random().Next(2000000, 2900000)
+        Dim oShop = NewProfileAndShop(iID, "valralia_ns_stock_tests", {{"Items", "inventory_saved_search_id", iID}, {"Items", "non_inventory_saved_search_id", iID}, {"Items", "kit_saved_search_id", 0}})
+        Dim oStep As New Valralia.clsVM_to_NS_TransferStock With {.NETSUITE_CONNECTION = ConnectNetsuite(), .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
+        oStep.SetupCustomLists()
+        oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
+        Assert.Contains("Unable to retreive stock levels, " & CStr(StatusDetailCodeType.INVALID_SAVED_SRCH) & " The saved search " & iID & " does not exist.", LogText(oStep))
+    End Sub
+
     ''' <summary>A VirtueMart site made afresh in sDatabase as a NetSuite profile pairs it (stubs/mariadb/virtuemart.sql, virtuemart_netsuite.sql).</summary>
     Friend Shared Sub NewNetsuiteSite(sDatabase As String)
         NetsuiteOrderStepTests.RunSql("", Nothing, "DROP DATABASE IF EXISTS " & sDatabase, "CREATE DATABASE " & sDatabase)

@@ -740,10 +740,15 @@ Namespace com.netsuite.webservices
    System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "4.8.9032.0"), _
    System.Xml.Serialization.XmlTypeAttribute([Namespace]:="urn:types.faults_2023_2.platform.webservices.netsuite.com")> _
   Public Enum StatusDetailCodeType
+    DUP_RECORD
     INSUFFICIENT_PERMISSION
     INVALID_KEY_OR_REF
     INVALID_LOGIN_CREDENTIALS
+    INVALID_RCRD_TYPE
+    INVALID_SAVED_SRCH
+    INVALID_SEARCH
     INVALID_SEARCH_PAGE_INDEX
+    INVALID_SRCH
     RCRD_DSNT_EXIST
     SSS_REQUEST_LIMIT_EXCEEDED
     UNEXPECTED_ERROR

@@ -53,11 +53,11 @@ Public Class USHashTable
     End Function
     Function ValueExists(ByVal value As Object) As Boolean
 
-        Return MyTable.ContainsValue(value.ToString)
+        Return MyTable.ContainsValue(value) OrElse MyTable.ContainsValue(value.ToString)
     End Function
     Function KeyExists(ByVal key As Object) As Boolean
 
-        Return MyTable.ContainsKey(key.ToString)
+        Return MyTable.ContainsKey(key) OrElse MyTable.ContainsKey(key.ToString)
     End Function
     Function getKey(ByVal value As Object) As Object
         Try

@@ -154,11 +154,11 @@ Public Class clsPrisaVel
         Try
             Dim key As Microsoft.Win32.RegistryKey
 
-            key = My.Computer.Registry.CurrentUser.OpenSubKey(_RegistryKey & "\Software\" & MyCompany & "\" & MyTitle & "\" & strProperty, True)
+            key = My.Computer.Registry.CurrentUser.OpenSubKey("Software\" & MyCompany & "\" & MyTitle & "\" & strKey, True)
 
-            'with the key opened, delete the subkey
+            'with the key opened, delete the value
             If Not key Is Nothing Then
-                key.DeleteSubKey(strProperty)
+                key.DeleteValue(strProperty)
                 Return True
             End If
             Return True
@@ -173,7 +173,9 @@ Public Class clsPrisaVel
             Dim MyCompany As String = My.Application.Info.CompanyName
             Dim objRegKey As RegistryKey
             objRegKey = vRegKey.OpenSubKey("Software\" & MyCompany & "\" & MyTitle & "\" & sSubKey, RegistryKeyPermissionCheck.Default, System.Security.AccessControl.RegistryRights.ExecuteKey)
-            Return objRegKey.GetSubKeyNames
+            Using objRegKey
+                Return objRegKey.GetSubKeyNames
+            End Using
         Catch ex As Exception
             Return Nothing
         End Try
@@ -186,7 +188,9 @@ Public Class clsPrisaVel
             Dim MyCompany As String = My.Application.Info.CompanyName
             Dim objRegKey As RegistryKey
             objRegKey = vRegKey.OpenSubKey("Software\" & MyCompany & "\" & MyTitle & "\" & sSubKey, RegistryKeyPermissionCheck.Default, System.Security.AccessControl.RegistryRights.ExecuteKey)
-            Return objRegKey.GetValueNames
+            Using objRegKey
+                Return objRegKey.GetValueNames
+            End Using
         Catch ex As Exception
             Return Nothing
         End Try
@@ -229,7 +233,7 @@ Public Class clsPrisaVel
             Dim MyCompany As String = My.Application.Info.CompanyName
             Dim srKey As Microsoft.Win32.RegistryKey = vRegKey.OpenSubKey("Software\" & MyCompany & "\" & MyTitle & "\" & sSourceSubKey, True)
             Dim objValue As Object = srKey.GetValue(sSourceSubValue)
-            vRegKey.OpenSubKey("Software\" & MyCompany & "\" & MyTitle & "\" & sDestSubKey, True).SetValue(sDestSubValue, objValue.ToString)
+            vRegKey.OpenSubKey("Software\" & MyCompany & "\" & MyTitle & "\" & sDestSubKey, True).SetValue(sDestSubValue, objValue, srKey.GetValueKind(sSourceSubValue))
             srKey.DeleteValue(sSourceSubValue)
             Return True
         Catch ex As Exception
@@ -402,7 +406,7 @@ Public Class clsPrisaVel
                 .Items.Add(newItem)
                 If newItem.value = DefaultSelection Then .SelectedIndex = .Items.Count - 1
             Next
-            If DefaultSelection = "" Then .SelectedIndex = 0
+            If DefaultSelection = "" AndAlso .Items.Count > 0 Then .SelectedIndex = 0
         End With
     End Sub
 
@@ -497,7 +501,7 @@ Public Class clsPrisaVel
                 .Items.Add(newItem)
                 If newItem.value = DefaultSelection Then .SelectedIndex = .Items.Count - 1
             Next
-            If DefaultSelection = "" Then .SelectedIndex = 0
+            If DefaultSelection = "" AndAlso .Items.Count > 0 Then .SelectedIndex = 0
         End With
     End Sub
 
@@ -524,8 +528,6 @@ Public Class clsPrisaVel
                                 End Select
                             End If
 
-                        Else
-                            .Items(.Items.Count - 1).StateImageIndex = rstRecordset.Fields(StateField).Value
                         End If
                         rstRecordset.MoveNext()
                     Loop
@@ -601,6 +603,7 @@ Public Class clsPrisaVel
                     '
                     'At this point, lets just chop off the last Character.
                     cmbComboBox.Text = Chop(cmbComboBox.Text)
+                    iFoundval = cmbComboBox.FindString(cmbComboBox.Text)
                 End If
 
                 'IFoundval should now be the index that we need to set as Selected Index in the box
@@ -870,7 +873,7 @@ Public Class clsPrisaVel
         'append trailing slash
         If Right(InputString, 1) <> "/" Then InputString += "/"
 
-        Return Right(InputString, Len(InputString) - 1)
+        Return InputString
     End Function
 
     Public Function ToBase64(data() As Byte) As String

@@ -24,10 +24,10 @@ Public Class clsUSMailer
     ''' <remarks></remarks>
     Public Sub SendMail(ByVal From As String, ByVal [To] As String, ByVal Subject As String, ByVal Body As String, ByVal MailServer As String, Optional ByVal IsBodyHtml As Boolean = True, Optional ByVal MailPort As Integer = 25, Optional ByVal Attachments() As String = Nothing, Optional ByVal AuthUsername As String = Nothing, Optional ByVal AuthPassword As String = Nothing)
         ' Create smtpclient object with the mail server hostname and port
-        Dim mailclient As New SmtpClient(MailServer, MailPort)
+        Using mailclient As New SmtpClient(MailServer, MailPort)
 
         ' Create a MailMessage object
-        Dim message As New MailMessage(From, [To], Subject, Body)
+        Using message As New MailMessage(From, [To], Subject, Body)
         message.IsBodyHtml = IsBodyHtml ' enable or disable html in your message body
 
         ' Should we supply a username and password
@@ -45,6 +45,8 @@ Public Class clsUSMailer
 
         ' Send the mail off
         mailclient.Send(message)
+        End Using
+        End Using
     End Sub
 
 End Class

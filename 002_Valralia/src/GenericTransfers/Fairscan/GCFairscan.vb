@@ -574,7 +574,7 @@ Public Class GCFairscan
                         Dim clNewProduct As UnifiedShoppingCarts.Magento.V1.ProductStock = New UnifiedShoppingCarts.Magento.V1.ProductStock
                         With clNewProduct
                             If Not IsNothing(clProduct.externalIdField) Then
-                                .product_id = clProduct.internalIdField
+                                .product_id = clProduct.externalIdField
                             End If
                             .sku = clProduct.sku
                             .qty = clProduct.quantityAvailableField.Value

@@ -280,8 +280,8 @@ Namespace Magento.V1
                 Dim allOrders() As mg_order = Nothing
                 Dim parameters As New CookComputing.XmlRpc.XmlRpcStruct
                 Dim whereStatus As New CookComputing.XmlRpc.XmlRpcStruct
-                ' SaleStatus is a comma-separated list of order statuses, sent as an "in" filter.
-                whereStatus.Add("in", oParams.SaleStatus.Split(","))
+                ' SaleStatus is a comma-separated list of order statuses, each trimmed, sent as an "in" filter.
+                whereStatus.Add("in", oParams.SaleStatus.Split(",").Select(Function(s As String) s.Trim).ToArray)
                 parameters.Add("status", whereStatus)
                 Try
                     allOrders = mg_order.List(MGConnection.ApiURL, MGConnection.SessionID, {parameters})

@@ -123,7 +123,7 @@ Public Class GCMagentoV1
                 Application.DoEvents()
 
                 ' Builds the filter {status: {in: [...]}} from the comma-separated order_status
-                ' option. The names are not trimmed, so a space after a comma becomes part of the
+                ' option. Each name is trimmed, so a space after a comma is not part of the
                 ' status name.
                 Dim o_filters As XmlRpcStruct = New XmlRpcStruct
                 Dim order_id As XmlRpcStruct = New XmlRpcStruct
@@ -132,7 +132,7 @@ Public Class GCMagentoV1
                 sCustomerString = ""
 
                 'Get all orders with the configured order statuses
-                order_id.Add("in", VALRALIA_OPTIONS.ShoppingCart.Magento1.Sales.order_status.Split(","))
+                order_id.Add("in", VALRALIA_OPTIONS.ShoppingCart.Magento1.Sales.order_status.Split(",").Select(Function(s As String) s.Trim).ToArray)
                 o_filters.Add("status", order_id)
 
                 'Get the orders
@@ -148,7 +148,7 @@ Public Class GCMagentoV1
                 For Each o_order In o_orders
                     ' Each customer ID is appended with a trailing ';' unless the text already
                     ' contains it. For example, orders for customers 12, 57 and 12 give "12;57;".
-                    If InStr(sCustomerString, o_order.customer_id & ";") <= 0 Then
+                    If InStr(";" & sCustomerString, ";" & o_order.customer_id & ";") <= 0 Then
                         sCustomerString &= o_order.customer_id & ";"
                     End If
                 Next
@@ -672,7 +672,7 @@ Public Class GCMagentoV1
                         Dim arrCategories() As MGCategoryObject = MGCategoryObject.CurrentLevel(MAGENTO_CONNECTION.ApiURL, MAGENTO_CONNECTION.SessionID, {kvStore.Key})
                         ' An ID already present in the text is not appended again, so two stores
                         ' sharing root 2 give "2," and the result {2}.
-                        If arrCategories.Count > 0 AndAlso InStr(sIDList, arrCategories(0).category_id) <= 0 Then
+                        If arrCategories.Count > 0 AndAlso InStr("," & sIDList, "," & arrCategories(0).category_id & ",") <= 0 Then
                             sIDList &= arrCategories(0).category_id & ","
                         End If
                     Next
@@ -738,9 +738,9 @@ Public Class GCMagentoV1
                     Return Nothing
                 End If
 
-                ' Only objCurrentParent, the last parent loaded above, has its all_children
-                ' expanded. The list is comma-separated, for example "3,4,5".
-                Dim arrChildren() As String = objCurrentParent.all_children.Split(",")
+                ' The all_children of every parent loaded above are expanded. Each list is
+                ' comma-separated, for example "3,4,5".
+                Dim arrChildren() As String = String.Join(",", arrAllChildren.Select(Function(p As MGCategoryObject) p.all_children)).Split(",")
                 Application.DoEvents()
 
                 If IsNothing(varCategoryIDList) Then
@@ -770,9 +770,8 @@ Public Class GCMagentoV1
                             varCategoryIDList.Add(sCategory)
                             clCommon.AddToArray(arrAllChildren, arrCategory)
                         ' A mapped child becomes a stub with its ID and "category-<accounting
-                        ' id>,". A child whose mapped ID equals the first base ID matches no case
-                        ' and is not added.
-                        Case Is <> iParentIDs(0)
+                        ' id>,".
+                        Case Else
                             arrCategory = New MGCategoryObject
                             arrCategory.category_id = sCurrentChild
                             arrCategory.meta_keywords = "category-" & iCategoryID & ","
@@ -897,6 +896,7 @@ Public Class GCMagentoV1
                 Return existing_products
 
             Catch ex As Exception
+                _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.Severe, "Unhandled error getting the product list")
                 Return Nothing
             End Try
 
@@ -1005,7 +1005,7 @@ Public Class GCMagentoV1
                         Dim row As New GEItem
                         Dim items() As String = sLine.Split(",")
                         If items.Count > 2 Then
-                            row.externalIdField = items(0)
+                            row.internalIdField = items(0)
                             row.sku = items(1)
                             row.version = items(2)
                             CachedExistingProductList.Add(row)
@@ -1223,7 +1223,7 @@ Public Class GCMagentoV1
                         ' product_id is filled only when the item has an external ID. The update
                         ' itself is keyed by SKU.
                         If Not IsNothing(item.externalIdField) Then
-                            .product_id = item.internalIdField
+                            .product_id = item.externalIdField
                         End If
                         .sku = item.sku
                         .qty = item.quantityAvailableField
@@ -1279,7 +1279,7 @@ Public Class GCMagentoV1
                         sProductIDList &= "," & item.sku
                     End If
                 Next
-                Dim arrFilters() As String = clCommon.Chop(sProductIDList).Split(",")
+                Dim arrFilters() As String = sProductIDList.Split(",")
                 Dim arrProducts() As ProductStock = ProductStock.List(MAGENTO_CONNECTION.apiurl, MAGENTO_CONNECTION.SessionID, New Object() {arrFilters})
                 Dim lstItems As New List(Of GEItem)
 

@@ -424,7 +424,7 @@ Namespace GenericTransfers.Magento.V2
                         Dim cuCustomerList As List(Of GECustomerEntity) = getCustomerList(New GECustomerParams With {.SyncAllCustomers = -1})
                         Dim WebsiteCustomer As GECustomerEntity
                         For Each WebsiteCustomer In cuCustomerList
-                            If WebsiteCustomer.entity_number.Trim.Length > 0 Then
+                            If Not IsNothing(WebsiteCustomer.entity_number) AndAlso WebsiteCustomer.entity_number.Trim.Length > 0 Then
                                 If Not dicExistingProducts.ContainsKey(WebsiteCustomer.entity_number.Trim) Then dicExistingProducts.Add(WebsiteCustomer.entity_number.Trim, WebsiteCustomer.changecontrol)
                                 If VALRALIA_OPTIONS.Accounting.Current.Customers.match_email Then
                                     Dim sKey As String = getCustomerEmail(WebsiteCustomer)
@@ -550,7 +550,7 @@ Namespace GenericTransfers.Magento.V2
                     If Not clAccountingCustomer.is_individual Then
                         CustomerName = clAccountingCustomer.company_name.Trim
                     Else
-                        CustomerName = clAccountingCustomer.first_name.Trim & " " & clAccountingCustomer.last_name.Trim
+                        CustomerName = (If(clAccountingCustomer.first_name, "").Trim & " " & If(clAccountingCustomer.last_name, "").Trim).Trim
                     End If
 
                     Dim sEmail As String = ""
@@ -599,7 +599,17 @@ Namespace GenericTransfers.Magento.V2
                         If Not IsNothing(clAccountingCustomer.tax_number) AndAlso clAccountingCustomer.tax_number.Trim.Length > 0 Then .taxvat = clAccountingCustomer.tax_number
 
 
-                        .website_id = CInt(VALRALIA_OPTIONS.ShoppingCart.Magento2.GetConnectionOpt.website_id.Split(",")(0))
+                        Dim sWebID As String = VALRALIA_OPTIONS.ShoppingCart.Magento2.GetConnectionOpt.website_id.Split(",")(0).Split(":")(0).Trim
+                        If IsNumeric(sWebID) Then
+                            .website_id = CInt(sWebID)
+                        Else
+                            Dim dicWebsites As Dictionary(Of String, UnifiedShoppingCarts.Magento.V2.MGWebsiteObject) = New GCMagentoV2().LoadWebsiteList
+                            If Not IsNothing(dicWebsites) AndAlso dicWebsites.ContainsKey(sWebID) Then
+                                .website_id = CInt(dicWebsites(sWebID).id)
+                            Else
+                                .website_id = 1
+                            End If
+                        End If
                         If Not IsNumeric(.website_id) Then .website_id = 1
                     End With
 
@@ -692,6 +702,7 @@ Namespace GenericTransfers.Magento.V2
                         ' "W" and website id 42 give "W0000042". If it cannot be written, the
                         ' customer already exists on the website, but this returns False and the
                         ' card is counted as failed.
+                        _ConnectedAccountingProduct._LogErrors = New clsErrorLogging
                         If Not ConnectedAccountingSystem.setCardExternalID(clAccountingCustomer.internal_id, id_header & Right("000000" & newMagentoCustomer.customer.id, 7)) Then
                             'we couldn't get the code set
                             If _ConnectedAccountingProduct._LogErrors.LogEntries.Count > 0 Then
@@ -988,6 +999,8 @@ Namespace GenericTransfers.Magento.V2
                                     Application.DoEvents()
 
                                     If bolGlobalCancel Then
+                                        objWrite.Close()
+                                        System.IO.File.Delete(VALRALIA_TEMP_PATH & "\" & sProfile & "magento_category_cache.txt")
                                         Return False
                                     End If
                                 Catch
@@ -1174,6 +1187,7 @@ Namespace GenericTransfers.Magento.V2
                     Next
                     Return lstReturnProducts
                 Catch ex As Exception
+                    _LogErrors.AddGenericError(ex, MyBase.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.Severe, "Unhandled error getting the product list", "")
                     Return Nothing
                 End Try
             End Function
@@ -1277,7 +1291,7 @@ Namespace GenericTransfers.Magento.V2
                             End If
 
                             'add URL's based on sku. This should help avoid duplicates
-                            If Not IsNothing(clItem.lengthField) Then
+                            If Not IsNothing(clItem.sku) Then
                                 newMagentoProduct.AddCustomAttribute(.custom_attributes, "url_key", clItem.sku)
                             End If
                             ' The name is sent for new products, or for existing ones when
@@ -1358,7 +1372,7 @@ Namespace GenericTransfers.Magento.V2
                                 If clPriceNode.isBasePrice Then
                                     newMagentoProduct.product.price = FormatNumber(clPriceNode.exPrice, 2)
                                     Try
-                                        If Not sCustomerGroups.ContainsKey(clPriceNode.PriceName) Then sCustomerGroups.Add(clPriceNode.PriceName, 1)
+                                        If Not sCustomerGroups.ContainsKey(clPriceNode.PriceName.Trim.ToUpper) Then sCustomerGroups.Add(clPriceNode.PriceName.Trim.ToUpper, 1)
                                     Catch ex As Exception
 
                                     End Try
@@ -1368,9 +1382,9 @@ Namespace GenericTransfers.Magento.V2
                                     With oPrice
                                         ' A tier price whose name is not a key in sCustomerGroups
                                         ' is dropped without a message.
-                                        If sCustomerGroups.ContainsKey(clPriceNode.PriceName) Then
-                                            If Not IsNothing(sCustomerGroups.Item(clPriceNode.PriceName)) Then
-                                                .customer_group_id = sCustomerGroups.Item(clPriceNode.PriceName)
+                                        If sCustomerGroups.ContainsKey(clPriceNode.PriceName.Trim.ToUpper) Then
+                                            If Not IsNothing(sCustomerGroups.Item(clPriceNode.PriceName.Trim.ToUpper)) Then
+                                                .customer_group_id = sCustomerGroups.Item(clPriceNode.PriceName.Trim.ToUpper)
                                                 ' The tier quantity is at least 1: a blank or "0"
                                                 ' minimum gives 1, and "5" gives 5.
                                                 .qty = Math.Max(1, Val(clPriceNode.minQty))
@@ -1591,7 +1605,7 @@ Namespace GenericTransfers.Magento.V2
             ''' <summary>
             ''' Reads the product cache into CachedExistingProductList. Lines are
             ''' "id,sku,version[,active]". Lines with fewer than three fields are dropped, and the
-            ''' first field is read into externalIdField. An active field that is missing or is not
+            ''' first field is read into internalIdField. An active field that is missing or is not
             ''' "True"/"False" leaves the product active. A read error stops reading but keeps the
             ''' lines read so far.
             ''' </summary>
@@ -1617,7 +1631,7 @@ Namespace GenericTransfers.Magento.V2
                                     Dim dic As New GEItem
                                     Dim itemrecord As String() = sLine.Split(",")
                                     If itemrecord.Count > 2 Then
-                                        If itemrecord.Count > 0 Then dic.externalIdField = itemrecord(0)
+                                        If itemrecord.Count > 0 Then dic.internalIdField = itemrecord(0)
                                         If itemrecord.Count > 1 Then dic.sku = itemrecord(1)
                                         If itemrecord.Count > 2 Then dic.version = itemrecord(2)
                                         dic.isActiveField = True
@@ -1770,7 +1784,7 @@ Namespace GenericTransfers.Magento.V2
                     Dim criterias As New List(Of UnifiedShoppingCarts.Magento.V2.MGCriteriaItem)
                     criterias.Add(New UnifiedShoppingCarts.Magento.V2.MGCriteriaItem With {
                         .field_name = "status",
-                        .value = VALRALIA_OPTIONS.ShoppingCart.Magento2.Sales.order_status.Split(",")
+                        .value = VALRALIA_OPTIONS.ShoppingCart.Magento2.Sales.order_status.Split(",").Select(Function(s As String) s.Trim).ToArray
                     })
                     criterias.Add(New UnifiedShoppingCarts.Magento.V2.MGCriteriaItem With {
                         .field_name = "store_id",

@@ -105,7 +105,7 @@ Public Class GCOpenCart
 
         ''' <summary>
         ''' Writes the accounting id into the shop customer's external_id, keyed by customer_id. Any
-        ''' exception returns False without a log entry.
+        ''' exception is logged and returns False.
         ''' </summary>
         Protected Overrides Function setCustomerID(clWebsiteCustomerRecord As GECustomerEntity) As Boolean
             Try
@@ -114,7 +114,8 @@ Public Class GCOpenCart
                         .customer_id = clWebsiteCustomerRecord.internal_id,
                         .external_id = clWebsiteCustomerRecord.external_id
                     }.Store(False, "", False)
-            Catch
+            Catch ex As Exception
+                _LogErrors.AddGenericError(ex, Me.GetType().Name, MethodBase.GetCurrentMethod().Name, ErrorSeverity.Important, "Unhandled error storing customer id", "")
                 Return False
             End Try
         End Function
@@ -222,7 +223,8 @@ Public Class GCOpenCart
                 Dim objItems = item.getItems(oParams, _LogErrors)
                 Return objItems
             Catch ex As Exception
-                ' A failed product load returns Nothing without a log entry.
+                ' A failed product load is logged and returns Nothing.
+                _LogErrors.AddGenericError(ex, Me.GetType().Name, MethodBase.GetCurrentMethod().Name, ErrorSeverity.Important, "Unhandled error getting products", "")
                 Return Nothing
             End Try
         End Function
@@ -323,6 +325,10 @@ Public Class GCOpenCart
                     Dim iStatusId As Integer
                     If Integer.TryParse(sStatusId.Trim, iStatusId) Then lstStatusIds.Add(iStatusId.ToString)
                 Next
+                If lstStatusIds.Count = 0 Then
+                    _LogErrors.AddGenericError(Nothing, Me.GetType().Name, MethodBase.GetCurrentMethod().Name, ErrorSeverity.Warning, "The Order Status does not contain any numeric values", "")
+                    Return New List(Of GESale)
+                End If
                 oParams.Criteria.Add("order_status_id IN (" & String.Join(",", lstStatusIds) & ")")
                 Return oItem.getItems(oParams, _LogErrors)
             Catch ex As Exception
@@ -378,10 +384,9 @@ Public Class GCOpenCart
                 ' An empty list returns before the progress window is touched.
                 If clProductsToUpdate.Count = 0 Then Return TransferStatus.Complete
                 Application.DoEvents()
-                ' This starts as NotSet and is only ever changed to Incomplete. A run where every
-                ' product updates therefore returns NotSet, and only an empty list returns
-                ' Complete.
-                Dim bResult As TransferStatus = TransferStatus.NotSet
+                ' This starts as Complete and is only ever changed to Incomplete. A run where every
+                ' product updates therefore returns Complete.
+                Dim bResult As TransferStatus = TransferStatus.Complete
                 Dim oWebItem As New oc_product(VALRALIA_OPTIONS.ShoppingCart.Opencart.OpencartConnection.table_prefix) With {
                         ._ConnectedDatabase = MYSQLDB
                     }

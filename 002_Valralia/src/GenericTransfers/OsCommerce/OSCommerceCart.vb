@@ -521,7 +521,7 @@ Namespace GenericTransfers.OsCommerce
             Protected Overridable Function AddTaxRate(clAccountingTax As GETax) As Boolean
                 Try
                     Dim clTaxRates As New UnifiedShoppingCarts.OsCommerce.os_tax_rate(modTransfer.VALRALIA_OPTIONS.ShoppingCart.OsCommerce.GetConnectionOpt.table_prefix)
-                    Dim clTaxClasses As New UnifiedShoppingCarts.OsCommerce.os_tax_class(modTransfer.VALRALIA_OPTIONS.ShoppingCart.OsCommerce.GetConnectionOpt.table_prefix)
+                    Dim clTaxClasses As New UnifiedShoppingCarts.OsCommerce.os_tax_class(modTransfer.VALRALIA_OPTIONS.ShoppingCart.OsCommerce.GetConnectionOpt.table_prefix) With {._ConnectedDatabase = MYSQLDB}
                     With clTaxRates
                         ._ConnectedDatabase = MYSQLDB
                         ' An existing rate is located by matching external_id against the
@@ -532,7 +532,7 @@ Namespace GenericTransfers.OsCommerce
                         .external_id = clAccountingTax.internalIdField
                         ' Every rate is written to zone 1.
                         .tax_zone_id = 1
-                        .tax_class_id = clTaxClasses.GetIDByField("", "external_id")
+                        .tax_class_id = clTaxClasses.GetIDByField(clAccountingTax.internalIdField, "external_id")
                         ' Fields that are Nothing in the accounting tax are left at their current
                         ' values on clTaxRates rather than cleared.
                         If Not IsNothing(clAccountingTax.tax_percentage_rate) Then .tax_rate = clAccountingTax.tax_percentage_rate

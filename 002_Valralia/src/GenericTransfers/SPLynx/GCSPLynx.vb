@@ -296,7 +296,7 @@ Namespace GenericTransfers.SPLynx
 
                         For Each [variant] In prod.Variants
                             ' Variants with a blank SKU are not transferred.
-                            If ([variant].SKU.Trim.Length > 0) Then  'Skip items without SKUs
+                            If Not IsNothing([variant].SKU) AndAlso [variant].SKU.Trim.Length > 0 Then  'Skip items without SKUs
                                 Dim geItem As New RalleBex.Tables.GenericEntites.GEItem
 
                                 With geItem
@@ -317,6 +317,7 @@ Namespace GenericTransfers.SPLynx
                     Next
                     Return geList
                 Catch ex As Exception
+                    _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, RalleBex.ErrorSeverity.Fatal, "Unhandled error getting items")
                     Return Nothing
                 End Try
             End Function
@@ -331,7 +332,7 @@ Namespace GenericTransfers.SPLynx
                     Return productClass.SaveRecord(clItem, oParams.NewRecord, oParams, _LogErrors)
 
                 Catch ex As Exception
-
+                    _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, RalleBex.ErrorSeverity.Fatal, "Unhandled error saving item", clItem.sku)
                 End Try
             End Function
 
@@ -608,9 +609,12 @@ Namespace GenericTransfers.SPLynx
                     ' returns False.
                     accountingPayClass.UID = Guid.Parse(clAccountingPayment.internal_id)
 
-                    ' The platform payment ID is appended in brackets to the trimmed memo. Memo
+                    ' The platform payment ID is appended in brackets to the trimmed memo, unless
+                    ' the memo already ends with it. Memo
                     ' "Direct debit" with ID 123 becomes "Direct debit [123]".
-                    accountingPayClass.Memo = clAccountingPayment.payment_memo.Trim & " [" & clSplynxPayment.internal_id & "]"
+                    Dim sIDTag As String = "[" & clSplynxPayment.internal_id & "]"
+                    If clAccountingPayment.payment_memo.Trim.EndsWith(sIDTag) Then Return True
+                    accountingPayClass.Memo = clAccountingPayment.payment_memo.Trim & " " & sIDTag
                     Return accountingPayClass.Store(True)
 
 

@@ -103,10 +103,12 @@ Namespace GenericTransfers.Shopify
                             ' also means UI events can run mid-loop.
                             Application.DoEvents()
                         Next
-                        ' With no unfulfilled orders the filter stays empty, so the customer
-                        ' request below carries no ids restriction.
+                        ' With no unfulfilled orders there are no customers to restrict to, so
+                        ' an empty list is returned.
                         If lsCustIDs.Count > 0 Then
                             filter.Add("ids", String.Join(",", lsCustIDs))
+                        Else
+                            Return colGCCustomers
                         End If
                     End If
 
@@ -338,9 +340,8 @@ Namespace GenericTransfers.Shopify
                             ' Each variant with a SKU becomes its own item carrying the parent
                             ' product's id, title, description and status, so a product with three
                             ' SKU variants yields three items sharing one internalIdField. A
-                            ' variant whose SKU is Nothing throws here and the whole list comes
-                            ' back as Nothing.
-                            If [Variant].SKU.Trim.Length > 0 Then
+                            ' variant whose SKU is Nothing is skipped.
+                            If Not IsNothing([Variant].SKU) AndAlso [Variant].SKU.Trim.Length > 0 Then
                                 Dim oItem As New GEItem
                                 With oItem
                                     .internalIdField = prd.Id.Value
@@ -361,6 +362,7 @@ Namespace GenericTransfers.Shopify
                     Next
                     Return lsProducts
                 Catch ex As Exception
+                    _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, ErrorSeverity.critical, "Unhandled error getting products", "")
                     Return Nothing
                 End Try
             End Function
@@ -374,10 +376,11 @@ Namespace GenericTransfers.Shopify
                                                        Optional ByVal intRunNumber As Integer = 1) As Boolean
                 Try
                     Dim api As New UnifiedShoppingCarts.Shopify.Tables.product() With {._ShopifyConnection = ShopifyConnection}
-                    ' An exception ends in the empty Catch, so the function returns False.
+                    ' An exception is logged and the function returns False.
                     Return api.SaveRecord(clItem, oParams.NewRecord, oParams, _LogErrors)
                 Catch ex As Exception
-
+                    _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, ErrorSeverity.critical, "Unhandled error saving item", "")
+                    Return False
                 End Try
             End Function
 
@@ -517,13 +520,13 @@ Namespace GenericTransfers.Shopify
                                     clItem.tax_exclusive_total = it.Price * it.Quantity
                                     With clItem
                                         If Not IsNothing(it.TaxLines) Then
+                                            Dim dblRate As Double = 0
                                             For Each tax As ShopifySharp.TaxLine In it.TaxLines
-                                                ' Each tax line replaces the previous result rather
-                                                ' than adding to it, so only the last line's rate
-                                                ' ends up in the price. Example: price 10 with a
-                                                ' single 0.1 rate gives 11.
-                                                .tax_inclusive_price = .tax_exclusive_price * (1 + tax.Rate)
+                                                ' The rates of all tax lines are added together.
+                                                ' Example: price 10 with a single 0.1 rate gives 11.
+                                                dblRate += CDbl(tax.Rate)
                                             Next
+                                            .tax_inclusive_price = .tax_exclusive_price * (1 + dblRate)
                                         Else
                                             .tax_inclusive_price = .tax_exclusive_price
                                         End If
@@ -551,9 +554,10 @@ Namespace GenericTransfers.Shopify
                                         ' Every code's tax uses the rate of the order's first tax
                                         ' line. Example: codes of 5 and 10 at rate 0.1 give a
                                         ' discount of 15 and tax of 1.5. An order with no tax
-                                        ' lines throws here and is skipped by the per-order
-                                        ' handler.
-                                        dblTaxAmount += CDbl(dc.Amount) * ord.TaxLines(0).Rate
+                                        ' lines adds no tax.
+                                        If Not IsNothing(ord.TaxLines) AndAlso ord.TaxLines.Count > 0 Then
+                                            dblTaxAmount += CDbl(dc.Amount) * ord.TaxLines(0).Rate
+                                        End If
                                     Next
                                     If Not IsNothing(ord.DiscountApplications) Then
                                         For Each da As ShopifySharp.DiscountApplication In ord.DiscountApplications

@@ -131,7 +131,7 @@ Public MustInherit Class TransferItems
                 .FullImageHeight = VALRALIA_OPTIONS.ShoppingCart.Current.Items.image_height
                 .FullImageWidth = VALRALIA_OPTIONS.ShoppingCart.Current.Items.image_width
                 .ItemCategory = intItemCategoryCustomListNumber
-                .ItemManufacturer = intItemCategoryCustomListNumber
+                .ItemManufacturer = intItemManufacturerCustomListNumber
                 .PricingByStore = modTransfer.VALRALIA_OPTIONS.ShoppingCart.Current.Items.pricing_by_store
                 .ManufacturerListID = intItemManufacturerCustomListNumber
                 .MYOFile = VALRALIA_OPTIONS.Accounting.Current.Connection.data_file
@@ -252,7 +252,7 @@ Public MustInherit Class TransferItems
             ' *** PHASE 4:  We have a list of accounting items and website items, deactivate the ones we need to deactivate
             Try
                 ' Deactivation is called by name on DatabaseItemRecord. Any exception from it, or
-                ' from RemoveOrphans, is discarded and the item loop still runs.
+                ' from RemoveOrphans, is logged and marks the run as failed, and the item loop still runs.
                 If Not IsNothing(DatabaseItemRecord) Then
                     CallByName(DatabaseItemRecord, "DeactivateProducts", vbMethod)
 
@@ -260,7 +260,8 @@ Public MustInherit Class TransferItems
                     RemoveOrphans()
                 End If
             Catch ex As Exception
-
+                _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.Warning, "Unable to deactivate products")
+                transferGood = TransferStatus.GracefulFailure
             End Try
             Application.DoEvents()
 
@@ -342,10 +343,10 @@ Public MustInherit Class TransferItems
             Application.DoEvents()
 
             'Finish up the sync
+            If Not IsNothing(MyFTPControl) AndAlso MyFTPControl.IsConnected() Then MyFTPControl.Disconnect()
             If bolGlobalCancel Then
                 Return TransferStatus.Cancelled
             End If
-            If Not IsNothing(MyFTPControl) AndAlso MyFTPControl.IsConnected() Then MyFTPControl.Disconnect()
 
             ' Cancelled, failed and empty runs return earlier and never reach this line. Only a
             ' complete run with no item failures moves the incremental window forward.
@@ -357,6 +358,7 @@ Public MustInherit Class TransferItems
             Return transferGood
         Catch ex As Exception
             _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.Critical, "Unhandled Error", "Step " & intCurrentStep)
+            If Not IsNothing(MyFTPControl) AndAlso MyFTPControl.IsConnected() Then MyFTPControl.Disconnect()
             Return TransferStatus.GracefulFailure
         End Try
 
@@ -454,9 +456,9 @@ Public MustInherit Class TransferItems
                 Select Case sResult
                     ' Any of these three FTP codes counts as a successful transfer.
                     Case Net.FtpStatusCode.FileActionOK, Net.FtpStatusCode.CommandOK, Net.FtpStatusCode.ClosingData
-                        ' This path is relative to the current remote folder and does not include
-                        ' strImagePathBase.
-                        sResult = ftpcontrol.ChangeRemoteDir(VALRALIA_OPTIONS.ShoppingCart.Current.Items.web_image_path & "resized/")
+                        ' This path includes strImagePathBase, so it does not depend on the
+                        ' current remote folder.
+                        sResult = ftpcontrol.ChangeRemoteDir(strImagePathBase & VALRALIA_OPTIONS.ShoppingCart.Current.Items.web_image_path & "resized/")
                         Select Case sResult
                             Case Net.FtpStatusCode.FileActionOK, Net.FtpStatusCode.CommandOK, Net.FtpStatusCode.ClosingData
                                 'set the ftp folder back to the new item record folder

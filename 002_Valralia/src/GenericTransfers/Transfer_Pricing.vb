@@ -252,7 +252,7 @@ Namespace GenericTransfers
                         'Purge logerrors of contact related errors.
                         _ConnectedAccountingProduct._LogErrors.ResetLog()
 
-                        pwProgressWindow.ProcessTask.Text &= " [" & sDocNumber & "]"
+                        pwProgressWindow.ProcessTask.Text = "Transferring Sales [" & sDocNumber & "]"
                         Application.DoEvents()
 
                         If _ConnectedAccountingProduct.PutSale(clSale, oParams) = False Then
@@ -303,7 +303,7 @@ Namespace GenericTransfers
 
                             'update sale status on website
                             If UpdateSaleStatus(clSale, nvcOrderStatusLink.Item(sOrderStatus)) = False Then
-                                _LogErrors.AddGenericError(Nothing, Me.GetType().Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Normal, "Unable to update status", clSale.document_number)
+                                _LogErrors.AddGenericError(Nothing, Me.GetType().Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Normal, "Unable to update status", sDocNumber)
                                 With pwProgressWindow
                                     .Failed += 1
                                 End With

@@ -131,7 +131,8 @@ Namespace GenericTransfers.Virtuemart
                     o.external_id = clWebsiteCustomerRecord.external_id
                     Return o.Store(False, "", False)
                 Catch ex As Exception
-                    ' A failure returns False without being logged.
+                    ' A failure is logged and returns False.
+                    _LogErrors.AddGenericError(ex, Me.GetType().Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.Severe, "Unhandled error linking customer")
                     Return False
                 End Try
             End Function
@@ -533,6 +534,8 @@ Namespace GenericTransfers.Virtuemart
                     Application.DoEvents()
 
                     Dim liProductIDs As New List(Of Integer) 'List of products to update so we can delete existing pricing levels.
+                    If IsNothing(_ProductPrice) Then _ProductPrice = New UnifiedShoppingCarts.Virtuemart.V2.vm_product_price(Me.JOOMLA_TABLE_HEADER)
+                    _ProductPrice._ConnectedDatabase = Me.MYSQLDB
 
                     For Each clAccountingProductRecord In clAccountingProductList
                         ' This keeps the text before the first "[" and appends the current SKU.
@@ -717,6 +720,7 @@ Namespace GenericTransfers.Virtuemart
                     ' onto clItem. RunFunction relies on this when it records externalIdField
                     ' after the call.
                     If Val(clItem.externalIdField) = 0 Then clItem.externalIdField = ovmWebitem.GetRecordID(clItem.sku)
+                    If Val(clItem.externalIdField) < 0 Then Return False
                     ovmWebitem.virtuemart_product_id = clItem.externalIdField
                     ovmWebitem.Store(True, "", False)
 
@@ -788,7 +792,8 @@ Namespace GenericTransfers.Virtuemart
                     Return bolOK
 
                 Catch ex As Exception
-                    ' Any exception returns False without being logged.
+                    ' Any exception is logged and returns False.
+                    _LogErrors.AddGenericError(ex, Me.GetType().Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.Warning, "Unhandled Error (Product: " & clItem.sku & ")", "")
                     Return False
                 End Try
 
@@ -797,7 +802,7 @@ Namespace GenericTransfers.Virtuemart
 
             Protected Overridable Function RemoveBulkItemPrices(clItemPricesToUpdate As List(Of Integer)) As Boolean
                 Try
-                    _ProductPrice.RemoveBulkItemPrices(clItemPricesToUpdate)
+                    Return _ProductPrice.RemoveBulkItemPrices(clItemPricesToUpdate)
                 Catch ex As Exception
                     Return False
                 End Try

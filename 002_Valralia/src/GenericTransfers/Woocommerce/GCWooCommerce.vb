@@ -180,7 +180,7 @@ Namespace GenericTransfers.Woocommerce
 
                     For Each clCustomer As GECustomerEntity In lCustomers
 
-                        ' A failure on one customer is swallowed, and that customer is left out of
+                        ' A failure on one customer is logged, and that customer is left out of
                         ' _AccountingCustomers. If the failure comes after the header check, the
                         ' customer stays in lClearedCustomers.
                         Try
@@ -224,6 +224,7 @@ Namespace GenericTransfers.Woocommerce
                             End If
 
                         Catch ex As Exception
+                            _LogErrors.AddGenericError(ex, Me.GetType().Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.High, "Unhandled error filtering customer")
                         End Try
 
                     Next
@@ -245,9 +246,9 @@ Namespace GenericTransfers.Woocommerce
                         'update the list for on credit hold status
 
                         For Each clUpdateCustomer As GECustomerEntity In lClearedCustomers
-                            ' A cancel ends the loop and returns TRANSFER_SUCCESSFUL, whatever
-                            ' eRunStatus held.
-                            If bolGlobalCancel Then Return TransferStatus.TRANSFER_SUCCESSFUL
+                            ' A cancel ends the loop and returns the run status recorded so
+                            ' far.
+                            If bolGlobalCancel Then Return eRunStatus
 
                             pwProgressWindow.ProcessTask.Text = "Updating On Credit Hold Status [" & clUpdateCustomer.entity_number & "]"
                             Application.DoEvents()
@@ -446,6 +447,7 @@ Namespace GenericTransfers.Woocommerce
                     clProduct._WooCommerceService = WooCommerceConnection._WooCommerceConnection
                     Return clProduct.getItems(_LogErrors)
                 Catch ex As Exception
+                    _LogErrors.AddGenericError(ex, Me.GetType().Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.High, "Unhandled error getting products")
                     Return Nothing
                 End Try
             End Function

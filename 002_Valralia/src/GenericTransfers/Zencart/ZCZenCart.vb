@@ -190,7 +190,8 @@ Public Class ZCZenCart
 			Dim clProduct As New UnifiedShoppingCarts.ZenCart.zc_product(modTransfer.VALRALIA_OPTIONS.ShoppingCart.Zencart.GetConnectionOpt.table_prefix) With {._ConnectedDatabase = MYSQLDB}
 			Try
 				Return clProduct.getItems(New GEItemParams, _LogErrors)
-			Catch
+			Catch ex As Exception
+				_LogErrors.AddGenericError(ex, [GetType]().Name, MethodInfo.GetCurrentMethod.Name, ErrorSeverity.SevereError, "Unhandled error getting products", "")
 				Return Nothing
 			End Try
 		End Function
@@ -294,6 +295,10 @@ Public Class ZCZenCart
 						Dim iStatus As Integer
 						If Integer.TryParse(sStatusPart.Trim, iStatus) Then sStatusList.Add(iStatus.ToString)
 					Next
+				End If
+				If sStatusList.Count = 0 Then
+					_LogErrors.AddGenericError(Nothing, [GetType]().Name, MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Warning, "The Order Status does not contain any numeric values", "")
+					Return New List(Of Tables.GenericEntites.GESale)
 				End If
 				With oSaleParams.Criteria
 					.Add("orders_status IN (" & String.Join(",", sStatusList) & ")")
@@ -448,7 +453,7 @@ Public Class ZCZenCart
 		Protected Overridable Function AddTaxRate(clAccountingTax As Tables.GenericEntites.GETax) As Boolean
 			Try
 				Dim zctaxRateCls As New UnifiedShoppingCarts.ZenCart.zc_tax_rate(modTransfer.VALRALIA_OPTIONS.ShoppingCart.Zencart.GetConnectionOpt.table_prefix)
-				Dim zctaxClass As New UnifiedShoppingCarts.ZenCart.zc_tax_class(modTransfer.VALRALIA_OPTIONS.ShoppingCart.Zencart.GetConnectionOpt.table_prefix)
+				Dim zctaxClass As New UnifiedShoppingCarts.ZenCart.zc_tax_class(modTransfer.VALRALIA_OPTIONS.ShoppingCart.Zencart.GetConnectionOpt.table_prefix) With {._ConnectedDatabase = MYSQLDB}
 				With zctaxRateCls
 					._ConnectedDatabase = MYSQLDB
 					' A rate already linked to this accounting id is updated; otherwise a new rate
@@ -461,7 +466,7 @@ Public Class ZCZenCart
 					.external_id = clAccountingTax.internalIdField
 					' Every rate is stored against tax zone 1.
 					.tax_zone_id = 1
-					.tax_class_id = zctaxClass.GetIDByField("", "external_id")
+					.tax_class_id = zctaxClass.GetIDByField(clAccountingTax.internalIdField, "external_id")
 					' A missing rate or name leaves the existing value on the record unchanged.
 					If Not IsNothing(clAccountingTax.tax_percentage_rate) Then
 						.tax_rate = clAccountingTax.tax_percentage_rate

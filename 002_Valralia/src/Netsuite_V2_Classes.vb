@@ -251,7 +251,7 @@ Public Class VM2_ProductCustomFields
             Dim blnOK As Boolean = True
 
             Dim iWarrantyID As Integer = VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetItemOpt.warranty_field_id
-            Dim iAddOnID As Integer = VALRALIA_OPTIONS.Accounting.Netsuite.GetItemOpts.addon_saved_search_id.Value
+            Dim iAddOnID As Integer = VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetItemOpt.addon_product_field
             Dim sSql As String = "SELECT `customsforall_value_id` " & "FROM `" & VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetConnectionOpt.table_prefix & "virtuemart_custom_plg_customsforall_values` "
             ' The prefix is stripped before the dispatch at 275, so the handlers receive only
             ' the comma list or expression. An unknown prefix returns False before anything in
@@ -583,7 +583,7 @@ Public Class VM2_ProductCustomFields
                         End If
 
                         Dim dbWarrantiPercent As Double = 0
-                        If Not IsNothing(nvcWarrantyItems.Item("ID:" & iCustomValueID)) Then
+                        If Not IsNothing(nvcWarrantyItems) AndAlso Not IsNothing(nvcWarrantyItems.Item("ID:" & iCustomValueID)) Then
                             dbWarrantiPercent = nvcWarrantyItems.Item("ID:" & iCustomValueID)
                         End If
 

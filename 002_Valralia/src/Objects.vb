@@ -234,9 +234,8 @@ Public Class VMOrder_old : Inherits Tables.vmTable
 		AvailableStatusList = clCommon.Chop(AvailableStatusList)
 
         Dim IncludedSelectedUserId As String = "Sale.user_id as user_id_field, "
-        ' The primary_user_id column is looked up by this exact table name, without the configured
-        ' prefix.
-        Dim IfExistsTableQuery As String = "SHOW columns FROM `jos_vm_user_info` WHERE field = 'primary_user_id'"
+        ' The primary_user_id column is looked up in the prefixed vm_user_info table.
+        Dim IfExistsTableQuery As String = "SHOW columns FROM `" & VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetConnectionOpt.table_prefix & "vm_user_info` WHERE field = 'primary_user_id'"
         Dim DoesTableExits As DataTable = GetDataTable(IfExistsTableQuery)
         ' Only when that column exists is the billing user's primary_user_id used; without it the
         ' query would fail on an unknown column.

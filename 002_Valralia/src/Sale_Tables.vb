@@ -279,7 +279,7 @@ Public Class VM2_Sale_Dispatch
         Try
             Call MyBase.Load(RecordID)
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
@@ -432,7 +432,7 @@ Public Class VM2_Sale_Dispatch
             If isaleid = 0 Then isaleid = Me.sale_id
             If iCardID = 0 Then iCardID = Me.cardrecordid
 
-            If isaleid * iCardID > 0 Then
+            If CLng(isaleid) * iCardID > 0 Then
                 sSQL = "SELECT MIN(sale_id) AS FirstSale FROM " & SafeName(_INPUT_TABLE) & " WHERE cardrecordid = " & iCardID & ";"
                 tbResult = GetDataTable(sSQL)
                 If tbResult.Rows.Count >= 1 Then

@@ -913,9 +913,8 @@ Public Class VM2_VMUser_Shopper_Group
         Catch ex As Exception
             ' Every failure is rethrown, so callers must catch exceptions. This function never
             ' returns False. The new message is the prefix joined directly to the original message
-            ' with no separator. The original exception's InnerException is passed on in place of
-            ' the original exception.
-            Throw New Exception("Error setting SubCardPricing" & ex.Message, ex.InnerException)
+            ' with no separator. The original exception is passed on as the inner exception.
+            Throw New Exception("Error setting SubCardPricing" & ex.Message, ex)
         End Try
     End Function
 End Class

@@ -386,28 +386,28 @@ Public Class VM2_Category
                 .metakey = metakey
                 .slug = slug
 
-                ' A missing or blank slug is built from the cleaned name, a hyphen and the
-                ' category id. The Nothing check comes first so .Trim below is never called on
-                ' Nothing.
-                If IsNothing(.slug) Then
-                    .slug = CleanURL(.category_name) & "-" & virtuemart_category_id
-                End If
-                If .slug.Trim = "" Then
-                    .slug = CleanURL(.category_name) & "-" & virtuemart_category_id
-                End If
-
-                ' ValidateSlug appends "a" until the slug is free or already belongs to this
-                ' category. For example, "shoes-12" held by category 7 becomes "shoes-12a", then
-                ' "shoes-12aa" if that is also taken. On a lookup error the slug comes back
-                ' unchanged.
-                .slug = .ValidateSlug(.slug, virtuemart_category_id)
-
                 ' Does the Category Name/description data (to be saved in a subtable) already have a record?
                 bolResult = MyBase.Store(bolUpdateDuplicates, SpecifiedKeyValue, SaveParent)
 
                 ' The translation row is only written after the main category row saved. Any False
                 ' result here ends in the exception below.
                 If bolResult = True Then
+                    ' A missing or blank slug is built from the cleaned name, a hyphen and the
+                    ' category id. The Nothing check comes first so .Trim below is never called on
+                    ' Nothing.
+                    If IsNothing(.slug) Then
+                        .slug = CleanURL(.category_name) & "-" & virtuemart_category_id
+                    End If
+                    If .slug.Trim = "" Then
+                        .slug = CleanURL(.category_name) & "-" & virtuemart_category_id
+                    End If
+
+                    ' ValidateSlug appends "a" until the slug is free or already belongs to this
+                    ' category. For example, "shoes-12" held by category 7 becomes "shoes-12a", then
+                    ' "shoes-12aa" if that is also taken. On a lookup error the slug comes back
+                    ' unchanged.
+                    .slug = .ValidateSlug(.slug, virtuemart_category_id)
+
                     ' Now retrieve the data for this category name (translated data)
                     If Not .GetRecords(" WHERE " & SafeName(_INDEX_FIELD) & " = " & virtuemart_category_id & " ", "", True).EOF Then
                         ' A record exists in the category_name (language translated) table, 
@@ -576,6 +576,7 @@ Public Class VM2_Category
                     strValues = strValues & ",(" & dr("virtuemart_category_id") & ", " & dr("new_ordering") & ")"
                 End If
             Next
+            If strValues = "" Then Return True
             ' ON DUPLICATE KEY turns each row into an update of ordering for an existing category
             ' id.
             strInsert = strInsert & strValues & " ON DUPLICATE KEY UPDATE virtuemart_category_id=VALUES(virtuemart_category_id), ordering=VALUES(ordering);"
@@ -618,9 +619,9 @@ Public Class VM2_Category
 
                 .virtuemart_media_id = iMediaID
                 .virtuemart_vendor_id = 1
-                .file_title = "manufacturer_" & mfname
+                .file_title = "category_" & mfname
                 .file_mimetype = "image/jpeg"
-                .file_type = "manufacturer"
+                .file_type = "category"
                 .created_on = Now()
                 .file_url = sFileName
                 .file_url_thumb = sThumbnail

@@ -176,11 +176,11 @@ Public Class VM2_Countries
 
             If sName.Trim.Length > 0 Then
                 ' Quotes are doubled so a name like "Cote d'Ivoire" stays inside the SQL literal.
-                sSQL = sSQL & "WHERE LOWER(country_name) = LOWER('" & sName.Trim.Replace("'", "''") & "')"
+                sSQL = sSQL & "WHERE LOWER(country_name) = LOWER('" & sName.Trim.Replace("\", "\\").Replace("'", "''") & "')"
             Else
                 ' Only sNSName is trimmed here. Spaces inside it are kept and will not match the
                 ' space-stripped column.
-                sSQL = sSQL & "WHERE LOWER(REPLACE(CONCAT('_', country_name), ' ', '')) = LOWER('" & sNSName.Trim.Replace("'", "''") & "')"
+                sSQL = sSQL & "WHERE LOWER(REPLACE(CONCAT('_', country_name), ' ', '')) = LOWER('" & sNSName.Trim.Replace("\", "\\").Replace("'", "''") & "')"
             End If
 
             Dim oTable As DataTable = GetDataTable(sSQL)

@@ -125,8 +125,8 @@ Public Class VM2_CustomsforAllValues
         MyBase.Load(CStr(RecordID), Nothing)
     End Sub
     ''' <summary>
-    ''' Returns the current highest ordering for the custom id, not the next free one. For orderings
-    ''' 1, 2 and 5 it returns 5. MAX always yields one row. With no values for the id that row is
+    ''' Returns the next ordering for the custom id, one above the current highest. For orderings
+    ''' 1, 2 and 5 it returns 6. MAX always yields one row. With no values for the id that row is
     ''' NULL, the conversion throws, and the Catch returns 1.
     ''' </summary>
     Public Function getNextOrdering(iCustomID As Integer) As Integer
@@ -139,7 +139,7 @@ Public Class VM2_CustomsforAllValues
 
             Dim oTable As DataTable = GetDataTable(sSQL)
 
-            If oTable.Rows.Count > 0 Then Return (oTable.Rows(0)("LastID"))
+            If oTable.Rows.Count > 0 Then Return (CInt(oTable.Rows(0)("LastID")) + 1)
             Return (1)
         Catch ex As Exception
             Return (1)

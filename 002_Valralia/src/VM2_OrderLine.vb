@@ -298,7 +298,7 @@ Public Class VM2_OrderLine
             strWHERE = " WHERE virtuemart_userinfo_id = " & CStr(VendorID)
         End If
         Dim SQL As String = "SELECT country_3_code FROM " & modTransfer.VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetConnectionOpt.table_prefix & _TABLE_HEADER & "countries " &
-                    " JOIN " & modTransfer.VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetConnectionOpt.table_prefix & _TABLE_HEADER & "userinfos " & strWHERE &
+                    " JOIN " & modTransfer.VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetConnectionOpt.table_prefix & _TABLE_HEADER & "userinfos USING (virtuemart_country_id) " & strWHERE &
                     " ORDER BY virtuemart_userinfo_id LIMIT 0, 1;"
 
 

@@ -523,8 +523,8 @@ Public Class VM2_OrderUserInfo
 
 	''' <summary>
 	''' Returns the address row id for an order and address type, with "BT" by default. It returns 0
-	''' when no row matches or when anything fails. A Nothing table throws inside the Try and also
-	''' returns 0.
+	''' when no row matches, and any failure is passed on to the caller. A Nothing table throws inside
+	''' the Try and that error also reaches the caller.
 	''' </summary>
 	Public Function getID(iOrderID As Integer, Optional sAddressType As String = "BT") As Integer
 		Try
@@ -538,7 +538,7 @@ Public Class VM2_OrderUserInfo
 			If oTable.Rows.Count > 0 Then Return (oTable.Rows(0)("id"))
 			Return (0)
 		Catch ex As Exception
-			Return (0)
+			Throw
 		End Try
 
 	End Function

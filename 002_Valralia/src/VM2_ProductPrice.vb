@@ -86,8 +86,9 @@ Public Class VM2_ProductPrice
 
     Public Overrides Property c_date As String
         Get
-            ' created_on.Value throws InvalidOperationException when no creation date is set;
+            ' An unset creation date reads as an empty string;
             ' mdate behaves the same for modified_on.
+            If Not created_on.HasValue Then Return ""
             Return clCommon.ToUnixTime(created_on.Value)
         End Get
         Set(value As String)
@@ -97,6 +98,7 @@ Public Class VM2_ProductPrice
 
     Public Overrides Property mdate As String
         Get
+            If Not modified_on.HasValue Then Return ""
             Return clCommon.ToUnixTime(modified_on.Value)
         End Get
         Set(value As String)
@@ -355,7 +357,7 @@ Public Class VM2_ProductPrice
 
             For Each dr In dt.Rows
                 ' Each SKU is listed once, even when it clashes in several groups.
-                If InStr(sMessage, dr("product_sku") & ",") <= 0 Then
+                If InStr(sMessage, ": " & dr("product_sku") & ",") <= 0 AndAlso InStr(sMessage, "," & dr("product_sku") & ",") <= 0 Then
                     sMessage = sMessage & dr("product_sku") & ","
                 End If
             Next

@@ -311,7 +311,7 @@ Public Class VM2_ProductPriceStandAlone
                 strErrors = "The following items appear to have multiple prices for the same customer group and quantity start: "
                 For Each row As DataRow In datTemp.Rows
                     ' Lists each SKU once even when it has several duplicated groups.
-                    If InStr(strErrors, row("product_sku") & ",") <= 0 Then
+                    If InStr(strErrors, ": " & row("product_sku") & ",") <= 0 AndAlso InStr(strErrors, "," & row("product_sku") & ",") <= 0 Then
                         strErrors &= row("product_sku") & ","
                     End If
                 Next

@@ -222,6 +222,7 @@ Public Class VM2_Shopper_Group
             Next
 
         Catch ex As Exception
+            Throw
         End Try
 
         Return CStr(sListToCheck)

@@ -570,7 +570,9 @@ Public Class VM2_UserInfo
     ''' </summary>
     Public Overloads Sub Load(Optional ByVal RecordID As String = "0", Optional ByVal UserID As String = "")
         If RecordID = "0" Then
-            RecordID = GetRecordset("Select " & SafeName(_INDEX_FIELD) & " FROM " & SafeName(_INPUT_TABLE) & " WHERE virtuemart_user_id = '" & clCommon.MYSQLText(UserID) & "' AND address_type = 'BT'", "").Fields.Item(0).Value
+            Dim data As DataTable = GetDataTable("Select " & SafeName(_INDEX_FIELD) & " FROM " & SafeName(_INPUT_TABLE) & " WHERE virtuemart_user_id = '" & clCommon.MYSQLText(UserID) & "' AND address_type = 'BT'")
+            If data.Rows.Count = 0 Then Exit Sub
+            RecordID = data.Rows(0).Item(0).ToString
         End If
         MyBase.Load(RecordID, Nothing)
     End Sub
@@ -634,7 +636,7 @@ Public Class VM2_UserInfo
                    "FROM " & SafeName(_INPUT_TABLE) & " AS Ship " & _
                    " LEFT JOIN " & TP & "virtuemart_states AS States ON Ship.virtuemart_state_id = States.virtuemart_state_id " & _
                    " LEFT JOIN " & TP & "virtuemart_countries AS Countries ON Ship.virtuemart_country_id = Countries.virtuemart_country_id " & _
-                   " WHERE address_type = 'ST' LIMIT 0, 1) AS ShippingInfo USING(virtuemart_user_id) " & _
+                   " WHERE address_type = 'ST' AND Ship." & _INDEX_FIELD & " IN (SELECT MIN(" & _INDEX_FIELD & ") FROM " & SafeName(_INPUT_TABLE) & " WHERE address_type = 'ST' GROUP BY virtuemart_user_id)) AS ShippingInfo USING(virtuemart_user_id) " & _
                    "WHERE (" & strCriteria & ") AND address_type = 'BT' " & _
                    InternalIDs & " " & _
                    OnlyValraliaCusts & " " & _
@@ -1146,6 +1148,7 @@ ExitTry:
             Dim sAddresses As String = ""
             Dim iPrimaryID As Integer
 
+            If IsNothing(NSCustRecord.addressbookList) OrElse IsNothing(NSCustRecord.addressbookList.addressbook) Then Return True
             For Each address As RalleBex.com.netsuite.webservices.CustomerAddressbook In NSCustRecord.addressbookList.addressbook
                 Dim lAddressID As Long
                 ' Address IDs that are not numeric are skipped, so only numbers reach the IN list.
@@ -1156,6 +1159,7 @@ ExitTry:
                     sAddresses = sAddresses & "," & lAddressID
                 End If
             Next
+            If sAddresses = "" Then Return True
 
             Dim tempUserTable As New JoomlaUser With {._ConnectedDatabase = _ConnectedDatabase}
 
@@ -1227,9 +1231,9 @@ ExitTry:
             If Not ExecuteSQL(sSQL, False) Then Throw New Exception("Unable to reset the external id on the old primary user address")
 
             ' This has to come after the first update, which also set the new primary's rows to
-            ' point at itself. NULL is used here, not 0.
+            ' point at itself. 0 is used here, not NULL.
             sSQL = "UPDATE " & SafeName(_OUTPUT_TABLE) & " " & _
-                   " SET primary_user_id = NULL " & _
+                   " SET primary_user_id = 0 " & _
                    " WHERE virtuemart_user_id = " & iNewUserID & ";"
             If Not ExecuteSQL(sSQL, False) Then Throw New Exception("Unable To remove the primary user id off the new parent")
 

@@ -113,8 +113,8 @@ Public Class VMManufacturer
         Me._TRANSLATION_FIELDS = ""
 
         ' Source field cdate pairs with destination c_date by list position, so both lists must
-        ' stay the same length and order. Store empties the destination list before each save, so
-        ' the pairing is gone after the first Store on this instance.
+        ' stay the same length and order. Store resets the destination list to this pairing before
+        ' each save.
         Me._SRC_MAPPING_FIELDS = New ArrayList
         Me._SRC_MAPPING_FIELDS.Add("cdate")
 
@@ -176,11 +176,12 @@ Public Class VMManufacturer
     End Function
 
     ''' <summary>
-    ''' Clears the destination mapping before every save, dropping the cdate to c_date pairing set
+    ''' Resets the destination mapping before every save to the cdate to c_date pairing set
     ''' in the constructor.
     ''' </summary>
     Public Overrides Function Store(Optional bolUpdateDuplicates As Boolean = False, Optional SpecifiedKeyValue As String = "", Optional SaveParent As Boolean = False) As Boolean
         _DEST_MAPPING_FIELDS.Clear()
+        _DEST_MAPPING_FIELDS.Add("c_date")
         Return MyBase.Store(bolUpdateDuplicates, SpecifiedKeyValue, SaveParent)
     End Function
 

@@ -476,6 +476,7 @@ Public Class VMProduct
         Else
             GetLargestID = rstTransfer.Fields("LargestID").Value
         End If
+        rstTransfer.Close()
     End Function
     ''' <summary>
     ''' Writes stock from SDK items with a single CASE update, then sets parents to the sum of
@@ -648,19 +649,21 @@ Public Class VMProduct
             Dim blnSkipItemDueToOutofStock As Boolean = False
             Dim bolSkipAdd As Boolean = False
             For Each oItem As RalleBex.Tables.NetsuiteTables.SerializedNetsuiteItem.StockLevelResult In AccountItems
-                blnSkipItemDueToOutofStock = False
                 ' AccountItems must be grouped by itemId. Rows for one item are summed, and
                 ' the total is written only when a different itemId starts. For example, rows
                 ' A(4), A(6), B(2) write A = 10 when B arrives. If the same item shows up
                 ' again later, MySQL uses the first matching WHEN, so the first group's total
                 ' is kept.
                 If oItem.itemId <> strCurrentItemNumber And strCurrentItemNumber <> "" Then
-                    strSQL = strSQL & "WHEN '" & clCommon.MYSQLText(strCurrentItemNumber) & "' THEN '" & intTotalDocumentStock & "' "
-                    strUpdateBackorderSQL = strUpdateBackorderSQL & " WHEN '" & clCommon.MYSQLText(strCurrentItemNumber) & "' THEN '" & intTotalBackOrderedStock & "' "
+                    If Not blnSkipItemDueToOutofStock Then
+                        strSQL = strSQL & "WHEN '" & clCommon.MYSQLText(strCurrentItemNumber) & "' THEN '" & intTotalDocumentStock & "' "
+                        strUpdateBackorderSQL = strUpdateBackorderSQL & " WHEN '" & clCommon.MYSQLText(strCurrentItemNumber) & "' THEN '" & intTotalBackOrderedStock & "' "
+                    End If
                     intTotalDocumentStock = 0
                     intTotalBackOrderedStock = 0
                 End If
                 strCurrentItemNumber = oItem.itemId
+                blnSkipItemDueToOutofStock = False
 
 
                 ' Backordered is assigned, not added, so each group keeps the value from its
@@ -700,7 +703,7 @@ Public Class VMProduct
             Next
 
             ' Earlier groups are written when the next itemId starts. This final write covers
-            ' the last group only, and it is the only write that checks the skip flag.
+            ' the last group only, and checks the skip flag like the earlier writes.
             If Not blnSkipItemDueToOutofStock Then
                 strSQL = strSQL & "WHEN '" & clCommon.MYSQLText(strCurrentItemNumber) & "' THEN '" & intTotalDocumentStock & "' "
                 strUpdateBackorderSQL = strUpdateBackorderSQL & "WHEN '" & clCommon.MYSQLText(strCurrentItemNumber) & "' THEN '" & intTotalBackOrderedStock & "' "

@@ -183,8 +183,12 @@ Public Class VMProductPrice
     Public Overloads Sub Load(Optional ByVal RecordID As Double = 0, Optional ByVal CardID As String = "")
 
         Dim iID As Double
-        iID = product_price_id
-        MyBase.Load(product_price_id)
+        If RecordID <> 0 Then
+            iID = RecordID
+        Else
+            iID = product_price_id
+        End If
+        MyBase.Load(iID)
 
 
     End Sub
@@ -298,7 +302,7 @@ Public Class VMProductPrice
                 If dt.Rows.Count > 0 Then
                     dblPrice = dt.Rows(0).Item("product_price").ToString
                     ' This update covers every row left for the product, whatever its group.
-                    sSQL = "UPDATE " & SafeName(_INPUT_TABLE) & " SET price_quantity_end = 99999, product_price = " & dblPrice & " WHERE product_id = " & iProductID.ToString & ";"
+                    sSQL = "UPDATE " & SafeName(_INPUT_TABLE) & " SET price_quantity_end = 99999, product_price = " & dblPrice.ToString(System.Globalization.CultureInfo.InvariantCulture) & " WHERE product_id = " & iProductID.ToString & ";"
                     If ExecuteSQL(sSQL, False) = False Then
                         bSucceeded = False
                     End If
@@ -356,7 +360,7 @@ Public Class VMProductPrice
             sResult = "The following items appear to have multiple prices for the same customer group and quantity start: "
             For Each dr As DataRow In dt.Rows
                 ' A SKU duplicated in several groups or tiers is listed only once.
-                If InStr(sResult, dr.Item("product_sku") & ",") <= 0 Then
+                If InStr(sResult, "," & dr.Item("product_sku") & ",") <= 0 AndAlso InStr(sResult, ": " & dr.Item("product_sku") & ",") <= 0 Then
                     sResult &= dr.Item("product_sku") & ","
                 End If
             Next

@@ -367,7 +367,12 @@ Public Class VMUserInfo
         If RecordID = "0" Then
             Dim rs As ADODB.Recordset
             rs = _ConnectedDatabase.GetRecordset("SELECT " & SafeName(_INDEX_FIELD) & " FROM " & SafeName(_INPUT_TABLE) & " WHERE user_id = '" & If(UserID, "").Replace("\", "\\").Replace("'", "''") & "' AND address_type = 'BT'")
-            RecordID = rs.Fields(0).Value
+            Try
+                If rs.EOF Then Exit Sub
+                RecordID = rs.Fields(0).Value
+            Finally
+                rs.Close()
+            End Try
         End If
         MyBase.Load(RecordID)
     End Sub

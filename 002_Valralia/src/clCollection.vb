@@ -663,8 +663,8 @@ Public Class uc_term_node
     End Function
 
     ''' <summary>
-    ''' Deletes only links matching both the current nid and tid. Errors are swallowed and no value
-    ''' is ever returned, so the result is always False.
+    ''' Deletes only links matching both the current nid and tid. Returns the result of the delete;
+    ''' errors are swallowed, and the function then returns the Boolean default, False.
     ''' </summary>
     Public Function ClearCategoryLinks() As Boolean
 
@@ -673,7 +673,7 @@ Public Class uc_term_node
             Dim strSql As String
 
             strSql = "DELETE FROM " & SafeName(_INPUT_TABLE) & " WHERE nid = '" & clCommon.MYSQLText(_nid) & "' AND tid = '" & clCommon.MYSQLText(_tid) & "';"
-            Me.ExecuteSQL(strSql, False)
+            Return Me.ExecuteSQL(strSql, False)
 
         Catch ex As Exception
 

@@ -56,6 +56,7 @@ Public Class clsMessaging
                 }
 
                 Dim DataTransferSuccess As Boolean = NewMsg.postData(Variables)
+                Return DataTransferSuccess
 
             Catch ex As Exception
                 Return False
@@ -73,7 +74,7 @@ Public Class clsMessaging
                 wclWebClient.Headers("content-type") = "application/json"
 
                 'convert request data to byte[]
-                sRequestString = System.Text.Encoding.Default.GetBytes(JsonConvert.SerializeObject(dictData, Formatting.Indented))
+                sRequestString = System.Text.Encoding.UTF8.GetBytes(JsonConvert.SerializeObject(dictData, Formatting.Indented))
                 ' UploadData throws a WebException on a non-success HTTP status, so such
                 ' responses end up in the catch and return False.
                 responsebytes = wclWebClient.UploadData(urlToPost, "post", sRequestString)
@@ -85,6 +86,7 @@ Public Class clsMessaging
                 wclWebClient = Nothing
                 Return True
             Catch ex As Exception
+                wclWebClient.Dispose()
                 Return False
             End Try
         End Function

@@ -209,6 +209,10 @@ Public Class clsPurchase_Receive
 
         Catch ex As Exception
             Return 0
+        Finally
+            If RS IsNot Nothing AndAlso RS.State = ADODB.ObjectStateEnum.adStateOpen Then
+                RS.Close()
+            End If
         End Try
 
     End Function

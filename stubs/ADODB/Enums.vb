@@ -14,6 +14,7 @@ Public Enum LockTypeEnum
 End Enum
 
 Public Enum ObjectStateEnum
+    adStateClosed = 0
     adStateOpen = 1
 End Enum
 

@@ -5,6 +5,7 @@ Public Class Recordset
     Friend Table As New DataTable
     Friend Position As Integer = 0
     Private ReadOnly _fields As Fields
+    Private _open As Boolean
 
     Public Property CursorLocation As CursorLocationEnum = CursorLocationEnum.adUseClient
 
@@ -34,6 +35,13 @@ Public Class Recordset
         End Get
     End Property
 
+    ' Open from Open or a Connection's Execute until Close.
+    Public ReadOnly Property State As Integer
+        Get
+            Return If(_open, ObjectStateEnum.adStateOpen, ObjectStateEnum.adStateClosed)
+        End Get
+    End Property
+
     Public ReadOnly Property RecordCount As Integer
         Get
             Return Table.Rows.Count
@@ -58,11 +66,13 @@ Public Class Recordset
             Next
         End If
         Position = 0
+        _open = True
     End Sub
 
     Friend Sub Load(tbl As DataTable)
         Table = tbl
         Position = 0
+        _open = True
     End Sub
 
     Public Sub Open(Optional Source As Object = Nothing, Optional ActiveConnection As Object = Nothing, Optional CursorType As CursorTypeEnum = CursorTypeEnum.adOpenForwardOnly, Optional LockType As LockTypeEnum = LockTypeEnum.adLockReadOnly, Optional Options As Integer = -1)
@@ -71,11 +81,13 @@ Public Class Recordset
             Table = rs.Table
         End If
         Position = 0
+        _open = True
     End Sub
 
     Public Sub Close()
         Table = New DataTable
         Position = 0
+        _open = False
     End Sub
 
     Public Sub MoveFirst()

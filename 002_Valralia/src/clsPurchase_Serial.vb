@@ -503,7 +503,7 @@ Public Class clsPurchase_Serial
             End If
             Return dicExternalSerialID
         Catch ex As Exception
-
+            Throw
         End Try
     End Function
 

@@ -18,6 +18,7 @@ Module modTAX
                 ' literals. The default code gets IsDefault '0', so ORDER BY puts it first and the
                 ' other GST codes follow in descending code order.
                 Dim Tax_Codes As ADODB.Recordset = MYOBDatabase.GetRecordset("SELECT * FROM  (SELECT TaxCodes.*, '0' AS IsDefault FROM MYOB.TaxCodes AS TaxCodes WHERE TaxCodeTypeID = 'GST' AND TaxCode = '" & taxstr & "'  UNION SELECT TaxCodes.*, '1' AS IsDefault FROM MYOB.TaxCodes AS TaxCodes WHERE TaxCodeTypeID = 'GST' AND TaxCode <> '" & taxstr & "') AS TaxCodes ORDER BY IsDefault, TaxCode DESC;", "")
+                Try
                 While (Tax_Codes.EOF = False)
                     objTempTaxCode = New clsTaxRates("HELLO")
                     objTempTaxCode.Bind(Tax_Codes)
@@ -27,6 +28,9 @@ Module modTAX
                     ' This keeps the form responsive while rows are read one at a time.
                     System.Windows.Forms.Application.DoEvents()
                 End While
+                Finally
+                    Tax_Codes.Close()
+                End Try
 
             ElseIf Not IsNothing(MYOBDatabase._credentials) Then
 
@@ -43,10 +47,12 @@ Module modTAX
                 Next
 
             Else
+                TaxCodeList = Nothing
                 Return False
             End If
             Return True
         Catch ex As Exception
+            TaxCodeList = Nothing
             Return False
         End Try
     End Function
@@ -86,7 +92,7 @@ Module modTAX
                 Rate = Math.Round(Rate, 2)
                 For Each tax In TaxCodeList
                     If Not tax Is Nothing Then
-                        If tax.TaxPercentageRate = Rate * 100 Then
+                        If tax.TaxPercentageRate = Math.Round(Rate * 100, 2) Then
                             Return (tax.TaxCode)
                         End If
                     End If

@@ -162,6 +162,7 @@ Public MustInherit Class clsTransferItems
 								End With
 							Catch ex As Exception
 								_LogErrors.AddGenericError(ex, Me.GetType().Name, MethodBase.GetCurrentMethod().Name, ErrorSeverity.Normal, "Unable to connect to FTP server", "")
+								Return TransferStatus.Fail
 							End Try
 						End If
 
@@ -185,7 +186,8 @@ Public MustInherit Class clsTransferItems
 							' only when both its number and its change marker already match.
 							' Skipped items still go into strNot so they get reactivated.
 							If aryWebsiteItemList.IndexOf(rstRecordset.Fields("ItemNumber").Value & ":" & rstRecordset.Fields("ChangeControl").Value) <= 0 Then
-								bolTransferred = AddItem(aryOrder(0), rstRecordset, MYSQLDB, oParams, Me.MyFTPControl, pwProgressWindow, FormProgressBar, lblStatusLabel)
+								item = New GEMYOB19Item
+								bolTransferred = AddItem(If(item.LoadRecordset(rstRecordset), item, Nothing), rstRecordset, MYSQLDB, oParams, Me.MyFTPControl, pwProgressWindow, FormProgressBar, lblStatusLabel)
 								If bolTransferred Then
 									strNot &= "'" & rstRecordset.Fields("ItemNumber").Value & "',"
 									intItemAddCounter += 1
@@ -364,6 +366,8 @@ Public MustInherit Class clsTransferItems
 		Catch ex As Exception
 			_LogErrors.AddGenericError(ex, Me.GetType().Name, MethodBase.GetCurrentMethod().Name, ErrorSeverity.High, "Unhandled Error", "")
 			Return TransferStatus.Fail
+		Finally
+			If MyFTPControl.IsConnected() = True Then MyFTPControl.Disconnect()
 		End Try
 
 	End Function
@@ -440,6 +444,8 @@ Public MustInherit Class clsTransferItems
 			Return nvcItemPrices.Item("I:" & iItemID)
 
 		Catch ex As Exception
+			nvcItemPrices = Nothing
+			_LogErrors.AddGenericError(ex, Me.GetType().Name, MethodBase.GetCurrentMethod().Name, ErrorSeverity.Normal, "Unable to load item price", "Item: " & iItemID)
 			Return Nothing
 		End Try
 	End Function

@@ -137,7 +137,7 @@ Public MustInherit Class clsTransferItemsIn
 
             'Parse MYOB Data (So we can simulate it later)
             While Not rst.EOF
-                arrItems.Add(rst.Fields("ItemNumber").Value)
+                arrItems.Add(UCase(rst.Fields("ItemNumber").Value.ToString))
                 rst.MoveNext()
                 Application.DoEvents()
             End While
@@ -154,7 +154,7 @@ Public MustInherit Class clsTransferItemsIn
             End If
 
             If CBool(clCommon.GetReg(sProfile & "General", "transfer_pics", False)) Then
-                If Not rst.EOF Then
+                If DatabaseDataTable.Rows.Count > 0 Then
                     Try
                         With MyFTPControl
                             .hostname = VALRALIA_OPTIONS.ShoppingCart.Current.FTP.ftp_host
@@ -171,6 +171,7 @@ Public MustInherit Class clsTransferItemsIn
                     Catch ex As Exception
                         'ftp server doesn't even exist
                         _LogErrors.AddGenericError(ex, "clsVM_to_NS_TransferDepartments", "NetsuiteToVirtuemartCategories", ErrorSeverity.Fatal, "Unable to connect to FTP server", "")
+                        Return Nothing
                     End Try
                 End If
             End If
@@ -180,8 +181,8 @@ Public MustInherit Class clsTransferItemsIn
                     Return Nothing
                 End If
 
-                ' The store name is upper-cased before the lookup. It only matches MYOB item
-                ' numbers that are stored in upper case, and any row that matches is left
+                ' The store name and the MYOB item numbers are both upper-cased, so the lookup
+                ' ignores case. Any row that matches is left
                 ' untouched.
                 If arrItems.IndexOf(UCase(DatabaseItemRow.Item(DatabaseItemRecord._NAME_FIELD).ToString)) > 0 Then
                 Else
@@ -200,7 +201,9 @@ Public MustInherit Class clsTransferItemsIn
                     lblStatusLabel.Text = "Transferring Items to MYOB " & FormProgressBar.Value & " of " & FormProgressBar.Maximum & " (Succeeded: " & added & ", Skipped: " & skipped & ", Failed: " & failed & ")"
                     Application.DoEvents()
                 Catch : End Try
-                rst.MoveNext()
+                If Not rst.EOF Then
+                    rst.MoveNext()
+                End If
             Next
 
             strSuccessfulItems = clCommon.Chop(strSuccessfulItems)
@@ -218,6 +221,10 @@ Public MustInherit Class clsTransferItemsIn
 
         Catch ex As Exception
             _LogErrors.AddGenericError(ex, Me.GetType().Name, MethodBase.GetCurrentMethod().Name, ErrorSeverity.Severe, "Unhandled Error", "")
+        Finally
+            If MyFTPControl.IsConnected() Then
+                MyFTPControl.Disconnect()
+            End If
         End Try
     End Function
 
@@ -257,7 +264,15 @@ Public MustInherit Class clsTransferItemsIn
                     End If
                 Catch
                     ' This is reached when the full_mdate column does not exist.
-                    item_mdate = row("mdate").ToString
+                    Try
+                        item_mdate = row("mdate").ToString
+                    Catch
+                        Try
+                            item_mdate = clCommon.ToUnixTime(DateTime.Parse(row("modified_on").ToString))
+                        Catch
+                            item_mdate = "0"
+                        End Try
+                    End Try
                 End Try
 
                 ' Val keeps only the leading number, so "1234.0" becomes "1234". An empty or

@@ -10,6 +10,7 @@ Partial Public MustInherit Class clsTransferManufacturers
         _Description = "Manufacturers"
     End Sub
     Public Overrides Function RunFunction(ByRef pwProgressWindow As RalleBex.ProgressWindow, ByRef FormProgressBar As System.Windows.Forms.ProgressBar, ByRef lblStatusLabel As System.Windows.Forms.ToolStripStatusLabel) As IxraVel.TransferStatus
+        Dim rstMYOBManufacturer As ADODB.Recordset = Nothing
         Try
 
             Dim Skipped As Integer = 0
@@ -22,7 +23,6 @@ Partial Public MustInherit Class clsTransferManufacturers
             Dim USData As RalleBex.Common.clsMYSQLNetConnection = New RalleBex.Common.clsMYSQLNetConnection
 
 
-            Dim rstMYOBManufacturer As ADODB.Recordset
             Dim MYOBTable As RalleBex.Tables.CYMELIA.CustomList = New RalleBex.Tables.CYMELIA.CustomList
             Dim ManufacturerID As Integer
 
@@ -85,6 +85,10 @@ Partial Public MustInherit Class clsTransferManufacturers
 
         Catch e As Exception
             _LogErrors.AddGenericError(e, Me.GetType().Name, System.Reflection.MethodBase.GetCurrentMethod().Name, RalleBex.ErrorSeverity.Errors, "Unhandled Error", "")
+        Finally
+            If rstMYOBManufacturer IsNot Nothing AndAlso (rstMYOBManufacturer.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
+                rstMYOBManufacturer.Close()
+            End If
         End Try
 
     End Function

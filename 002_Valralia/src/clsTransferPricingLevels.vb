@@ -81,10 +81,6 @@ Public MustInherit Class clsTransferPricingLevels
 
             While objTlrs.EOF = False
 
-                ' Counts the rows in the current batch, which move into SuccessMatches or
-                ' TotalFailed once the batch is sent.
-                SubTotFailed += 1
-
                 ' A level change flushes the batch collected for the previous level. The PriceID
                 ' check stops the first row from flushing an empty list.
                 If PriceLevel <> objTlrs.Fields("PriceLevelID").Value.ToString And PriceID.Length > 0 Then
@@ -100,6 +96,10 @@ Public MustInherit Class clsTransferPricingLevels
                     End If
                     PriceID = ""
                 End If
+
+                ' Counts the rows in the current batch, which move into SuccessMatches or
+                ' TotalFailed once the batch is sent.
+                SubTotFailed += 1
 
                 ' With id_header "C", card "C00123" gives Val("00123") = 123, appended as "123,".
                 ' Every occurrence of the header is removed, not only the prefix.

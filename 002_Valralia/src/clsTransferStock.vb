@@ -111,6 +111,8 @@ Public MustInherit Class clsTransferStock
                 nvcNonSellableItemQty = item.getNonSellableItemLocationQuantities
             End If
 
+            Return True
+
         Catch ex As Exception
             _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Fatal, "Unhandled Error")
             Return False
@@ -184,6 +186,8 @@ Public MustInherit Class clsTransferStock
 
 
             End If
+
+            Return True
 
         Catch ex As Exception
             _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Fatal, "Unhandled Error")

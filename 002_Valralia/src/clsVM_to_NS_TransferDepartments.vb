@@ -385,7 +385,8 @@ Public Class clsVM_to_NS_TransferDepartments
             Next
             Return bolOK
         Catch ex As Exception
-            Return TransferStatus.failure
+            _LogErrors.AddGenericError(ex, "clsVM_to_NS_TransferDepartments", "TransferCategoryFilters", ErrorSeverity.NORMAL, "Unhandled Error", "CategoryID: " & iCategoryID)
+            Return False
         End Try
     End Function
     ''' <summary>
@@ -464,7 +465,7 @@ Public Class clsVM_to_NS_TransferDepartments
                             With crDepartment
                                 .externalId = vmDepartment("virtuemart_category_id")
                                 .recType = New RalleBex.com.netsuite.webservices.RecordRef
-                                .recType.internalId = 88 'This is Website Category
+                                .recType.internalId = VALRALIA_OPTIONS.Accounting.Netsuite.GetDeptOpts.dept_custom_record_id 'This is Website Category
                                 .name = vmDepartment("category_name")
                                 ' This is the reverse of the HtmlDecode applied when
                                 ' categories come back into the store.
@@ -493,12 +494,14 @@ Public Class clsVM_to_NS_TransferDepartments
                                 dcMetaDesc.scriptId = "custrecord_wc_website_metatag_desc"
                                 dcMetaDesc.value = vmDepartment("metadesc")
                                 setNSCustomValue(crDepartment, dcMetaDesc)
-                                dcMetaDesc.scriptId = "custrecord_wc_website_search_keywords"
-                                dcMetaDesc.value = vmDepartment("metakey")
-                                setNSCustomValue(crDepartment, dcMetaDesc)
-                                dcMetaDesc.scriptId = "custrecord_wc_website_page_title"
-                                dcMetaDesc.value = vmDepartment("customtitle")
-                                setNSCustomValue(crDepartment, dcMetaDesc)
+                                Dim dcMetaKey As New RalleBex.com.netsuite.webservices.StringCustomFieldRef
+                                dcMetaKey.scriptId = "custrecord_wc_website_search_keywords"
+                                dcMetaKey.value = vmDepartment("metakey")
+                                setNSCustomValue(crDepartment, dcMetaKey)
+                                Dim dcPageTitle As New RalleBex.com.netsuite.webservices.StringCustomFieldRef
+                                dcPageTitle.scriptId = "custrecord_wc_website_page_title"
+                                dcPageTitle.value = vmDepartment("customtitle")
+                                setNSCustomValue(crDepartment, dcPageTitle)
                             End With
 
                             'Write the department to netsuite

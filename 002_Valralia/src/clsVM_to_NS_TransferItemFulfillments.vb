@@ -205,6 +205,8 @@ Public Class clsVM_to_NS_TransferItemFulfillments
                     .sale_id = .GetNextID("sale_id", "")
                 Else
                     .Load(Val(.id), "")
+                    .external_id = nsInvoice.internalId
+                    .virtuemart_user_id = clUserTable.GetIDByField(nsInvoice.entity.internalId, "ns_cust_external_id")
                 End If
 
                 .invoicenumber = nsInvoice.tranId
@@ -362,7 +364,7 @@ Public Class clsVM_to_NS_TransferItemFulfillments
 
                     ' With no kit search configured, kit component serials are skipped and the
                     ' invoice can still be stamped.
-                    If iSearchId > 0 Then
+                    If iSearchId > 0 AndAlso Not IsNothing(nsOrderReference) Then
 
                         'findout for each kit, the number of components that are serialised
 
@@ -613,7 +615,7 @@ Public Class clsVM_to_NS_TransferItemFulfillments
                         Dim clItem As Object = Wildcard.getItemBySearch(nsSearchCriteria)
 
                         Dim nsOrderItem As New com.netsuite.webservices.SalesOrderItem
-                        ItemAttributePriceTotal += vmPCF.customfield_price
+                        ItemAttributePriceTotal += Val(vmPCF.customfield_price) * CurrentItemLine.quantity
 
                         With nsOrderItem
                             .item = New com.netsuite.webservices.RecordRef

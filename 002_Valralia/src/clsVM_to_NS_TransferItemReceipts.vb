@@ -133,7 +133,7 @@ Public Class clsVM_to_NS_TransferItemReceipts
 
             SuccessStatus = TransferNonSerialStockLocations(pwProgressWindow)
 
-            If SuccessStatus = TransferStatus.FAILED Then
+            If SuccessStatus = TransferStatus.FAILED OrElse SuccessStatus = TransferStatus.CANCELLED Then
                 Return SuccessStatus
             End If
 
@@ -344,6 +344,9 @@ Public Class clsVM_to_NS_TransferItemReceipts
                                         Else
                                             .bin_external_id = clItem.binNumber.internalId
                                         End If
+                                    Else
+                                        .bin_number = ""
+                                        .bin_external_id = 0
                                     End If
 
                                     ' Matching on serial plus sku makes a re-imported serial
@@ -622,8 +625,7 @@ Public Class clsVM_to_NS_TransferItemReceipts
                 clSearchCollection = clMyNonSerial.getItemsFromSavedSearch(clItemsearch, 1)
                 Application.DoEvents()
                 If bolGlobalCancel = True Then
-                    ' CANCELLED is not FAILED, so RunFunction goes on to the next stage; it only
-                    ' stops on FAILED.
+                    ' RunFunction stops on CANCELLED as well as FAILED.
                     Return TransferStatus.CANCELLED
                 End If
                 ' The counter rises at both the top and the bottom of each pass, so the search
@@ -1120,6 +1122,7 @@ Public Class clsVM_to_NS_TransferItemReceipts
 
                             ' Get purchases that I haven't already imported
                             Dim iLineNumber As Integer = 0
+                            If Not IsNothing(clNsTransfer.inventoryList) Then
                             For Each clInventoryItem As com.netsuite.webservices.BinTransferInventory In clNsTransfer.inventoryList.inventory
                                 iLineNumber += 1
                                 If Not SaveInventoryDetails(iLineNumber, clInventoryItem.inventoryDetail.inventoryAssignmentList.inventoryAssignment, clInventoryItem.item.name, doTransfer.id) Then
@@ -1134,6 +1137,7 @@ Public Class clsVM_to_NS_TransferItemReceipts
                                 End If
 
                             Next
+                            End If
 
                             If Not IsNothing(clNsTransfer.memo) Then
                                 sMemo = clNsTransfer.memo
@@ -1523,7 +1527,7 @@ Public Class clsVM_to_NS_TransferItemReceipts
 
                         ' Add item to item list
                         Dim clNewSaleInvoiceItem As New com.netsuite.webservices.SalesOrderItem
-                        dblAdditionalCharges += clMyCustomField.customfield_price
+                        dblAdditionalCharges += Val(clMyCustomField.customfield_price) * CurrentItemLine.quantity
 
                         ' Split item
 

@@ -131,7 +131,7 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
             RemoveOrphans()
 
             ' FTP is opened only when there are items. An exception while connecting is logged and
-            ' the loop still runs with the unconnected control.
+            ' the step fails, as when the server refuses.
             If lstStockRows.Count > 0 Then
 
                 Try
@@ -151,6 +151,7 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
 
                 Catch ex As Exception
                     _LogErrors.AddGenericError(ex, "clsVM_to_NS_TransferItems", "RunFunction", ErrorSeverity.ErrorFatal, "Unable to connect to FTP server", "")
+                    Return TransferStatus.Failed
                 End Try
 
             End If
@@ -158,6 +159,7 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
             For Each nsiiNetsuiteItem As StockLevelResult In lstStockRows
 
                 If bolGlobalCancel Then
+                    If ftpcontrol.IsConnected() Then ftpcontrol.Disconnect()
                     Return TransferStatus.Cancelled
                 End If
 
@@ -188,6 +190,7 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
             'Update the activate all active items
             '=====================================================================================================
             If bolGlobalCancel Then
+                If ftpcontrol.IsConnected() Then ftpcontrol.Disconnect()
                 Return TransferStatus.Cancelled
             End If
             If lstProductList.Count > 0 Then
@@ -268,7 +271,8 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
             Return True
 
         Catch ex As Exception
-            ' Exceptions here are not logged; the caller sees only False.
+            ' Exceptions here are logged; the caller sees False.
+            _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.ErrorCritical, "Unhandled Error")
             Return False
         End Try
 
@@ -1021,8 +1025,8 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
 
 
     ''' <summary>
-    ''' Builds the add-on lookup once. The dictionary is assigned before loading, so after a failure
-    ''' part-way through, later calls return True with whatever was loaded.
+    ''' Builds the add-on lookup once. The dictionary is assigned before loading and cleared again on
+    ''' a failure, so a later call loads it again.
     ''' </summary>
     Protected Function TransferAddOnProductValues() As Boolean
 
@@ -1120,6 +1124,7 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
                             _LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.ErrorCritical, "Can't find Netsuite product in Virtuemart", "Internal ID:" & nsiItem.internalId)
                             ' A single add-on that is missing from the website stops the whole
                             ' load.
+                            dicAddOnProducts = Nothing
                             Return False
                         End If
                     Else
@@ -1143,6 +1148,7 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
 
         Catch ex As Exception
             _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.ErrorCritical, "Unhandled error, product description not transferred")
+            dicAddOnProducts = Nothing
             Return False
         End Try
 
@@ -1332,7 +1338,7 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
                     Else
                         sSampleNote = aSpec(1).ToString.Trim
                     End If
-                Else
+                ElseIf sSpecs.Trim.Length > 0 Then
                     _LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.ErrorCritical, "Unhandled Error, invalid product contents row, contents Not transferred (" & sSpecs & ")", sSKU)
                     ' Unlike the specs, one line without | drops the whole contents section and
                     ' leaves its placeholders in place.
@@ -1421,7 +1427,7 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
                         Else
                             Dim sSampleNote As String = aSpec(1).ToString.Trim
                         End If
-                    Else
+                    ElseIf sSpecs.Trim.Length > 0 Then
                         _LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.ErrorCritical, "Invalid product resource line detected, line was " & vbCrLf & "[" & sSpecs & "]", sSKU)
                         ' Thrown so the handler returns the template without any replacements,
                         ' leaving {product_resources} in place.
@@ -1479,9 +1485,9 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
                             ' Set even when some category rows failed to store; those failures are
                             ' logged but do not change the result.
                             bCategory = True
-                            ' The loop ends at the first category field, so a spec sheet field
-                            ' that comes after it in the list is never looked at.
-                            Exit For
+                            ' The loop goes on after the category field, so a spec sheet field
+                            ' that comes after it in the list is still handled.
+                            Exit Select
 
                         Case "custitem_item_specification_sheet"
 

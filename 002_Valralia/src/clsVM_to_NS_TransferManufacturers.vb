@@ -635,7 +635,7 @@ writeAgain_NSCustomRecord:
                         Dim nsMF As New CustomRecord
                         With nsMF
                             .externalId = objRow("virtuemart_manufacturer_id")
-                            .recType = New RecordRef() With {.internalId = 75}
+                            .recType = New RecordRef() With {.internalId = CStr(modTransfer.VALRALIA_OPTIONS.Accounting.Netsuite.GetManufacturerOpts.mf_custom_record_id)}
                             .name = objRow("mf_name")
                             .parent = New RecordRef
                             Dim ModifiedFilter As New BooleanCustomFieldRef

@@ -1500,6 +1500,8 @@ Public Class clsVM_to_NS_TransferOrders
                 RunCreditOnly = TransferStatus.FAILED
             End If
 
+            If clVM2Order.virtuemart_order_id = 0 Then Return TransferStatus.FAILED
+
             Dim clWebsiteSale As New SalesOrder
             clWebsiteSale.internalId = objsSale.internalId
             ' Same number format as for new orders. It is used when the order number was not set
@@ -1621,16 +1623,16 @@ Public Class clsVM_to_NS_TransferOrders
                 For Each objRow As DataRow In qrOrderStatuses.Rows
                     If objRow("comments").ToString.Trim.Length > 0 Then
 
-                        ' IndexOf must be greater than 0, so a keyword at the very start of the
-                        ' comment does not match. "Paid by PayPal" becomes "Paypal", while "PAYPAL
-                        ' payment" falls to the Else and is copied as it stands. Each non-empty
+                        ' IndexOf must be 0 or more, so a keyword anywhere in the comment,
+                        ' including at the very start, matches. "Paid by PayPal" and "PAYPAL
+                        ' payment" both become "Paypal". Each non-empty
                         ' comment overwrites the one before, so the last history row with a
                         ' comment decides the value.
-                        If objRow("comments").ToString.ToUpper.Trim.IndexOf("PAYPAL") > 0 Then
+                        If objRow("comments").ToString.ToUpper.Trim.IndexOf("PAYPAL") >= 0 Then
                             order_status = "Paypal"
-                        ElseIf objRow("comments").ToString.ToUpper.Trim.IndexOf("ON ACCOUNT") > 0 Then
+                        ElseIf objRow("comments").ToString.ToUpper.Trim.IndexOf("ON ACCOUNT") >= 0 Then
                             order_status = "On Account"
-                        ElseIf objRow("comments").ToString.ToUpper.Trim.IndexOf("DEPOSIT") > 0 Then
+                        ElseIf objRow("comments").ToString.ToUpper.Trim.IndexOf("DEPOSIT") >= 0 Then
                             order_status = "Bank Deposit"
                         Else
                             order_status = objRow("comments").ToString.Trim
@@ -2142,7 +2144,7 @@ Public Class clsVM_to_NS_TransferOrders
             objNSSale.source = "Website Sale"
 
             'Add empty terms 
-            objNSSale.terms = New RecordRef
+            If IsNothing(objNSSale.terms) Then objNSSale.terms = New RecordRef
 
             objNSSale.shipMethod = New RecordRef With {.internalId = clWebsiteSale.shipping_method_external_id}
 
@@ -2185,16 +2187,24 @@ Public Class clsVM_to_NS_TransferOrders
                 Dim clNetsuiteSale As New NetsuiteSale
                 clNetsuiteSale._NetSuiteConnection = NETSUITE_CONNECTION
 
-                ' The order just written is read back by external id to get its NetSuite internal
-                ' id. externalId is only assigned in the "C" invoice-number branch above, so this
-                ' lookup depends on that mode.
+                ' The order just written is read back to get its NetSuite internal id: by external
+                ' id when the "C" invoice-number branch above assigned one, otherwise by the
+                ' internal id returned in the write response.
                 Dim objSearch As New TransactionSearchBasic
-                objSearch.externalId = New SearchMultiSelectField
-                objSearch.externalId.[operator] = CType(0, SearchMultiSelectFieldOperator)
-                objSearch.externalId.operatorSpecified = True
                 Dim clRef As New RecordRef
-                clRef.externalId = clWebsiteInvoice.externalId
-                objSearch.externalId.searchValue = {clRef}
+                If IsNothing(clWebsiteInvoice.externalId) Then
+                    clRef.internalId = CType(objWriteResponse.baseRef, RecordRef).internalId
+                    objSearch.internalId = New SearchMultiSelectField
+                    objSearch.internalId.[operator] = CType(0, SearchMultiSelectFieldOperator)
+                    objSearch.internalId.operatorSpecified = True
+                    objSearch.internalId.searchValue = {clRef}
+                Else
+                    objSearch.externalId = New SearchMultiSelectField
+                    objSearch.externalId.[operator] = CType(0, SearchMultiSelectFieldOperator)
+                    objSearch.externalId.operatorSpecified = True
+                    clRef.externalId = clWebsiteInvoice.externalId
+                    objSearch.externalId.searchValue = {clRef}
+                End If
 
                 ' The internal id read here is stored on the website order. That stored id is what
                 ' sends the next run down the update path (external_id > 0) instead of adding the
@@ -2222,12 +2232,12 @@ Public Class clsVM_to_NS_TransferOrders
                                 End If
                             End If
                             Return True
-                        Else
-                            _LogErrors.AddGenericError(Nothing, Me.GetType().Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.CRITICAL, "The Sale  " & clWebsiteSale.internal_id.ToString & " was added to Netsuite, but I didn't manage to update the external id in the website", "Website Order ID: " & clWebsiteSale.internal_id)
-                            Return False
                         End If
                     End If
 
+                Else
+                    _LogErrors.AddGenericError(Nothing, Me.GetType().Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.CRITICAL, "The Sale  " & clWebsiteSale.internal_id.ToString & " was added to Netsuite, but I didn't manage to update the external id in the website", "Website Order ID: " & clWebsiteSale.internal_id)
+                    Return False
                 End If
 
                 Return True

@@ -321,9 +321,8 @@ Public Class clsVM_to_NS_TransferPayments
 
     Protected Function LoadPartiallyPaidSales() As Boolean
         Try
-            ' The dictionary is assigned before the query runs. If the query throws, an empty or
-            ' partly filled dictionary is left behind and reused for later invoices, because only
-            ' Nothing triggers a reload.
+            ' The dictionary is assigned before the query runs. If the query throws, it is set back
+            ' to Nothing, so the next partial invoice tries the load again.
             _PartiallyPaidSales = New Dictionary(Of String, Double)
             ' The 0.02 tolerance treats near-equal totals as fully paid. For example, a total of
             ' 100.00 with a payment of 99.99 is left out, while a payment of 50.00 is included.
@@ -337,7 +336,8 @@ Public Class clsVM_to_NS_TransferPayments
             Next
             Return True
         Catch Ex As Exception
-            'Do Nothing
+            _PartiallyPaidSales = Nothing
+            _LogErrors.AddGenericError(Ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, RalleBex.ErrorSeverity.Warning, "Unable to load partially paid orders from website")
             Return False
         End Try
     End Function

@@ -75,6 +75,7 @@ Public Class clsVM_to_NS_TransferPricingLevels
         Dim sSQL As String
 
         Try
+            If matching_shopper_groups = "" Then LoadMatchingShopperGroups()
             If iPriceLevelID = 0 Then
                 If matching_shopper_groups = "" Then LoadMatchingShopperGroups()
 
@@ -142,6 +143,7 @@ Public Class clsVM_to_NS_TransferPricingLevels
             End With
             Return matching_shopper_groups <> "0"
         Catch ex As Exception
+            _LogErrors.AddGenericError(ex, "clsVM_to_NS_TransferDepartments", "LoadMatchingShopperGroups", ErrorSeverity.Exclamation, "Unhandled Error")
             matching_shopper_groups = "0"
             Return False
         End Try

@@ -159,7 +159,7 @@ Public Class clsVM_to_NS_TransferStock
                 If Not CType(DatabaseItemRecord, VM2_Product).UpdateStockFromNetsuite(NSKitProducts, FormProgressBar, lblStatusLabel, nvcNonSellableItemQty, False) Then
                     Status = TransferStatus.Failure
                 End If
-            Else
+            ElseIf intKitSavedSearchID > 0 Then
                 'error or no changes
                 If NSProduct.LogErrors.LogEntries.Count > 0 Then
                     For Each LogEntry In NSProduct.LogErrors.LogEntries
@@ -277,7 +277,8 @@ Public Class clsVM_to_NS_TransferStock
 
             Return TransferStatus.Success
         Catch ex As Exception
-            ' No log entry is added here. The caller only sees Failure and stops the ETA step.
+            ' The error is logged here. The caller only sees Failure and stops the ETA step.
+            _LogErrors.AddGenericError(ex, Me.GetType.Name, Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.SevereError, "Unhandled Error", "")
             Return TransferStatus.Failure
         End Try
 
@@ -333,8 +334,8 @@ Public Class clsVM_to_NS_TransferStock
     End Function
 
     ''' <summary>
-    ''' Returns product external_id mapped to its ETA. Because the catch is empty, an error part way
-    ''' through returns the dates gathered up to that point.
+    ''' Returns product external_id mapped to its ETA. An error part way through is passed up to the
+    ''' caller, so no partial set of dates is returned.
     ''' </summary>
     Protected Function GetETADatesForItems(ByRef pwProgressWindows As ProgressWindow, ByRef clProduct As VM2_Product) As Dictionary(Of Integer, Date)
         Dim dateETAs As New Dictionary(Of Integer, Date)
@@ -377,7 +378,7 @@ Public Class clsVM_to_NS_TransferStock
                 Next
             End With
         Catch ex As Exception
-
+            Throw
         End Try
         Return dateETAs
     End Function

@@ -52,7 +52,8 @@ Public Class frmCustomOptions
 
             Return True
         Catch ex As Exception
-            ' Failures are reported only through the return value. The event handler ignores it.
+            ' The event handler ignores the return value, so the failure is reported here.
+            MsgBox("Unable to save setting " & sender.Name & ", " & ex.Message, MsgBoxStyle.Exclamation)
             Return False
         End Try
     End Function
@@ -106,7 +107,7 @@ Public Class frmCustomOptions
     Private Sub SaveCustomDLLs()
 
         Try
-            SaveFormControlValues(Me, "{skip}")
+            If Not SaveFormControlValues(Me, "{skip}") Then MsgBox("Unable to save custom options", MsgBoxStyle.Exclamation)
             ' Every listed extension is first written as False, then the ticked ones are set to
             ' True, so unticking is saved. Reversing these loops would clear every tick.
             For Each ext As Object In enabled_extensions.Items
@@ -116,6 +117,7 @@ Public Class frmCustomOptions
                 clCommon.SetRegValue(sRegKey, "ext_" & ext, True)
             Next
         Catch ex As Exception
+            MsgBox("Unable to save custom options, " & ex.Message, MsgBoxStyle.Exclamation)
         End Try
 
     End Sub
@@ -205,6 +207,7 @@ Public Class frmCustomOptions
                                                 ' headers. lblConnection has an empty Tag and is
                                                 ' wired through Handles instead.
                                                 If ctl.GetType.Name.ToUpper = "LABEL" AndAlso Not IsNothing(CType(ctl, Label).Tag) AndAlso CType(ctl, Label).Tag.ToString.Trim.Length > 0 Then
+                                                    RemoveHandler CType(ctl, Label).Click, AddressOf GroupLabelClick
                                                     AddHandler CType(ctl, Label).Click, AddressOf GroupLabelClick
                                                 End If
                                             Next
@@ -298,13 +301,13 @@ Public Class frmCustomOptions
         .FirstPanel = grpPanel1,
         .CancelButton = btnCancel,
         .OKButton = btnOK,
-        .FormHeight = OPTIONS_FORM_HEIGHT,
-        .FormWidth = OPTIONS_FORM_WIDTH,
-        .PanelExpandedHeight = OPTIONS_PANEL_EXPANDED_HEIGHT,
-        .PanelCollapsedHeight = OPTIONS_PANEL_COLLAPSED_HEIGHT,
-        .ButtonTopMargin = OPTIONS_BUTTON_TOP_MARGIN,
-        .ButtonCancelRightMargin = OPTIONS_BUTTON_CANCEL_RIGHT_MARGIN,
-        .ButtonOKRightMargin = OPTIONS_BUTTON_OK_RIGHT_MARGIN,
+        .FormHeight = OPTIONS_FORM_HEIGHT * CURRENT_SCREEN_SCALING,
+        .FormWidth = OPTIONS_FORM_WIDTH * CURRENT_SCREEN_SCALING,
+        .PanelExpandedHeight = OPTIONS_PANEL_EXPANDED_HEIGHT * CURRENT_SCREEN_SCALING,
+        .PanelCollapsedHeight = OPTIONS_PANEL_COLLAPSED_HEIGHT * CURRENT_SCREEN_SCALING,
+        .ButtonTopMargin = OPTIONS_BUTTON_TOP_MARGIN * CURRENT_SCREEN_SCALING,
+        .ButtonCancelRightMargin = OPTIONS_BUTTON_CANCEL_RIGHT_MARGIN * CURRENT_SCREEN_SCALING,
+        .ButtonOKRightMargin = OPTIONS_BUTTON_OK_RIGHT_MARGIN * CURRENT_SCREEN_SCALING,
         .TotalPanelCount = TOTAL_PANELS
         }
     End Sub

@@ -73,7 +73,8 @@ Public Class frmLoggingOptions
             End If
             Return True
         Catch Ex As Exception
-            ' Errors are swallowed here. No handler in this form reads the result.
+            ' Errors are reported here. No handler in this form reads the result.
+            MsgBox("Unable to save setting " & sender.Name & ", " & Ex.Message, vbExclamation)
             Return False
         End Try
 
@@ -110,7 +111,10 @@ Public Class frmLoggingOptions
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
-        SaveFormControlValues(Me, "{skip}")
+        If Not SaveFormControlValues(Me, "{skip}") Then
+            MsgBox("Unable to save logging options", MsgBoxStyle.Exclamation)
+            Return
+        End If
         Me.Close()
     End Sub
 
@@ -140,18 +144,18 @@ Public Class frmLoggingOptions
     End Sub
 
     ''' <summary>
-    ''' Unlike the Load handler, these sizes are not multiplied by CURRENT_SCREEN_SCALING.
+    ''' As in the Load handler, these sizes are multiplied by CURRENT_SCREEN_SCALING.
     ''' </summary>
     Protected Sub LoadPanelValues()
         OptionFormObject = New OptionsFormObjects With {.FullForm = Me, .FirstPanel = grpPanel1,
                                                         .CancelButton = btnCancel, .OKButton = btnOK,
-                                                       .FormHeight = OPTIONS_FORM_HEIGHT,
-                                                       .FormWidth = OPTIONS_FORM_WIDTH,
-                                                       .PanelExpandedHeight = OPTIONS_PANEL_EXPANDED_HEIGHT,
-                                                       .PanelCollapsedHeight = OPTIONS_PANEL_COLLAPSED_HEIGHT,
-                                                       .ButtonTopMargin = OPTIONS_BUTTON_TOP_MARGIN,
-                                                       .ButtonCancelRightMargin = OPTIONS_BUTTON_CANCEL_RIGHT_MARGIN,
-                                                       .ButtonOKRightMargin = OPTIONS_BUTTON_OK_RIGHT_MARGIN,
+                                                       .FormHeight = OPTIONS_FORM_HEIGHT * CURRENT_SCREEN_SCALING,
+                                                       .FormWidth = OPTIONS_FORM_WIDTH * CURRENT_SCREEN_SCALING,
+                                                       .PanelExpandedHeight = OPTIONS_PANEL_EXPANDED_HEIGHT * CURRENT_SCREEN_SCALING,
+                                                       .PanelCollapsedHeight = OPTIONS_PANEL_COLLAPSED_HEIGHT * CURRENT_SCREEN_SCALING,
+                                                       .ButtonTopMargin = OPTIONS_BUTTON_TOP_MARGIN * CURRENT_SCREEN_SCALING,
+                                                       .ButtonCancelRightMargin = OPTIONS_BUTTON_CANCEL_RIGHT_MARGIN * CURRENT_SCREEN_SCALING,
+                                                       .ButtonOKRightMargin = OPTIONS_BUTTON_OK_RIGHT_MARGIN * CURRENT_SCREEN_SCALING,
                                                        .TotalPanelCount = TOTAL_PANELS}
     End Sub
     Private Sub lblFile_Click(sender As Object, e As EventArgs) Handles lblFile.Click
@@ -294,14 +298,14 @@ Public Class frmLoggingOptions
             SaveToggleOption(sender, e)
             sRegKey = sTempArray
 
-            ' The connection fields follow the toggle's Enabled state, not its Checked state.
-            server.Enabled = use_mysql_db.Enabled
-            database.Enabled = use_mysql_db.Enabled
-            username.Enabled = use_mysql_db.Enabled
-            password.Enabled = use_mysql_db.Enabled
-            port.Enabled = use_mysql_db.Enabled
-            driver.Enabled = use_mysql_db.Enabled
-            cmdTest.Enabled = use_mysql_db.Enabled
+            ' The connection fields follow the toggle's Checked state.
+            server.Enabled = use_mysql_db.Checked
+            database.Enabled = use_mysql_db.Checked
+            username.Enabled = use_mysql_db.Checked
+            password.Enabled = use_mysql_db.Checked
+            port.Enabled = use_mysql_db.Checked
+            driver.Enabled = use_mysql_db.Checked
+            cmdTest.Enabled = use_mysql_db.Checked
 
         Catch ex As Exception
         End Try

@@ -165,8 +165,9 @@ Partial Public Class frmOptionForm
 
     Private Sub btnSchedule_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSchedule.Click
         Try
-            Dim f As New frmSchedule
-            f.ShowDialog()
+            Using f As New frmSchedule
+                f.ShowDialog()
+            End Using
 
         Catch ex As Exception
 
@@ -201,10 +202,10 @@ Partial Public Class frmOptionForm
                 Dim st() As String = .Items(.SelectedIndex).ToString.Split(CChar("|"))
                 DefaultVal = st(1).Trim
                 Dim valNames As String = InputBox("Pricing Level Name", "Pricing Level Name", DefaultVal)
-                ' InputBox returns "" on Cancel as well as on a blank entry. Either way the name
-                ' resets to the code, e.g. "3 | Wholesale" becomes "3 | 3".
+                ' InputBox returns "" on Cancel as well as on a blank entry. Either way the
+                ' existing name is kept, e.g. "3 | Wholesale" stays "3 | Wholesale".
                 If valNames = "" Then
-                    .Items(.SelectedIndex) = st(0).Trim & " | " & st(0).Trim
+                    .Items(.SelectedIndex) = st(0).Trim & " | " & DefaultVal
                 Else
                     .Items(.SelectedIndex) = st(0).Trim & " | " & valNames.Trim
                 End If

@@ -117,8 +117,15 @@ Public Class frmProfile
                 oProcess.StartInfo.FileName = "regedit.exe"
                 oProcess.StartInfo.UseShellExecute = False
 
+                oProcess.Dispose()
                 oProcess = Process.Start("regedit.exe", "/e """ & strFilename & """ " & sfold)
                 oProcess.WaitForExit()
+                Dim iExitCode As Integer = oProcess.ExitCode
+                oProcess.Dispose()
+                If iExitCode <> 0 Then
+                    MsgBox("Failed to backup profile, regedit exit code " & iExitCode, MsgBoxStyle.Exclamation)
+                    Return False
+                End If
 
                 MsgBox("Profile backed up to " & strFilename)
                 Return True

@@ -20,14 +20,14 @@ Public Class frmSchedule
                     ' hrs".
                     If task.Definition.Triggers(0).Repetition.Interval.Minutes > 0 Then
                         period.Text = "minutes"
-                        interval.Text = task.Definition.Triggers(0).Repetition.Interval.Minutes
+                        interval.Text = CInt(task.Definition.Triggers(0).Repetition.Interval.TotalMinutes)
                     Else
                         If task.Definition.Triggers(0).Repetition.Interval.Hours > 0 Then
                             interval.Text = task.Definition.Triggers(0).Repetition.Interval.Hours
                             period.Text = "hrs"
                         Else
-                            If task.Definition.Triggers(0).Repetition.Interval.Days > 0 Then
-                                interval.Text = task.Definition.Triggers(0).Repetition.Interval.Days
+                            If TypeOf task.Definition.Triggers(0) Is DailyTrigger Then
+                                interval.Text = CType(task.Definition.Triggers(0), DailyTrigger).DaysInterval
                                 period.Text = "days"
                             Else
                                 chkEnable.Checked = False
@@ -50,9 +50,10 @@ Public Class frmSchedule
             Using ts As New TaskService()
                 If chkEnable.Checked = False Then
                     Try
-                        ' Any failure is ignored, so disabling when no task exists does nothing.
+                        ' A failure is ignored only when no task exists, so disabling when no task exists does nothing.
                         ts.RootFolder.DeleteTask("Valralia")
                     Catch ex As Exception
+                        If ts.GetTask("Valralia") IsNot Nothing Then Throw
                     End Try
                 Else
                     Dim td As TaskDefinition = ts.NewTask()

@@ -19,6 +19,7 @@ Public Class frmSyncOptions
             End If
             Return True
         Catch ex As Exception
+            MsgBox("Unable to save setting " & sender.Name & ", " & ex.Message, MsgBoxStyle.Exclamation)
             Return False
         End Try
     End Function
@@ -48,8 +49,11 @@ Public Class frmSyncOptions
             clCommon.SetRegValue(sRegKey, export_gst_code.Name, export_gst_code.Text)
             clCommon.SetRegValue(sRegKey, currency_code.Name, currency_code.Text)
             clCommon.SetRegValue(sRegKey, temp_path.Name, temp_path.Text)
-            SaveFormControlValues(Me, "")
+            If Not SaveFormControlValues(Me, "") Then Throw New Exception("the form values were not saved")
+            Return True
         Catch ex As Exception
+            MsgBox("Unable to save transfer options, " & ex.Message, MsgBoxStyle.Exclamation)
+            Return False
         End Try
     End Function
 
@@ -100,8 +104,9 @@ Public Class frmSyncOptions
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
-        SaveTransferOptions()
-        Me.Close()
+        If SaveTransferOptions() Then
+            Me.Close()
+        End If
     End Sub
 
     Private Sub multiuser_warning_CheckedChanged(sender As Object, e As EventArgs) Handles multiuser_warning.CheckedChanged
@@ -114,12 +119,12 @@ Public Class frmSyncOptions
         Try
             continuous_delay.Items.Clear()
             Dim Combination As String = ""
-            ' Builds 60 comma-separated entries, for example "1|1 minutes|1,2|2|2,3|3|3".
+            ' Builds 60 comma-separated entries, for example "1|1 minutes|1,2|2 minutes|2,3|3 minutes|3".
             For I As Integer = 1 To 60
                 If Combination = "" Then
                     Combination = I & "|" & I & " minutes|" & I
                 Else
-                    Combination = Combination & "," & I & "|" & I & "|" & I
+                    Combination = Combination & "," & I & "|" & I & " minutes|" & I
                 End If
             Next
             AddToComboList("continuous_delay", Combination)

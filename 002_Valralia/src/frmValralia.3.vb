@@ -4,6 +4,8 @@ Imports Valralia.GenericTransfers
 Partial Public Class frmValralia
     Inherits System.Windows.Forms.Form
 
+    Private bCommandLineProfileRead As Boolean
+
     ''' <summary>
     ''' Blocks until the transfer returns; the full, quick and continuous buttons stay disabled for
     ''' the whole run.
@@ -244,8 +246,8 @@ Partial Public Class frmValralia
 
             labApplication.Text = My.Application.Info.Title
 
-            ' This loop runs on every call, including the reload from btnProfile_Click, so a
-            ' PROFILE argument resets PROFILE_ID and sProfile each time.
+            ' This loop runs on every call, including the reload from btnProfile_Click, but a
+            ' PROFILE argument sets PROFILE_ID and sProfile only on the first call.
             For Each s As String In sParam
                 Try
                     ' Items shorter than seven characters, such as "" or "AUTO", make Substring
@@ -255,7 +257,7 @@ Partial Public Class frmValralia
                         ' Val reads only the leading number, so "PROFILE=abc" gives 0 and is
                         ' dropped by the check below; an item with no "=" throws and is skipped.
                         iProfile = Val(Trim(s).Split("="c)(1))
-                        If iProfile > 0 Then
+                        If iProfile > 0 AndAlso Not bCommandLineProfileRead Then
                             PROFILE_ID = iProfile
                             sProfile = "Profiles\Profile" & PROFILE_ID & "\"
                             REGKEY_OPTIONS.RegKey = sProfile & "General"
@@ -265,6 +267,7 @@ Partial Public Class frmValralia
                     'ignore
                 End Try
             Next
+            bCommandLineProfileRead = True
             Call CheckResolution()
 
             ' The profile is resolved in order: command line, then the registry default, then the
@@ -342,7 +345,7 @@ Partial Public Class frmValralia
             End If
 
             ' cart_type is stored as a number; when missing, the "" default gives Val 0, which
-            ' matches no case, so ConnectedShoppingCart is not replaced.
+            ' matches no cart, so ConnectedShoppingCart is cleared.
             Select Case Val(clCommon.GetRegValue({sProfile, "ShoppingCart"}, "cart_type", ""))
                 Case 8
                     ConnectedShoppingCart = New Fairscan.GCFairscan
@@ -364,11 +367,15 @@ Partial Public Class frmValralia
                     ConnectedShoppingCart = New GenericTransfers.Woocommerce.GCWooCommerce
                 Case 7
                     ConnectedShoppingCart = New Zencart.ZCZenCart
+                Case Else
+                    ConnectedShoppingCart = Nothing
             End Select
 
             If Not IsNothing(ConnectedShoppingCart) Then
                 picCartOption.Image = ConnectedShoppingCart.CartLogo
                 picButtonOptionsCart.Visible = True
+            Else
+                picButtonOptionsCart.Visible = False
             End If
 
             btnCancel.Visible = False
@@ -582,11 +589,11 @@ Partial Public Class frmValralia
             End
         Catch ex As Exception
             Try
-                'close this instance of valralia
-                End
-            Catch ex1 As Exception
                 MsgBox("Unable to launch your browser.  Please manually open your browser window and go to https://www.cartsync.example")
+            Catch ex1 As Exception
             End Try
+            'close this instance of valralia
+            End
         End Try
     End Sub
 

@@ -265,6 +265,9 @@ Partial Public Class frmValralia
 
         Catch ex As Exception
 
+            labUpdateCaption.Text = "Update check failed"
+            labStatus.Text = "Unable to check for the latest version, " & ex.Message
+
         End Try
 
         ' The version label is shown again even when the check failed.
@@ -530,6 +533,7 @@ Partial Public Class frmValralia
             Dim g As System.Drawing.Graphics = Me.CreateGraphics
             Dim dpiX As Single = g.DpiX
             Dim dpiY As Single = g.DpiY
+            g.Dispose()
             ' Scale grows by 0.01 for each dpi above 96. Example: 120 dpi gives 1.24 and 144 dpi
             ' gives 1.48.
             CURRENT_SCREEN_SCALING = 1 + ((dpiX - 96) / 100)

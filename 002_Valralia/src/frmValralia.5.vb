@@ -333,6 +333,10 @@ Partial Public Class frmValralia
             End If
 
         Catch ex As Exception
+            MsgBox("Error loading options, " & ex.Message)
+
+            picButtonOptionsAccounting.Image = My.Resources.gears_32
+            System.Windows.Forms.Application.DoEvents()
         End Try
 
     End Sub
@@ -450,7 +454,9 @@ Partial Public Class frmValralia
                 Case Else
                     'set error - then close
                     MsgBox("Unknown Cart")
-                    ' This returns before the busy image is swapped back to gears_32.
+                    ' The busy image is swapped back to gears_32 before returning.
+                    picButtonOptionsCart.Image = My.Resources.gears_32
+                    System.Windows.Forms.Application.DoEvents()
                     Exit Sub
 
             End Select
@@ -536,7 +542,10 @@ Partial Public Class frmValralia
 
             VALRALIA_OPTIONS = New clsValraliaOptions(PROFILE_ID)
         Catch ex As Exception
+            MsgBox("Error loading options, " & ex.Message)
 
+            picButtonOptionsCustom.Image = My.Resources.gears_32
+            System.Windows.Forms.Application.DoEvents()
         End Try
 
     End Sub
@@ -568,7 +577,10 @@ Partial Public Class frmValralia
 
             VALRALIA_OPTIONS = New clsValraliaOptions(PROFILE_ID)
         Catch ex As Exception
+            MsgBox("Error loading options, " & ex.Message)
 
+            picButtonOptionsLog.Image = My.Resources.gears_32
+            System.Windows.Forms.Application.DoEvents()
         End Try
 
     End Sub

@@ -22,6 +22,8 @@ Public Class frmXeroAuth
             Return
         End If
 
+        Dim previous As System.Uri = MyWebView.Source
+
         ' This first assignment checks the typed URL; a relative or malformed one raises
         ' UriFormatException and stops here, before any script runs.
         Try
@@ -35,7 +37,13 @@ Public Class frmXeroAuth
         End Try
 
         Try
-            MyWebView.Source = New System.Uri(TextBox1.Text)
+            Dim loaded As New TaskCompletionSource(Of Boolean)
+            Dim done As EventHandler(Of CoreWebView2NavigationCompletedEventArgs) = Sub(s, args) loaded.TrySetResult(True)
+            If previous Is Nothing OrElse previous.AbsoluteUri <> MyWebView.Source.AbsoluteUri Then
+                AddHandler MyWebView.NavigationCompleted, done
+                Await loaded.Task
+                RemoveHandler MyWebView.NavigationCompleted, done
+            End If
             MsgBox(Await getPage())
             Return
         Catch ex As Exception

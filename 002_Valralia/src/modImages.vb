@@ -81,8 +81,8 @@ Module modImages
                         ScaleWd = 1
                     End If
 
-                    If dblHeight < FullSourceImage.Width Then
-                        ScaleHt = CSng(dblHeight / FullSourceImage.Width)
+                    If dblWidth < FullSourceImage.Width Then
+                        ScaleHt = CSng(dblWidth / FullSourceImage.Width)
                     Else
                         ScaleHt = 1
                     End If
@@ -92,8 +92,8 @@ Module modImages
 
                     End If
 
-                    If dblWidth < ScaleHt * FullSourceImage.Height Then
-                        ScaleHt = CSng(dblWidth / FullSourceImage.Height)
+                    If dblHeight < ScaleHt * FullSourceImage.Height Then
+                        ScaleHt = CSng(dblHeight / FullSourceImage.Height)
                     End If
                     Dim NewBitmap As New Drawing.Bitmap(CInt(FullSourceImage.Width * ScaleWd), CInt(FullSourceImage.Height * ScaleWd))
                     Dim NewBitmap2 As New Drawing.Bitmap(CInt(FullSourceImage.Width * ScaleHt), CInt(FullSourceImage.Height * ScaleHt))
@@ -114,8 +114,12 @@ Module modImages
                         TempPictureBox.Image = NewBitmap2
                         TempPictureBox.Image.Save(strTempPath & "\original.jpg", ImageFormat.Jpeg)
                     Catch ex As Exception
-
-                        Throw New Exception("Unable to save the temporary images to " & strTempPath, ex.InnerException)
+                        g.Dispose()
+                        g2.Dispose()
+                        NewBitmap.Dispose()
+                        NewBitmap2.Dispose()
+                        FullSourceImage.Dispose()
+                        Throw New Exception("Unable to save the temporary images to " & strTempPath, ex)
                     End Try
 
                     ' Lets the window process pending messages between images.

@@ -14,11 +14,14 @@ Module modJSON
         Using stream = req.GetRequestStream()
             stream.Write(jsonDataBytes, 0, jsonDataBytes.Length)
         End Using
-        Dim responseStream As System.IO.Stream = req.GetResponse.GetResponseStream
-        Dim sr = New System.IO.StreamReader(responseStream)
-        Dim jsonResponse = sr.ReadToEnd()
-        sr.Close()
-        responseStream.Close()
-        Return jsonResponse
+        Using response As WebResponse = req.GetResponse()
+            Dim responseStream As System.IO.Stream = response.GetResponseStream
+            Using sr = New System.IO.StreamReader(responseStream)
+                Dim jsonResponse = sr.ReadToEnd()
+                sr.Close()
+                responseStream.Close()
+                Return jsonResponse
+            End Using
+        End Using
     End Function
 End Module

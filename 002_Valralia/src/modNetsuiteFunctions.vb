@@ -47,7 +47,7 @@ Module modNetsuiteFunctions
             End If
             AddToArray(CR.customFieldList, oNewValue)
 
-            Return False
+            Return True
         Catch ex As Exception
             Return False
         End Try
@@ -124,8 +124,9 @@ Module modNetsuiteFunctions
                 Try
                     ' Both passes use the primary image's date as the local time.
                     dateLocalTime = fimageFile.lastModifiedDate
-                    ftpcontrol.ChangeRemoteDir(Left(sRemotePath, Len(sRemotePath) - Len(sOriginalFileName)))
-                    ftpcontrol.ListPattern = sOriginalFileName
+                    Dim sRemoteName As String = If(ii = 2, sOriginalFileName.Replace(".", "_r."), sOriginalFileName)
+                    ftpcontrol.ChangeRemoteDir(Left(sRemotePath, Len(sRemotePath) - Len(sRemoteName)))
+                    ftpcontrol.ListPattern = sRemoteName
                     dateRemoteTime = ftpcontrol.GetLastModifiedTime
                 Catch ex2 As Exception
                     Try
@@ -210,6 +211,8 @@ Module modNetsuiteFunctions
                             _logErrors.AddGenericError(Nothing, "modNetsuiteFunctions", System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.TRANSFER, "FTP Error - Can't upload file (" + sTempPath + " to " + sRemotePath + ") : " + ftpcontrol.LastErrorText, "")
                             Return False
                     End Select
+                Else
+                    Return False
                 End If
             Else
                 'Nothing to do file was last modified AFTER the netsuite file - shouldn't happen normally.

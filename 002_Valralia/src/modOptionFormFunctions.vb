@@ -229,6 +229,9 @@ Module modOptionFormFunctions
                                 Case "CHECKBOX"
                                     clCommon.SetRegValue(sRegValue, grpControl.Name, CType(grpControl, CheckBox).Checked)
 
+                                Case "TOGGLESWITCH"
+                                    clCommon.SetRegValue(sRegValue, grpControl.Name, CType(grpControl, JCS.ToggleSwitch).Checked)
+
                                 Case "DATETIMEPICKER"
                                     Try
                                         clCommon.SetRegValue(sRegValue, grpControl.Name, clCommon.MYSQLDateTime(CType(grpControl, DateTimePicker).Value.ToString))
@@ -487,7 +490,7 @@ Module modOptionFormFunctions
                 For j As Integer = (iPanelNumber + 1) To oOptionsFormObjects.TotalPanelCount
                     ' Following panels are moved on every step so they keep tracking the
                     ' growing panel.
-                    CType(oOptionsFormObjects.FullForm.Controls.Find("grpPanel" & j, True)(0), GroupBox).Top = tmpPanel.Top + tmpPanel.Height + ((j - iPanelNumber) * oOptionsFormObjects.PanelCollapsedHeight)
+                    CType(oOptionsFormObjects.FullForm.Controls.Find("grpPanel" & j, True)(0), GroupBox).Top = tmpPanel.Top + tmpPanel.Height + ((j - iPanelNumber - 1) * oOptionsFormObjects.PanelCollapsedHeight)
                 Next
 
                 ' Lets the form repaint between steps so the growth is visible; there is no

@@ -96,6 +96,8 @@ TryAgain:
     ''' successes, failures and skips while updating the progress bar and status label.
     ''' </summary>
     Function ImportOpenCredits(ByRef FormProgressBar As ProgressBar, ByRef lblStatusLabel As ToolStripStatusLabel) As Boolean
+        Dim rstCustomers As ADODB.Recordset = Nothing
+        Dim rstSales As ADODB.Recordset = Nothing
         Try
             Dim sFailure As String = ""
             Dim iSuccess As Integer = 0
@@ -115,14 +117,14 @@ TryAgain:
 
             ' Get the customer list from MYOB.
             Dim htCustomers As New Specialized.NameValueCollection
-            Dim rstCustomers As ADODB.Recordset = MYOB_Database.GetRecordset("SELECT * FROM MYOB.Customers WHERE IsInactive = 'N' ORDER BY CardIdentification", "")
+            rstCustomers = MYOB_Database.GetRecordset("SELECT * FROM MYOB.Customers WHERE IsInactive = 'N' ORDER BY CardIdentification", "")
             While rstCustomers.EOF = False
                 ' Keys carry a "C:" prefix, and the loop looks them up with the same prefix. Only
                 ' active customers are loaded, so credits for inactive ones are skipped.
                 htCustomers.Add("C:" & rstCustomers.Fields("CardRecordID").Value, rstCustomers.Fields("CardIdentification").Value)
                 rstCustomers.MoveNext()
             End While
-            Dim rstSales As ADODB.Recordset = MYOB_Database.GetRecordset(strSQL, "")
+            rstSales = MYOB_Database.GetRecordset(strSQL, "")
 
             ' Connect to Netsuite
             Dim nqNetsuiteQuery As NetsuiteTable = New NetsuiteCustomer
@@ -179,9 +181,8 @@ TryAgain:
                 ' is still ok, try to create them in Netsuite if they don't already exist
                 If Not IsNothing(htCustomers("C:" & rstSales.Fields("CardRecordID").Value)) Then
                     ' Only customers whose card ID starts with "W" are transferred; all others are
-                    ' counted as skipped. An empty card ID makes Substring throw, and the outer
-                    ' handler then ends the whole run.
-                    If htCustomers("C:" & rstSales.Fields("CardRecordID").Value).ToString().Substring(0, 1) = "W" Then
+                    ' counted as skipped.
+                    If htCustomers("C:" & rstSales.Fields("CardRecordID").Value).ToString().StartsWith("W") Then
                         If Not IsNothing(htListData(htCustomers("C:" & rstSales.Fields("CardRecordID").Value))) Then
 
                             ' No errors yet, so lets see if the customer and invoice numbers are there.
@@ -246,9 +247,14 @@ TryAgain:
             Dim ApplicationInfo As ApplicationServices.AssemblyInfo = My.Application.Info
             frmWarnings.ShowEmail = False
             frmWarnings.ShowDialog()
+            Return True
 
         Catch eX As Exception
             MsgBox("Failure, " & eX.Message)
+            Return False
+        Finally
+            If Not IsNothing(rstCustomers) AndAlso rstCustomers.State = ADODB.ObjectStateEnum.adStateOpen Then rstCustomers.Close()
+            If Not IsNothing(rstSales) AndAlso rstSales.State = ADODB.ObjectStateEnum.adStateOpen Then rstSales.Close()
         End Try
     End Function
 
@@ -342,6 +348,10 @@ TryAgain:
                 cItem.amountSpecified = True
 
                 Dim stTaxCode As com.netsuite.webservices.SalesTaxItem = modTAX.getSalesTaxCodeByRate(oldTaxPercentage, NetsuiteDB._NetsuiteConnection)
+                If Not IsNothing(stTaxCode) Then
+                    cItem.taxCode = New com.netsuite.webservices.RecordRef()
+                    cItem.taxCode.internalId = stTaxCode.internalId
+                End If
 
                 clCommon.AddToArray(.itemList.item, cItem)
 

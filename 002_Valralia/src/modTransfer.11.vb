@@ -96,7 +96,11 @@ Partial Module modTransfer
                 UpdateSuiteCustomer.priceLevel = New RecordRef
                 ' NetSuite's externalId is matched against the MYOB card identification collected
                 ' above.
-                UpdateSuiteCustomer.priceLevel.internalId = groupData(netCustomer.externalId)
+                If IsNothing(groupData(netCustomer.externalId)) Then
+                    UpdateSuiteCustomer.priceLevel.internalId = 1
+                Else
+                    UpdateSuiteCustomer.priceLevel.internalId = groupData(netCustomer.externalId)
+                End If
 
                 'Try to update the price level 3 times
                 Dim ItemWriteresponse As WriteResponse = Nothing
@@ -155,6 +159,7 @@ Partial Module modTransfer
             Dim objWarning As New frmWarnings
             objWarning.ShowEmail = False
             objWarning.ShowDialog()
+            Return iFailed = 0
         Catch ex As Exception
             MsgBox("Failure, " & ex.Message)
         End Try
@@ -176,9 +181,9 @@ Partial Module modTransfer
                         strAllowedChars = strAllowedChars & ChrW(iAllowedChars)
                     Case iAllowedChars >= Asc("0") And iAllowedChars <= Asc("9")
                         strAllowedChars = strAllowedChars & ChrW(iAllowedChars)
-                    Case iAllowedChars >= Asc("A") And iAllowedChars < Asc("Z")
+                    Case iAllowedChars >= Asc("A") And iAllowedChars <= Asc("Z")
                         strAllowedChars = strAllowedChars & ChrW(iAllowedChars)
-                    Case iAllowedChars >= Asc("a") And iAllowedChars < Asc("z")
+                    Case iAllowedChars >= Asc("a") And iAllowedChars <= Asc("z")
                         strAllowedChars = strAllowedChars & ChrW(iAllowedChars)
                 End Select
             Next
@@ -188,7 +193,7 @@ Partial Module modTransfer
                 rNum.GetBytes(bRandom)
                 ' Each character uses four fresh random bytes read as a UInt32, then reduced
                 ' modulo a number taken from the allowed set's length.
-                strFinalPassword = strFinalPassword & strAllowedChars.Substring(CInt(BitConverter.ToUInt32(bRandom, 0) Mod CUInt(strAllowedChars.Length - 1)), 1)
+                strFinalPassword = strFinalPassword & strAllowedChars.Substring(CInt(BitConverter.ToUInt32(bRandom, 0) Mod CUInt(strAllowedChars.Length)), 1)
             Next
             Return strFinalPassword
         Catch ex As Exception

@@ -196,7 +196,7 @@ Partial Module modTransfer
         If sReg Is Nothing Then
             ChangeToProfileSetup()
             sReg = clCommon.getRegKeyList(Registry.CurrentUser, "Profiles")
-            If sReg.Count = 0 Then
+            If sReg Is Nothing OrElse sReg.Count = 0 Then
                 MsgBox("Unable To setup profiles, please contact Contoso Support" & vbCrLf)
                 End
             End If
@@ -588,7 +588,7 @@ Partial Module modTransfer
                 nvcExistingMYOBCustomerSalesperson = New Specialized.NameValueCollection
 
                 Do While Not oRS.EOF
-                    nvcExistingMYOBCustomerSalesperson.Add("C" & (oRS.Fields("CardRecordID").Value).ToString, (oRS.Fields("Lastname").Value).ToString & " " & oRS.Fields("Firstname").Value)
+                    nvcExistingMYOBCustomerSalesperson.Add("C" & (oRS.Fields("CardRecordID").Value).ToString, (oRS.Fields("Lastname").Value).ToString & ControlChars.Tab & oRS.Fields("Firstname").Value)
                     Application.DoEvents()
                     oRS.MoveNext()
 
@@ -597,9 +597,9 @@ Partial Module modTransfer
 
             If Not nvcExistingMYOBCustomerSalesperson.GetValues(("C" & iRecordID)) Is Nothing Then
 
-                ' The cache holds "Lastname Firstname", which is split back on the space here.
-                SalesPersonToUse.LastName = nvcExistingMYOBCustomerSalesperson.GetValues("C" & iRecordID)(0).Split(" "c)(0)
-                SalesPersonToUse.FirstName = nvcExistingMYOBCustomerSalesperson.GetValues("C" & iRecordID)(0).Split(" "c)(1)
+                ' The cache holds Lastname and Firstname separated by a tab, which is split back here.
+                SalesPersonToUse.LastName = nvcExistingMYOBCustomerSalesperson.GetValues("C" & iRecordID)(0).Split(ControlChars.Tab)(0)
+                SalesPersonToUse.FirstName = nvcExistingMYOBCustomerSalesperson.GetValues("C" & iRecordID)(0).Split(ControlChars.Tab)(1)
 
             End If
 

@@ -90,6 +90,7 @@ Partial Module modTransfer
                     Application.DoEvents()
                     arCards.MoveNext()
                 Loop
+                arCards.Close()
             End If
             ' GetValues returns every value added under the key, and only the first one is used.
             If nvcExistingMYOBCustomerTerms.GetValues("C" & iRecordID) IsNot Nothing Then
@@ -156,18 +157,17 @@ Partial Module modTransfer
                         Return False
                     End If
                 Else
-                    ' On Yes the other user's lock is deleted and True is returned straight away,
-                    ' without writing a lock for this user.
+                    ' On Yes the other user's lock is deleted and a lock for this user is written
+                    ' below.
                     If MsgBox("Warning, " & info(1) & " appears to be already running a sync " & vbNewLine & "Sync started at " & info(0) & vbNewLine & "Do you wish to continue?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                         Kill(strFilePath)
-                        Return True
                     Else
                         Return False
                     End If
                 End If
             End If
             Dim fsw As New StreamWriter(strFilePath)
-            fsw.Write(Now.ToString("yyyy-MM-dd hh:mm:ss") & "|" & Environment.UserName)
+            fsw.Write(Now.ToString("yyyy-MM-dd HH:mm:ss") & "|" & Environment.UserName)
             fsw.Close()
             Return True
         Catch ex As Exception
@@ -202,6 +202,7 @@ Partial Module modTransfer
     ''' already exists there as an itemId.
     ''' </summary>
     Public Function ImportAllMYOBItems(ByRef FormProgressBar As ProgressBar, ByRef lblStatusLabel As ToolStripStatusLabel) As Boolean
+        Dim arMYOBItems As ADODB.Recordset = Nothing
         Try
             Dim strErrorMessage As String = ""
             Dim RecordsSucceeded As Integer = 0
@@ -216,7 +217,7 @@ Partial Module modTransfer
             strItemQuery += "  WHERE IsInactive = 'N' AND CustomList1ID > 0 " &
                 " ORDER BY [ItemNumber];"
 
-            Dim arMYOBItems As ADODB.Recordset = MYOB_Database.GetRecordset(strItemQuery, "")
+            arMYOBItems = MYOB_Database.GetRecordset(strItemQuery, "")
             Dim dim_NetsuiteItem As New SerializedNetsuiteItem
             dim_NetsuiteItem._NetSuiteConnection = NetsuiteDB._NetsuiteConnection
 
@@ -250,7 +251,7 @@ Partial Module modTransfer
 
             Dim arCustomRecordSearchBasic As New RalleBex.com.netsuite.webservices.CustomRecordSearchBasic
             arCustomRecordSearchBasic.recType = New RalleBex.com.netsuite.webservices.RecordRef()
-            arCustomRecordSearchBasic.recType.internalId = 75
+            arCustomRecordSearchBasic.recType.internalId = VALRALIA_OPTIONS.Accounting.Netsuite.GetManufacturerOpts.mf_custom_record_id
             arCustomRecordSearchBasic.recType.type = RalleBex.com.netsuite.webservices.RecordType.customRecordType
             ' Custom records, vendors and the item list are each fetched once before the loop and
             ' passed to every AddItemToNetsuite call.
@@ -321,9 +322,12 @@ Partial Module modTransfer
                 frmNewWarning.ShowEmail = False
                 frmNewWarning.ShowDialog()
             End With
+            Return True
         Catch ex As Exception
             MsgBox("Failure, " & ex.Message)
-
+            Return False
+        Finally
+            If arMYOBItems IsNot Nothing AndAlso (arMYOBItems.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then arMYOBItems.Close()
         End Try
 
     End Function
@@ -390,11 +394,11 @@ Partial Module modTransfer
             FormProgressBar.Value = 0
             Application.DoEvents()
             'If you're looking for certain parts
-            Dim start_at = 1800
+            Dim start_at = -1
             For Each dtr As DataRow In dtItems.Rows
 
-                ' Rows are acted on only once the progress value exceeds start_at. With 1800, the
-                ' first 1801 rows advance the bar but are neither sent nor counted.
+                ' Rows are acted on only once the progress value exceeds start_at. With -1, every
+                ' row is acted on.
                 If FormProgressBar.Value > start_at Then
 
 
@@ -436,9 +440,10 @@ Partial Module modTransfer
                 frmNewWarning.ShowEmail = False
                 frmNewWarning.ShowDialog()
             End With
+            Return True
         Catch ex As Exception
             MsgBox("Failure, " & ex.Message)
-
+            Return False
         End Try
     End Function
 

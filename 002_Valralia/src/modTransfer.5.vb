@@ -236,7 +236,7 @@ RetryAsSaleItem:
                             ' once, so quantity 4 with multiplier 2 gives LIMIT 0, 8.
                             Dim dTable As DataTable = MYSQLDB.getDataTable("SELECT * FROM serial_bin_stocktake WHERE sku = '" & Replace(Replace(nStockLevel.itemId, "\", "\\"), "'", "''") & "' LIMIT 0, " & bincapacity * Math.Max(1, Val(itemData(0))), "")
 
-                            If dTable.Rows.Count = 0 And nStockLevel.isSerial Then
+                            If Not IsNothing(dTable) Then
 
 
                                 If dTable.Rows.Count <= Val(itemData(0)) * LocationList.Item("ID:" & nStockLevel.stockunit_internalid) Or nStockLevel.isSerial = False Then
@@ -369,7 +369,7 @@ RetryAsSaleItem:
                         ' and the outer handler ends the run with False.
                         res = NetsuiteDB._NetsuiteConnection.RunAdd(NewAdjustment)
                     Catch ex As Exception
-                        MsgBox("Error")
+                        MsgBox("Error adding inventory adjustment, " & ex.Message)
                     End Try
 
                     If res.status.isSuccess = True Then
@@ -395,7 +395,7 @@ RetryAsSaleItem:
                 Try
                     res = NetsuiteDB._NetsuiteConnection.RunAdd(NewAdjustment)
                 Catch ex As Exception
-                    MsgBox("Opps")
+                    MsgBox("Error adding inventory adjustment, " & ex.Message)
                 End Try
 
                 If res.status.isSuccess = True Then

@@ -35,7 +35,8 @@ Partial Module modTransfer
 								 " LEFT JOIN " & Prefix & "virtuemart_manufacturers_en_gb AS me ON me.virtuemart_manufacturer_id = pm.virtuemart_manufacturer_id " &
 								 " LEFT JOIN " & Prefix & "virtuemart_product_categories AS pc ON pc.virtuemart_product_id = p.virtuemart_product_id " &
 								 " LEFT JOIN product_margins AS pmr ON pmr.sku = p.product_sku " &
-								 " WHERE product_sku = '" & rstRecordset.Fields("ItemNumber").Value.ToString.Replace("\", "\\").Replace("'", "''") & "'"
+								 " WHERE product_sku = '" & rstRecordset.Fields("ItemNumber").Value.ToString.Replace("\", "\\").Replace("'", "''") & "'" &
+								 " GROUP BY p.virtuemart_product_id"
 
 			Dim ds As DataTable = MYSQLDB.getDataTable(sSQL, "")
 
@@ -400,7 +401,7 @@ Partial Module modTransfer
             .isOnlineSpecified = True
             .offerSupport = True
             .offerSupportSpecified = True
-            Dim cats As String() = ds.Rows(0).Item("website_categories").ToString.Split(",")
+            Dim cats As String() = ds.Rows(0).Item("website_categories").ToString.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
             Dim mlcCategories As New com.netsuite.webservices.MultiSelectCustomFieldRef
             mlcCategories.scriptId = "custitem_website_category"
             Dim lstcat As com.netsuite.webservices.ListOrRecordRef() = Nothing

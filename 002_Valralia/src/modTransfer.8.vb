@@ -196,6 +196,7 @@ Partial Module modTransfer
             Next
             related_products.value = arrRelatedProducts
             If Not IsNothing(arrRelatedProducts) Then AddToArray(CustomFields, related_products)
+            Return True
 
         Catch ex As Exception
             ' Fields appended before the exception stay in CustomFields.
@@ -278,6 +279,8 @@ Partial Module modTransfer
                 Application.DoEvents()
 
             Next
+
+            Return True
 
         Catch ex As Exception
             ' The exception is shown and not rethrown.
@@ -382,6 +385,7 @@ Partial Module modTransfer
 
             ' Modal: this blocks until the user closes the dialog, after all deletes are done.
             ClsWarn.ShowDialog()
+            Return True
 
         Catch ex As Exception
             MsgBox("Failure, " & ex.Message)

@@ -117,6 +117,7 @@ Partial Module modTransfer
             End With
             datagrid.ShowEmail = False
             datagrid.ShowDialog()
+            Return True
         Catch ex As Exception
             MsgBox("Failure, " & ex.Message)
         End Try
@@ -130,6 +131,8 @@ Partial Module modTransfer
     ''' failure.
     ''' </summary>
     Public Function ImportOpenInvoice(ByRef FormProgressBar As ProgressBar, ByRef lblStatusLabel As ToolStripStatusLabel) As Boolean
+        Dim oMYOBCustomers As ADODB.Recordset = Nothing
+        Dim oMYOBSales As ADODB.Recordset = Nothing
         Try
 
             Dim sErrors As String = ""
@@ -152,12 +155,12 @@ Partial Module modTransfer
             ' Keys are "C:" plus CardRecordID, for example "C:42", and each maps to that card's
             ' CardIdentification.
             Dim oMYOBCustomersList As New System.Collections.Specialized.NameValueCollection
-            Dim oMYOBCustomers As ADODB.Recordset = MYOB_Database.GetRecordset("SELECT * FROM MYOB.Customers ORDER BY CardIdentification", "")
+            oMYOBCustomers = MYOB_Database.GetRecordset("SELECT * FROM MYOB.Customers ORDER BY CardIdentification", "")
             While Not oMYOBCustomers.EOF
                 oMYOBCustomersList.Add("C:" & oMYOBCustomers.Fields("CardRecordID").Value, oMYOBCustomers.Fields("CardIdentification").Value)
                 oMYOBCustomers.MoveNext()
             End While
-            Dim oMYOBSales As ADODB.Recordset = MYOB_Database.GetRecordset(sSalesSQL, "")
+            oMYOBSales = MYOB_Database.GetRecordset(sSalesSQL, "")
 
             Dim Customer As NetsuiteTable = New NetsuiteTables.NetsuiteCustomer
             Customer._NetSuiteConnection = NetsuiteDB._NetsuiteConnection
@@ -222,7 +225,7 @@ Partial Module modTransfer
                 If Not IsNothing(oMYOBCustomersList.Item("C:" & oMYOBSales.Fields("CardRecordID").Value)) And IsNothing(oNetsuiteBills.Item(oMYOBSales.Fields("InvoiceNumber").Value.ToString)) Then
                     ' Only cards whose identification starts with "W" are transferred. Other cards
                     ' count as skipped.
-                    If oMYOBCustomersList.Item("C:" & oMYOBSales.Fields("CardRecordID").Value).ToString.Substring(0, 1) = "W" Then
+                    If oMYOBCustomersList.Item("C:" & oMYOBSales.Fields("CardRecordID").Value).ToString.StartsWith("W") Then
                         If Not IsNothing(oNetsuiteCustomers.Item(oMYOBCustomersList.Item("C:" & oMYOBSales.Fields("CardRecordID").Value))) Then
                             Dim oSaleResponse As com.netsuite.webservices.WriteResponse = Nothing
                             Try
@@ -275,8 +278,12 @@ Partial Module modTransfer
             End With
             datagrid.ShowEmail = False
             datagrid.ShowDialog()
+            Return True
         Catch ex As Exception
             MsgBox("Failure, " & ex.Message)
+        Finally
+            If Not IsNothing(oMYOBCustomers) AndAlso oMYOBCustomers.State <> ADODB.ObjectStateEnum.adStateClosed Then oMYOBCustomers.Close()
+            If Not IsNothing(oMYOBSales) AndAlso oMYOBSales.State <> ADODB.ObjectStateEnum.adStateClosed Then oMYOBSales.Close()
         End Try
 
     End Function
@@ -340,7 +347,7 @@ Partial Module modTransfer
             Application.DoEvents()
             Dim index As Integer = 0
             For Each oRow As DataRow In oResult.Rows
-                If FormProgressBar.Value > index Then
+                If FormProgressBar.Value >= index Then
                     lblStatusLabel.Text &= "[" & oRow("product_sku").ToString & "]"
                     Application.DoEvents()
                     Dim sNetsuiteItem As String = oNetsuiteItems.Item("I:" & oRow("product_sku").ToString)
@@ -383,6 +390,7 @@ Partial Module modTransfer
             End With
             datagrid.ShowEmail = False
             datagrid.ShowDialog()
+            Return True
         Catch ex As Exception
             MsgBox("Failure, " & ex.Message)
         End Try

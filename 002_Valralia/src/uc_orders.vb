@@ -314,6 +314,14 @@ Public Class uc_orders
         ' empty status.
         strStatusList = "'" & Join(Split(clCommon.MYSQLText(strStatusList), ","), "','") & "'"
 
+        ' strCriteria may be given with or without its own WHERE keyword; it narrows the status list.
+        Dim strExtraCriteria As String = ""
+        If strCriteria.Trim() <> "" Then
+            strExtraCriteria = strCriteria.Trim()
+            If strExtraCriteria.StartsWith("WHERE ", StringComparison.OrdinalIgnoreCase) Then strExtraCriteria = strExtraCriteria.Substring(6)
+            strExtraCriteria = " AND (" & strExtraCriteria & ") "
+        End If
+
         ' The LEFT JOINs keep orders whose zone or country id has no match; zone_name and
         ' country_name then come back NULL. SaleDate converts the created Unix seconds to a MySQL
         ' datetime in the session time zone.
@@ -321,7 +329,7 @@ Public Class uc_orders
                  " FROM " & strOutputTable & " AS orders" & _
                  " LEFT JOIN uc_zones as zones on zones.zone_id = orders.delivery_zone " & _
                  " LEFT JOIN uc_countries as countries on countries.country_id = orders.delivery_country" & _
-                 " WHERE order_status IN (" & strStatusList & ") " & _
+                 " WHERE order_status IN (" & strStatusList & ") " & strExtraCriteria & _
                  Ordering & ";"
         Return GetRecordset(strSQL)
     End Function

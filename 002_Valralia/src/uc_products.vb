@@ -197,8 +197,8 @@ Public Class uc_products
         ExecuteSQL(strSQL)
     End Sub
     Public Sub ActivateProducts(ByVal ProductIDs As String)
-        ' Sets status 1 on every product node.
-        Dim strSQL As String = "UPDATE node SET status = 1 WHERE type = 'product';"
+        ' Sets status 1 on the product nodes whose nid is in the comma-separated ProductIDs list.
+        Dim strSQL As String = "UPDATE node SET status = 1 WHERE type = 'product' AND nid IN (" & ProductIDs & ");"
         ExecuteSQL(strSQL)
     End Sub
     Public Overrides Function Store(Optional ByVal bolUpdateDuplicates As Boolean = False, Optional ByVal strSpecifiedKeyValue As String = "", Optional ByVal SaveParent As Boolean = False) As Boolean

@@ -211,12 +211,12 @@ Public Class VM2_Payment_Methods
             If dt.Rows.Count > 0 Then
                 Return dt.Rows(0)("virtuemart_paymentmethod_id")
             Else
-                ' Zero is returned here and also on any error, so callers cannot tell a missing
-                ' name from a failed query.
+                ' Zero is returned here when no row matches; a failed query passes its exception
+                ' on to the caller.
                 Return 0
             End If
         Catch ex As Exception
-            Return 0
+            Throw
         End Try
     End Function
 End Class

@@ -73,8 +73,8 @@ Public Class vmProductCategoryXref
     End Sub
 
     ''' <summary>
-    ''' Ordering must include the ORDER BY keyword. An empty value orders by the index field. With
-    ''' MakeSafe False the raw table name is used.
+    ''' strCriteria must include its WHERE keyword and Ordering the ORDER BY keyword. An empty
+    ''' Ordering orders by the index field. With MakeSafe False the raw table name is used.
     ''' </summary>
     Public Overrides Function GetRecords(Optional ByVal strCriteria As String = "", Optional ByVal Ordering As String = "", Optional ByVal MakeSafe As Boolean = True) As ADODB.Recordset
 
@@ -91,7 +91,7 @@ Public Class vmProductCategoryXref
         End If
 
 
-        SQL = (("SELECT * FROM " & strTableName & " ") + Ordering) & ";"
+        SQL = (("SELECT * FROM " & strTableName & " ") + strCriteria + " " + Ordering) & ";"
 
         Return GetRecordset(SQL, "")
 

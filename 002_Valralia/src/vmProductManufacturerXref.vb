@@ -79,7 +79,7 @@ Public Class vmProductManufacturerXref
     End If
 
 
-    SQL = (("SELECT * FROM " & strTableName & " ") + Ordering) & ";"
+    SQL = (("SELECT * FROM " & strTableName & " ") + strCriteria + " " + Ordering) & ";"
 
     Return GetRecordset(SQL, "")
 
@@ -96,9 +96,9 @@ Public Class vmProductManufacturerXref
     Try
 
       Dim dtMatches As DataTable
-      Dim blankItem As vmProductCategoryXref
+      Dim blankItem As vmProductManufacturerXref
 
-      blankItem = New vmProductCategoryXref()
+      blankItem = New vmProductManufacturerXref()
 
       Dim SQL As String
 

@@ -175,7 +175,7 @@ Public Class FairscanOptions
         With OpenFileDialog1
             .FileName = mdb_file.Text
             .Filter = "Access Files (*.MDB)|*.MDB|All Files (*.*)|*.*"
-            .DefaultExt = "exe"
+            .DefaultExt = "mdb"
             .ShowDialog()
 
             ' FileName is preset to the current path, so a cancelled dialog hands that same path

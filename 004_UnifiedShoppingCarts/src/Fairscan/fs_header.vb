@@ -491,9 +491,9 @@ Namespace Fairscan
                                     ' This gives the undiscounted unit price including tax. For
                                     ' example, price 10, quantity 3, discount 20% and tax 10% give
                                     ' an exclusive total of 24, an inclusive total of 26.4 and an
-                                    ' inclusive price of 11. A 100% discount makes the divisor
-                                    ' zero. With quantity zero, the inclusive price is left unset.
-                                    .tax_inclusive_price = .tax_inclusive_total / .quantity / (1 - .discount)
+                                    ' inclusive price of 11. A 100% discount still gives the
+                                    ' undiscounted price. With quantity zero, the inclusive price is left unset.
+                                    .tax_inclusive_price = .tax_exclusive_price * (1 + iTaxRate / 100)
                                 End If
                             End With
                             'Add to the sales list

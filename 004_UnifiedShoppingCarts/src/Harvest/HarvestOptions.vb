@@ -149,7 +149,7 @@ Public Class HarvestOptions
     Protected Sub HideShowImageDimensions()
         ' Needs a selected item whose value is "True" or "False". Otherwise Parse or the member
         ' access throws.
-        Dim bVisible As Boolean = Boolean.Parse(transfer_images.SelectedItem.value)
+        Dim bVisible As Boolean = Boolean.Parse(resize_images.SelectedItem.value)
         lblThumbnail.Visible = bVisible
         thumbnail_width.Visible = bVisible
         lblThumbnailX.Visible = bVisible

@@ -156,9 +156,9 @@ Public Class WoocommerceOptions
     End Sub
 
     Protected Sub HideShowImageDimensions()
-        ' The dimension fields follow transfer_images, not resize_images. If nothing is selected,
+        ' The dimension fields follow resize_images. If nothing is selected,
         ' SelectedItem is Nothing and the late-bound value call throws.
-        Dim Visible As Boolean = Boolean.Parse(transfer_images.SelectedItem.value)
+        Dim Visible As Boolean = Boolean.Parse(resize_images.SelectedItem.value)
 
         lblThumbnail.Visible = Visible
         thumbnail_width.Visible = Visible

@@ -110,7 +110,7 @@ Public Class mg_product
                         .groupscatalog_hide_group = "-2"
                         .tax_class_id = 2
                     Else
-                        If oParams.UpdateNamesOnExisting = True Then
+                        If bUpdateNames = True Then
                             .name = grItem.displayNameField
 
                         End If

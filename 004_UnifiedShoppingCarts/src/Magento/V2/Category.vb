@@ -34,7 +34,9 @@ Namespace Magento.V2
             Public name As String
             Public position As Integer
             Public level As Integer
+            <JsonProperty("is_active")>
             Public isActive As Boolean
+            <JsonProperty("custom_attributes")>
             Public _custom_attributes As CategoryCustomAttributes
         End Class
 
@@ -186,8 +188,8 @@ Namespace Magento.V2
 
         ''' <summary>
         ''' Fetches one category and takes external_id from the first meta_keywords entry that
-        ''' starts with "category". For example, "sale,category-42" gives "42". Returns Nothing on
-        ''' any exception.
+        ''' starts with "category". For example, "sale,category-42" gives "42". Throws when the
+        ''' category can't be loaded.
         ''' </summary>
         Function LoadFullCategory(id As Integer) As Category
             Try
@@ -210,13 +212,13 @@ Namespace Magento.V2
                 End If
                 Return categoryChild
             Catch ex As Exception
-                Return Nothing
+                Throw New Exception("Can't load category " & id & " from Magento" & vbCrLf & ex.Message, ex)
             End Try
         End Function
 
         ''' <summary>
         ''' Walks the tree recursively and appends each category after its own subcategories. An
-        ''' exception stops the walk, but entries already appended stay in SubCategoryList.
+        ''' exception stops the walk and is thrown on to the caller.
         ''' </summary>
         Function LoadSubCategories(ByRef SubCategoryList As Category(), ByRef children_data As JArray) As Boolean
             Try
@@ -247,7 +249,7 @@ Namespace Magento.V2
                     clCommon.AddToArray(SubCategoryList, categoryChild)
                 Next
             Catch ex As Exception
-                Return False
+                Throw New Exception("Can't load subcategories from Magento" & vbCrLf & ex.Message, ex)
             End Try
 
         End Function

@@ -71,6 +71,8 @@ Public MustInherit Class MGObject
                         Case Else
                             sMediaType = "image/jpeg" : Exit Select
                     End Select
+                    objimage.Dispose()
+                    objMemoryStream.Dispose()
                 ElseIf clCommon.FileExists(clImage.path) Then
                     ' The type comes from the text after the last dot, so "a.b.PNG" gives "png".
                     ' Unlike encoded data, a .bmp file path is rejected.
@@ -135,8 +137,8 @@ Public MustInherit Class MGObject
                     If sCriteria <> "" Then
                         sCriteria = sCriteria & "&"
                     End If
-                    sCriteria = sCriteria & "searchCriteria[filter_groups][" & nLoopIndex & "][filters][" & nValueIndex & "][field]=" & clCriteriaItems(nLoopIndex).field_name
-                    sCriteria = sCriteria & "&searchCriteria[filter_groups][" & nLoopIndex & "][filters][" & nValueIndex & "][value]=" & clCriteriaItems(nLoopIndex).value(nValueIndex)
+                    sCriteria = sCriteria & "searchCriteria[filter_groups][" & nLoopIndex & "][filters][" & nValueIndex & "][field]=" & Uri.EscapeDataString(If(clCriteriaItems(nLoopIndex).field_name, ""))
+                    sCriteria = sCriteria & "&searchCriteria[filter_groups][" & nLoopIndex & "][filters][" & nValueIndex & "][value]=" & Uri.EscapeDataString(If(clCriteriaItems(nLoopIndex).value(nValueIndex), ""))
                     sCriteria = sCriteria & "&searchCriteria[filter_groups][" & nLoopIndex & "][filters][" & nValueIndex & "][condition_type]=" & clCriteriaItems(nLoopIndex).condition_type
                 Next
             Next
@@ -256,6 +258,7 @@ Public Class Connection
     ''' </summary>
     Public Function createRequest(ByVal sRequest As String, ByVal eRequestType As RestSharp.Method, Optional ByVal sPath As String = "rest/V1/") As Boolean
         Try
+            If _client IsNot Nothing Then _client.Dispose()
             _client = New RestSharp.RestClient(_URL)
             _request = New RestSharp.RestRequest(sPath & sRequest, eRequestType)
             _request.RequestFormat = RestSharp.DataFormat.Json

@@ -49,6 +49,7 @@ Public Class MGCustomer
             If Not bGot Then Return Nothing
 
             Dim response As RestSharp.RestResponse = MGConnection.Client.ExecuteAsync(MGConnection.Request).Result
+            If Not response.IsSuccessful Then Throw New Exception(CInt(response.StatusCode).ToString & " " & response.Content, response.ErrorException)
             Dim sResult As String = response.Content.ToString
             ' The search reply fills the items array of the wrapper. Its customer stays an empty
             ' new object.

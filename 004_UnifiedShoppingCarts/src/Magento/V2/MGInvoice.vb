@@ -90,9 +90,9 @@ Namespace Magento.V2
 
         Public Overrides Function Store() As Boolean
             If Not MGConnection.createRequest("invoices/", Method.Post, "rest/V1/") Then Return False
-            ' The invoice fields are serialized at the top level of the body, not wrapped under a
-            ' key.
-            MGConnection.Request.AddStringBody(JsonConvert.SerializeObject(Me.customer, Formatting.Indented), DataFormat.Json)
+            ' The invoice fields are serialized wrapped under the "entity" key of the body.
+            Dim body As New System.Collections.Generic.Dictionary(Of String, MGInvoiceObject) From {{"entity", Me.customer}}
+            MGConnection.Request.AddStringBody(JsonConvert.SerializeObject(body, Formatting.Indented), DataFormat.Json)
             ' Result blocks the calling thread until the reply arrives.
             Dim response As RestResponse = MGConnection.Client.ExecuteAsync(MGConnection.Request).Result
             If response.IsSuccessful Then
@@ -112,6 +112,7 @@ Namespace Magento.V2
                 ' A request that can't be built gives Nothing, while any later failure throws.
                 If Not MGConnection.createRequest("invoices/" & sCriteria, Method.Get, "rest/V1/") Then Return Nothing
                 Dim response As RestResponse = MGConnection.Client.ExecuteAsync(MGConnection.Request).Result
+                If Not response.IsSuccessful Then Throw New Exception(CInt(response.StatusCode).ToString & " " & response.Content, response.ErrorException)
                 Dim s As String = response.Content.ToString
                 Dim inv As MGInvoice = JsonConvert.DeserializeObject(Of MGInvoice)(response.Content)
                 Return inv.items

@@ -31,8 +31,8 @@ Public Class MGOrder
             Return False
         End If
 
-        ' order is posted as the top-level JSON object, with no wrapper key.
-        Dim json = JsonConvert.SerializeObject(order, Formatting.Indented)
+        ' order is posted under the "entity" wrapper key.
+        Dim json = JsonConvert.SerializeObject(New With {.entity = order}, Formatting.Indented)
 
 
         ' AddStringBody and ExecuteAsync act on MGConnection.Request, so they must run after
@@ -46,7 +46,7 @@ Public Class MGOrder
         End If
         ' A failed call throws and never returns False; False only means the request could not be
         ' created.
-        Throw New Exception("Can't store Order in Magento" + vbCrLf + response.Content.ToString, response.ErrorException)
+        Throw New Exception("Can't store Order in Magento" + vbCrLf + response.Content, response.ErrorException)
     End Function
 
 
@@ -82,7 +82,7 @@ Public Class MGOrder
             If (response.IsSuccessful) Then
                 Return True
             End If
-            Throw New Exception("Can't update order status in Magento" + vbCrLf + response.Content.ToString, response.ErrorException)
+            Throw New Exception("Can't update order status in Magento" + vbCrLf + response.Content, response.ErrorException)
         Catch ex As Exception
             Throw New Exception("Can't update order status in Magento" + vbCrLf + ex.Message, ex)
         End Try
@@ -99,9 +99,12 @@ Public Class MGOrder
                 Return Nothing
             End If
 
-            ' The status code is not checked here. Whatever body comes back goes straight to the
+            ' A failed call throws with its body and cause. Otherwise the body goes straight to the
             ' deserializer, and a parse failure is wrapped by the Catch below.
             Dim response = MGConnection.Client.ExecuteAsync(MGConnection.Request).Result
+            If (Not response.IsSuccessful) Then
+                Throw New Exception("Can't load orders from Magento" & vbCrLf & response.Content, response.ErrorException)
+            End If
             Dim t = response.Content.ToString()
             ' The whole response is read into an MGOrder, so the JSON key "items" fills the items
             ' field; the order field keeps the empty object from New. If the body has no "items"

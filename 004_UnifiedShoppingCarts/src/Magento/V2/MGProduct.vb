@@ -73,7 +73,7 @@ Public Class MGProduct
                 Catch ex As Exception
                     ' This exception, and the one below, are wrapped again by the outer Catch.
                     Throw New Exception("Can't store product prices in Magento" & vbCrLf &
-                                                R.Content.ToString, R.ErrorException)
+                                                R.Content.ToString, ex)
                 End Try
             Else
                 Throw New Exception("Can't store product in Magento" & vbCrLf &

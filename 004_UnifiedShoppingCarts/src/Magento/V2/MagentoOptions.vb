@@ -143,11 +143,11 @@ Public Class MagentoOptions
         Dim bShow As Boolean = False
         Try
             ' With no selection, bShow stays False and all dimension fields are hidden.
-            If Not IsNothing(transfer_images) AndAlso Not IsNothing(transfer_images.SelectedItem) Then
-                ' The dimension fields follow the transfer_images value, not resize_images.
+            If Not IsNothing(resize_images) AndAlso Not IsNothing(resize_images.SelectedItem) Then
+                ' The dimension fields follow the resize_images value.
                 ' Boolean.Parse needs the value to be "True" or "False", which the Yes/No lists
                 ' supply.
-                bShow = Boolean.Parse(CStr(transfer_images.SelectedItem.value))
+                bShow = Boolean.Parse(CStr(resize_images.SelectedItem.value))
             End If
             lblThumbnail.Visible = bShow
             thumbnail_width.Visible = bShow

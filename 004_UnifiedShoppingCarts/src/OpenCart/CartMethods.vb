@@ -73,7 +73,7 @@ Namespace OpenCart
 
 
         Public Sub New(sTableHeader As String)
-            MyBase.New(sTableHeader & "product_special", "id", sTableHeader & "product_special", Nothing)
+            MyBase.New(sTableHeader & "product_special", "product_special_id", sTableHeader & "product_special", Nothing)
             OPENCART_TABLE_HEADER = sTableHeader
         End Sub
 

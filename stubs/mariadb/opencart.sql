@@ -41,6 +41,7 @@ CREATE TABLE IF NOT EXISTS `oc_category_description` (
 CREATE TABLE IF NOT EXISTS `oc_category_path` (
   `category_id` INT NOT NULL,
   `path_id` INT NOT NULL,
+  `level` INT NOT NULL DEFAULT 0,
   PRIMARY KEY (`category_id`, `path_id`)
 );
 CREATE TABLE IF NOT EXISTS `oc_category_to_store` (

@@ -254,8 +254,8 @@ Public Class oc_category
     ''' </returns>
     ''' <remarks></remarks>
     Public Function GetRecordID(ByVal sExternalID As String) As Integer
-        ' Returns 0 when nothing matches, when the table is Nothing, or on any error. A failed
-        ' lookup therefore looks the same as a new category. When several rows share the
+        ' Returns 0 when nothing matches or when the table is Nothing. Errors are passed on to
+        ' the caller. When several rows share the
         ' external_id, the first one returned wins.
         Try
 
@@ -279,7 +279,7 @@ Public Class oc_category
             Return 0
 
         Catch ex As Exception
-            Return 0
+            Throw
         End Try
     End Function
 
@@ -336,7 +336,7 @@ Public Class oc_category
                 ._category_id = .GetRecordID(grDepartment.internalIdField)
                 ' An id of 0 or less means no row was found, so the category is inserted.
                 bNewRecord = .category_id <= 0
-                If bNewRecord = False And bUpdateDuplicates = True Then
+                If bNewRecord = False And bUpdateDuplicates = False Then
                     'We will skip updating a record if the option "existing fields specifies to skip"
                     Return True
                 End If
@@ -391,7 +391,7 @@ Public Class oc_category
                 End With
             Else
                 _LogErrors.AddGenericErrorOld(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.Ushop_Error_Major, "Unable to add Department", "Name: " & grDepartment.displayNameField & "")
-                Return SaveRecord
+                Return False
             End If
 
             Return SaveRecord
@@ -1039,9 +1039,9 @@ Public Class oc_customer
                     .country_id = Val(row("country_id"))
                     ' Only the first name goes into attn_name, trimmed. The last name is not used.
                     .attn_name = Trim(row("firstname").ToString)
-                    ' A country_id missing from CountryList throws KeyNotFoundException. That ends
-                    ' the loop, so the rest of the addresses are never added.
-                    If Not IsNothing(CountryList) Then geo.country_name = CountryList(geo.country_id)
+                    ' A country_id missing from CountryList leaves country_name unset, and the
+                    ' loop goes on with the rest of the addresses.
+                    If Not IsNothing(CountryList) AndAlso CountryList.ContainsKey(geo.country_id) Then geo.country_name = CountryList(geo.country_id)
                 End With
                 ' A duplicate address_id throws in Add and stops the loading of any further
                 ' addresses.

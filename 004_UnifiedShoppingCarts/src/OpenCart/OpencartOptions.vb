@@ -38,7 +38,7 @@ Partial Public Class OpencartOptions
         With OpenFileDialog1
             .FileName = pfx_cert.Text
             .Filter = "Certificate Files (*.PFX)|*.PFX|All Files (*.*)|*.*"
-            .DefaultExt = "exe"
+            .DefaultExt = "pfx"
             .ShowDialog()
             ' If the dialog is cancelled, FileName keeps the value set above, so the path is left
             ' unchanged.
@@ -150,9 +150,9 @@ Partial Public Class OpencartOptions
     End Sub
 
     Protected Sub HideShowImageDimensions()
-        ' transfer_images must have a selection whose value parses as "True" or "False", otherwise
+        ' resize_images must have a selection whose value parses as "True" or "False", otherwise
         ' this throws.
-        Dim bShow As Boolean = Boolean.Parse(CStr(transfer_images.SelectedItem.value))
+        Dim bShow As Boolean = Boolean.Parse(CStr(resize_images.SelectedItem.value))
         lblThumbnail.Visible = bShow
         thumbnail_width.Visible = bShow
         lblThumbnailX.Visible = bShow

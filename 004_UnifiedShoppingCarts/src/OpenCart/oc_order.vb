@@ -564,8 +564,9 @@ Partial Public Class oc_order
     End Sub
 
     ''' <summary>
-    ''' Reads shop orders matching the criteria into sale records. Any exception returns Nothing
-    ''' rather than a partial list. Rows whose LoadDataRow fails are skipped.
+    ''' Reads shop orders matching the criteria into sale records. Any exception is logged and returns
+    ''' Nothing rather than a partial list. Rows whose LoadDataRow fails are skipped, as are orders
+    ''' whose totals cannot be worked out.
     ''' </summary>
     Function getItems(ByVal oParams As GESaleParams, ByRef _LogErrors As clsErrorLogging) As List(Of GenericEntites.GESale)
         Try
@@ -574,6 +575,7 @@ Partial Public Class oc_order
 
             For Each myRow As DataRow In oTable.Rows
                 Dim GESale As New OpenCart.GEOCSale
+                Dim bTotalsOK As Boolean = False
                 If GESale.LoadDataRow(myRow) Then
                     With GESale
                         .customer_entity = New GenericEntites.GECustomerEntity
@@ -595,17 +597,22 @@ Partial Public Class oc_order
                         ' The lines must be loaded before getTotals runs, because it sums them to
                         ' work out the freight tax.
                         .item_list = getSalelines(.internal_id)
-                        ' The Boolean result is not checked here. If the totals fail, the sale is
-                        ' still added with whatever values were set before the failure.
-                        getTotals(GESale)
+                        ' If the totals fail (including when the lines could not be loaded), the
+                        ' sale is logged and left out of the list.
+                        bTotalsOK = getTotals(GESale)
                     End With
 
-                    oItemList.Add(GESale)
+                    If bTotalsOK Then
+                        oItemList.Add(GESale)
+                    Else
+                        _LogErrors.AddGenericErrorOld(Nothing, Me.GetType.Name, Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Severe, "Error reading order totals", "Sale: " & GESale.internal_id)
+                    End If
                 End If
             Next
 
             Return oItemList
         Catch ex As Exception
+            _LogErrors.AddGenericErrorOld(Nothing, Me.GetType.Name, Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Severe, "Unhandled Error reading orders", ex.Message)
             Return Nothing
         End Try
     End Function
@@ -707,8 +714,8 @@ Partial Public Class oc_order
 
     ''' <summary>
     ''' Writes an accounting sale as a shop order. The match is on the order's external_id column
-    ''' holding the accounting internal_id. A new order also gets its lines, and every call adds a
-    ''' status history row.
+    ''' holding the accounting internal_id. A new order also gets its lines, and every call that
+    ''' stores the order adds a status history row.
     ''' </summary>
     Function SaveAccountingRecord(ByVal AccountingSale As RalleBex.Tables.GenericEntites.GESale, ByVal bNewRecord As Boolean, ByVal oParams As GESaleParams, ByRef _LogErrors As clsErrorLogging) As Boolean
 
@@ -845,6 +852,7 @@ Partial Public Class oc_order
 
             ' New records get the whole shebang stored...
             If isOK And bNewRecord Then
+                Dim storedLines As New List(Of OpenCart.oc_order_product)
                 ' Save the lines :-)
                 For Each SaleItem As RalleBex.Tables.GenericEntites.GESaleItem In AccountingSale.item_list
 
@@ -882,12 +890,17 @@ Partial Public Class oc_order
                         _LogErrors.AddGenericErrorOld(Nothing, Me.GetType.Name, Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Severe, "Error adding line to order", "Sale: " & AccountingSale.document_number & ", Sku: " & SaleItem.sku)
                         isOK = False
                         Exit For
+                    Else
+                        storedLines.Add(myLine)
                     End If
                 Next
 
                 If Not isOK Then
-                    ' Removes the order header when a line failed, so a new order is not kept with
-                    ' a partial set of lines.
+                    ' Removes the stored lines and the order header when a line failed, so a new
+                    ' order is not kept with a partial set of lines.
+                    For Each storedLine As OpenCart.oc_order_product In storedLines
+                        storedLine.Remove()
+                    Next
                     myTable.Remove()
                 End If
 
@@ -910,7 +923,7 @@ Partial Public Class oc_order
                     .comment = "Status updated by Valralia"
                 End If
                 .date_added = Now
-                If Not .Store(True, "", False) Then
+                If isOK AndAlso Not .Store(True, "", False) Then
                     _LogErrors.AddGenericErrorOld(Nothing, Me.GetType.Name, Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Severe, "Error adding order status to order", "Sale: " & AccountingSale.document_number)
                     ' A failed history row also makes the whole save report failure, even if the
                     ' order itself stored.

@@ -88,9 +88,9 @@ Namespace OsCommerce
                     ' name and the description.
                     newRow.tax_name = Row("tax_description")
                     newRow.tax_description = Row("tax_description")
-                    ' DirectCast does not convert. The column value must already be a boxed
-                    ' Double, or the cast throws and the method returns Nothing.
-                    newRow.tax_percentage_rate = DirectCast(Row("tax_rate"), Double?)
+                    ' CDbl converts the boxed column value (for example a Decimal) to Double. A value
+                    ' that cannot be converted throws and the method returns Nothing.
+                    newRow.tax_percentage_rate = CDbl(Row("tax_rate"))
                     newRow.createdDateField = Date.Parse(Row("date_added").ToString)
                     If IsDate(Row("last_modified").ToString) Then newRow.lastModifiedDateField = Date.Parse(Row("last_modified").ToString)
                     AllTaxes.Add(newRow)

@@ -61,7 +61,7 @@ Public Class OsCommerceOptions
         With OpenFileDialog1
             .FileName = pfx_cert.Text
             .Filter = "Certificate Files (*.PFX)|*.PFX|All Files (*.*)|*.*"
-            .DefaultExt = "exe"
+            .DefaultExt = "pfx"
             .ShowDialog()
             ' FileName is preset to the current text, so cancelling leaves the box unchanged.
             If .FileName <> "" Then
@@ -116,7 +116,8 @@ Public Class OsCommerceOptions
         Dim GenericCombos As New ComboBoxLists
         Try
             With modUnifiedMagento.clCommon
-                Call .LoadSQLDrivers(driver)
+                ' The test button runs this again, so the drivers are listed only once.
+                If driver.Items.Count = 0 Then Call .LoadSQLDrivers(driver)
             End With
             ' The third field of each entry must parse as Boolean, because the
             ' SelectedIndexChanged handlers pass the selected item's value to Boolean.Parse.
@@ -155,7 +156,7 @@ Public Class OsCommerceOptions
         End Try
     End Sub
     Protected Sub HideShowImageDimensions()
-        Dim show As Boolean = Boolean.Parse(transfer_images.SelectedItem.value)
+        Dim show As Boolean = Boolean.Parse(resize_images.SelectedItem.value)
         lblThumbnail.Visible = show
         thumbnail_width.Visible = show
         lblThumbnailX.Visible = show
@@ -268,6 +269,8 @@ Public Class OsCommerceOptions
             ' Saving first is required because ConnectMYSQL reads the stored settings, not the
             ' controls.
             SaveFormControlValues(Me)
+            ' SQLCombos is rebuilt so the queries use the prefix that was just saved.
+            Call LoadFormFields()
             ' The prefix is taken from the text box here, not from the stored value.
             modVirtuemart.JOOMLA_TABLE_HEADER = table_prefix.Text
             connectReturn = ConnectMYSQL()

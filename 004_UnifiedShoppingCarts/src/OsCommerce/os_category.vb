@@ -103,8 +103,8 @@ Public Class os_category
     End Sub
 
     ''' <summary>
-    ''' Finds the category that was imported under a given external id. Returns 0 both when no row
-    ''' matches and when the query fails.
+    ''' Finds the category that was imported under a given external id. Returns 0 when no row
+    ''' matches; a failed query raises its error to the caller.
     ''' </summary>
     Public Function GetRecordID(ByVal sExternalID As String) As Integer
 
@@ -129,9 +129,9 @@ Public Class os_category
             End If
             Return 0
         Catch ex As Exception
-            ' Any error also gives 0, and SaveRecord treats 0 as "not found", so it then inserts a
+            ' Errors are passed on, because SaveRecord treats 0 as "not found" and would insert a
             ' new row.
-            Return 0
+            Throw
         End Try
 
     End Function
@@ -186,12 +186,12 @@ Public Class os_category
 
             Dim bSkipEntry As Boolean = False
 
-            ' An existing entry is skipped only when ExistingCategories is set and its value is 0.
-            ' Any other value lets existing rows be overwritten.
+            ' An existing entry is skipped when ExistingCategories is set and is not 0 (Overwrite).
+            ' 0 lets existing rows be overwritten.
             If Not IsNothing(oParams.ExistingCategories) Then
                 Dim iFlag As ExistingCategoryOptions? = oParams.ExistingCategories
                 Dim iTest As Integer? = If(iFlag Is Nothing, CType(Nothing, Integer?), CInt(iFlag))
-                bSkipEntry = If(iTest Is Nothing, CType(Nothing, Boolean?), CInt(iTest) = 0)
+                bSkipEntry = If(iTest Is Nothing, CType(Nothing, Boolean?), CInt(iTest) <> 0)
             End If
 
             With clCategory
@@ -199,8 +199,8 @@ Public Class os_category
 
                 ._categories_id = .GetRecordID(grDepartment.internalIdField)
 
-                ' GetRecordID gives 0 both for no match and for an error, so either case counts as
-                ' a new record.
+                ' GetRecordID gives 0 for no match, so that case counts as a new record. A failed
+                ' lookup raises an error instead.
                 bNewRecord = (._categories_id <= 0)
 
                 ' Leaves an existing category untouched and reports success.
@@ -349,6 +349,8 @@ Public Class os_category_description
         Else
             GetRecordID = 0
         End If
+
+        rsData.Close()
 
     End Function
 

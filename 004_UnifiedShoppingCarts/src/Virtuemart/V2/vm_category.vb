@@ -261,7 +261,7 @@ Namespace Virtuemart.V2
 
         ''' <summary>
         ''' Looks up a category by its external_id column. Returns the id of the first matching row,
-        ''' or 0 when there is none, the query returns Nothing, or an exception occurs.
+        ''' or 0 when there is none or the query returns Nothing. An exception is raised to the caller.
         ''' </summary>
         Public Function GetRecordID(sExternalID As String) As Integer
             Try
@@ -281,7 +281,7 @@ Namespace Virtuemart.V2
                 End If
 
             Catch ex As Exception
-                Return 0
+                Throw
             End Try
         End Function
 
@@ -362,8 +362,7 @@ Namespace Virtuemart.V2
                     ' The lookup key is internalIdField, matched against the external_id column.
                     ' See below for why that column holds it.
                     ._virtuemart_category_id = .GetRecordID(grDepartment.internalIdField)
-                    ' GetRecordID returns 0 both for no match and for a failed query, so a lookup
-                    ' error is treated as a new record.
+                    ' GetRecordID returns 0 for no match; a failed query raises its error.
                     bNewRecord = (._virtuemart_category_id <= 0)
 
                     If bUseExistingCategories And bNewRecord = False Then

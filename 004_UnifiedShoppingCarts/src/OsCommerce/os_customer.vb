@@ -146,9 +146,13 @@ Public Class os_customer
                 If clItem.LoadDataRow(dRow) Then
                     ' A customer with no company name is treated as an individual.
                     clItem.is_individual = IsNothing(clItem.company_name)
-                    ' A database NULL here cannot be converted to Integer. It throws, and the
-                    ' whole call then returns Nothing.
-                    Call getAddresses(clItem, dRow("customers_default_address_id"))
+                    ' A database NULL here leaves this customer without addresses. Addresses that
+                    ' fail to load are reported, and the customer is still added.
+                    If Not IsDBNull(dRow("customers_default_address_id")) Then
+                        If Not getAddresses(clItem, dRow("customers_default_address_id")) Then
+                            _LogErrors.AddGenericErrorOld(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.Error, "Unable to load addresses for customer", "Customer: " & clItem.internal_id)
+                        End If
+                    End If
 
                     dReturn.Add(clItem)
                 End If
@@ -266,6 +270,7 @@ Public Class os_customer
 
 
             Dim clAddress As New os_address_book(OSCOMMERCE_TABLE_HEADER)
+            clAddress._ConnectedDatabase = _ConnectedDatabase
             Dim dTable As DataTable = clAddress.GetDataRecords()
             Dim dRow As DataRow
 
@@ -285,9 +290,10 @@ Public Class os_customer
                     .country_id = Val(dRow("entry_country_id"))
                     .attn_name = Trim(dRow("entry_firstname").ToString)
                     If Not IsNothing(CountryList) Then
-                        ' A country id that is not in the map throws. That stops the load and
-                        ' leaves the address lists partly filled.
-                        .country_name = CountryList(.country_id)
+                        ' A country id that is not in the map leaves the country name unset.
+                        If CountryList.ContainsKey(.country_id) Then
+                            .country_name = CountryList(.country_id)
+                        End If
                     End If
 
                 End With
@@ -300,6 +306,8 @@ Public Class os_customer
             Next
 
         Catch ex As Exception
+            AddressList = Nothing
+            AddressToCustomer = Nothing
             Return False
         End Try
 

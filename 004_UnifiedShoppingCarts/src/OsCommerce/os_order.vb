@@ -492,7 +492,7 @@ Partial Public Class os_order
                         With .shipping_address
                             If dr.Table.Columns.Contains("delivery_street_address") Then .address_line_1 = dr("delivery_street_address")
                             If dr.Table.Columns.Contains("delivery_suburb") Then .address_line_2 = dr("delivery_suburb")
-                            If dr.Table.Columns.Contains("delivery_postcode") Then .city_name = dr("delivery_city")
+                            If dr.Table.Columns.Contains("delivery_city") Then .city_name = dr("delivery_city")
                             If dr.Table.Columns.Contains("delivery_postcode") Then .post_code = dr("delivery_postcode")
                             If dr.Table.Columns.Contains("delivery_country") Then .country_name = dr("delivery_country")
                         End With
@@ -742,8 +742,8 @@ Partial Public Class os_order
                             If Not IsNothing(.quantity) Then oProd.products_quantity = .quantity
                             If Not IsNothing(.sku) Then oProd.products_model = .sku
                             If Not IsNothing(.tax_exclusive_price) Then oProd.products_price = .tax_exclusive_price
-                            If Not IsNothing(.tax_exclusive_total) Then oProd.final_price = .tax_exclusive_total
-                            If Not IsNothing(.tax_amount) Then oProd.products_tax = .tax_amount
+                            If Not IsNothing(.tax_exclusive_price) Then oProd.final_price = .tax_exclusive_price
+                            If Not IsNothing(.tax_amount) AndAlso Not IsNothing(.tax_exclusive_total) AndAlso .tax_exclusive_total <> 0 Then oProd.products_tax = .tax_amount / .tax_exclusive_total * 100
                         End With
                         ' The first line that fails to store stops the loop and makes the whole
                         ' save return False.
@@ -761,8 +761,9 @@ Partial Public Class os_order
             ElseIf Not bReturnOK Then
                 _LogErrors.AddGenericErrorOld(Nothing, Me.GetType.Name, MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Severe, "Error updating order", "Sale: " & AccountingSale.document_number)
             End If
-            ' A history row is stored on every call, for new and updated orders alike. If it
-            ' fails, the result becomes False, but the order is not undone.
+            ' A history row is stored for every existing order, and for a new order once it and
+            ' its lines are stored. If it fails, the result becomes False, but the order is not undone.
+            If bReturnOK Or Not bNewRecord Then
             With oStatusHist
                 .orders_id = oOrder.orders_id
                 .orders_status_id = oOrder.orders_status
@@ -778,6 +779,7 @@ Partial Public Class os_order
                     bReturnOK = 0
                 End If
             End With
+            End If
             Return bReturnOK
         Catch ex As Exception
             _LogErrors.AddGenericErrorOld(Nothing, Me.GetType.Name, MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Severe, "Unhandled Error saving order", "Sale: " & AccountingSale.document_number)

@@ -32,7 +32,7 @@ Public Class os_order_product
 
     'This is the purpose code when making the records
     Public Sub New(sTableHeader As String)
-		MyBase.New(sTableHeader & "orders_products", "order_products_id", sTableHeader & "orders_products")
+		MyBase.New(sTableHeader & "orders_products", "orders_products_id", sTableHeader & "orders_products")
         OPENCART_TABLE_HEADER = sTableHeader
     End Sub
 

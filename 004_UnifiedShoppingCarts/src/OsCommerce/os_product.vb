@@ -106,7 +106,7 @@ Partial Public Class os_product
 
 			Return 0
 		Catch ex As Exception
-			Return 0
+			Throw
 		End Try
 	End Function
 

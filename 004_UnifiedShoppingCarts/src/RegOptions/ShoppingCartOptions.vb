@@ -374,6 +374,7 @@ Public Class ShoppingCartOptions
                         Next
                         Return _MagentoWesiteIDs
                     Catch ex As Exception
+                        _MagentoWesiteIDs = Nothing
                         Return Nothing
                     End Try
                 End Get
@@ -591,6 +592,7 @@ Public Class ShoppingCartOptions
                         Next
                         Return _MagentoWesiteIDs
                     Catch ex As Exception
+                        _MagentoWesiteIDs = Nothing
                         Return Nothing
                     End Try
                 End Get

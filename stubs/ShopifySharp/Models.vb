@@ -113,17 +113,17 @@ End Class
 
 Namespace Filters
     Public Class ProductListFilter
-        Public Property Limit As Integer?
+        Inherits Lists.ListFilter(Of Product)
     End Class
 
     Public Class CustomerListFilter
+        Inherits Lists.ListFilter(Of Customer)
         Public Property Ids As IEnumerable(Of Long)
-        Public Property Limit As Integer?
     End Class
 
     Public Class OrderListFilter
+        Inherits Lists.ListFilter(Of Order)
         Public Property Ids As IEnumerable(Of Long)
-        Public Property Limit As Integer?
         Public Property FulfillmentStatus As String
     End Class
 
@@ -133,12 +133,34 @@ Namespace Filters
 End Namespace
 
 Namespace Lists
+    ''' <summary>A page's size and, for a page after the first, the shop's cursor to it.</summary>
+    Public Class ListFilter(Of T)
+        Public Property Limit As Integer?
+        Public Property PageInfo As String
+    End Class
+
     Public Class ListResult(Of T)
         Private ReadOnly _Items As IEnumerable(Of T)
+        Private ReadOnly _NextPageInfo As String
 
-        Friend Sub New(items As IEnumerable(Of T))
+        ' link: the answer's Link header, whose rel="next" address carries the next page's page_info.
+        Friend Sub New(items As IEnumerable(Of T), link As String)
             _Items = items
+            Dim m = Text.RegularExpressions.Regex.Match(If(link, ""), "<[^>]*[?&]page_info=([^&>]+)[^>]*>;\s*rel=""next""")
+            If m.Success Then _NextPageInfo = Uri.UnescapeDataString(m.Groups(1).Value)
         End Sub
+
+        Public ReadOnly Property HasNextPage As Boolean
+            Get
+                Return _NextPageInfo IsNot Nothing
+            End Get
+        End Property
+
+        ''' <summary>The filter of the next page, or Nothing on the last.</summary>
+        Public Function GetNextPageFilter(Optional limit As Integer? = Nothing) As ListFilter(Of T)
+            If Not HasNextPage Then Return Nothing
+            Return New ListFilter(Of T) With {.Limit = limit, .PageInfo = _NextPageInfo}
+        End Function
 
         Public ReadOnly Property Items As IEnumerable(Of T)
             Get

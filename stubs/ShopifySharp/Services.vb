@@ -34,7 +34,7 @@ Public MustInherit Class ShopifyService
     ''' Sends one request and returns the answer's member named root; a body goes wrapped as
     ''' {root: body}. An answer other than 2xx throws with the shop's message.
     ''' </summary>
-    Friend Function Send(Of T)(method As String, path As String, filter As Object, root As String, Optional body As Object = Nothing, Optional headers As Dictionary(Of String, String) = Nothing) As Task(Of T)
+    Friend Function Send(Of T)(method As String, path As String, filter As Object, root As String, Optional body As Object = Nothing, Optional headers As Dictionary(Of String, String) = Nothing, Optional link As Runtime.CompilerServices.StrongBox(Of String) = Nothing) As Task(Of T)
         Return Task.Run(Function()
                             Dim request = CType(WebRequest.Create(_BaseUrl & path & Query(filter)), HttpWebRequest)
                             request.Method = method
@@ -57,6 +57,7 @@ Public MustInherit Class ShopifyService
                             Dim text As String
                             Try
                                 Using response = request.GetResponse(), reader As New StreamReader(response.GetResponseStream())
+                                    If link IsNot Nothing Then link.Value = response.Headers("Link")
                                     text = reader.ReadToEnd()
                                 End Using
                             Catch ex As WebException When ex.Response IsNot Nothing
@@ -102,10 +103,11 @@ Public Class ProductService
         Return Send(Of Integer)("GET", "products/count.json", Nothing, "count")
     End Function
 
-    Public Async Function ListAsync(filter As ProductListFilter, Optional includePresentmentPrices As Boolean = False) As Task(Of ListResult(Of Product))
+    Public Async Function ListAsync(filter As ListFilter(Of Product), Optional includePresentmentPrices As Boolean = False) As Task(Of ListResult(Of Product))
         Dim headers As Dictionary(Of String, String) = Nothing
         If includePresentmentPrices Then headers = New Dictionary(Of String, String) From {{"X-Shopify-Api-Features", "include-presentment-prices"}}
-        Return New ListResult(Of Product)(Await Send(Of List(Of Product))("GET", "products.json", filter, "products", Nothing, headers).ConfigureAwait(False))
+        Dim link As New Runtime.CompilerServices.StrongBox(Of String)
+        Return New ListResult(Of Product)(Await Send(Of List(Of Product))("GET", "products.json", filter, "products", Nothing, headers, link).ConfigureAwait(False), link.Value)
     End Function
 
     Public Function CreateAsync(product As Product) As Task(Of Product)
@@ -140,8 +142,9 @@ Public Class CustomerService
         Return Send(Of Integer)("GET", "customers/count.json", Nothing, "count")
     End Function
 
-    Public Async Function ListAsync(filter As CustomerListFilter, Optional cancellationToken As CancellationToken = Nothing) As Task(Of ListResult(Of Customer))
-        Return New ListResult(Of Customer)(Await Send(Of List(Of Customer))("GET", "customers.json", filter, "customers").ConfigureAwait(False))
+    Public Async Function ListAsync(filter As ListFilter(Of Customer), Optional cancellationToken As CancellationToken = Nothing) As Task(Of ListResult(Of Customer))
+        Dim link As New Runtime.CompilerServices.StrongBox(Of String)
+        Return New ListResult(Of Customer)(Await Send(Of List(Of Customer))("GET", "customers.json", filter, "customers", Nothing, Nothing, link).ConfigureAwait(False), link.Value)
     End Function
 
     Public Function CreateAsync(customer As Customer) As Task(Of Customer)
@@ -160,8 +163,9 @@ Public Class OrderService
         Return Send(Of Integer)("GET", "orders/count.json", filter, "count")
     End Function
 
-    Public Async Function ListAsync(Optional filter As OrderListFilter = Nothing) As Task(Of ListResult(Of Order))
-        Return New ListResult(Of Order)(Await Send(Of List(Of Order))("GET", "orders.json", filter, "orders").ConfigureAwait(False))
+    Public Async Function ListAsync(Optional filter As ListFilter(Of Order) = Nothing) As Task(Of ListResult(Of Order))
+        Dim link As New Runtime.CompilerServices.StrongBox(Of String)
+        Return New ListResult(Of Order)(Await Send(Of List(Of Order))("GET", "orders.json", filter, "orders", Nothing, Nothing, link).ConfigureAwait(False), link.Value)
     End Function
 
     Public Function CreateAsync(order As Order) As Task(Of Order)

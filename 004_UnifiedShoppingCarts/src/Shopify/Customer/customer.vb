@@ -3,6 +3,7 @@ Imports System.Windows.Forms
 Imports RalleBex
 Imports ShopifySharp
 Imports ShopifySharp.Filters
+Imports ShopifySharp.Lists
 Imports System.Threading
 
 Namespace Shopify.Customer
@@ -100,9 +101,10 @@ Namespace Shopify.Customer
                 Dim iRounds As Integer = If(iTotalRecords Mod iBatch > 0, (iTotalRecords \ iBatch) + 1, iTotalRecords \ iBatch)
                 Dim iTotalPages As Integer = iRounds
                 oCriteria.Limit = iBatch
+                Dim oPageFilter As ListFilter(Of ShopifySharp.Customer) = oCriteria
                 For minorCount = 1 To iTotalPages
 
-                    Dim Customers = service.ListAsync(oCriteria, Nothing)
+                    Dim Customers = service.ListAsync(oPageFilter, Nothing)
                     Do While Not Customers.IsCompleted
                         Await Task.Delay(100)
                         Application.DoEvents()
@@ -115,8 +117,12 @@ Namespace Shopify.Customer
                         Return Nothing
                     Else
                         ienCustomers = Customers.Result.Items
+                        oPageFilter = Customers.Result.GetNextPageFilter(iBatch)
                     End If
                     lsCustomers.AddRange(ienCustomers)
+                    If IsNothing(oPageFilter) Then
+                        Exit For
+                    End If
 
                 Next
                 Return lsCustomers

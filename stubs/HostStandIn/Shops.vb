@@ -218,10 +218,33 @@ Public Module Shopify
                 If count Then
                     r.Json(200, New JObject From {{"count", Filtered(r.Query, resource, records).Count()}})
                 ElseIf id Is Nothing Then
-                    Dim list = Filtered(r.Query, resource, records)
-                    If r.Query("since_id") IsNot Nothing Then list = list.Where(Function(o) CLng(o("id")) > CLng(r.Query("since_id")))
+                    ' Cursor paging: page_info (with limit alone) holds the first request's filters and, as since_id, the last id served.
+                    Dim q = Web.HttpUtility.ParseQueryString(r.Query.ToString())
+                    If r.Query("page_info") IsNot Nothing Then
+                        If r.Query.AllKeys.Any(Function(k) k <> "limit" AndAlso k <> "page_info") Then
+                            r.Json(400, New JObject From {{"errors", "page_info - only limit may be given with page_info"}})
+                            Return
+                        End If
+                        Try
+                            q = Web.HttpUtility.ParseQueryString(Encoding.UTF8.GetString(Convert.FromBase64String(r.Query("page_info"))))
+                        Catch ex As FormatException
+                            r.Json(400, New JObject From {{"errors", "page_info - Invalid value."}})
+                            Return
+                        End Try
+                    End If
+                    Dim list = Filtered(q, resource, records)
+                    If q("since_id") IsNot Nothing Then list = list.Where(Function(o) CLng(o("id")) > CLng(q("since_id")))
                     Dim limit = Math.Max(1, Math.Min(250, IntParam(r.Query("limit"), 50)))
-                    r.Json(200, New JObject From {{resource, New JArray(list.OrderBy(Function(o) CLng(o("id"))).Take(limit))}})
+                    Dim page = list.OrderBy(Function(o) CLng(o("id"))).Take(limit + 1).ToList()
+                    Dim headers As Dictionary(Of String, String) = Nothing
+                    If page.Count > limit Then
+                        page.RemoveAt(limit)
+                        q.Remove("limit")
+                        q("since_id") = CStr(page.Last()("id"))
+                        Dim cursor = Convert.ToBase64String(Encoding.UTF8.GetBytes(q.ToString()))
+                        headers = New Dictionary(Of String, String) From {{"Link", "<" & r.BaseUrl & r.Path & "?limit=" & limit & "&page_info=" & Uri.EscapeDataString(cursor) & ">; rel=""next"""}}
+                    End If
+                    r.Json(200, New JObject From {{resource, New JArray(page)}}, headers)
                 Else
                     Dim rec = Store.Find(key, "id", id)
                     If rec Is Nothing Then r.Json(404, New JObject From {{"errors", "Not Found"}}) Else r.Json(200, New JObject From {{root, rec}})

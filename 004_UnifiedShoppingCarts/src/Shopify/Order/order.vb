@@ -76,17 +76,18 @@ Public Class order
             Dim iOrderLoopCount As Integer
             Dim lstOrders As New List(Of ShopifySharp.Order)
             Dim iMaxLimitOrders As Integer = 250
-            ' Pages needed, for example 600 orders: 600 Mod 250 = 100, so 600 / 250 + 1 = 3.4,
-            ' stored as 3. With 0 orders no page is requested.
-            iOrderLoopCount = If((iOrderCount Mod iMaxLimitOrders) > 0, iOrderCount / iMaxLimitOrders + 1, iOrderCount Mod iMaxLimitOrders)
+            ' Pages needed, for example 600 orders: 600 Mod 250 = 100, so 600 \ 250 + 1 = 3.
+            ' With 0 orders no page is requested.
+            iOrderLoopCount = If((iOrderCount Mod iMaxLimitOrders) > 0, iOrderCount \ iMaxLimitOrders + 1, iOrderCount \ iMaxLimitOrders)
             Dim iLoop As Integer = 1
+            Dim oPageFilter As ShopifySharp.Lists.ListFilter(Of ShopifySharp.Order) = Nothing
             oCriteria.Limit = iMaxLimitOrders
 
             ' Retrieve all the Shopify orders in the store.
             Do While iLoop <= iOrderLoopCount
 
                 Dim jobs As Task(Of ShopifySharp.Lists.ListResult(Of ShopifySharp.Order))
-                jobs = orderService.ListAsync(oCriteria)
+                jobs = If(oPageFilter Is Nothing, orderService.ListAsync(oCriteria), orderService.ListAsync(oPageFilter))
 
                 Do Until jobs.IsCompleted
                     Await Task.Delay(100)
@@ -103,6 +104,8 @@ Public Class order
                 End If
 
                 lstOrders.AddRange(lstOrdersFromList)
+                If Not jobs.Result.HasNextPage Then Exit Do
+                oPageFilter = jobs.Result.GetNextPageFilter(iMaxLimitOrders)
                 iLoop += 1
             Loop
 

@@ -84,8 +84,9 @@ Namespace Shopify.Tables
 				' Rounds up to whole pages. For example, 501 products at 250 per page gives 3
 				' pages, and 500 gives 2. A count of 0 gives no pages and an empty list.
 				Dim iPageCount As Integer = If((iCount Mod iLimit) > 0, iCount \ iLimit + 1, iCount \ iLimit)
+				Dim oFilter As ShopifySharp.Lists.ListFilter(Of ShopifySharp.Product) = oCriteria
 				For i As Integer = 1 To iPageCount
-					Dim oTask = oService.ListAsync(oCriteria, False)
+					Dim oTask = oService.ListAsync(oFilter, False)
 
 					While Not (oTask.IsCompleted)
 						Await System.Threading.Tasks.Task.Delay(100)
@@ -101,6 +102,8 @@ Namespace Shopify.Tables
 						Return Nothing
 					End If
 					oProducts.AddRange(oVal)
+					If Not oTask.Result.HasNextPage Then Exit For
+					oFilter = oTask.Result.GetNextPageFilter(iLimit)
 				Next
 				Return oProducts
 			Catch ex As Exception

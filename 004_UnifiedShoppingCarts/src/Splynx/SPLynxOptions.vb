@@ -197,7 +197,7 @@ Public Class SPLynxOptions
     Protected Sub HideShowImageDimensions()
         Dim bShowDimensions As Boolean = False
 
-        If Not IsNothing(transfer_images.SelectedItem) Then
+        If Not IsNothing(resize_images.SelectedItem) Then
             bShowDimensions = Boolean.Parse(resize_images.SelectedItem.value)
         End If
         lblThumbnail.Visible = bShowDimensions

@@ -167,7 +167,7 @@ Namespace Splynx.Tables
                 If Not _SPLynxConnection.createRequest("/customers/customer" & sQuestion, RestSharp.Method.Post) = True Then Throw New System.Exception("Can't create Splynx request to save customer")
 
                 _SPLynxConnection.Request.AddJsonBody(ConvertObjectToDictionary(oSplynxCust))
-                Dim response = Await _SPLynxConnection.Client.PutAsync(_SPLynxConnection.Request)
+                Dim response = If(sQuestion = "", Await _SPLynxConnection.Client.PostAsync(_SPLynxConnection.Request), Await _SPLynxConnection.Client.PutAsync(_SPLynxConnection.Request))
 
                 ' Any non-2xx status becomes an exception carrying the HTTP status description.
                 If Not response.IsSuccessful Then

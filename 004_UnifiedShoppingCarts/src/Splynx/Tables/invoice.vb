@@ -22,7 +22,7 @@ Namespace Splynx.Tables
                 Task.Delay(100).Wait()
                 Application.DoEvents()
             End While
-            If oTask.IsFaulted Then
+            If oTask.IsFaulted OrElse oTask.Result Is Nothing Then
                 Return Nothing
             Else
                 Return oTask.Result.ToArray
@@ -111,7 +111,7 @@ Namespace Splynx.Tables
                 If Trim(grSale.internal_id) <> "" Then sId = "/" & Val(grSale.internal_id)
 
                 ' Only id is set on the body. None of the sale's other data is copied into it.
-                Dim oInvoiceObject As New InvoiceObject With {.id = CInt(grSale.internal_id)}
+                Dim oInvoiceObject As New InvoiceObject With {.id = If(Trim(grSale.internal_id) <> "", CInt(grSale.internal_id), New Nullable(Of Integer))}
 
                 If Not _SPLynxConnection.createRequest("/finance/invoices" & sId, Method.Post, "/api/2.0/admin") Then Throw New Exception("Can't create Splynx request to save invoice")
                 _SPLynxConnection.Request.AddJsonBody(ConvertObjectToDictionary(oInvoiceObject))

@@ -23,7 +23,7 @@ Namespace Splynx.Tables
                 Task.Delay(100).Wait()
                 Application.DoEvents()
             End While
-            If oTask.IsFaulted Then
+            If oTask.IsFaulted OrElse oTask.Result Is Nothing Then
                 Return Nothing
             Else
                 Return oTask.Result.ToArray
@@ -105,7 +105,7 @@ Namespace Splynx.Tables
                 ' One request goes out per sale, each carrying the whole payment_amount. An empty
                 ' sale_list sends nothing and still returns True.
                 For Each oSale As GESale In grPayment.sale_list
-                    Dim oPaymentObject As New PaymentObject With {.id = CInt(grPayment.internal_id), .amount = grPayment.payment_amount}
+                    Dim oPaymentObject As New PaymentObject With {.id = If(Trim(grPayment.internal_id) <> "", CInt(grPayment.internal_id), CType(Nothing, Integer?)), .amount = grPayment.payment_amount}
                     With oPaymentObject
                         .date = grPayment.created_date
                         .customer_id = CInt(grPayment.customer_entity.internal_id)

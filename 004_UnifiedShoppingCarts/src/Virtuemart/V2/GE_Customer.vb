@@ -10,9 +10,12 @@ Public Class GEVMVendor : Inherits GECustomerEntity
         nvcRecordsetMapString = New NameValueCollection From {
                                 {"external_id", "external_id"},
                                 {"internal_id", "id"},
-                                {"customer_email", "email"},
-                                {"createdDateField", "registerDate"}
+                                {"customer_email", "email"}
                                 }
+
+        nvcRecordsetMapDate = New NameValueCollection From {
+                              {"createdDateField", "registerDate"}
+                              }
 
     End Sub
 

@@ -154,7 +154,7 @@ Public Class VM_UserInfo
                     ' An address with a primary_user_id is attributed to that user, so it groups
                     ' under the primary account. Example: a row with virtuemart_user_id 12 and
                     ' primary_user_id 4 gets entity_id 4.
-                    If rowAddress("primary_user_id") > 0 Then
+                    If Not IsDBNull(rowAddress("primary_user_id")) AndAlso rowAddress("primary_user_id") > 0 Then
                         clAddress.entity_id = rowAddress("primary_user_id")
                     Else
                         clAddress.entity_id = rowAddress("virtuemart_user_id")

@@ -139,6 +139,7 @@ Namespace Virtuemart.V2
 
                 Dim SQLDict As New Dictionary(Of String, String) From {
                     {"virtuemart_category_id", CInt(_virtuemart_category_id.Value)},
+                    {"category_name", _category_name},
                     {"category_description", _category_description},
                     {"metakey", _metakey},
                     {"customtitle", _customtitle},

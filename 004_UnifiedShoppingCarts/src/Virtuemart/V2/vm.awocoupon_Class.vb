@@ -101,7 +101,7 @@ Namespace Virtuemart.V2
                         ' returns an empty list for every coupon.
                         iRebate = Val((" " & sNote).Split({"rebate:"}, StringSplitOptions.RemoveEmptyEntries)(1).Split(vbCrLf.ToCharArray)(0))
                     End If
-                    cpnlist.Add(New GESaleCoupon() With {.Code = row("coupon_code").ToString, .DiscountAmount = Val(row("coupon_value").ToString), .RebateAmount = iRebate})
+                    cpnlist.Add(New GESaleCoupon() With {.Code = row("coupon_code").ToString, .DiscountAmount = Val(Convert.ToString(row("coupon_value"), System.Globalization.CultureInfo.InvariantCulture)), .RebateAmount = iRebate})
                 Next
                 Return cpnlist
 

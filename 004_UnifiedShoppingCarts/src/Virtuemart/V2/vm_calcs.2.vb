@@ -163,7 +163,9 @@ Namespace Virtuemart.V2
 
         Public Property for_override() As Integer?
             Get
-                Return _for_override
+                Dim iValue As Integer
+                If Integer.TryParse(_for_override, iValue) Then Return iValue
+                Return Nothing
             End Get
             Set(ByVal Value As Integer?)
                 _for_override = Value

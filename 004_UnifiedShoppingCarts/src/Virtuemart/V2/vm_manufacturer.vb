@@ -36,8 +36,8 @@ Namespace Virtuemart.V2
         End Sub
 
         ''' <summary>
-        ''' Returns the first matching id. Zero means no row matched, the query returned no table,
-        ''' or the query threw.
+        ''' Returns the first matching id. Zero means no row matched or the query returned no table.
+        ''' An exception from the query is passed on to the caller.
         ''' </summary>
         Public Function GetRecordID(sExternalID As String) As Integer
             Dim iRecordID As Integer
@@ -63,7 +63,7 @@ Namespace Virtuemart.V2
                 End If
 
             Catch ex As Exception
-                iRecordID = 0
+                Throw
             End Try
 
             Return iRecordID

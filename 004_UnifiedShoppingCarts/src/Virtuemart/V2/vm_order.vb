@@ -153,14 +153,14 @@ Namespace Virtuemart.V2
                             .shipping_method_name = rwIN("shipment_name").ToString
                             .shipping_method_id = rwIN("virtuemart_shipmentmethod_id").ToString
                             .shipping_method_external_id = rwIN("shipment_method_external_id").ToString
-                            .sale_inclusive_total = Val(rwIN("order_total").ToString)
-                            .sale_exclusive_total = .sale_inclusive_total - rwIN("order_billTaxAmount")
+                            .sale_inclusive_total = Val(Convert.ToString(rwIN("order_total"), System.Globalization.CultureInfo.InvariantCulture))
+                            .sale_exclusive_total = .sale_inclusive_total - Val(Convert.ToString(rwIN("order_billTaxAmount"), System.Globalization.CultureInfo.InvariantCulture))
 
 
                             .item_list = getSalelines(GEVMiSale.internal_id)
                             .sale_inclusive_total_lines = Val(rwIN("order_subtotal"))
-                            .freight_exclusive_amount = Val(rwIN("order_shipment").ToString)
-                            .freight_tax_amount = Val(rwIN("order_shipment_tax").ToString)
+                            .freight_exclusive_amount = Val(Convert.ToString(rwIN("order_shipment"), System.Globalization.CultureInfo.InvariantCulture))
+                            .freight_tax_amount = Val(Convert.ToString(rwIN("order_shipment_tax"), System.Globalization.CultureInfo.InvariantCulture))
                             .freight_inclusive_amount = .freight_exclusive_amount + .freight_tax_amount
 
                             If Val(rwIN("virtuemart_paymentmethod_id").ToString) > 0 Then
@@ -193,6 +193,9 @@ Namespace Virtuemart.V2
                 Next
                 Return lstSales
             Catch ex As Exception
+                If Not IsNothing(_LogErrors) Then
+                    _LogErrors.AddGenericErrorOld(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.Crash, "Unhandled Error loading orders", ex.Message)
+                End If
                 Return Nothing
             End Try
         End Function
@@ -205,8 +208,8 @@ Namespace Virtuemart.V2
                     For Each rwItem In tItems.Rows
                         Dim GESaleItem As New GESaleItem
                         With GESaleItem
-                            .item_name = rwItem("order_item_name")
-                            .sku = rwItem("order_item_sku")
+                            .item_name = rwItem("order_item_name").ToString
+                            .sku = rwItem("order_item_sku").ToString
                             .quantity = Val(rwItem("product_quantity"))
                             .tax_exclusive_price = Val(rwItem("product_priceWithoutTax"))
                             .tax_inclusive_price = Val(rwItem("product_basePriceWithTax"))
@@ -410,7 +413,7 @@ Namespace Virtuemart.V2
             If VendorID > 0 Then
                 sLimit = " WHERE virtuemart_userinfo_id = " & VendorID
             End If
-            Dim sSQL As String = "SELECT country_3_code FROM " & JOOMLA_TABLE_HEADER & "virtuemart_countries  JOIN " & JOOMLA_TABLE_HEADER & "virtuemart_userinfos " & sLimit & " ORDER BY virtuemart_userinfo_id LIMIT 0, 1;"
+            Dim sSQL As String = "SELECT country_3_code FROM " & JOOMLA_TABLE_HEADER & "virtuemart_countries AS C JOIN " & JOOMLA_TABLE_HEADER & "virtuemart_userinfos AS U ON C.virtuemart_country_id = U.virtuemart_country_id " & sLimit & " ORDER BY virtuemart_userinfo_id LIMIT 0, 1;"
             Dim tDefault As DataTable = GetDataTable(sSQL)
             For Each rwIN As DataRow In tDefault.Rows
                 Return rwIN("country_3_code").ToString.ToUpper

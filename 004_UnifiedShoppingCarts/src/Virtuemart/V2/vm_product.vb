@@ -88,6 +88,7 @@ Namespace Virtuemart.V2
             Catch ex As Exception
                 ' On any error this returns Nothing, not an empty list, so callers must check for
                 ' Nothing.
+                If Not IsNothing(_LogErrors) Then _LogErrors.AddGenericErrorOld(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Errors, "Unable to read products", "")
                 Return Nothing
             End Try
         End Function
@@ -153,12 +154,19 @@ Namespace Virtuemart.V2
 
                         .virtuemart_product_id = .GetRecordID(.product_sku)
 
-                        ' GetRecordID returns 0 when the SKU is not found or the query fails. A
+                        ' GetRecordID returns 0 when the SKU is not found and -1 when the query
+                        ' fails. A
                         ' positive id means the product exists, so its stored row is loaded first
                         ' and only the fields set below change.
+                        If .virtuemart_product_id < 0 Then
+                            _LogErrors.AddGenericErrorOld(Nothing, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Errors, "Unable to look up product", "Sku: " & grItem.sku)
+                            Return False
+                        End If
                         If .virtuemart_product_id > 0 Then
                             bNewRecord = False
                             .Load(.virtuemart_product_id, Nothing)
+                        Else
+                            bNewRecord = True
                         End If
 
                         .external_id = grItem.internalIdField
@@ -308,9 +316,9 @@ Namespace Virtuemart.V2
                                         End If
 
                                         ' If the description cannot be saved, Remove is called on
-                                        ' the product stored above and the whole item counts as
+                                        ' a product newly stored above and the whole item counts as
                                         ' failed.
-                                        oProduct.Remove()
+                                        If bNewRecord Then oProduct.Remove()
                                         bResult = False
                                     Else
                                         oProductLanguage.SetPrimaryID(.virtuemart_product_id)
@@ -463,7 +471,7 @@ Namespace Virtuemart.V2
                 End If
                 Return 0
             Catch ex As Exception
-                Return 0
+                Return -1
             End Try
         End Function
 
@@ -642,7 +650,7 @@ Namespace Virtuemart.V2
                         End With
                     End If
                     If iMediaID > 0 Then
-                        Dim oProductMedia As New vm_productmedia("virtuemart_product_medias", "id", "virtuemart_product_medias")
+                        Dim oProductMedia As New vm_productmedia(modVirtuemart.JOOMLA_TABLE_HEADER & "virtuemart_product_medias", "id", modVirtuemart.JOOMLA_TABLE_HEADER & "virtuemart_product_medias")
 
                         oProductMedia._ConnectedDatabase = _ConnectedDatabase
                         ' An existing link for this product and media pair is loaded, so Store

@@ -129,13 +129,15 @@ Public Class vm_product_price : Inherits MYSQL_Table
     Public Overridable Function IntegrityCheck() As String
         Try
             Dim sBadItems As String = ""
+            Dim lListed As New List(Of String)
             Dim sSQL As String = "SELECT ItegrityCheck.*, p.product_sku FROM (SELECT COUNT(*) AS ItemCount, virtuemart_product_id, virtuemart_shoppergroup_id, price_quantity_start FROM " & SafeName(_INPUT_TABLE) & " GROUP BY virtuemart_product_id, virtuemart_shoppergroup_id, price_quantity_start) AS ItegrityCheck  JOIN " & modVirtuemart.JOOMLA_TABLE_HEADER & "virtuemart_products AS p ON ItegrityCheck.virtuemart_product_id = p.virtuemart_product_id  WHERE ItemCount > 1"
             Dim dtCheck As DataTable = GetDataTable(sSQL)
             If dtCheck.Rows.Count = 0 Then Return ""
             sBadItems = "The following items appear to have multiple prices for the same customer group and quantity start: "
             For Each dr As DataRow In dtCheck.Rows
                 ' Skips a SKU that is already in the list.
-                If InStr(sBadItems, dr("product_sku") & ",") <= 0 Then
+                If Not lListed.Contains(dr("product_sku").ToString) Then
+                    lListed.Add(dr("product_sku").ToString)
                     sBadItems &= dr("product_sku") & ","
                 End If
             Next

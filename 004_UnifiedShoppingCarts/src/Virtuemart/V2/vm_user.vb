@@ -126,6 +126,7 @@ Public Class vm_user
             Dim strSQL As String = "UPDATE " & _OUTPUT_TABLE & " SET block = " & iNewStatus & " WHERE id NOT IN (SELECT user_id FROM " & JOOMLA_TABLE_HEADER & "user_usergroup_map WHERE group_id > 2);"
 
             If Not IsNothing(iUserList) Then
+                If iUserList.Length = 0 Then Return True
                 strSQL = "UPDATE " & _OUTPUT_TABLE & " SET block = " & iNewStatus & " WHERE ns_contact_external_id IN (" & String.Join(",", iUserList) & ");"
             End If
 
@@ -153,9 +154,8 @@ Public Class vm_user
             If IsNothing(AddressList) Then
 
                 Dim lstAddresses = tabUserInfo.LoadAddresses(Nothing, oParams)
+                AddressList = New Dictionary(Of String, List(Of GEAddress))
                 If lstAddresses.Count > 0 Then
-
-                    AddressList = New Dictionary(Of String, List(Of GEAddress))
                     Dim lstUserAddresses As New List(Of GEAddress)
 
                     For Each clAddress As RalleBex.Tables.GenericEntites.GEAddress In lstAddresses

@@ -72,7 +72,7 @@ Public Class ShopifyOptions
         With OpenFileDialog1
             .FileName = pfx_cert.Text
             .Filter = "Certificate Files (*.PFX)|*.PFX|All Files (*.*)|*.*"
-            .DefaultExt = "exe"
+            .DefaultExt = "pfx"
             .ShowDialog()
 
             ' A cancelled dialog keeps the name preset from pfx_cert, so the box keeps its value.

@@ -38,7 +38,7 @@ Partial Public Class VirtuemartOptions
         With OpenFileDialog1
             .FileName = pfx_cert.Text
             .Filter = "Certificate Files (*.PFX)|*.PFX|All Files (*.*)|*.*"
-            .DefaultExt = "exe"
+            .DefaultExt = "pfx"
             .ShowDialog()
             ' FileName is preset to the current path, so cancelling the dialog leaves the text
             ' unchanged.
@@ -191,7 +191,7 @@ Partial Public Class VirtuemartOptions
     Protected Sub HideShowImageDimensions()
         Dim bDisplayDimensions As Boolean = False
         ' The dimension fields are shown only when the resize option's value is True.
-        If Not IsNothing(transfer_images.SelectedItem) Then bDisplayDimensions = Boolean.Parse(resize_images.SelectedItem.value)
+        If Not IsNothing(resize_images.SelectedItem) Then bDisplayDimensions = Boolean.Parse(resize_images.SelectedItem.value)
 
         lblThumbnail.Visible = bDisplayDimensions
         thumbnail_width.Visible = bDisplayDimensions

@@ -48,7 +48,7 @@ Public Class ZencartOptions
         ofile = OpenFileDialog1
         ofile.FileName = pfx_cert.Text
         ofile.Filter = ("Certificate Files (*.PFX)|*.PFX|All Files (*.*)|*.*")
-        ofile.DefaultExt = "exe"
+        ofile.DefaultExt = "pfx"
         ofile.ShowDialog()
         ' FileName was pre-filled with the current path, so cancelling leaves the box unchanged.
         If ofile.FileName <> "" Then

@@ -58,4 +58,9 @@ Public Class PrisaVelTests
         Call New clsPrisaVel(False).LoadSQLDrivers(cmb)
         Assert.Contains("MariaDB Unicode", cmb.Items.Cast(Of Object).Select(Function(i) i.ToString))
     End Sub
+
+    <Fact>
+    Public Sub AppendURL_JoinsTheBaseAndThePiece()
+        Assert.Equal("http://shop.example/api/orders/", New clsPrisaVel(False).AppendURL("http://shop.example/api", "/orders"))
+    End Sub
 End Class

@@ -26,4 +26,46 @@ Public Class CartItemsRunTests
         Assert.Equal("", sWarnings)
     End Sub
 
+    <Fact>
+    Public Sub ThePricingStepSkipsAMYOBItemThatIsNotOnVirtuemart()
+        SqlShopSalesRunTests.NewShopDatabase(SHOP_DATABASE, "virtuemart.sql")
+        ' An item of the category list that the shop does not sell yet.
+        SqlShopSalesRunTests.ShopCommand("MYOB", "DELETE FROM Items WHERE ItemID = @p0; INSERT INTO Items (ItemID, ItemNumber, ItemName, IsInactive, ItemIsSold, ItemIsInventoried, SellTaxCodeID, CustomList3ID, SellingPrice) VALUES (@p0, @p1, 'Unlisted widget', 'N', 'Y', 'Y', 0, 1, '9.5')", 23002, "CART-23002").ExecuteNonQuery()
+
+        Dim SetReg = SqlShopSalesRunTests.NewMYOBClassicProfile(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Virtuemart, "Virtuemart", SqlShopSalesRunTests.ShopConnection(SHOP_DATABASE, "jos_"))
+        SetReg("Accounting\MYOB19\Items", "custom_list_3", 1)
+        SetReg("Transfers", "enable_pricing", True)
+
+        Dim sWarnings = SqlShopSalesRunTests.RunTransferClosingDialogs()
+
+        ' The Pricing row reads done.
+        Assert.True(2 = SqlShopSalesRunTests.StepImages.Last, sWarnings)
+        Assert.Equal("", sWarnings)
+    End Sub
+
+    <Fact>
+    Public Sub TheItemPictureIsResizedWithinTheImageWidthAndHeight()
+        ' Resize on, full images at most 300 wide and 100 high, a 400 x 200 MYOB picture.
+        Dim SetReg = SqlShopSalesRunTests.NewMYOBClassicProfile(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Virtuemart, "Virtuemart", SqlShopSalesRunTests.ShopConnection(SHOP_DATABASE, "jos_"))
+        Dim sTemp = IO.Path.Combine(IO.Path.GetTempPath, "valralia-images-" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(sTemp)
+        SetReg("Transfers", "temp_path", sTemp)
+        For Each kv In New Dictionary(Of String, Object) From {{"resize_images", True}, {"image_width", 300}, {"image_height", 100}, {"thumbnail_width", 100}, {"thumbnail_height", 100}}
+            SetReg("ShoppingCart\Virtuemart\Items", kv.Key, kv.Value)
+        Next
+        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(Valralia.PROFILE_ID)
+        Valralia.bolGlobalCancel = False
+        Dim sPicture = IO.Path.Combine(sTemp, "picture.png")
+        Using oPicture As New Drawing.Bitmap(400, 200)
+            oPicture.Save(sPicture, Drawing.Imaging.ImageFormat.Png)
+        End Using
+
+        Assert.True(Valralia.ResizeImage(sPicture))
+
+        ' Read from the very path the resize wrote to.
+        Using oOriginal As New Drawing.Bitmap(sTemp & "\original.jpg")
+            Assert.Equal(New Drawing.Size(200, 100), oOriginal.Size)
+        End Using
+    End Sub
+
 End Class

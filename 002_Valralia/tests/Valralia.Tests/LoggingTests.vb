@@ -70,4 +70,39 @@ Public Class LoggingTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LogDatabaseFieldsFollowItsSwitch()
+        ' Options → Logging on a profile of its own: the log database switched on, then off again.
+        Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
+        Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
+        Using f As New Valralia.frmLoggingOptions
+            f.Show()
+            f.use_mysql_db.Checked = True
+            Assert.True(f.server.Enabled)
+            f.use_mysql_db.Checked = False
+            Assert.False(f.server.Enabled)
+            Assert.False(f.cmdTest.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TeamsMessageIsDeliveredAndReportedSent()
+        ' A profile of its own whose logging options send to Teams, as the end of a run sends.
+        Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
+        Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
+        RalleBex.ModTransfer.PROFILE = Valralia.sProfile
+        Dim sLogging As String = Valralia.sProfile & "Logging"
+        Dim sWebhook As String = "http://127.0.0.1:8085/teams/valralia-tests/" & Guid.NewGuid.ToString("N")
+        Valralia.clCommon.SetRegValue({sLogging}, "log_to_teams", True)
+        Valralia.clCommon.SetRegValue({sLogging, "Teams"}, "teams_webhook_url", sWebhook)
+        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(Valralia.PROFILE_ID)
+
+        Assert.True(Valralia.SendTeamsMessage("Run finished: 2 errors"))
+
+        Using oClient As New Net.WebClient
+            Dim aPosts As JArray = JArray.Parse(oClient.DownloadString(sWebhook))
+            Assert.Equal("Run finished: 2 errors", aPosts.Single()("body")("text").ToString)
+        End Using
+    End Sub
+
 End Class

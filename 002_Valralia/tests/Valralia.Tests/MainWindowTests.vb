@@ -52,4 +52,61 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub PickingAProfileWithoutACartDropsTheCartOfTheLastProfile()
+        ' The window opens on a VirtueMart profile; the user then picks a profile that has no cart.
+        NewProfile()
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart"}, "cart_type", CInt(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Virtuemart))
+        Dim iNoCart As Integer = New Random().Next(1000, 1000000)
+        Valralia.clCommon.SetRegValue({"Profiles", "Profile" & iNoCart}, "Profile_Name", "No cart " & iNoCart)
+        Using f As New Valralia.frmValralia, oTimer As New Timer With {.Interval = 200}
+            AddHandler oTimer.Tick, Sub()
+                                        For Each oPicker In Application.OpenForms.OfType(Of Valralia.frmProfile).Where(Function(x) x.Modal).ToList
+                                            Valralia.clCommon.FindComboItem(oPicker.cmbprofile, "Profile" & iNoCart, False)
+                                            oPicker.btnOK.PerformClick()
+                                        Next
+                                    End Sub
+            f.Show()
+            Assert.NotNull(Valralia.ConnectedShoppingCart)
+            oTimer.Start()
+            f.btnProfile.PerformClick()
+            Assert.Equal(iNoCart, Valralia.PROFILE_ID)
+            Assert.Null(Valralia.ConnectedShoppingCart)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ContinuingOverAnotherUsersSyncLockWritesThisUsersLock()
+        ' A profile of its own whose sync options warn of another user's sync.
+        Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
+        Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
+        RalleBex.ModTransfer.PROFILE = Valralia.sProfile
+        Valralia.clCommon.SetRegValue({Valralia.sProfile & "Transfers"}, "multiuser_warning", True)
+        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(Valralia.PROFILE_ID)
+        ' The shared documents folder of its own, holding the lock of another user's sync.
+        Dim sDocuments As String = Valralia.DOCUMENTS_PATH
+        Valralia.DOCUMENTS_PATH = IO.Path.Combine(IO.Path.GetTempPath(), "valralia-lock-" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(IO.Path.Combine(Valralia.DOCUMENTS_PATH, "Valralia"))
+        Dim sLock As String = IO.Path.Combine(Valralia.DOCUMENTS_PATH, "Valralia", "valralia.lck")
+        IO.File.WriteAllText(sLock, "2026-01-01 09:00:00|another-user")
+        Try
+            Using oTimer As New Timer With {.Interval = 200}
+                ' The warning that another user is running a sync is answered Yes (continue).
+                AddHandler oTimer.Tick, Sub()
+                                            For Each oOpen As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
+                                                Dim oYes = oOpen.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                                                If oYes IsNot Nothing Then oYes.PerformClick() Else oOpen.Close()
+                                            Next
+                                        End Sub
+                oTimer.Start()
+                Assert.True(Valralia.UpdateMultiuser(True))
+            End Using
+            Assert.True(IO.File.Exists(sLock))
+            Assert.EndsWith("|" & Environment.UserName, IO.File.ReadAllText(sLock))
+        Finally
+            IO.Directory.Delete(Valralia.DOCUMENTS_PATH, True)
+            Valralia.DOCUMENTS_PATH = sDocuments
+        End Try
+    End Sub
+
 End Class

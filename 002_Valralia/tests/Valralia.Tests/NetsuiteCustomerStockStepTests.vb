@@ -84,6 +84,30 @@ Public Class NetsuiteCustomerStockStepTests
         Assert.Contains("Unable to retreive stock levels, " & CStr(StatusDetailCodeType.INVALID_SAVED_SRCH) & " The saved search " & iID & " does not exist.", LogText(oStep))
     End Sub
 
+    <Fact>
+    Public Sub NetsuiteStockWithoutAKitSearchIsASuccess()
+        Dim iID As Integer = New Random().Next(2000000, 2900000)
+        Dim sSku As String = "NSNOKIT-" & iID
+        ' No kit saved search chosen in the options: the shop sells no kits.
+        Dim oShop = NewProfileAndShop(iID, "valralia_ns_stock_tests", {{"Items", "inventory_saved_search_id", iID}, {"Items", "non_inventory_saved_search_id", iID + 1},
+                                                                       {"Items", "kit_saved_search_id", 0}, {"Items", "stock_inbound_shipment_eta_search_id", 0}})
+        NetsuiteOrderStepTests.RunSql("valralia_ns_stock_tests", New Dictionary(Of String, Object) From {{"@sku", sSku}, {"@id", iID}},
+               "INSERT INTO jos_virtuemart_products (product_sku, product_in_stock, published, product_parent_id, external_id) VALUES (@sku, 0, 1, 0, @id)")
+
+        Dim ns = ConnectNetsuite()
+        Dim sItemId = CType(ns.RunAdd(New InventoryItem With {.itemId = sSku, .displayName = "Stock " & sSku}).baseRef, RecordRef).internalId
+        Assert.True(ns.RunAdd(New InventoryAdjustment With {.memo = "Count " & sSku, .account = New RecordRef With {.internalId = "1"}, .inventoryList = New InventoryAdjustmentInventoryList With {
+            .inventory = {New InventoryAdjustmentInventory With {.item = New RecordRef With {.internalId = sItemId}, .location = New RecordRef With {.internalId = "1"}, .adjustQtyBy = 4, .adjustQtyBySpecified = True}}}}).status.isSuccess)
+        AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="item" name="Website stock"><itemId operator="is"><searchValue><%= sSku %></searchValue></itemId></savedSearch>,
+                         <savedSearch internalId=<%= iID + 1 %> searchType="item" name="Website non-stock items"><itemId operator="is"><searchValue><%= sSku %>-NONINV</searchValue></itemId></savedSearch>)
+
+        Dim oStep As New Valralia.clsVM_to_NS_TransferStock With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
+        oStep.SetupCustomLists()
+        Dim txResult = oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
+        Assert.True(IxraVel.TransferStatus.Success = txResult, LogText(oStep))
+        Assert.Equal(4, CInt(NetsuiteOrderStepTests.RunSql("valralia_ns_stock_tests", New Dictionary(Of String, Object) From {{"@sku", sSku}}, "SELECT product_in_stock FROM jos_virtuemart_products WHERE product_sku = @sku")))
+    End Sub
+
     ''' <summary>A VirtueMart site made afresh in sDatabase as a NetSuite profile pairs it (stubs/mariadb/virtuemart.sql, virtuemart_netsuite.sql).</summary>
     Friend Shared Sub NewNetsuiteSite(sDatabase As String)
         NetsuiteOrderStepTests.RunSql("", Nothing, "DROP DATABASE IF EXISTS " & sDatabase, "CREATE DATABASE " & sDatabase)
@@ -156,5 +180,35 @@ Public Class NetsuiteCustomerStockStepTests
     Friend Shared Function LogText(oStep As IxraVel.clsUSTransfer) As String
         Return String.Join(vbLf, If(oStep.LogErrors.LogEntries, {}).Select(Function(e) e.FunctionName & ": " & e.Message & " " & e.Explanation & " " & e.InnerException?.ToString))
     End Function
+
+    <Fact>
+    Public Sub StockOfAnItemSoldInTheLastHourWaitsWhenAnotherItemFollows()
+        Dim iID As Integer = New Random().Next(2000000, 2900000)
+        Dim sSku As String = "NSSOLD-" & iID
+        Dim oShop = NewProfileAndShop(iID, "valralia_ns_stock_tests", {{"Items", "inventory_saved_search_id", iID}, {"Items", "non_inventory_saved_search_id", iID + 1},
+                                                                       {"Items", "kit_saved_search_id", 0}, {"Items", "stock_inbound_shipment_eta_search_id", 0}})
+        ' Item A sold a few minutes ago, leaving 3 on the website; item B follows it in NetSuite's list.
+        NetsuiteOrderStepTests.RunSql("valralia_ns_stock_tests", New Dictionary(Of String, Object) From {{"@a", sSku & "-A"}, {"@b", sSku & "-B"}, {"@id", iID}},
+               "INSERT INTO jos_virtuemart_products (product_sku, product_in_stock, published, product_parent_id, external_id) VALUES (@a, 3, 1, 0, @id), (@b, 0, 1, 0, @id + 1)",
+               "INSERT INTO _last_product_sale (product_sku, products_available, last_sale_date) VALUES (@a, 3, UTC_TIMESTAMP())")
+
+        ' NetSuite's counts (A 7, B 5) came before that sale was entered there.
+        Dim ns = ConnectNetsuite()
+        For Each aItem In {(sSku & "-A", 7), (sSku & "-B", 5)}
+            Dim sItemId = CType(ns.RunAdd(New InventoryItem With {.itemId = aItem.Item1, .displayName = "Stock " & aItem.Item1}).baseRef, RecordRef).internalId
+            Assert.True(ns.RunAdd(New InventoryAdjustment With {.memo = "Count " & aItem.Item1, .account = New RecordRef With {.internalId = "1"}, .inventoryList = New InventoryAdjustmentInventoryList With {
+                .inventory = {New InventoryAdjustmentInventory With {.item = New RecordRef With {.internalId = sItemId}, .location = New RecordRef With {.internalId = "1"}, .adjustQtyBy = aItem.Item2, .adjustQtyBySpecified = True}}}}).status.isSuccess)
+        Next
+        AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="item" name="Website stock"><itemId operator="startsWith"><searchValue><%= sSku %>-</searchValue></itemId></savedSearch>,
+                         <savedSearch internalId=<%= iID + 1 %> searchType="item" name="Website non-stock items"><itemId operator="is"><searchValue><%= sSku %>-NONINV</searchValue></itemId></savedSearch>)
+
+        Dim oStep As New Valralia.clsVM_to_NS_TransferStock With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
+        oStep.SetupCustomLists()
+        Assert.True(IxraVel.TransferStatus.Success = oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel), LogText(oStep))
+        ' A keeps the website's count until the sale is an hour old; B takes NetSuite's.
+        Dim dValues As New Dictionary(Of String, Object) From {{"@a", sSku & "-A"}, {"@b", sSku & "-B"}}
+        Assert.Equal(3, CInt(NetsuiteOrderStepTests.RunSql("valralia_ns_stock_tests", dValues, "SELECT product_in_stock FROM jos_virtuemart_products WHERE product_sku = @a")))
+        Assert.Equal(5, CInt(NetsuiteOrderStepTests.RunSql("valralia_ns_stock_tests", dValues, "SELECT product_in_stock FROM jos_virtuemart_products WHERE product_sku = @b")))
+    End Sub
 
 End Class

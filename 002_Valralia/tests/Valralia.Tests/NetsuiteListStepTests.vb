@@ -88,4 +88,29 @@ Public Class NetsuiteListStepTests
         Return NetsuiteOrderStepTests.RunSql(DATABASE, New Dictionary(Of String, Object) From {{"@name", oValue}}, sSql)
     End Function
 
+    <Fact>
+    Public Sub AVirtuemartCategoryBecomesAWebsiteCategoryOfNetsuiteWithItsMetaFields()
+        Dim iID As Integer = New Random().Next(1000, 1000000)
+        Dim oNetsuite = Setup(iID, "Departments", "dept_custom_record_id")
+        Valralia.VALRALIA_OPTIONS.Accounting.Netsuite.GetDeptOpts.categories_to_netsuite = True
+        ' A store category not yet linked to NetSuite.
+        Dim dValues As New Dictionary(Of String, Object) From {{"@id", iID}, {"@name", "VM Cat " & iID}}
+        NetsuiteOrderStepTests.RunSql(DATABASE, dValues,
+            "INSERT INTO jos_virtuemart_categories (virtuemart_category_id, external_id, cat_params, published) VALUES (@id, '0', '', 1)",
+            "INSERT INTO jos_virtuemart_categories_en_gb (virtuemart_category_id, category_name, category_description, metadesc, metakey, customtitle, slug) VALUES (@id, @name, 'Things', 'Desc of cat', 'cat,things', 'Cat title', CONCAT('vm-cat-', @id))")
+
+        ' The step as RunTransfer runs it; nothing in NetSuite is modified, so its pull from NetSuite has nothing to do.
+        Dim oStep As New Valralia.clsVM_to_NS_TransferDepartments With {.NETSUITE_CONNECTION = oNetsuite, .JOOMLA_TABLE_HEADER = "jos_", .MYSQLDB = _MySQL, .PROFILE_ID = iID}
+        oStep.SetupCustomLists()
+        oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
+        ' The record added to the profile's website category type carries the three meta fields, each its own value.
+        Dim oCategory As CustomRecord = New RalleBex.Tables.NetsuiteTables.NetsuiteWebsiteCategory With {._NetSuiteConnection = oNetsuite, .custrecord_wc_internal_id = iID}.
+            getWebsiteCategoryItems(New CustomRecordSearchBasic, False)?.SingleOrDefault(Function(r) r.externalId = iID.ToString)
+        Assert.True(oCategory IsNot Nothing, NetsuiteCustomerStockStepTests.LogText(oStep))
+        Dim sField = Function(sScriptId As String) oCategory.customFieldList.OfType(Of StringCustomFieldRef).FirstOrDefault(Function(f) f.scriptId = sScriptId)?.value
+        Assert.Equal("Desc of cat", sField("custrecord_wc_website_metatag_desc"))
+        Assert.Equal("cat,things", sField("custrecord_wc_website_search_keywords"))
+        Assert.Equal("Cat title", sField("custrecord_wc_website_page_title"))
+    End Sub
+
 End Class

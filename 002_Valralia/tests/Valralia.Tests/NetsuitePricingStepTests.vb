@@ -46,4 +46,28 @@ Public Class NetsuitePricingStepTests
             "JOIN jos_virtuemart_shoppergroups g ON g.virtuemart_shoppergroup_id = r.virtuemart_shoppergroup_id WHERE p.product_sku = @sku"))
     End Sub
 
+    <Fact>
+    Public Sub EverySkuWithDuplicatePricesIsNamedByTheIntegrityCheck()
+        Dim iID As Integer = New Random().Next(3000000, 3900000)
+        Dim oShop = NetsuiteCustomerStockStepTests.NewProfileAndShop(iID, DATABASE, {{"Items", "special_qty_schedule", CStr(iID + 1)}})
+        ' Two products each priced twice for the same group from 1 unit; the second SKU ends the first one.
+        Dim dValues As New Dictionary(Of String, Object) From {{"@long", "XP1-" & iID}, {"@short", "P1-" & iID}}
+        NetsuiteOrderStepTests.RunSql(DATABASE, dValues,
+            "INSERT INTO jos_virtuemart_currencies (virtuemart_currency_id, currency_code_3, published) VALUES (47, 'AUD', 1)",
+            "INSERT INTO jos_virtuemart_products (product_sku, published, product_parent_id) VALUES (@long, 1, 0), (@short, 1, 0)",
+            "INSERT INTO jos_virtuemart_product_prices (virtuemart_product_id, virtuemart_shoppergroup_id, price_quantity_start, price_quantity_end, product_price, product_currency) " &
+            "SELECT virtuemart_product_id, 1, 1, 99999, 10, 47 FROM jos_virtuemart_products UNION ALL SELECT virtuemart_product_id, 1, 1, 99999, 11, 47 FROM jos_virtuemart_products")
+        Valralia.VALRALIA_OPTIONS.Transfers.currency_code = "AUD"
+
+        Dim oStep As New Valralia.clsVM_to_NS_TransferPricing With {.NETSUITE_CONNECTION = NetsuiteCustomerStockStepTests.ConnectNetsuite(), .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
+        oStep.SetupCustomLists()
+        Valralia.bolAutomatic = True
+        Try
+            oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
+        Finally
+            Valralia.bolAutomatic = False
+        End Try
+        Assert.Contains("quantity start: XP1-" & iID & ",P1-" & iID & ".", NetsuiteCustomerStockStepTests.LogText(oStep))
+    End Sub
+
 End Class

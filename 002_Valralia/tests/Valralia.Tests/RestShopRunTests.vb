@@ -202,4 +202,81 @@ Public Class RestShopRunTests
         Assert.Equal({"W" & Right(sInvoice, 7), sSku}, {clSale.document_number, clSale.item_list.Single.sku})
     End Sub
 
+    <Fact>
+    Public Sub Magento2CustomerWithPlusInEmailBecomesMYOBLiveCard()
+        Dim sTag = Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim sLast = "Ng" & sTag
+        Dim sEmail = "cy+" & sTag & "@example.com"
+        Dim sFileId = NewCompanyFile({"GeneralLedger/TaxCode", "{""Code"":""GST"",""Rate"":10,""Type"":3}"})
+
+        ' The customer and an order of theirs, seeded through the shop's own API under a status of its own.
+        Dim sStatus = "m2c" & sTag
+        Using wc As New Net.WebClient
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            wc.UploadString("http://127.0.0.1:8085/magento2/rest/V1/customers", "{""customer"": {""email"": """ & sEmail & """, ""firstname"": ""Cy"", ""lastname"": """ & sLast & """, ""store_id"": 1, ""website_id"": 77, ""addresses"": []}}")
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            wc.UploadString("http://127.0.0.1:8085/magento2/rest/V1/orders", "{""entity"": {""status"": """ & sStatus & """, ""store_id"": 1, ""customer_email"": """ & sEmail & """}}")
+        End Using
+
+        ' The profile: Magento 2 with MYOB AccountRight Live, customers of the orders in that status, website 77 headed "W".
+        NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Magento2)
+        SetReg("Accounting\MYOBBrivodex\General", "id_header", "W")
+        SetReg("Accounting\MYOBBrivodex\Customers", "cust_taxcode", "GST")
+        For Each kv In New Dictionary(Of String, String) From {{"api_url", "http://127.0.0.1:8085/magento2/"}, {"api_token", "t"}, {"store_id", "1"}, {"website_id", "77:W"}}
+            SetReg("ShoppingCart\Magento2\Connection", kv.Key, kv.Value)
+        Next
+        SetReg("ShoppingCart\Magento2\Sales", "order_status", sStatus)
+        SetReg("ShoppingCart\Magento2\Sales", "transferred_status", "complete")
+
+        Dim oMYOB = ConnectMYOB()
+        Assert.True(Valralia.Magento2Conn.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Magento2._getCon))
+        Dim oStep = New Valralia.GenericTransfers.Magento.V2.GCMagentoV2().getCustomerClass
+        Using pw As New RalleBex.ProgressWindow
+            RunStep(oStep, oMYOB, Valralia.Magento2Conn, pw)
+        End Using
+
+        Dim clCard = oMYOB.GetCustomers(New RalleBex.GECustomerParams).SingleOrDefault(Function(c) c.last_name = sLast)
+        Assert.True(clCard IsNot Nothing, LogOf(oStep))
+    End Sub
+
+    <Fact>
+    Public Sub Magento1CustomersOfEveryListedStatusBecomeMYOBLiveCards()
+        ' Two customers, each with an order under a status of its own, seeded through the shop's own API; the
+        ' second's id is the tail of the first's.
+        Dim sTag = Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim iId = New Random().Next(100000, 999999)
+        Dim sSession = Rpc("login", "user", "key")
+        Dim sLasts As New List(Of String)
+        For Each kv In {New KeyValuePair(Of String, String)("Ann", "1" & iId), New KeyValuePair(Of String, String)("Bo", CStr(iId))}
+            Dim sLast = kv.Key & sTag
+            Rpc("call", sSession, "customer.create", New JArray(JObject.Parse("{""customer_id"": """ & kv.Value & """, ""firstname"": """ & kv.Key & """, ""lastname"": """ & sLast & """, ""website_id"": ""1""}")))
+            Rpc("call", sSession, "sales_order.create", New JArray(JObject.Parse("{""status"": ""s" & sLast & """, ""customer_id"": """ & kv.Value & """}")))
+            sLasts.Add(sLast)
+        Next
+        Dim sFileId = NewCompanyFile({"GeneralLedger/TaxCode", "{""Code"":""GST"",""Rate"":10,""Type"":3}"})
+
+        ' The profile: Magento 1 with MYOB AccountRight Live, both statuses typed with a space after the comma.
+        NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Magento1)
+        SetReg("Accounting\MYOBBrivodex\General", "id_header", "W")
+        SetReg("Accounting\MYOBBrivodex\Customers", "cust_taxcode", "GST")
+        SetReg("ShoppingCart\Magento1\Connection", "api_url", "http://127.0.0.1:8085/magento1/api/xmlrpc/")
+        SetReg("ShoppingCart\Magento1\Connection", "api_username", "user")
+        SetReg("ShoppingCart\Magento1\Connection", "website_id", "base:W")
+        SetReg("ShoppingCart\Magento1\Connection", "api_password", New PrisaVel.Crypting With {.RegistryKey = "HKEY_CURRENT_USER"}.encrypt_string("key", Valralia.REGKEY_OPTIONS))
+        SetReg("ShoppingCart\Magento1\Sales", "order_status", "s" & sLasts(0) & ", s" & sLasts(1))
+
+        Valralia.bolGlobalCancel = False
+        Dim oMYOB = ConnectMYOB()
+        Dim oShop As New UnifiedShoppingCarts.Magento.V1.mg_connection
+        Assert.True(oShop.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Magento1._getCon))
+        Dim oStep = New Valralia.GenericTransfers.Magento.V1.GCMagentoV1().getCustomerClass
+        Using pw As New RalleBex.ProgressWindow
+            RunStep(oStep, oMYOB, oShop, pw)
+        End Using
+
+        ' Both customers become cards.
+        Dim lsCards = oMYOB.GetCustomers(New RalleBex.GECustomerParams).Select(Function(c) c.last_name).ToList
+        Assert.True(sLasts.All(Function(l) lsCards.Contains(l)), String.Join(",", lsCards) & " " & LogOf(oStep))
+    End Sub
+
 End Class

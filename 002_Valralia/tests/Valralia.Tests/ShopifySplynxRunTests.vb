@@ -117,4 +117,57 @@ Public Class ShopifySplynxRunTests
         Assert.Equal({"W" & iCustomer, "Sydney"}, {clCard.entity_number, clCard.billing_address.city_name})
     End Sub
 
+    <Fact>
+    Public Sub ShopifyOrdersBeyondOnePageAreEachReadOnce()
+        ' 251 unfulfilled orders, more than one page of 250, seeded through the shop's own API.
+        Dim lsIds As New List(Of Long)
+        Dim oConnection As New UnifiedShoppingCarts.Shopify.Connection With {.api_url = "http://127.0.0.1:8085/shopify", .token = "t"}
+        Try
+            For i = 1 To 251
+                lsIds.Add(CLng(Post("shopify/admin/api/2024-01/orders.json", "{""order"": {""note"": ""page " & i & """, ""customer"": {""id"": 7000001, ""first_name"": ""Pa"", ""last_name"": ""Ge""}, ""line_items"": [{""sku"": ""PG-1"", ""name"": ""Jar"", ""quantity"": 1, ""price"": ""2.50""}]}}")("order")("id")))
+            Next
+
+            ' The orders the sales step reads, with its criteria.
+            Dim aOrders = DirectCast(New UnifiedShoppingCarts.Shopify.Order.order With {._ShopifyConnection = oConnection}.GetRecords(
+                New Valralia.GenericTransfers.Shopify.GCShopify.TransferSales().getSalesCriteria), ShopifySharp.Order())
+
+            Assert.Equal(lsIds, aOrders.Select(Function(o) o.Id.Value).Where(Function(id) lsIds.Contains(id)))
+        Finally
+            ' The shared shop is left as it was.
+            Using wc As New Net.WebClient
+                For Each iId In lsIds
+                    wc.UploadString("http://127.0.0.1:8085/shopify/admin/api/2024-01/orders/" & iId & ".json", "DELETE", "")
+                Next
+            End Using
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TaxFreeShopifyOrderWithDiscountCodeIsWrittenAsMYOBLiveSale()
+        Dim iCustomer = New Random().Next(1000000, 9999999)
+        Dim sSku = "SHD-" & iCustomer
+        ' The unfulfilled tax-free order with a discount code, seeded through the shop's own API: no tax lines at all.
+        Dim oOrder = Post("shopify/admin/api/2024-01/orders.json", "{""order"": {""customer"": {""id"": " & iCustomer & ", ""first_name"": ""Cy"", ""last_name"": ""Ng"", ""email"": ""cy@example.com"", ""default_address"": {""address1"": ""1 Main St"", ""city"": ""Perth"", ""zip"": ""6000"", ""country_code"": ""AU""}}, ""line_items"": [{""sku"": """ & sSku & """, ""name"": ""Jar"", ""quantity"": 4, ""price"": ""2.50"", ""tax_lines"": []}], ""shipping_lines"": [], ""tax_lines"": [], ""discount_codes"": [{""code"": ""TEN"", ""amount"": ""1.00"", ""type"": ""fixed_amount""}]}}")("order")
+        Dim sFileId = RestShopRunTests.NewCompanyFile(
+            {"GeneralLedger/TaxCode", "{""Code"":""GST"",""Rate"":10,""Type"":3}"},
+            {"Inventory/Item", "{""Number"":""" & sSku & """,""Name"":""Jar"",""IsActive"":true,""IsSold"":true,""IsInventoried"":true,""QuantityOnHand"":20}"},
+            {"Inventory/Item", "{""Number"":""DISC"",""Name"":""Discount"",""IsActive"":true,""IsSold"":true,""IsInventoried"":false}"},
+            {"Contact/Customer", "{""DisplayID"":""W" & iCustomer & """,""LastName"":""Ng"",""FirstName"":""Cy"",""IsIndividual"":true,""IsActive"":true}"})
+
+        ' The profile: Shopify with MYOB AccountRight Live, discounts on the item DISC.
+        NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Shopify)
+        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\Sales", "coupon_item", "DISC")
+
+        Dim oMYOB = RestShopRunTests.ConnectMYOB()
+        Assert.True(Valralia.ShopifyConnection.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Shopify._getCon))
+        Dim oStep = New Valralia.GenericTransfers.Shopify.GCShopify().getSaleClass
+        Dim sLog = RunStep(oStep, oMYOB)
+
+        ' Other orders in the shared shop may be written too: this order's sale alone is checked.
+        Dim sNumber = "W" & Right("0000000" & CStr(oOrder("order_number")), 7)
+        Dim clSale = oMYOB.GetSales(New RalleBex.GESaleParams).SingleOrDefault(Function(s) s.document_number = sNumber)
+        Assert.True(clSale IsNot Nothing, sLog)
+        Assert.Equal({"10", "DISC"}, {CStr(clSale.item_list.Single(Function(l) l.sku = sSku).tax_exclusive_total), clSale.item_list.Single(Function(l) l.sku <> sSku).sku})
+    End Sub
+
 End Class

@@ -159,4 +159,21 @@ Public Class SqlShopSalesRunTests
         Assert.Equal("", sWarnings)
     End Sub
 
+    <Fact>
+    Public Sub VirtuemartOrderWithNoBillTaxAmountBecomesMYOBClassicSale()
+        Const SHOP_DATABASE As String = "valralia_sql_sales_vm_tests"
+        Const iUser As Integer = 7310002
+        NewShop(SHOP_DATABASE, "virtuemart.sql", iUser, "VMS-1")
+        Dim sOrderNumber = NewVirtuemartOrder(SHOP_DATABASE, iUser)
+        ' An order the shop stored without its tax amount.
+        ShopCommand(SHOP_DATABASE, "UPDATE jos_virtuemart_orders SET order_billTaxAmount = NULL WHERE order_number = @p0", sOrderNumber).ExecuteNonQuery()
+
+        Dim sWarnings = RunSales(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Virtuemart, "Virtuemart",
+                                 ShopConnection(SHOP_DATABASE, "jos_"), "C", "S")
+
+        Dim oRow = ImportedSale(sOrderNumber)
+        Assert.True(oRow IsNot Nothing, sWarnings)
+        Assert.Equal({"VMS-1", "2"}, {CStr(oRow("ItemNumber")), CStr(oRow("Quantity"))})
+    End Sub
+
 End Class

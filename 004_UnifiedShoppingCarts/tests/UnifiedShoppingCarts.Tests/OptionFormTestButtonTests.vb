@@ -82,4 +82,23 @@ Public Class OptionFormTestButtonTests
 
         Assert.Equal({"Connection Successful: Successfully connected to " & HOST & "magento1/api/xmlrpc/"}, lstMessages)
     End Sub
+
+    <Fact>
+    Public Sub OsCommerce_TestReadsTheOrderStatusesUnderTheTypedPrefix()
+        ' A shop on the local MariaDB (backend/backend on 127.0.0.1:3306) whose tables carry the prefix os_.
+        Const TEST_DATABASE As String = "usc_os_prefix_tests"
+        Using oConnection As New MySql.Data.MySqlClient.MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;")
+            oConnection.Open()
+            Using oCommand As New MySql.Data.MySqlClient.MySqlCommand("DROP DATABASE IF EXISTS " & TEST_DATABASE & "; CREATE DATABASE " & TEST_DATABASE & ";" &
+                "CREATE TABLE " & TEST_DATABASE & ".os_orders_status (orders_status_id INT, language_id INT, orders_status_name VARCHAR(32));" &
+                "INSERT INTO " & TEST_DATABASE & ".os_orders_status VALUES (1, 1, 'Pending'), (2, 1, 'Delivered')", oConnection)
+                oCommand.ExecuteNonQuery()
+            End Using
+        End Using
+
+        Dim lstMessages = ClickTest(New OsCommerce.OsCommerceOptions, New Dictionary(Of String, String) From {
+            {"server", "127.0.0.1"}, {"port", "3306"}, {"database", TEST_DATABASE}, {"username", "backend"}, {"password", "backend"}, {"table_prefix", "os_"}})
+
+        Assert.Equal({"Connected Successfully"}, lstMessages.Select(Function(s) s.Substring(s.IndexOf(": ") + 2)))
+    End Sub
 End Class

@@ -60,4 +60,29 @@ Public Class VirtuemartTablesTests
         Assert.Equal(12, CInt(oItem.quantityAvailableField))
         Assert.Equal(1.5, CDbl(oItem.weightField))
     End Sub
+
+    <Fact>
+    Public Sub Users_WithNoAddressInTheShop_AreReadAsCustomers()
+        Dim oUser As New vm_user(PREFIX) With {._ConnectedDatabase = Connect(
+            "DELETE FROM jos_virtuemart_userinfos",
+            "INSERT INTO jos_users (id, name, username, email) VALUES (9201, 'Ada Lee', 'ada', 'ada@example.com')")}
+
+        Dim lCustomers As List(Of GECustomerEntity) = oUser.getItems(New RalleBex.GECustomerParams, Nothing)
+
+        Assert.Contains(lCustomers, Function(c) c.customer_email = "ada@example.com")
+    End Sub
+
+    <Fact>
+    Public Sub CategoryText_IsStoredWithItsName()
+        Dim oCategory As New vm_category_en_gb(PREFIX) With {._ConnectedDatabase = Connect(), .virtuemart_category_id = 9301, .category_name = "Special Category for VM-TEST-2", .slug = "special_vm-test-2"}
+
+        Assert.True(oCategory.StoreCategory())
+
+        Dim oNames As New DataTable
+        Using oConnection As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;Database=" & DATABASE & ";"), oCommand As New MySqlCommand("SELECT category_name FROM jos_virtuemart_categories_en_gb WHERE virtuemart_category_id = 9301", oConnection)
+            oConnection.Open()
+            oNames.Load(oCommand.ExecuteReader())
+        End Using
+        Assert.Equal("Special Category for VM-TEST-2", oNames.Rows(0)(0).ToString)
+    End Sub
 End Class

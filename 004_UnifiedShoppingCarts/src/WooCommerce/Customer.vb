@@ -21,27 +21,37 @@ Namespace WooCommerce
                 wc = New v3.WCObject(_WooCommerceService)
 
                 Dim QueryParameters As New Dictionary(Of String, String)
-                Dim currentslug As String = "15-pcent-_off_today_only_365"
-                QueryParameters.Add("slug", currentslug)
-                Dim ItemTask = wc.Customer.GetAll(QueryParameters)
+                Dim iPage As Integer = 1
+                Dim bDone As Boolean = False
+                While Not bDone
+                    QueryParameters.Clear()
+                    QueryParameters.Add("per_page", "100")
+                    QueryParameters.Add("page", iPage.ToString)
+                    Dim ItemTask = wc.Customer.GetAll(QueryParameters)
 
-                ' Polls in 100 ms steps and pumps Windows messages so the form stays responsive
-                ' while the request runs.
-                While Not ItemTask.IsCompleted
-                    ItemTask.Wait(100)
-                    Application.DoEvents()
+                    ' Polls in 100 ms steps and pumps Windows messages so the form stays responsive
+                    ' while the request runs.
+                    While Not ItemTask.IsCompleted
+                        ItemTask.Wait(100)
+                        Application.DoEvents()
+                    End While
+
+                    ' Returns the id of the first customer whose external_id meta matches. It
+                    ' returns 0 when none is found or when any error occurs.
+                    If ItemTask.Result.Count = 0 Then
+                        bDone = True
+                    Else
+                        For Each Item In ItemTask.Result
+                            For Each meta In Item.meta_data
+                                Dim thiskey = meta.key
+                                If thiskey = "external_id" AndAlso Not IsNothing(meta.value) AndAlso meta.value.ToString.Trim = externalid.ToString Then
+                                    Return Item.id.Value
+                                End If
+                            Next
+                        Next
+                        iPage += 1
+                    End If
                 End While
-
-                ' Returns the first external_id meta found on any returned customer. It returns 0
-                ' when none is found or when any error occurs.
-                For Each Item In ItemTask.Result
-                    For Each meta In Item.meta_data
-                        Dim thiskey = meta.key
-                        If thiskey = "external_id" Then
-                            Return meta.value
-                        End If
-                    Next
-                Next
                 Return 0
 
             Catch ex As Exception
@@ -67,14 +77,13 @@ Namespace WooCommerce
 
                     Dim PageTask = wc.Customer.GetAll(QueryParameters)
 
-                    ' Reading Result blocks until the page arrives. An empty page is the only
-                    ' thing that ends the loop.
+                    While Not PageTask.IsCompleted
+                        PageTask.Wait(100)
+                        Application.DoEvents()
+                    End While
+                    ' An empty page is the only thing that ends the loop.
                     Dim results As Integer = PageTask.Result.Count
                     If results > 0 Then
-                        While Not PageTask.IsCompleted
-                            PageTask.Wait(100)
-                            Application.DoEvents()
-                        End While
 
                         Dim AllItems = PageTask.Result
                         For Each Item In AllItems
@@ -120,7 +129,7 @@ Namespace WooCommerce
                                     .attn_name = Item.shipping.company
                                     ' attn_name is the shipping company followed by the trimmed
                                     ' full name when a first name is given.
-                                    If Item.shipping.first_name.Trim.Length > 0 Then .attn_name &= " " & Trim(Item.shipping.first_name & " " & Item.shipping.last_name)
+                                    If Not IsNothing(Item.shipping.first_name) AndAlso Item.shipping.first_name.Trim.Length > 0 Then .attn_name &= " " & Trim(Item.shipping.first_name & " " & Item.shipping.last_name)
 
                                     'prisavel allows 3 lines of addresses but woocommerce has only two
                                     'if address 1 is nothing but address 2 is not

@@ -18,35 +18,37 @@ Public Class Customer
     Public CustomeryEntry As WooCommerceNET.WooCommerce.v2.Customer
 
     ''' <summary>
-    ''' Returns the first "external_id" meta value found among the matching customers, 0 when none
-    ''' is found, and 0 on any exception without logging it.
+    ''' Pages through the customers and returns the id of the first one whose "external_id" meta
+    ''' matches, 0 when none is found, and 0 on any exception without logging it.
     ''' </summary>
     Public Function getInternalID(externalid As Integer, ByRef _LogErrors As clsErrorLogging) As Integer
 
         Try
             wc = New WCObject(_WooCommerceService)
             Dim parms As Dictionary(Of String, String) = New Dictionary(Of String, String)
-            Dim ssearch As String = "15-pcent-_off_today_only_365"
-            parms.Add("slug", ssearch)
-            Dim result4 As Task(Of List(Of WooCommerceNET.WooCommerce.v2.Customer)) = wc.Customer.GetAll(parms)
+            Dim iPage As Integer = 1
+            Do
+                parms("per_page") = "100"
+                parms("page") = iPage.ToString
+                Dim result4 As Task(Of List(Of WooCommerceNET.WooCommerce.v2.Customer)) = wc.Customer.GetAll(parms)
 
-            ' Polls every 100 ms and pumps Windows messages so the UI stays responsive while the
-            ' request runs.
-            While Not result4.IsCompleted
-                result4.Wait(100)
-                Application.DoEvents()
-            End While
+                ' Polls every 100 ms and pumps Windows messages so the UI stays responsive while the
+                ' request runs.
+                While Not result4.IsCompleted
+                    result4.Wait(100)
+                    Application.DoEvents()
+                End While
+                If result4.Result.Count = 0 Then Exit Do
 
-            For Each rEntry In result4.Result
-                For Each mEntry In rEntry.meta_data
-                    Select Case mEntry.key
-                        Case "external_id"
-                            ' The first match wins; a non-numeric value makes CInt throw, so the
-                            ' method returns 0.
-                            Return CInt(mEntry.value)
-                    End Select
+                For Each rEntry In result4.Result
+                    For Each mEntry In rEntry.meta_data
+                        If mEntry.key = "external_id" AndAlso Not IsNothing(mEntry.value) AndAlso mEntry.value.ToString.Trim = externalid.ToString Then
+                            Return rEntry.id.Value
+                        End If
+                    Next
                 Next
-            Next
+                iPage += 1
+            Loop
 
             Return 0
 
@@ -75,11 +77,11 @@ Public Class Customer
             Do Until bAllDone
                 Dim result4 As Task(Of List(Of WooCommerceNET.WooCommerce.v2.Customer)) = wc.Customer.GetAll(parms)
 
+                While Not result4.IsCompleted
+                    result4.Wait(100)
+                    Application.DoEvents()
+                End While
                 If result4.Result.Count > 0 Then
-                    While Not result4.IsCompleted
-                        result4.Wait(100)
-                        Application.DoEvents()
-                    End While
 
                     Dim custList As List(Of WooCommerceNET.WooCommerce.v2.Customer) = result4.Result
 
@@ -109,9 +111,8 @@ Public Class Customer
                         With newShippingAddress
                             .attn_name = customerEntry.shipping.company
                             ' Company "X", first "Ann", last "Lee" gives "X Ann Lee". A blank
-                            ' first name drops the last name too. A null first name throws and
-                            ' fails the whole call.
-                            If customerEntry.shipping.first_name.Trim.Length > 0 Then
+                            ' first name drops the last name too.
+                            If Not IsNothing(customerEntry.shipping.first_name) AndAlso customerEntry.shipping.first_name.Trim.Length > 0 Then
                                 .attn_name &= " " & Trim(customerEntry.shipping.first_name & " " & customerEntry.shipping.last_name)
                             End If
                             .address_line_1 = customerEntry.shipping.address_1

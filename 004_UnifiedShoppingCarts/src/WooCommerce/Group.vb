@@ -26,9 +26,7 @@ Public Class Group
 
             Dim filter = New Dictionary(Of String, String)()
 
-            Dim groupslug = "15-pcent-_off_today_only_365"
-
-            filter.Add("slug", groupslug)
+            filter.Add("include", externalid.ToString())
 
             Dim customers = wc.Customer.GetAll(Nothing)
 

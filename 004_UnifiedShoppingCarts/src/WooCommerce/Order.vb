@@ -16,32 +16,34 @@ Public Class Order
     Public OrderEntry As WooCommerceNET.WooCommerce.v3.Order
     Protected _WCStates As Dictionary(Of String, State)
     ''' <summary>
-    ''' Scans the orders returned for the fixed slug and returns the first "external_id" metadata
-    ''' value. It returns 0 when none is found, or when any step, including a non-numeric value,
-    ''' throws.
+    ''' Pages through the orders and returns the id of the first one whose "external_id" metadata
+    ''' matches. It returns 0 when none is found, or when any step throws.
     ''' </summary>
     Function getInternalID(externalid As Integer, ByRef _LogErrors As clsErrorLogging) As Integer
         Try
             wc = New WCObject(_WooCommerceService)
             Dim oParams As New Dictionary(Of String, String)
-            Dim sSlug As String = "15-pcent-_off_today_only_365"
-            oParams.Add("slug", sSlug)
-            Dim getTask = wc.Order.GetAll(oParams)
-            ' Polls the task and pumps Windows messages so the form stays responsive. Other UI
-            ' events can run in the middle of this call.
-            While Not getTask.IsCompleted
-                getTask.Wait(100)
-                Application.DoEvents()
-            End While
-            For Each oOrder As WooCommerceNET.WooCommerce.v3.Order In getTask.Result
-                For Each md As WooCommerceNET.WooCommerce.v2.OrderMeta In oOrder.meta_data
-                    If md.key = "external_id" Then
-                        Return CInt(md.value)
-                    End If
+            Dim iPage As Integer = 1
+            Do
+                oParams("per_page") = "100"
+                oParams("page") = iPage.ToString
+                Dim getTask = wc.Order.GetAll(oParams)
+                ' Polls the task and pumps Windows messages so the form stays responsive. Other UI
+                ' events can run in the middle of this call.
+                While Not getTask.IsCompleted
+                    getTask.Wait(100)
+                    Application.DoEvents()
+                End While
+                If getTask.Result.Count = 0 Then Exit Do
+                For Each oOrder As WooCommerceNET.WooCommerce.v3.Order In getTask.Result
+                    For Each md As WooCommerceNET.WooCommerce.v2.OrderMeta In oOrder.meta_data
+                        If md.key = "external_id" AndAlso Not IsNothing(md.value) AndAlso md.value.ToString.Trim = externalid.ToString Then
+                            Return oOrder.id.Value
+                        End If
+                    Next
                 Next
-
-
-            Next
+                iPage += 1
+            Loop
             Return 0
         Catch ex As Exception
 
@@ -72,11 +74,11 @@ Public Class Order
             While Not fQuit
                 Dim getTask As System.Threading.Tasks.Task(Of List(Of WooCommerceNET.WooCommerce.v3.Order))
                 getTask = wc.Order.GetAll(slParams)
+                While Not getTask.IsCompleted
+                    getTask.Wait(100)
+                    Application.DoEvents()
+                End While
                 If getTask.Result.Count > 0 Then
-                    While Not getTask.IsCompleted
-                        getTask.Wait(100)
-                        Application.DoEvents()
-                    End While
                     Dim arOrders As List(Of WooCommerceNET.WooCommerce.v3.Order) = getTask.Result
 
                     For Each Order As WooCommerceNET.WooCommerce.v3.Order In arOrders
@@ -204,8 +206,8 @@ Public Class Order
                                 If Order.fee_lines.Count > 0 Then
                                     .fee_exclusive_amount = Order.fee_lines.Item(0).total
                                     ' Only the first fee line and the first tax entry on it are
-                                    ' read. An empty taxes list throws, which ends the whole pull.
-                                    If Not IsNothing(Order.fee_lines.Item(0).taxes.Item(0).total) Then
+                                    ' read. An empty taxes list gives a fee tax of 0.
+                                    If Order.fee_lines.Item(0).taxes.Count > 0 AndAlso Not IsNothing(Order.fee_lines.Item(0).taxes.Item(0).total) Then
                                         .fee_tax_amount = Order.fee_lines.Item(0).taxes.Item(0).total
                                     Else
                                         .fee_tax_amount = 0
@@ -219,7 +221,7 @@ Public Class Order
                             For Each item As WooCommerceNET.WooCommerce.v2.OrderLineItem In Order.line_items
                                 If oParams.UseVariations Then
                                     If item.variation_id > 0 Then
-                                        Dim VariationTask = wc.Product.Variations.Get(CInt(item.variation_id), CInt(item.id))
+                                        Dim VariationTask = wc.Product.Variations.Get(CInt(item.variation_id), CInt(item.product_id))
                                         While Not VariationTask.IsCompleted
                                             VariationTask.Wait(100)
                                             Application.DoEvents()

@@ -22,23 +22,26 @@ Namespace Tables.WooCommerce
             Try
                 wc = New WCObject(_WooCommerceService)
                 Dim Filter As New Dictionary(Of String, String)
-                Dim FilterField As String = "15-pcent-_off_today_only_365"
-                Filter.Add("slug", FilterField)
+                Dim iPage As Integer = 1
                 Dim GetCollectionResult As Task(Of List(Of WooCommerceNET.WooCommerce.v2.Order))
-
-                GetCollectionResult = wc.Order.GetAll(Filter)
-                While Not GetCollectionResult.IsCompleted
-                    GetCollectionResult.Wait(100)
-                    Application.DoEvents()
-                End While
-                For Each it As WooCommerceNET.WooCommerce.v2.Order In GetCollectionResult.Result
-                    For Each itm As WooCommerceNET.WooCommerce.v2.OrderMeta In it.meta_data
-                        Select Case itm.key
-                            Case "external_id"
-                                Return CInt(itm.value)
-                        End Select
+                Do
+                    Filter("per_page") = "100"
+                    Filter("page") = iPage.ToString
+                    GetCollectionResult = wc.Order.GetAll(Filter)
+                    While Not GetCollectionResult.IsCompleted
+                        GetCollectionResult.Wait(100)
+                        Application.DoEvents()
+                    End While
+                    If GetCollectionResult.Result.Count = 0 Then Exit Do
+                    For Each it As WooCommerceNET.WooCommerce.v2.Order In GetCollectionResult.Result
+                        For Each itm As WooCommerceNET.WooCommerce.v2.OrderMeta In it.meta_data
+                            If itm.key = "external_id" AndAlso Not IsNothing(itm.value) AndAlso itm.value.ToString.Trim = externalid.ToString Then
+                                Return it.id.Value
+                            End If
+                        Next
                     Next
-                Next
+                    iPage += 1
+                Loop
                 Return 0
             Catch ex As Exception
 
@@ -64,11 +67,11 @@ Namespace Tables.WooCommerce
                 While Not bEOR
                     Dim GetOrders As Task(Of List(Of WooCommerceNET.WooCommerce.v2.Order))
                     GetOrders = wc.Order.GetAll(Filter)
+                    While Not GetOrders.IsCompleted
+                        GetOrders.Wait(100)
+                        Application.DoEvents()
+                    End While
                     If GetOrders.Result.Count > 0 Then
-                        While Not GetOrders.IsCompleted
-                            GetOrders.Wait(100)
-                            Application.DoEvents()
-                        End While
                         For Each it As WooCommerceNET.WooCommerce.v2.Order In GetOrders.Result
                             Dim GOrder As New GESale
                             GOrder.internal_id = it.id.Value

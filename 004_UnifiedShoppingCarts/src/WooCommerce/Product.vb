@@ -501,6 +501,7 @@ Namespace WooCommerce
                         taskGetVariations.Wait(100)
                         Application.DoEvents()
                     Loop
+                    If taskAddEditVariation.IsFaulted Then bOK = False
 
 
                 Next
@@ -549,26 +550,28 @@ Namespace WooCommerce
                 Loop
                 oEasyVariations = New Dictionary(Of String, WooCommerceNET.WooCommerce.v3.Variation)
                 For Each ex In taskGetVariations.Result
-                    ' Matches by prefix: any variation whose SKU starts with this item's SKU and
-                    ' contains an underscore. The quantity comes from the text after the first
+                    ' Matches by prefix: any variation whose SKU starts with this item's SKU
+                    ' followed by an underscore. The quantity comes from the text after the first
                     ' underscore, so "ABC_012" gives 12, and non-numeric text there throws.
-                    If Left(ex.sku, Len(grItem.sku)) = grItem.sku And ex.sku.Contains("_") Then
+                    If Left(ex.sku, Len(grItem.sku) + 1) = grItem.sku & "_" And ex.sku.Contains("_") Then
                         bgotVariant = True
                         Dim nQty As Integer = ex.sku.Split("_")(1)
                         If nQty < 0 Then nQty = 1
                         'Easy the variant and put in the price
-                        For Each pr In grItem.pricing
-                            If pr.minQty = 0 Then pr.minQty = 1
-                            If pr.minQty = nQty Then
-                                If pr.isBasePrice Then
-                                    ex.regular_price = pr.exPrice * nQty
-                                ElseIf pr.isSpecialPrice Then
-                                    ex.sale_price = pr.exPrice * nQty
-                                ElseIf pr.PriceLevel = "PLA" Then
-                                    ex.regular_price = pr.exPrice * nQty
+                        If Not IsNothing(grItem.pricing) Then
+                            For Each pr In grItem.pricing
+                                If pr.minQty = 0 Then pr.minQty = 1
+                                If pr.minQty = nQty Then
+                                    If pr.isBasePrice Then
+                                        ex.regular_price = pr.exPrice * nQty
+                                    ElseIf pr.isSpecialPrice Then
+                                        ex.sale_price = pr.exPrice * nQty
+                                    ElseIf pr.PriceLevel = "PLA" Then
+                                        ex.regular_price = pr.exPrice * nQty
+                                    End If
                                 End If
-                            End If
-                        Next
+                            Next
+                        End If
 
                         ex.manage_stock = True
 
@@ -672,6 +675,7 @@ Namespace WooCommerce
                     taskEditParent.Wait(100)
                     Application.DoEvents()
                 Loop
+                If taskEditParent.IsFaulted Then Return False
                 Return True
             Catch ex As Exception
                 Return False

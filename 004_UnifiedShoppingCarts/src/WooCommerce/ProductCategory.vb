@@ -64,8 +64,9 @@ Namespace WooCommerce
                                                 iCategoryMap.Add(CType(values(1), Integer), CInt(_item.id))
                                             Else
                                                 _LogErrors.AddGenericError(Nothing, "ProductCategory", "getInternalID", ErrorSeverity.Normal, "Categories with Duplicate external ID's found", "ExternalID:" & values(1) & ", Internal IDs: " & _item.id & ", " & iCategoryMap(CType(values(1), Integer)))
-                                                ' The map built so far is kept, so later calls do
-                                                ' not reload it.
+                                                ' The map built so far is discarded, so later calls
+                                                ' load it again.
+                                                iCategoryMap = Nothing
                                                 Return Nothing
                                             End If
                                         End If
@@ -92,6 +93,8 @@ Namespace WooCommerce
                 End If
 
             Catch ex As Exception
+                iCategoryMap = Nothing
+                _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.High, "Unhandled Error", "")
                 Return Nothing
             End Try
         End Function
@@ -108,14 +111,14 @@ Namespace WooCommerce
 
                 While Not bDone
                     Dim lstCategories As Task(Of List(Of WooCommerceNET.WooCommerce.v3.ProductCategory)) = wc.Category.GetAll(options)
+                    Do While Not lstCategories.IsCompleted
+                        lstCategories.Wait(100)
+                        Application.DoEvents()
+                    Loop
                     ' An empty page ends paging, and the list is returned only after every page is
                     ' read.
                     If lstCategories.Result.Count > 0 Then
 
-                        Do While Not lstCategories.IsCompleted
-                            lstCategories.Wait(100)
-                            Application.DoEvents()
-                        Loop
                         Dim tList As List(Of WooCommerceNET.WooCommerce.v3.ProductCategory) = lstCategories.Result
 
                         For Each _item In tList
@@ -176,10 +179,10 @@ Namespace WooCommerce
                 ' throws and the save fails.
                 newCategory.id = CType(grDepartment.internalIdField, ULong)
                 If Not IsNothing(grDepartment.webDescriptionField) Then
-                    ' Everything from the first "<" on is dropped, which removes the old hidden
-                    ' comment and any other markup before a fresh one is appended. For example,
+                    ' Everything from the first "<!--" on is dropped, which removes the old hidden
+                    ' comment before a fresh one is appended. For example,
                     ' "Shoes<!--external_id=7-->" with external ID 7 is saved unchanged.
-                    newCategory.description = grDepartment.webDescriptionField.Split("<")(0)
+                    newCategory.description = grDepartment.webDescriptionField.Split(New String() {"<!--"}, StringSplitOptions.None)(0)
                 End If
 
                 If Not IsNothing(grDepartment.externalIdField) Then

@@ -8,8 +8,7 @@ Namespace WooCommerce
         ' Load values from a semicolon-delimited list of name/value pairs (name=value)
         Public Function LoadValues(ByVal sValues As String) As Boolean
             Try
-                LoadListValues(sValues.Split(";").ToList())
-                Return True
+                Return LoadListValues(sValues.Split(";").ToList())
             Catch ex As Exception
                 Return False
             End Try

@@ -206,7 +206,7 @@ Namespace ZenCart
                         End With
                     Else
                         _LogErrors.AddGenericErrorOld(Nothing, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, RalleBex.ErrorSeverity.Fail_Error, "Unable to add Department", "Name: " & grDepartment.displayNameField & "")
-                        Return bResults
+                        Return False
                     End If
 
                 End With

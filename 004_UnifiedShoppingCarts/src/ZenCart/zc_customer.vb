@@ -160,6 +160,7 @@ Public Class zc_customer
             AddressList = New Dictionary(Of String, GEAddress)
             AddressToCustomer = New Dictionary(Of Integer, Integer)
             Dim oTBL As New zc_address_book(ZENCART_TABLE_HEADER)
+            oTBL._ConnectedDatabase = _ConnectedDatabase
             Dim oDT As DataTable = oTBL.GetDataRecords("", "", True)
             Dim oDR As DataRow
             Dim oAddress As GEAddress

@@ -414,8 +414,8 @@ Partial Public Class zc_order
                             If Not IsNothing(.quantity) Then dbSaleLine.products_quantity = .quantity
                             If Not IsNothing(.sku) Then dbSaleLine.products_model = .sku
                             If Not IsNothing(.tax_exclusive_price) Then dbSaleLine.products_price = .tax_exclusive_price
-                            If Not IsNothing(.tax_exclusive_total) Then dbSaleLine.final_price = .tax_exclusive_total
-                            If Not IsNothing(.tax_amount) Then dbSaleLine.products_tax = .tax_amount
+                            If Not IsNothing(.tax_exclusive_price) Then dbSaleLine.final_price = .tax_exclusive_price
+                            If Not IsNothing(.tax_amount) AndAlso .tax_exclusive_total > 0 Then dbSaleLine.products_tax = .tax_amount / .tax_exclusive_total * 100
 
                         End With
                         ' The first line that fails to store stops the loop, and the new order row
@@ -437,22 +437,24 @@ Partial Public Class zc_order
             End If
 
             'Now to deal with the order status history
-            With dbOrderStat
-                .orders_id = dbSale.orders_id
-                .orders_status_id = dbSale.orders_status
-                ' The customer is not notified of changes made from here.
-                .customer_notified = 0
-                If bNewRecord Then
-                    .comments = "Order added by Valralia"
-                Else
-                    .comments = "Status updated by Valralia"
-                End If
-                .date_added = Now
-                If Not .Store(True, "", False) Then
-                    _LogErrors.AddGenericErrorOld(Nothing, Me.GetType.Name, Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Err_Module, "Error adding order status to order", "Sale: " & AccountingSale.document_number)
-                    SaveAccountingRecord = False
-                End If
-            End With
+            If SaveAccountingRecord Then
+                With dbOrderStat
+                    .orders_id = dbSale.orders_id
+                    .orders_status_id = dbSale.orders_status
+                    ' The customer is not notified of changes made from here.
+                    .customer_notified = 0
+                    If bNewRecord Then
+                        .comments = "Order added by Valralia"
+                    Else
+                        .comments = "Status updated by Valralia"
+                    End If
+                    .date_added = Now
+                    If Not .Store(True, "", False) Then
+                        _LogErrors.AddGenericErrorOld(Nothing, Me.GetType.Name, Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Err_Module, "Error adding order status to order", "Sale: " & AccountingSale.document_number)
+                        SaveAccountingRecord = False
+                    End If
+                End With
+            End If
 
         Catch ex As Exception
             _LogErrors.AddGenericErrorOld(Nothing, Me.GetType.Name, Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Err_Module, "Unhandled Error saving order", "Sale: " & AccountingSale.document_number)

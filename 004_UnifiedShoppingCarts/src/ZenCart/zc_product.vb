@@ -131,7 +131,7 @@ Partial Public Class zc_product
             End If
             Return 0
         Catch ex As Exception
-            Return 0
+            Throw
         End Try
     End Function
 
@@ -163,6 +163,8 @@ Partial Public Class zc_product
 
             Return grItems
         Catch ex As Exception
+            _LogErrors.AddGenericErrorOld(ex, Me.GetType().Name, System.Reflection.MethodBase.GetCurrentMethod().Name,
+                                          ErrorSeverity.Normal, "Unable to load items", "")
             Return Nothing
         End Try
     End Function

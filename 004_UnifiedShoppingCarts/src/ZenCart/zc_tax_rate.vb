@@ -42,9 +42,8 @@ Public Class zc_tax_rate
                 newTax.tax_description = oDR("tax_description")
                 newTax.tax_percentage_rate = oDR("tax_rate")
                 newTax.createdDateField = Date.Parse(oDR("date_added").ToString)
-                ' Parsed without a date check, so an empty or null last_modified makes the whole
-                ' call return Nothing.
-                newTax.lastModifiedDateField = Date.Parse(oDR("last_modified").ToString)
+                ' Left unset when last_modified holds no date, as for a rate never edited.
+                If IsDate(oDR("last_modified").ToString) Then newTax.lastModifiedDateField = Date.Parse(oDR("last_modified").ToString)
                 oReturn.Add(newTax)
             Next
 

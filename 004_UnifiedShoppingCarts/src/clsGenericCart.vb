@@ -225,7 +225,7 @@ Public Class clsGenericCart
 
                 If oParams.UploadThumbnail Then
 
-                    Select Case oParams.FtpControl.ChangeRemoteDir(oParams.WebImagePath & "resized/")
+                    Select Case oParams.FtpControl.ChangeRemoteDir(oParams.RemotePath & oParams.WebImagePath & "resized/")
                         Case FtpStatusCode.CommandOK, FtpStatusCode.ClosingData, FtpStatusCode.FileActionOK
                             '' continue
                         Case Else
@@ -255,6 +255,7 @@ Public Class clsGenericCart
             Return True
 
         Catch ex As Exception
+            _logErrors.AddGenericError(ex, Me.GetType.Name, Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.HighError)
             Return False
         End Try
     End Function

@@ -356,9 +356,9 @@ Module modOptionFormMethods
             Do While CurrentPanel.Height < OPTIONS_PANEL_EXPANDED_HEIGHT
                 CurrentPanel.Height += 30
                 For iPanel As Integer = iPanelNumber + 1 To iTotalPanels
-                    ' The panel after the selected one is placed one collapsed height below the
-                    ' selected panel's bottom. Each later panel is 25 pixels further down.
-                    CType(OptionsForm.Controls.Find("grpPanel" & iPanel, True)(0), GroupBox).Top = CurrentPanel.Top + CurrentPanel.Height + (iPanel - iPanelNumber) * OPTIONS_PANEL_COLLAPSED_HEIGHT
+                    ' The panel after the selected one is placed directly below the selected
+                    ' panel's bottom. Each later panel is 25 pixels further down.
+                    CType(OptionsForm.Controls.Find("grpPanel" & iPanel, True)(0), GroupBox).Top = CurrentPanel.Top + CurrentPanel.Height + (iPanel - iPanelNumber - 1) * OPTIONS_PANEL_COLLAPSED_HEIGHT
                 Next
                 System.Windows.Forms.Application.DoEvents()
             Loop

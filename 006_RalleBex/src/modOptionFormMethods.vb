@@ -426,9 +426,9 @@ Public Module modOptionFormMethods
                 grpOpeningPanel.Height += 20
                 For i = iPanelNumber + 1 To TotalPanelCount
                     ' Each later panel goes below the opening panel, one collapsed height further
-                    ' per position. With top 35, height 145 and the next panel, that is 35 + 145 +
-                    ' 25 = 205.
-                    DirectCast(OptionsForm.Controls.Find("grpPanel" & i, True)(0), GroupBox).Top = grpOpeningPanel.Top + grpOpeningPanel.Height + ((i - iPanelNumber) * OPTIONS_PANEL_COLLAPSED_HEIGHT)
+                    ' per position. With top 35, height 145 and the next panel, that is 35 + 145 =
+                    ' 180.
+                    DirectCast(OptionsForm.Controls.Find("grpPanel" & i, True)(0), GroupBox).Top = grpOpeningPanel.Top + grpOpeningPanel.Height + ((i - iPanelNumber - 1) * OPTIONS_PANEL_COLLAPSED_HEIGHT)
                 Next
                 ' Lets the form repaint after each step so the slide is visible. Other queued
                 ' events can also run in the middle of the loop.

@@ -127,9 +127,9 @@ Public Class clsMYOBPricingLevel
                         strPricingLevelsLine = fsPricingLevelsFile.ReadLine
                         If InStr(strPricingLevelsLine, "|") > 0 Then
                             ' Only the text between the first and second "|" is kept. For a line
-                            ' saved as "PriceLevelA | Retail", that text still includes the
-                            ' leading space.
-                            nvcPricingLevels.Add("PriceLevel" & Chr(iCount), strPricingLevelsLine.Split("|")(1))
+                            ' saved as "PriceLevelA | Retail", surrounding spaces are trimmed
+                            ' from that text.
+                            nvcPricingLevels.Add("PriceLevel" & Chr(iCount), strPricingLevelsLine.Split("|")(1).Trim())
                         Else
                             ' A line without "|" keeps the default name, so that level still gets
                             ' a key.
@@ -209,7 +209,7 @@ Public Class clsMYOBPricingLevel
                     strPricingLevel = objLine.ToString.Split("|")
                     ' The indexer replaces the value of an existing key and adds the key when it
                     ' is missing.
-                    nvcPricingLevels(strPricingLevel(0)) = strPricingLevel(1)
+                    nvcPricingLevels(strPricingLevel(0).Trim()) = strPricingLevel(1).Trim()
                 Catch ex As Exception
 
                 End Try

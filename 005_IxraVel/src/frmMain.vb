@@ -94,6 +94,14 @@ Public Class frmMain
 
             ' Set whenever the dialog closes, whatever button closed it.
             OptionsChanged = True
+
+            ' Extra pages are detached first so they can be added again next time.
+            If ExtraPages IsNot Nothing Then
+                For Each tpExtra As TabPage In ExtraPages
+                    If tpExtra IsNot Nothing Then MyForm.tabOptions.TabPages.Remove(tpExtra)
+                Next
+            End If
+            MyForm.Dispose()
         Catch ex As Exception
             MsgBox("Error loading forms dialog" & vbCrLf & ex.Message)
         End Try

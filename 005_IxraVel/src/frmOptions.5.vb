@@ -229,6 +229,7 @@ Partial Public Class frmOptions
 										oSQLRec.MoveNext()
 									End While
 								End If
+								oSQLRec.Close()
 							Else
 								' Without a database connection no locations are read, so the
 								' location combo is disabled.
@@ -255,6 +256,7 @@ Partial Public Class frmOptions
 									End While
 								End If
 
+								oSQLRec.Close()
 							ElseIf Not IsNothing(clMYOBDB._credentials) Then
 								Dim myob_acc As RalleBex.Tables.CYMELIA_Brivodex.Account
 								myob_acc = New RalleBex.Tables.CYMELIA_Brivodex.Account
@@ -299,6 +301,7 @@ Partial Public Class frmOptions
 									End While
 								End If
 
+								oSQLRec.Close()
 							ElseIf Not IsNothing(clMYOBDB._credentials) Then
 								Dim myob_job2 As RalleBex.Tables.CYMELIA_Brivodex.Job
 								myob_job2 = New RalleBex.Tables.CYMELIA_Brivodex.Job
@@ -335,6 +338,7 @@ Partial Public Class frmOptions
 									' so with three methods the entry is "4|Use MYOB Card|U".
 									sShipVia = sShipVia & "," & iCounter + 1 & "|Use MYOB Card|U"
 								End If
+								oSQLRec.Close()
 
 							ElseIf Not IsNothing(clMYOBDB._credentials) Then
 								' The SDK route loads no shipping methods, so the combo is
@@ -372,6 +376,7 @@ Partial Public Class frmOptions
 									' same code the other lists use for the card setting.
 									sSalesperson = sSalesperson & "," & iCounter + 1 & "|Use MYOB Card|U"
 								End If
+								oSQLRec.Close()
 							ElseIf Not IsNothing(clMYOBDB._credentials) Then
 								' The SDK route loads no salespeople, so the combo is disabled.
 								salesperson.Enabled = False
@@ -403,6 +408,7 @@ Partial Public Class frmOptions
 										oSQLRec.MoveNext()
 									End While
 								End If
+								oSQLRec.Close()
 							ElseIf Not IsNothing(clMYOBDB._credentials) Then
 								Dim myob_cat As RalleBex.Tables.CYMELIA_Brivodex.Category
 								myob_cat = New RalleBex.Tables.CYMELIA_Brivodex.Category("MYOB.Category", "AccountNumber", "MYOB.Import_Categories")
@@ -431,6 +437,7 @@ Partial Public Class frmOptions
 
 									clCommon.LoadComboItems(cust_freight_taxcode, oSQLRec, "Taxcode", "Taxcode", "", "")
 								End If
+								oSQLRec.Close()
 							ElseIf Not IsNothing(clMYOBDB._credentials) Then
 								Dim myob_tax As RalleBex.Tables.CYMELIA_Brivodex.Tax
 								myob_tax = New RalleBex.Tables.CYMELIA_Brivodex.Tax
@@ -473,8 +480,8 @@ Partial Public Class frmOptions
 
 			End Try
 
-			' This block runs whether or not the connection above was attempted. Its empty Catch
-			' leaves default_price_level unset if anything here throws.
+			' This block runs whether or not the connection above was attempted. Its Catch shows
+			' the error and leaves default_price_level unset if anything here throws.
 			Try
 
 				If Not IsNothing(clMYOBDB._Connection) Then
@@ -482,6 +489,7 @@ Partial Public Class frmOptions
 					iCounter = 0
 					Dim price_Levels As RalleBex.Tables.CYMELIA.PriceLevel
 					price_Levels = New RalleBex.Tables.CYMELIA.PriceLevel
+					price_Levels._ConnectedDatabase = clMYOBDB
 
 					' Only price levels whose ID starts with "P" are listed, and "Special" is
 					' excluded.
@@ -505,11 +513,14 @@ Partial Public Class frmOptions
 						' are used on the SDK route and when there is no connection.
 						AddToComboList("default_price_level", "0|Level 1|PLA,1|Level 2|PLB,2|Level 3|PLC,2|Level 4|PLD,2|Level 5|PLE,2|Level 6|PLF")
 					End If
+					oSQLRec.Close()
 
 
 				ElseIf Not IsNothing(clMYOBDB._credentials) Then
-					' On the SDK route the categories are appended here to sCategories, which
+					' On the SDK route the category list is rebuilt here in sCategories, which
 					' fills category_text below.
+					sCategories = "|No Category|"
+					iCounter = 0
 					Dim myob_category As RalleBex.Tables.CYMELIA_Brivodex.Category
 					myob_category = New RalleBex.Tables.CYMELIA_Brivodex.Category("MYOB.Category", "AccountNumber", "MYOB.Import_Categories")
 					myob_category._ConnectedDatabase = clMYOBDB
@@ -526,6 +537,11 @@ Partial Public Class frmOptions
 				End If
 			Catch ex As Exception
 
+				If IsNothing(ex.InnerException) Then
+					MsgBox("Unhandled Error loading myob price level suboptions, " & ex.Message)
+				Else
+					MsgBox("Unhandled Error loading myob price level suboptions, " & ex.InnerException.Message)
+				End If
 			End Try
 
 			' The combos built from the accumulated strings are filled last. Their placeholders

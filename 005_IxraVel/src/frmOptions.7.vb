@@ -200,7 +200,7 @@ Partial Public Class frmOptions
                                     End Try
 
                                     For Each ctl As Control In myForm.Controls
-                                        If ctl.Name.Substring(0, 3) = "tab" Then
+                                        If ctl.Name.StartsWith("tab", StringComparison.Ordinal) Then
                                             Dim myTabControl As TabControl = ctl
                                             ' Adding a TabPage to tabOptions re-parents it and
                                             ' removes it from this collection. Exit For stops the
@@ -325,6 +325,7 @@ Partial Public Class frmOptions
                 ' The list is stored under the combo's control name.
                 AddToComboList(cmbCombo.Name, ItemListString)
             End If
+            Return True
         Catch ex As Exception
             Return False
         End Try
@@ -336,7 +337,7 @@ Partial Public Class frmOptions
             obj._NetSuiteConnection = NetsuiteDB._NetsuiteConnection
             Return obj.GetCustomRecordList
         Catch ex As Exception
-            Return False
+            Return ""
         End Try
     End Function
 
@@ -391,6 +392,7 @@ Partial Public Class frmOptions
                 End If
                 AddToComboList(chkListBox.Name, ItemListString)
             End If
+            Return True
         Catch ex As Exception
             Return False
         End Try

@@ -50,7 +50,9 @@ Partial Public Class frmOptions
                         clCommon.SaveReg(PROFILE & "\MSSQL", "Password", clEncryption.encrypt_string(txtSQLPwd.Text, REGKEY_OPTIONS))
                         clCommon.SaveReg(PROFILE & "\MSSQL", "Trusted", chkTrusted.Checked)
                         clCommon.SaveReg(PROFILE & "\MSSQL", "Integrated", chkIntegrated.Checked)
-                        clCommon.SaveReg(PROFILE & "\MSSQL", "Driver", cmbSQLSvr.SelectedItem.ToString)
+                        If cmbSQLSvr.SelectedIndex >= 0 Then
+                            clCommon.SaveReg(PROFILE & "\MSSQL", "Driver", cmbSQLSvr.SelectedItem.ToString)
+                        End If
                         clCommon.SaveReg(PROFILE & "\MSSQL", "sql_svr_port", sql_svr_port.Text)
                     Case "CSV"
                         clCommon.SaveReg(PROFILE & "\CSV", "EntireFolder", optMultiple.Checked)

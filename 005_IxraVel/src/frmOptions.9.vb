@@ -25,8 +25,8 @@ Partial Public Class frmOptions
         End If
         btnBrowseSSL.Filter = "SSL Key (*.PEM)|*.PEM|All Files (*.*)|*.*"
         btnBrowseSSL.DefaultExt = "pem"
-        btnBrowseSSL.ShowDialog()
-        If (btnBrowseSSL.FileName <> "") Then
+        Dim dlgResult As DialogResult = btnBrowseSSL.ShowDialog()
+        If dlgResult = System.Windows.Forms.DialogResult.OK AndAlso (btnBrowseSSL.FileName <> "") Then
             txtSSLKey.Text = btnBrowseSSL.FileName
         End If
         btnBrowseSSL = Nothing
@@ -45,8 +45,8 @@ Partial Public Class frmOptions
         End If
         btnBrowseSSL.Filter = "SSL Cert (*.PEM)|*.PEM|All Files (*.*)|*.*"
         btnBrowseSSL.DefaultExt = "pem"
-        btnBrowseSSL.ShowDialog()
-        If (btnBrowseSSL.FileName <> "") Then
+        Dim dlgResult As DialogResult = btnBrowseSSL.ShowDialog()
+        If dlgResult = System.Windows.Forms.DialogResult.OK AndAlso (btnBrowseSSL.FileName <> "") Then
             txtSSLCert.Text = btnBrowseSSL.FileName
         End If
         btnBrowseSSL = Nothing
@@ -66,8 +66,8 @@ Partial Public Class frmOptions
         End If
         btnBrowseSSL.Filter = "SSL CA (*.PEM)|*.PEM|All Files (*.*)|*.*"
         btnBrowseSSL.DefaultExt = "pem"
-        btnBrowseSSL.ShowDialog()
-        If (btnBrowseSSL.FileName <> "") Then
+        Dim dlgResult As DialogResult = btnBrowseSSL.ShowDialog()
+        If dlgResult = System.Windows.Forms.DialogResult.OK AndAlso (btnBrowseSSL.FileName <> "") Then
             txtSSLCa.Text = btnBrowseSSL.FileName
         End If
         btnBrowseSSL = Nothing
@@ -274,9 +274,9 @@ Partial Public Class frmOptions
             End Try
         End If
         btnBrowseSSL.Filter = "PFC Certs (*.PFX)|*.PFX|All Files (*.*)|*.*"
-        btnBrowseSSL.DefaultExt = "pem"
-        btnBrowseSSL.ShowDialog()
-        If (btnBrowseSSL.FileName <> "") Then
+        btnBrowseSSL.DefaultExt = "pfx"
+        Dim dlgResult As DialogResult = btnBrowseSSL.ShowDialog()
+        If dlgResult = System.Windows.Forms.DialogResult.OK AndAlso (btnBrowseSSL.FileName <> "") Then
             PFXCert.Text = btnBrowseSSL.FileName
         End If
         btnBrowseSSL = Nothing
@@ -415,7 +415,10 @@ Partial Public Class frmOptions
     Private Sub labManufacturer_Click(sender As Object, e As EventArgs) Handles labManufacturer.Click
         SlidePanels(4)
     End Sub
+    Private iSlideCount As Integer = 0
     Protected Sub SlidePanels(iPanelNumber As Integer)
+        iSlideCount += 1
+        Dim iThisSlide As Integer = iSlideCount
         Try
 
             Dim grpPanel As GroupBox
@@ -424,9 +427,9 @@ Partial Public Class frmOptions
             ' the empty Catch swallows it, and the slide stops partway with no message.
             For i As Integer = 1 To 8 Step 1
                 grpPanel = DirectCast(Me.Controls.Find("grpPanel" & i, True)(0), GroupBox)
-                ' The chosen panel keeps its current height here. The loop below grows it from
-                ' that height.
-                If i <> iPanelNumber Then grpPanel.Height = PANEL_COLLAPSED_HEIGHT
+                ' Every panel, the chosen one included, is collapsed here. The loop below grows
+                ' the chosen one from that height.
+                grpPanel.Height = PANEL_COLLAPSED_HEIGHT
                 ' Panel 1 never moves. Panel i (i >= 2) goes below panel 1 at (i - 2) collapsed
                 ' heights, e.g. with a collapsed height of 30, panel 4 sits at grpPanel1.Bottom +
                 ' 60.
@@ -442,11 +445,12 @@ Partial Public Class frmOptions
                 ' bottom, so they slide down with it.
                 For i As Integer = iPanelNumber + 1 To 8 Step 1
                     Dim grpItem As GroupBox = DirectCast(Me.Controls.Find("grpPanel" & i, True)(0), GroupBox)
-                    grpItem.Top = grpPanel.Top + grpPanel.Height + ((i - iPanelNumber) * PANEL_COLLAPSED_HEIGHT)
+                    grpItem.Top = grpPanel.Top + grpPanel.Height + ((i - iPanelNumber - 1) * PANEL_COLLAPSED_HEIGHT)
                 Next
                 ' Repaints after each step to show the slide. It also lets other clicks run
                 ' mid-slide, so a second label click can start a new slide inside this one.
                 Application.DoEvents()
+                If iThisSlide <> iSlideCount Then Exit While
             End While
 
         Catch ex As Exception

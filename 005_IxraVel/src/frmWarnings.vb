@@ -223,8 +223,8 @@ Public Class frmWarnings
             End With
             lsvOutput.Width = txtLog.Width
             lsvOutput.Height = txtLog.Height
-            pnlError.Width = txtLog.Width
-            pnlError.Height = txtLog.Height
+            pnlError.Width = txtLog.Width - 50
+            pnlError.Height = txtLog.Height - 50
 
             ' The bottom row sits 113 px above the form's outer bottom edge. The filter combo goes
             ' 33 px below its label.
@@ -249,6 +249,7 @@ Public Class frmWarnings
         ' Sends the log text, which in list mode is the filtered text.
         frmSend.sWarnings = txtLog.Text
         frmSend.ShowDialog()
+        frmSend.Dispose()
     End Sub
 
     Private Sub filter_by_status_SelectedIndexChanged(sender As Object, e As EventArgs) Handles filter_by_status.SelectedIndexChanged
@@ -287,8 +288,10 @@ Public Class frmWarnings
     End Sub
 
     Private Sub btnClipboard_Click(sender As Object, e As EventArgs) Handles btnClipboard.Click
-        ' Clipboard.SetText rejects an empty string, so this relies on txtLog holding text.
-        Clipboard.SetText(txtLog.Text)
+        ' Clipboard.SetText rejects an empty string, so it is only called when txtLog holds text.
+        If txtLog.Text.Length > 0 Then
+            Clipboard.SetText(txtLog.Text)
+        End If
     End Sub
 
     Private Sub lsvOutput_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lsvOutput.SelectedIndexChanged

@@ -248,8 +248,8 @@ Module DatabaseFunctions
                     conMYOBDatabaseConnection.RollbackTrans()
 
                     _QueryLog = "Failed - " & strQueryTitle & vbCrLf &
-                        conMYOBDatabaseConnection.Errors(1).Number &
-                        " - " & conMYOBDatabaseConnection.Errors(1).Description
+                        conMYOBDatabaseConnection.Errors(0).Number &
+                        " - " & conMYOBDatabaseConnection.Errors(0).Description
 
                 Else
 
@@ -257,8 +257,8 @@ Module DatabaseFunctions
                     conMYOBDatabaseConnection.CommitTrans()
                     If conMYOBDatabaseConnection.Errors.Count > 0 Then
                         _QueryLog = "Failed - " & strQueryTitle & vbCrLf &
-                        conMYOBDatabaseConnection.Errors(1).Number &
-                        " - " & conMYOBDatabaseConnection.Errors(1).Description
+                        conMYOBDatabaseConnection.Errors(0).Number &
+                        " - " & conMYOBDatabaseConnection.Errors(0).Description
                         bolSQLReturnValue = False
                         conMYOBDatabaseConnection.RollbackTrans()
                     Else
@@ -478,8 +478,8 @@ Module DatabaseFunctions
                     If conMYOBDatabaseConnection.Errors.Count > 0 Then
 
                         _QueryLog &= "Failed - " & strNewSQL & vbCrLf &
-                            conMYOBDatabaseConnection.Errors(1).Number &
-                            " - " & conMYOBDatabaseConnection.Errors(conMYOBDatabaseConnection.Errors.Count).Description & vbCrLf
+                            conMYOBDatabaseConnection.Errors(0).Number &
+                            " - " & conMYOBDatabaseConnection.Errors(conMYOBDatabaseConnection.Errors.Count - 1).Description & vbCrLf
                         Exit For
 
                     Else
@@ -498,7 +498,7 @@ Module DatabaseFunctions
                                            "DatabaseFunctions",
                                            System.Reflection.MethodBase.GetCurrentMethod.Name,
                                            ErrorSeverity.MinorError,
-                                           conMYOBDatabaseConnection.Errors(1).Description,
+                                           conMYOBDatabaseConnection.Errors(0).Description,
                                            "")
                 bolSQLReturnValue = False
                 conMYOBDatabaseConnection.RollbackTrans()
@@ -512,7 +512,7 @@ Module DatabaseFunctions
                                            "DatabaseFunctions",
                                            System.Reflection.MethodBase.GetCurrentMethod.Name,
                                            ErrorSeverity.MinorError,
-                                           conMYOBDatabaseConnection.Errors(1).Description,
+                                           conMYOBDatabaseConnection.Errors(0).Description,
                                            "")
 
                     bolSQLReturnValue = False
@@ -595,7 +595,7 @@ Module DatabaseFunctions
                         objCommand.ExecuteNonQuery()
                         _QueryLog &= "OK -  - " & strSQL & vbCrLf
                     Catch ex As OdbcException
-                        _QueryLog = "Failed - " & strSQL & vbCrLf &
+                        _QueryLog &= "Failed - " & strSQL & vbCrLf &
                             ex.ErrorCode & " - " & ex.Message
 
                         bolSQLReturnValue = False
@@ -656,7 +656,7 @@ Module DatabaseFunctions
     Public Function GetMyobFieldValue(strTable As String, strSearchField As String, strReturnField As String, strValue As String) As String
 
         ' Check
-        If conMYOBDatabaseConnection Is Nothing Then
+        If conMYOBDatabaseConnection Is Nothing AndAlso conMYOBODBCConnection Is Nothing Then
 
             _LogErrors.AddGenericError(Nothing,
                                            "DatabaseFunctions",
@@ -725,7 +725,7 @@ Module DatabaseFunctions
                     ' or we're at 30
                     While iCurrentRun < iCustomTimeout
                         Application.DoEvents()
-                        iCurrentRun = iCurrentRun + 1
+                        Threading.Interlocked.Increment(iCurrentRun)
                         ' 1 second.
                         For i = 0 To 100
 
@@ -836,6 +836,14 @@ Module DatabaseFunctions
             Catch ex As Exception
 
                 rstReturnValue = Nothing
+
+                _LogErrors.AddGenericError(ex,
+                                           "DatabaseFunctions",
+                                           System.Reflection.MethodBase.GetCurrentMethod.Name,
+                                           ErrorSeverity.MinorError,
+                                           "Unhandled Error",
+                                           "")
+                RaiseEvent ThreadComplete(rstReturnValue)
 
             End Try
 
@@ -1210,9 +1218,9 @@ Module DatabaseFunctions
 
                         If t.GetProperty(prop.Name).PropertyType.Name = dtmCheck.GetType.Name Then
 
-                            If IsDate(t.GetProperty(prop.Name)) Then
+                            If IsDate(prop.Value) Then
 
-                                objBoxedDateTime = Convert.ChangeType(rstRecordsetRow.Fields(prop.Name), t.GetProperty(prop.Name).PropertyType)
+                                objBoxedDateTime = Convert.ChangeType(rstRecordsetRow.Fields(prop.Name).Value, t.GetProperty(prop.Name).PropertyType)
 
                             Else
 
@@ -1222,7 +1230,7 @@ Module DatabaseFunctions
 
                         Else
 
-                            objBoxedDateTime = Convert.ChangeType(rstRecordsetRow.Fields(prop.Name), t.GetProperty(prop.Name).PropertyType)
+                            objBoxedDateTime = Convert.ChangeType(rstRecordsetRow.Fields(prop.Name).Value, t.GetProperty(prop.Name).PropertyType)
 
                         End If
 

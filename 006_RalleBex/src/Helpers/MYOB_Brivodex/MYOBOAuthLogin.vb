@@ -25,6 +25,7 @@ Namespace Helpers.MYOB_Brivodex
 
             Dim frm As New frmMYOBConnect With {.MYOB_Username = sUsername, .MYOB_Password = sPassword, .csOAuthScope = csOAuthScope, .csOAuthServer = csOAuthServer, .config = config}
             frm.ShowDialog()
+            frm.Dispose()
 
             Return MYOB_CODE
 

@@ -194,15 +194,15 @@ Public Class frmMYOBConnect
 
                 .Width = Me.Width
 
-                .Height = Me.Height - BOTTOM_MARGIN - TOP_MARGIN
+                .Height = Me.ClientSize.Height - BOTTOM_MARGIN - TOP_MARGIN
 
             End With
 
             With btnOK
 
-                ' With a height of 600, a margin of 60 and a button 25 high, 600 - 30 - 12.5 =
-                ' 557.5, which CInt rounds to 558. This centres the button in the bottom margin.
-                .Top = CInt(Me.Height - BOTTOM_MARGIN / 2 - btnOK.Height / 2)
+                ' This centres the button in the bottom margin of the client area, whose height
+                ' excludes the title bar and borders.
+                .Top = CInt(Me.ClientSize.Height - BOTTOM_MARGIN / 2 - btnOK.Height / 2)
 
                 .Left = CInt(Me.Width / 2 - btnOK.Width / 2)
 
@@ -237,7 +237,7 @@ Public Class frmMYOBConnect
 
             If _html.Contains("code=") Then
 
-                ' The match is greedy, so the code runs from "code=" to the last "<" on that line.
+                ' The match is lazy, so the code runs from "code=" to the first "<" on that line.
                 ' For example, "code=abc</p>" gives "abc". No match gives an empty string.
                 OAuthLogin.MYOB_CODE = ExtractSubstring(Me.MYOBWebBrowser.DocumentText, "code=", "<")
 
@@ -349,7 +349,7 @@ Public Class frmMYOBConnect
 
     Private Function ExtractSubstring(ByVal input As String, ByVal startsWith As String, ByVal endsWith As String) As String
 
-        Return System.Text.RegularExpressions.Regex.Match(input, startsWith + "(.*)" + endsWith).Groups(1).Value
+        Return System.Text.RegularExpressions.Regex.Match(input, startsWith + "(.*?)" + endsWith).Groups(1).Value
 
     End Function
     Private Sub tmrLateClose_Tick(sender As Object, e As EventArgs) Handles tmrLateClose.Tick

@@ -13,6 +13,7 @@ Partial Public Class frmMYOBConnect
     Private ReadOnly TOP_MARGIN As Integer = 60
     Protected _IsBusy As Boolean = False
     Protected _html As String = ""
+    Private _envInitDone As Boolean = False
     Private ReadOnly DEFAULT_URL As String = "https://www.vendor.example/connectingtomyob.html"
 
     Public ReadOnly Property IsBusy As Boolean
@@ -36,7 +37,7 @@ Partial Public Class frmMYOBConnect
 
     Private Sub frmMYOBConnect_Load(sender As Object, e As System.EventArgs) Handles Me.Load
         ' This is an Async Sub that is not awaited, so CoreWebView2 may still be Nothing when Load
-        ' ends; GetAuthorizationCode polls for it.
+        ' ends; tmrStart waits for it to finish before GetAuthorizationCode runs.
         SetWebviewEnvironment()
         Me.Size = New System.Drawing.Size(800, 600)
         Me.StartPosition = FormStartPosition.CenterParent
@@ -62,8 +63,9 @@ Partial Public Class frmMYOBConnect
                 .Top = TOP_MARGIN
                 .Left = 0
                 .Width = Me.Width
-                ' Height leaves both margins, e.g. 600 - 60 - 60 = 480.
-                .Height = Me.Height - BOTTOM_MARGIN - TOP_MARGIN
+                ' Height leaves both margins of the client area, whose height excludes the title
+                ' bar and borders.
+                .Height = Me.ClientSize.Height - BOTTOM_MARGIN - TOP_MARGIN
             End With
             With MYOBWebBrowser
                 .Left = 0
@@ -73,7 +75,7 @@ Partial Public Class frmMYOBConnect
             End With
             With btnOK
                 ' Centres the button vertically within the bottom margin.
-                .Top = Me.Height - BOTTOM_MARGIN / 2 - btnOK.Height / 2
+                .Top = Me.ClientSize.Height - BOTTOM_MARGIN / 2 - btnOK.Height / 2
                 .Left = Me.Width / 2 - btnOK.Width / 2
             End With
         Catch ex As Exception
@@ -83,6 +85,7 @@ Partial Public Class frmMYOBConnect
 
     Private Sub DocumentLoaded()
         Dim hdpage As HtmlDocument
+        Dim browser As WebBrowser = Nothing
         Try
             getCodeFromString()
             Application.DoEvents()
@@ -94,7 +97,7 @@ Partial Public Class frmMYOBConnect
 
             tmrAutoClose.Stop()
 
-            Dim browser As New WebBrowser
+            browser = New WebBrowser
             browser.ScriptErrorsSuppressed = True
             browser.DocumentText = "<html></html>"
             ' WebView2 only returns the markup as text, so it is loaded into a hidden WebBrowser
@@ -143,6 +146,8 @@ Partial Public Class frmMYOBConnect
             End If
         Catch ex As Exception
 
+        Finally
+            If browser IsNot Nothing Then browser.Dispose()
         End Try
     End Sub
 
@@ -199,9 +204,9 @@ Partial Public Class frmMYOBConnect
     End Function
 
     Private Function ExtractSubstring(input As String, startsWith As String, endsWith As String) As String
-        Dim pattern As String = $"{startsWith}(.*){endsWith}"
-        ' The greedy group runs to the last endsWith on the same line, because "." does not match
-        ' a newline. "code=ab</p><br>" yields "ab</p>". No match gives "".
+        Dim pattern As String = $"{startsWith}(.*?){endsWith}"
+        ' The lazy group stops at the first endsWith on the same line, because "." does not match
+        ' a newline. "code=ab</p><br>" yields "ab". No match gives "".
         Return Regex.Match(input, pattern).Groups(1).Value
     End Function
 
@@ -209,7 +214,7 @@ Partial Public Class frmMYOBConnect
         Try
             If Not _IsBusy Then
                 getCodeFromString()
-                If _html.Contains("code=") Then
+                If MYOBOAuthLogin.MYOB_CODE.Trim.Length = 0 AndAlso _html.Contains("code=") Then
                     MYOBOAuthLogin.MYOB_CODE = ExtractSubstring(_html, "code=", "<")
                     tmrAutoClose.Enabled = False
                     Me.Close()
@@ -244,6 +249,7 @@ Partial Public Class frmMYOBConnect
     End Sub
 
     Private Sub tmrStart_Tick(sender As Object, e As System.EventArgs) Handles tmrStart.Tick
+        If Not _envInitDone Then Exit Sub
         tmrStart.Enabled = False
         GetAuthorizationCode(_config, MYOB_Username, MYOB_Password)
     End Sub
@@ -282,11 +288,11 @@ Partial Public Class frmMYOBConnect
             End If
 
             URL = MYOBWebBrowser.Source.AbsoluteUri.ToString
-            ' Element 1 is everything after the first "code=", including any later parameters;
-            ' "cb?code=ab12&x=1" yields "ab12&x=1".
+            ' Element 1 is everything after the first "code="; the code runs to the next "&" or "#"
+            ' and is URL-decoded, so "cb?code=ab12&x=1" yields "ab12".
             UrlList = URL.Split(New String() {"code="}, StringSplitOptions.None)
             If URL.Contains("code=") Then
-                MYOBOAuthLogin.MYOB_CODE = UrlList(1)
+                MYOBOAuthLogin.MYOB_CODE = HttpUtility.UrlDecode(UrlList(1).Split(New Char() {"&"c, "#"c})(0))
                 MYOBWebBrowser.Dispose()
                 tmrAutoClose.Enabled = False
                 tmrLateClose.Enabled = False
@@ -302,8 +308,12 @@ Partial Public Class frmMYOBConnect
         ' across runs.
         Dim dir As String = System.IO.Path.GetTempPath & "Valralia\"
         Dim options = New CoreWebView2EnvironmentOptions()
-        Dim environment As CoreWebView2Environment = Await CoreWebView2Environment.CreateAsync(Nothing, dir, options)
-        Await MYOBWebBrowser.EnsureCoreWebView2Async(environment)
+        Try
+            Dim environment As CoreWebView2Environment = Await CoreWebView2Environment.CreateAsync(Nothing, dir, options)
+            Await MYOBWebBrowser.EnsureCoreWebView2Async(environment)
+        Finally
+            _envInitDone = True
+        End Try
 
     End Sub
 
@@ -326,9 +336,8 @@ Partial Public Class frmMYOBConnect
         ' This placeholder page is loaded only to start the browser, so it is ignored.
         If sURL = DEFAULT_URL Then Exit Sub
 
-        ' This test is looser than the "code=" test in getCodeFromString, so a URL containing just
-        ' "code" stops here without a code being set.
-        If sURL.Contains("code") Then
+        ' This test matches the "code=" test in getCodeFromString.
+        If sURL.Contains("code=") Then
             If MYOBOAuthLogin.MYOB_CODE = "" Then
                 getCodeFromString()
             End If

@@ -109,8 +109,9 @@ Public Class frmSPLynxConnect
                 .Top = TOP_MARGIN
                 .Left = 0
                 .Width = Me.Width
-                ' Outer height minus both margins. For 600 that is 600 - 60 - 60 = 480.
-                .Height = Me.Height - BOTTOM_MARGIN - TOP_MARGIN
+                ' Client height minus both margins, which leaves the bottom margin free for the
+                ' button.
+                .Height = Me.ClientSize.Height - BOTTOM_MARGIN - TOP_MARGIN
             End With
 
             With MYOBWebBrowser
@@ -121,9 +122,9 @@ Public Class frmSPLynxConnect
             End With
 
             With btnOK
-                ' This centres the button in the bottom margin. For a height of 600 and a button
-                ' height of 25: 600 - 30 - 12.5 = 557.5, which CInt rounds to 558.
-                .Top = CInt(Me.Height - BOTTOM_MARGIN / 2 - btnOK.Height / 2)
+                ' This centres the button in the bottom margin of the client area, whose height
+                ' excludes the title bar and borders.
+                .Top = CInt(Me.ClientSize.Height - BOTTOM_MARGIN / 2 - btnOK.Height / 2)
                 .Left = CInt(Me.Width / 2 - btnOK.Width / 2)
             End With
         Catch ex As Exception
@@ -146,7 +147,7 @@ Public Class frmSPLynxConnect
 
             tmrAutoClose.Stop()
 
-            Dim oHTML As New WebBrowser
+            Using oHTML As New WebBrowser
             oHTML.DocumentText = _html
 
             If (MYOBWebBrowser.Source.AbsoluteUri.ToString.Contains("code=")) Then
@@ -195,6 +196,7 @@ Public Class frmSPLynxConnect
                     End If
                 End If
             End If
+            End Using
 
         Catch ex As Exception
         End Try
@@ -260,9 +262,9 @@ Public Class frmSPLynxConnect
     End Function
 
     Private Function ExtractSubstring(ByVal input As String, ByVal startsWith As String, ByVal endsWith As String) As String
-        ' "(.*)" is greedy and does not cross a newline. For "code=ab<i>c<" with "code=" and "<"
-        ' it returns "ab<i>c".
-        Return Regex.Match(input, startsWith & "(.*)" & endsWith).Groups(1).Value
+        ' "(.*?)" is lazy and does not cross a newline. For "code=ab<i>c<" with "code=" and "<"
+        ' it returns "ab".
+        Return Regex.Match(input, startsWith & "(.*?)" & endsWith).Groups(1).Value
     End Function
 
     Private Sub tmrLateClose_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrLateClose.Tick
@@ -272,7 +274,7 @@ Public Class frmSPLynxConnect
 
                 getCodeFromString()
 
-                If (_html.Contains("code=")) Then
+                If MYOBOAuthLogin.MYOB_CODE.Trim.Length = 0 AndAlso (_html.Contains("code=")) Then
                     MYOBOAuthLogin.MYOB_CODE = ExtractSubstring(_html, "code=", "<")
 
                     tmrAutoClose.Enabled = False
@@ -347,9 +349,10 @@ Public Class frmSPLynxConnect
             Dim arr As String() = New String() {"code="}
 
             If (sSource.Contains("code=")) Then
-                ' Element 1 is everything after the first "code=", including any later query
-                ' parameters. For "...?code=abc&state=x" it gives "abc&state=x".
-                MYOBOAuthLogin.MYOB_CODE = sSource.Split(arr, StringSplitOptions.None)(1)
+                ' Element 1 is everything after the first "code=", cut at the next "&" or "#" so
+                ' later parameters are dropped, and URL-decoded. For "...?code=abc&state=x" it
+                ' gives "abc".
+                MYOBOAuthLogin.MYOB_CODE = HttpUtility.UrlDecode(sSource.Split(arr, StringSplitOptions.None)(1).Split(New Char() {"&"c, "#"c})(0))
 
                 MYOBWebBrowser.Dispose()
 
@@ -369,14 +372,14 @@ Public Class frmSPLynxConnect
     End Sub
 
 #Region "Browser Events"
-    Private Async Sub MYOBWebBrowser_NavigationCompleted(sender As Object, e As Microsoft.Web.WebView2.Core.CoreWebView2NavigationCompletedEventArgs)
+    Private Async Sub MYOBWebBrowser_NavigationCompleted(sender As Object, e As Microsoft.Web.WebView2.Core.CoreWebView2NavigationCompletedEventArgs) Handles MYOBWebBrowser.NavigationCompleted
         Dim sSource As String = MYOBWebBrowser.Source.AbsoluteUri.ToString
 
         ' The placeholder page also raises this event. It is skipped so it is never parsed as the
         ' sign-in page.
         If sSource = "https://www.softwarehouse.example/" Then
             Exit Sub
-        ElseIf sSource.Contains("code") Then
+        ElseIf sSource.Contains("code=") Then
             If MYOBOAuthLogin.MYOB_CODE = "" Then
                 getCodeFromString()
             End If

@@ -43,7 +43,15 @@ Public MustInherit Class ACTable
     End Sub
 
     Public Overrides Function Remove() As Boolean
-        Dim sql As String = "DELETE * FROM " & SafeName(_OUTPUT_TABLE) & " WHERE " & SafeName(_INDEX_FIELD) & " = " & CallByName(Me, _INDEX_FIELD, CallType.Get) & ";"
+        Dim sql As String
+        Select Case _INDEX_FIELD_TYPE
+            Case PrimaryIndexType.Numeric
+                sql = "DELETE * FROM " & SafeName(_OUTPUT_TABLE) & " WHERE " & SafeName(_INDEX_FIELD) & " = " & Val(CallByName(Me, _INDEX_FIELD, CallType.Get)).ToString & ";"
+            Case PrimaryIndexType.DateTime
+                sql = "DELETE * FROM " & SafeName(_OUTPUT_TABLE) & " WHERE " & SafeName(_INDEX_FIELD) & " = #" & clPrisaVel.AccessDateTime(CDate(CallByName(Me, _INDEX_FIELD, CallType.Get))) & "#;"
+            Case Else
+                sql = "DELETE * FROM " & SafeName(_OUTPUT_TABLE) & " WHERE " & SafeName(_INDEX_FIELD) & " = '" & clPrisaVel.AccessText(CallByName(Me, _INDEX_FIELD, CallType.Get)) & "';"
+        End Select
 
         Return ExecuteSQL(sql)
     End Function
@@ -76,7 +84,9 @@ Public MustInherit Class ACTable
         End Select
         Dim rsCheckQuery As ADODB.Recordset = GetAccessRecordset(sCheckSQL)
         'if there are records in the recordset the count will be greater than zero
-        If rsCheckQuery.Fields.Item("ExistingRecords").Value > 0 Then
+        Dim bExists As Boolean = rsCheckQuery.Fields.Item("ExistingRecords").Value > 0
+        rsCheckQuery.Close()
+        If bExists Then
             'there is a selective record
             Return True
         Else
@@ -239,10 +249,19 @@ Public MustInherit Class ACTable
             End If
         Next
 
-        Dim strSQL As String = "SELECT * " & _TRANSLATION_FIELDS & " FROM " & SafeName(_INPUT_TABLE) & " WHERE " & SafeName(_INDEX_FIELD) & " = " & strIndex & ";"
+        Dim strSQL As String
+        Select Case _INDEX_FIELD_TYPE
+            Case PrimaryIndexType.Numeric
+                strSQL = "SELECT * " & _TRANSLATION_FIELDS & " FROM " & SafeName(_INPUT_TABLE) & " WHERE " & SafeName(_INDEX_FIELD) & " = " & Val(strIndex).ToString & ";"
+            Case PrimaryIndexType.DateTime
+                strSQL = "SELECT * " & _TRANSLATION_FIELDS & " FROM " & SafeName(_INPUT_TABLE) & " WHERE " & SafeName(_INDEX_FIELD) & " = #" & clPrisaVel.AccessDateTime(CDate(strIndex)) & "#;"
+            Case Else
+                strSQL = "SELECT * " & _TRANSLATION_FIELDS & " FROM " & SafeName(_INPUT_TABLE) & " WHERE " & SafeName(_INDEX_FIELD) & " = '" & clPrisaVel.AccessText(strIndex) & "';"
+        End Select
         Dim rsDB As ADODB.Recordset = GetRecordset(strSQL)
 
-        If Not rsDB.EOF Then
+        Dim bFound As Boolean = Not rsDB.EOF
+        If bFound Then
             For Each field As ADODB.Field In rsDB.Fields
                 '-- look for the same named field in the database table and set the value
                 If clPrisaVel.PropertyExists(Me, field.Name) Then
@@ -259,6 +278,8 @@ Public MustInherit Class ACTable
                 End If
             Next
         End If
+        rsDB.Close()
+        Return bFound
     End Function
 
 
@@ -308,8 +329,11 @@ Public MustInherit Class ACTable
                 _FIELD_NAMES = Right(_FIELD_NAMES, Len(_FIELD_NAMES) - 1)
             End If
             AlreadyVetted = True
+            Return True
         Catch ex As Exception
+            _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, , "Unhandled Error")
         End Try
+        Return False
 
     End Function
 

@@ -42,8 +42,8 @@ Public Class ALTable
 
     ''' <summary>
     ''' Builds one value group from the properties named in _FIELD_NAMES, in that order, so the
-    ''' values line up with the column list. Because the value is late bound, 0, "", False and
-    ''' Nothing all compare equal to Nothing and are written as null.
+    ''' values line up with the column list. Nothing, "" and an unset date are written as null;
+    ''' numbers and booleans, 0 and False too, are written as values.
     ''' </summary>
     Private Function FieldValues(SingleRow As Object) As String
         Dim returnString As String = ""
@@ -51,7 +51,7 @@ Public Class ALTable
         Dim FieldNames = Split(_FIELD_NAMES, ",")
 
         For iCount As Integer = 0 To UBound(FieldNames) Step 1
-            If CallByName(SingleRow, FieldNames(iCount), CallType.Get) = Nothing Then
+            If CallByName(SingleRow, FieldNames(iCount), CallType.Get) = Nothing AndAlso Not IsNumeric(CallByName(SingleRow, FieldNames(iCount), CallType.Get)) Then
                 returnString = returnString & "null,"
             Else
                 Select Case CallByName(SingleRow, FieldNames(iCount), CallType.Get).GetType.Name

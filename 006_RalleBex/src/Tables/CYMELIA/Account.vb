@@ -428,10 +428,9 @@ Public MustInherit Class Account
             End Try
         End Get
         Set(value As String)
-            ' A Nothing value makes Replace throw. The exception is swallowed, so the previous
-            ' balance stays unchanged.
+            ' A Nothing value is stored as Nothing, and the getter then returns "".
             Try
-                _CurrentAccountBalance = value.Replace("$", "")
+                _CurrentAccountBalance = If(value Is Nothing, Nothing, value.Replace("$", ""))
             Catch ex As Exception
 
             End Try

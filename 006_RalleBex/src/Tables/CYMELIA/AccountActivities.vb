@@ -119,9 +119,9 @@ Namespace Tables.CYMELIA
                 If di.CurrentFinancialYear < iFinancialYear Then
                     ' This is the last day of the financial year's final month. With month 6 and
                     ' year 2024: 1 June, plus a month, minus a day, gives 30 June 2024.
-                    ' DateTime.Parse uses the current culture, so the string is read as day 1 of
-                    ' that month only where the culture puts the day first.
-                    Dim dMonth As Date = DateAdd(DateInterval.Day, -1, DateAdd(DateInterval.Month, 1, DateTime.Parse("1/" & di.LastMonthInFinancialYear & "/" & iFinancialYear)))
+                    ' The first day of that month is built from its parts, so the current culture
+                    ' does not affect it.
+                    Dim dMonth As Date = DateAdd(DateInterval.Day, -1, DateAdd(DateInterval.Month, 1, New Date(iFinancialYear, CInt(di.LastMonthInFinancialYear), 1)))
                     ' This is the first day of the same financial year. 30 June 2024 minus a year,
                     ' plus a day, gives 1 July 2023.
                     Dim dYearAgoMonth As Date = DateAdd(DateInterval.Day, 1, DateAdd(DateInterval.Year, -1, dMonth))
@@ -185,7 +185,7 @@ Namespace Tables.CYMELIA
                                 .AccountName = objData.Fields("AccountName").Value.ToString
                                 .AccountNumber = objData.Fields("AccountNumber").Value.ToString
                                 .FinancialYear = iFinancialYear
-                                .Period = iPer
+                                .Period = iPeriod
                                 Select Case objData.Fields("AccountClassificationID").Value.ToString
                                     ' Income amounts have their sign flipped and expense amounts
                                     ' are used as they are. Both hold only this period's activity.
@@ -211,6 +211,7 @@ Namespace Tables.CYMELIA
                 End If
 
                 If di.CurrentFinancialYear >= iFinancialYear Then
+                    Dim iLastAccountID As Integer = -1
                     Do Until objResults.EOF
                         iPer = objResults.Fields("Period").Value
                         If iPer > 12 Then iPer = iPer - 12
@@ -219,10 +220,13 @@ Namespace Tables.CYMELIA
                         Do Until objData.EOF OrElse objData.Fields("AccountID").Value >= objResults.Fields("AccountID").Value
                             objData.MoveNext()
                         Loop
+                        ' Once objData has run out, every activity left belongs to an account
+                        ' after the last selected one.
+                        If objData.EOF Then Exit Do
                         ' The running balance is reset to the account's opening balance at period
-                        ' 1. If objData has run out, reading its fields throws, and the whole call
-                        ' returns Nothing.
-                        If iPer = "1" Then dBalance = objData.Fields("OpeningBalance").Value
+                        ' 1, or at the first activity row of each account.
+                        If iPer = "1" OrElse objResults.Fields("AccountID").Value <> iLastAccountID Then dBalance = objData.Fields("OpeningBalance").Value
+                        iLastAccountID = objResults.Fields("AccountID").Value
 
                         If objData.Fields("AccountID").Value = objResults.Fields("AccountID").Value Then
                             Dim AccountBalance As New AccountBalances
@@ -263,9 +267,9 @@ Namespace Tables.CYMELIA
         Protected Function BackupNextYearData(ByRef AccessDB As clsAccessDatabase, ByVal sStartDate As String) As Boolean
             ' Errors are swallowed, and the function never sets a return value.
             Try
-                ' Journal rows are copied from the start date onward with no end date. The date is
+                ' Journal rows are copied for one year from the start date. The date is
                 ' compared as a 'yyyy-MM-dd' string.
-                MoveData(AccessDB, "MYOB.JournalRecords", "MYOB_JournalRecords", {"JournalRecordID", "Date", "AccountID", "TaxExclusiveAmount"}, " WHERE [Date] >= '" & sStartDate & "'")
+                MoveData(AccessDB, "MYOB.JournalRecords", "MYOB_JournalRecords", {"JournalRecordID", "Date", "AccountID", "TaxExclusiveAmount"}, " WHERE [Date] >= '" & sStartDate & "' AND [Date] < '" & Date.ParseExact(sStartDate, "yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture).AddYears(1).ToString("yyyy-MM-dd") & "'")
             Catch ex As Exception
 
             End Try

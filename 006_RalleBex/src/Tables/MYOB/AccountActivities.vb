@@ -313,7 +313,7 @@ incAccountRec:
     End Function
 
     ''' <summary>
-    ''' Copies journal records dated on or after sStartDate into the local table. Errors are
+    ''' Copies journal records dated in the year from sStartDate into the local table. Errors are
     ''' swallowed, and the function always returns False. sStartDate must be yyyy-MM-dd, because it
     ''' is compared as quoted text.
     ''' </summary>
@@ -321,7 +321,7 @@ incAccountRec:
                 ByRef AccessDB As clsAccessDatabase,
                 ByVal sStartDate As String) As Boolean
         Try
-            MoveData(AccessDB, "MYOB.JournalRecords", "MYOB_JournalRecords", "JournalRecordID|Date|AccountID|TaxExclusiveAmount".Split("|"), " WHERE [Date] >= '" & sStartDate & "'")
+            MoveData(AccessDB, "MYOB.JournalRecords", "MYOB_JournalRecords", "JournalRecordID|Date|AccountID|TaxExclusiveAmount".Split("|"), " WHERE [Date] >= '" & sStartDate & "' AND [Date] < '" & Date.ParseExact(sStartDate, "yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture).AddYears(1).ToString("yyyy-MM-dd") & "'")
         Catch ex As Exception
 
         End Try

@@ -1439,7 +1439,7 @@ Namespace Tables.CYMELIA
             ' The list starts with a comma so it can follow other select columns. Each AS alias
             ' renames an accounting column to a name used by this class, for example LastName to
             ' CoLastName and IsInactive to CardStatus.
-            _TRANSLATION_FIELDS = ", LastName AS CoLastName, CardIdentification As CardID, IsInactive AS CardStatus, CurrencyID As CurrencyCode, CustomList1ID As CustomList1, CustomList2ID As CustomList2, CustomList3ID As CustomList3, TermsID As PaymentIsDue, TaxCodeID as TaxCode, SaleLayoutID as SaleLayout, priceLevelID as ItemPriceLevel, PaymentNameOnCard AS NameOnCard, PaymentCardNumber AS CardNumber, PaymentexpirationDate AS ExpiryDate, PaymentBankBranch AS BankBranch, PaymentBankAccountNumber AS AccountNumber, PaymentBankAccountName AS AccountName, freightTaxCodeID As FreightTaxCode, incomeAccountID AS IncomeAccount, shippingMethodID AS ShippingMethod, UseCustomerTaxCode As UseCustomersTaxCode, InvoiceDeliveryID As InvoiceDelivery, CardRecordID As RecordID"
+            _TRANSLATION_FIELDS = ", LastName AS CoLastName, CardIdentification As CardID, IsInactive AS CardStatus, CurrencyID As CurrencyCode, CustomList1ID As CustomList1, CustomList2ID As CustomList2, CustomList3ID As CustomList3, TermsID As PaymentIsDue, TaxCodeID as TaxCode, SaleLayoutID as SaleLayout, priceLevelID as ItemPriceLevel, PaymentNameOnCard AS NameOnCard, PaymentCardNumber AS CardNumber, PaymentexpirationDate AS ExpiryDate, PaymentBankBranch AS BankAndBranch, PaymentBankAccountNumber AS AccountNumber, PaymentBankAccountName AS AccountName, freightTaxCodeID As FreightTaxCode, incomeAccountID AS IncomeAccount, shippingMethodID AS ShippingMethod, UseCustomerTaxCode As UseCustomersTaxCode, InvoiceDeliveryID As InvoiceDelivery, CardRecordID As RecordID"
         End Sub
 
         ''' <summary>
@@ -1638,7 +1638,7 @@ Namespace Tables.CYMELIA
                       "LEFT JOIN MYOB.CustomLists AS List1 ON MYOB.Customers.CustomList1ID = List1.CustomListID " &
                       "LEFT JOIN MYOB.CustomLists AS List2 ON MYOB.Customers.CustomList2ID = List2.CustomListID " &
                       "LEFT JOIN MYOB.CustomLists AS List3 ON MYOB.Customers.CustomList3ID = List3.CustomListID " &
-                      strCriteria & " ORDER BY CardRecordID, Location;", 0)
+                      strCriteria & " ORDER BY MYOB.Customers.CardRecordID, Location;", 0)
         End Function
 
         Public Overridable Function GetSalesSummary(Optional ByVal strCriteria As String = "", Optional ByVal sOrdering As String = "") As ADODB.Recordset
@@ -1673,7 +1673,11 @@ Namespace Tables.CYMELIA
                 ' as LIKE wildcards. There is no ORDER BY, so when several cards match, the
                 ' database decides which one is returned.
                 Dim rs As ADODB.Recordset = GetMYOBRecordset("SELECT CardRecordID FROM MYOB.Customers WHERE CardIdentification LIKE '" & Replace(sCardID, "'", "''") & "';", 0)
-                If Not rs.EOF Then Return rs("CardRecordID").Value
+                Try
+                    If Not rs.EOF Then Return rs("CardRecordID").Value
+                Finally
+                    rs.Close()
+                End Try
                 ' "0" means no match. Errors also return "0", so callers cannot tell the two cases
                 ' apart.
                 Return "0"
@@ -1691,22 +1695,23 @@ Namespace Tables.CYMELIA
                 If __CustIDValues Is Nothing AndAlso Not IsNothing(_ConnectedDatabase._Connection) Then
                     Dim rs As ADODB.Recordset = GetMYOBRecordset("SELECT CardRecordID, CardIdentification FROM MYOB.Customers WHERE CardIdentification <> '*None' ORDER BY CardIdentification;", 0)
                     If Not rs.EOF Then
-                        ' The dictionary is assigned before it is filled. A call re-entered
-                        ' through DoEvents during the loop therefore sees the map as already
-                        ' loaded and searches a partial list.
-                        __CustIDValues = New Dictionary(Of String, String)
+                        ' The dictionary is kept only once it is filled, so a load that throws
+                        ' part-way leaves no partial map behind.
+                        Dim oIDValues As New Dictionary(Of String, String)
                         While Not rs.EOF
                             ' Keys are compared exactly and case-sensitively by the default
                             ' comparer. For a repeated Card ID, the first row read is kept. Keys
                             ' and values are both stored as text.
-                            If Not __CustIDValues.ContainsKey(rs("CardIdentification").Value.ToString) Then __CustIDValues.Add(rs("CardIdentification").Value.ToString, rs("CardRecordID").Value.ToString)
+                            If Not oIDValues.ContainsKey(rs("CardIdentification").Value.ToString) Then oIDValues.Add(rs("CardIdentification").Value.ToString, rs("CardRecordID").Value.ToString)
                             ' DoEvents lets the UI process events while a long card list loads,
                             ' which also lets other handlers run in the middle of this loop.
                             Application.DoEvents()
                             rs.MoveNext()
                             Application.DoEvents()
                         End While
+                        __CustIDValues = oIDValues
                     End If
+                    rs.Close()
                 End If
                 ' Both "nothing loaded" and "not found" return an empty string, whereas
                 ' GetRecordID reports the same cases as "0".

@@ -78,9 +78,11 @@ Public Class CostCentre
         Dim strTables As String
 
         strTables = _INPUT_TABLE
-        ' This query returns every row of the input table, ordered by the index field passed
-        ' through SafeName.
-        strSQL = "SELECT * FROM " & _INPUT_TABLE & " ORDER BY " & SafeName(_INDEX_FIELD) & ";"
+        ' This query returns the rows of the input table that meet the criteria, ordered as
+        ' requested or else by the index field passed through SafeName. As in the base class,
+        ' strCriteria carries its own WHERE and Ordering its own ORDER BY.
+        If Ordering = "" Then Ordering = "ORDER BY " & SafeName(_INDEX_FIELD)
+        strSQL = "SELECT * FROM " & _INPUT_TABLE & " " & strCriteria & " " & Ordering & ";"
         Return GetRecordset(strSQL, "")
 
     End Function

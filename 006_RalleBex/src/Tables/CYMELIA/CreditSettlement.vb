@@ -130,15 +130,15 @@ Namespace Tables.CYMELIA
                 ' strIndex is matched against DisplayID and is never treated as a GUID.
                 Dim clMYOBCredit As MYOB.AccountRight.SDK.Contracts.Version2.Sale.CreditSettlement = getCredit(sCardID:=strIndex)
                 'Now bring across all the properties
-                If IsNothing((Me.Customer)) = False Then
+                If IsNothing(clMYOBCredit) = False Then
                     'Using reflection, loop through each property on the object 
-                    For Each oProp In Me.Customer.GetType.GetProperties
+                    For Each oProp In clMYOBCredit.GetType.GetProperties
                         If oProp.CanRead = True Then
                             Try
-                                ' Copies each readable Customer property onto the property of this
-                                ' object with the same name. Names this class lacks throw and are
-                                ' skipped.
-                                CallByName(Me, oProp.Name, CallType.Set, CallByName(Me.Customer, oProp.Name, CallType.Get))
+                                ' Copies each readable property of the fetched settlement onto the
+                                ' property of this object with the same name. Names this class
+                                ' lacks throw and are skipped.
+                                CallByName(Me, oProp.Name, CallType.Set, CallByName(clMYOBCredit, oProp.Name, CallType.Get))
                             Catch ex As Exception
                                 'Nothing to port across - just let it ride
                             End Try
@@ -158,12 +158,11 @@ Namespace Tables.CYMELIA
 
                     Return True
                 Else
-                    ' Returned when this object had no Customer set before the call, whether or
-                    ' not a settlement was found.
+                    ' Returned when no single settlement matched the display ID.
                     Return False
                 End If
             Catch ex As Exception
-                ' Also reached when getCredit returns Nothing, because reading its members throws.
+                ' Reached when reading the fetched settlement throws.
                 Return False
             End Try
 
@@ -260,6 +259,8 @@ Namespace Tables.CYMELIA
 
         Public Function GetGenericPayments(ByVal oParams As GEPaymentParams) As List(Of GEPayment)
 
+            Dim sMemoCriteria As String = "substringof('[', Memo) eq false"
+            Dim sDateCriteria As String = ""
             Try
                 'We can't / don't get by name
                 Dim oClass As MYOB.AccountRight.SDK.Contracts.Version2.Sale.CreditSettlement
@@ -275,13 +276,14 @@ Namespace Tables.CYMELIA
                     MyobBrivodexService = New CreditSettlementService(Me._ConnectedDatabase._configuration, Nothing, Me._ConnectedDatabase._oAuthKeyService)
                 End If
 
-                ' These filters are added to the caller's oParams.Criteria on every call, so
-                ' reusing one oParams adds them again. Settlements whose Memo contains '[' are
+                ' These filters are added to the caller's oParams.Criteria for this call only and
+                ' are removed again when it ends. Settlements whose Memo contains '[' are
                 ' left out.
-                oParams.Criteria.Add("substringof('[', Memo) eq false")
+                oParams.Criteria.Add(sMemoCriteria)
                 ' StartDate must hold a value. Reading .Value when it is empty throws, and the
                 ' catch below logs the error and returns Nothing.
-                oParams.Criteria.Add("Date ge DateTime'" & ModTransfer.clCommon.MYSQLDate(oParams.StartDate.Value) & "'")
+                sDateCriteria = "Date ge DateTime'" & ModTransfer.clCommon.MYSQLDate(oParams.StartDate.Value) & "'"
+                oParams.Criteria.Add(sDateCriteria)
 
                 Do
                     'Get ALL the records
@@ -369,6 +371,9 @@ Namespace Tables.CYMELIA
                 ' Nothing means the fetch failed. An empty list means there were no matches or
                 ' more than 8000.
                 Return Nothing
+            Finally
+                oParams.Criteria.Remove(sMemoCriteria)
+                oParams.Criteria.Remove(sDateCriteria)
             End Try
 
         End Function
@@ -610,9 +615,8 @@ Namespace Tables.CYMELIA
                 'Get the MYOB Brivodex guy
                 MyobBrivodexService.Get(Me._ConnectedDatabase._company_file, sRecordID, Me._ConnectedDatabase._credentials, AddressOf MYOBHuxleyonGetComplete, AddressOf MYOBBrivodexOnError)
                 If ProcessMYOBBrivodexOutput(Me.GetType.Name, Reflection.MethodBase.GetCurrentMethod.Name, "DisplayID: " & Me.Number, __LogErrors.LogEntries) = False Then
-                    ' The String return type turns False into the text "False", while the catch
-                    ' returns "". Callers therefore see two different failure values.
-                    Return False
+                    ' Returns the same empty string as the catch below.
+                    Return ""
                 Else
                     Return CType(oMYOBBrivodexObject, MYOB.AccountRight.SDK.Contracts.Version2.Sale.CreditSettlement).RowVersion
                 End If

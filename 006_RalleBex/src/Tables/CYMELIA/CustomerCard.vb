@@ -25,30 +25,34 @@ Namespace Tables.CYMELIA
         End Function
 
         Public Overridable Function GetRecordIDFromEmail(sEmailAddress As String) As String
+            Dim oRs As Recordset = Nothing
             Try
                 ' The email map is built on the first call only and reused by later calls on this
                 ' instance.
+                If sEmailAddress = "" Then sEmailAddress = _Address1Email
                 If __CustEmailValues Is Nothing Then
-                    __CustEmailValues = New Dictionary(Of String, String)
-                    If sEmailAddress = "" Then sEmailAddress = _Address1Email
+                    Dim oEmailValues As New Dictionary(Of String, String)
                     Dim sSQL As String = "SELECT CardRecordID, Email FROM MYOB.Address WHERE Email <> '' ORDER BY CardRecordID, Location;"
-                    Dim oRs As Recordset = GetRecordset(sSQL, "")
+                    oRs = GetRecordset(sSQL, "")
                     While Not oRs.EOF
                         Try
                             ' Each email is lowercased and trimmed, and Add throws on a repeat, so
                             ' the first card in CardRecordID order keeps the address and later
                             ' duplicates are skipped.
-                            __CustEmailValues.Add("E:" & oRs.Fields("Email").Value.ToString().ToLower.Trim, oRs.Fields("CardRecordID").Value.ToString())
+                            oEmailValues.Add("E:" & oRs.Fields("Email").Value.ToString().ToLower.Trim, oRs.Fields("CardRecordID").Value.ToString())
                         Catch ex As Exception
                         End Try
                         oRs.MoveNext()
                     End While
+                    __CustEmailValues = oEmailValues
                 End If
                 ' An unknown address returns "", while Nothing means the lookup failed.
                 If __CustEmailValues.ContainsKey("E:" & sEmailAddress.ToLower.Trim) Then Return __CustEmailValues("E:" & sEmailAddress.ToLower.Trim)
                 Return ""
             Catch ex As Exception
                 Return Nothing
+            Finally
+                If oRs IsNot Nothing AndAlso (oRs.State And ObjectStateEnum.adStateOpen) <> 0 Then oRs.Close()
             End Try
         End Function
 
@@ -57,6 +61,7 @@ Namespace Tables.CYMELIA
         End Function
 
         Public Overridable Function GetVolumeDiscountLevels() As String()
+            Dim oRs As Recordset = Nothing
             Try
                 Dim sRet As String = ""
 
@@ -66,7 +71,7 @@ Namespace Tables.CYMELIA
                 ' CardIdentification prefix.
                 If oResult = "" Then oResult = clCommon.GetRegValue(asParts, "id_header", "")
                 Dim sSQL As String = "SELECT DISTINCT VolumeDiscount FROM MYOB.Customers WHERE CardIdentification LIKE '" & oResult & "%' AND VolumeDiscount > 0 AND IsInactive = 'N' ORDER BY VolumeDiscount;"
-                Dim oRs As Recordset = GetRecordset(sSQL, "")
+                oRs = GetRecordset(sSQL, "")
                 While Not oRs.EOF
                     If sRet = "" Then
                         sRet = oRs.Fields("VolumeDiscount").Value.ToString()
@@ -81,6 +86,8 @@ Namespace Tables.CYMELIA
             Catch ex As Exception
                 __LogErrors.AddGenericError(ex, Me.[GetType].Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unhandled Error", "")
                 Return Nothing
+            Finally
+                If oRs IsNot Nothing AndAlso (oRs.State And ObjectStateEnum.adStateOpen) <> 0 Then oRs.Close()
             End Try
         End Function
 
@@ -95,6 +102,7 @@ Namespace Tables.CYMELIA
                     Return False
                 End If
             Catch ex As Exception
+                __LogErrors.AddGenericError(ex, Me.[GetType].Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unhandled Error", "")
                 Return False
             End Try
         End Function

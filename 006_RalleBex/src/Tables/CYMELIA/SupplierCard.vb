@@ -1406,28 +1406,29 @@ Public Class SupplierCard
     Public Overridable Function GetRecordIDFromEmail(ByVal sEmailAddress As String) As String
         Try
             ' The dictionary is filled once per instance and reused for every lookup after that.
-            ' It is never refreshed. If loading throws part-way, the partly filled dictionary
-            ' stays in place, and later calls search it without querying again.
+            ' It is never refreshed. It is kept only once fully loaded, so a load that throws
+            ' part-way is tried again on the next call.
+            ' An empty address falls back to this card's first e-mail. A Nothing argument also
+            ' counts as empty here, because VB compares Nothing as equal to "".
+            If sEmailAddress = "" Then
+                sEmailAddress = _Address1Email
+            End If
             If _SupplierEmailValues Is Nothing Then
-                _SupplierEmailValues = New Dictionary(Of String, String)
-                ' The fallback to this card's first e-mail runs only on the call that builds the
-                ' cache. On later calls an empty address is looked up as given. A Nothing argument
-                ' also counts as empty here, because VB compares Nothing as equal to "".
-                If sEmailAddress = "" Then
-                    sEmailAddress = _Address1Email
-                End If
+                Dim oEmailValues As New Dictionary(Of String, String)
                 ' Rows whose e-mail is empty are left out. A NULL e-mail also fails the <> '' test
                 ' in SQL, so neither kind of row reaches the dictionary.
                 Dim sSql As String = "SELECT CardRecordID, Email FROM MYOB.Address WHERE Email <> '' ORDER BY CardRecordID, Location;"
                 Dim sqlData As ADODB.Recordset = GetRecordset(sSql)
                 While sqlData.EOF = False
                     Try
-                        _SupplierEmailValues.Add("E:" & sqlData.Fields("Email").Value.ToString.ToLower.Trim, sqlData.Fields("CardRecordID").Value.ToString)
+                        oEmailValues.Add("E:" & sqlData.Fields("Email").Value.ToString.ToLower.Trim, sqlData.Fields("CardRecordID").Value.ToString)
                     Catch ex As Exception
 
                     End Try
                     sqlData.MoveNext()
                 End While
+                sqlData.Close()
+                _SupplierEmailValues = oEmailValues
             End If
             ' The key must be built exactly as in the loading loop above, or stored addresses will
             ' not match.
@@ -1438,8 +1439,8 @@ Public Class SupplierCard
         Catch ex As Exception
 
             ' A failure returns Nothing, while a miss returns "", so callers can tell the two
-            ' apart. A Nothing address on a call that finds the cache already built throws at
-            ' ToLower and ends up here.
+            ' apart. A Nothing address on a card with no e-mail throws at ToLower and ends up
+            ' here.
             Return Nothing
         End Try
     End Function

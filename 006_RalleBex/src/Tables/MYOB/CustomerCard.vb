@@ -53,11 +53,10 @@ Namespace Tables.MYOB
         ''' </summary>
         Public Overridable Function GetRecordIDFromEmail(sEmailAddress As String, ByRef nvmCustEmailValues As Specialized.NameValueCollection) As String
             Try
+                ' An empty address falls back to _Address1Email on every call.
+                If sEmailAddress = "" Then sEmailAddress = _Address1Email
                 If nvmCustEmailValues Is Nothing Then
-                    nvmCustEmailValues = New System.Collections.Specialized.NameValueCollection
-                    ' The fallback to _Address1Email happens only while the lookup is being built.
-                    ' Later calls with an empty address look up "E:" alone.
-                    If sEmailAddress = "" Then sEmailAddress = _Address1Email
+                    Dim nvmEmailValues As New System.Collections.Specialized.NameValueCollection
                     Dim strSQL As String = _
                                "SELECT CardRecordID, Email" & _
                                " FROM MYOB.Address" & _
@@ -67,13 +66,15 @@ Namespace Tables.MYOB
                     With GetRecordset(strSQL)
                         While Not .EOF
                             Try
-                                nvmCustEmailValues.Add("E:" & .Fields("Email").Value.ToString.ToLower.Trim, .Fields("CardRecordID").Value.ToString)
+                                nvmEmailValues.Add("E:" & .Fields("Email").Value.ToString.ToLower.Trim, .Fields("CardRecordID").Value.ToString)
                             Catch ex As Exception
 
                             End Try
                             .MoveNext()
                         End While
+                        .Close()
                     End With
+                    nvmCustEmailValues = nvmEmailValues
                 End If
 
                 Return nvmCustEmailValues.Item("E:" & sEmailAddress.ToLower.Trim)

@@ -137,9 +137,8 @@ Namespace Tables.CYMELIA
         End Sub
 
         ''' <summary>
-        ''' strIndex is looked up as a DisplayID, not a UID. Nothing is copied unless Customer is
-        ''' already set on this instance. A missing payment leaves pymt as Nothing, the next access
-        ''' throws, and the catch returns False.
+        ''' strIndex is looked up as a DisplayID, not a UID. A missing payment leaves pymt as
+        ''' Nothing, nothing is copied, and Load returns False.
         ''' </summary>
         Public Overrides Function Load(strIndex As String, Optional ExtraParams() As String = Nothing) As Boolean
             Try
@@ -147,15 +146,15 @@ Namespace Tables.CYMELIA
 
                 pymt = getPayment(Nothing, strIndex)
 
-                If IsNothing(Me.Customer) = False Then
+                If IsNothing(pymt) = False Then
                     'try to match up all the properties names - finally complete
-                    Dim props = Me.Customer.GetType().GetProperties()
-                    ' Copies each readable CardLink property into the same-named property of this
+                    Dim props = pymt.GetType().GetProperties()
+                    ' Copies each readable payment property into the same-named property of this
                     ' object. Names with no match here throw and are skipped.
                     For Each pi In props
                         If pi.CanRead = True Then
                             Try
-                                CallByName(Me, pi.Name, CallType.Set, CallByName(Me.Customer, pi.Name, CallType.Get))
+                                CallByName(Me, pi.Name, CallType.Set, CallByName(pymt, pi.Name, CallType.Get))
                             Catch ex As Exception
                                 'carry on
                             End Try
@@ -274,6 +273,8 @@ Namespace Tables.CYMELIA
             End Try
         End Function
         Public Function GetGenericPayments(ByVal oParams As GEPaymentParams) As List(Of GenericEntites.GEPayment)
+            Dim sMemoCriteria As String = "substringof('[', Memo) eq false"
+            Dim sDateCriteria As String = ""
             Try
                 Dim NewPayments As New List(Of GenericEntites.GEPayment)
                 Dim iSkip As Integer = 0
@@ -287,11 +288,12 @@ Namespace Tables.CYMELIA
                     pmts = New MYOB.AccountRight.SDK.Services.Sale.CustomerPaymentService(Me._ConnectedDatabase._configuration, , Me._ConnectedDatabase._oAuthKeyService)
                 End If
 
-                ' These filters are appended to the caller's oParams.Criteria on every call, so
-                ' reusing the same params object adds them again. They drop payments whose Memo
-                ' contains '[' and keep those dated on or after StartDate.
-                oParams.Criteria.Add("substringof('[', Memo) eq false")
-                oParams.Criteria.Add("Date ge DateTime'" & ModTransfer.clCommon.MYSQLDate(oParams.StartDate) & "'")
+                ' These filters are added to the caller's oParams.Criteria for this call only and
+                ' are removed again when it ends. They drop payments whose Memo contains '[' and
+                ' keep those dated on or after StartDate.
+                oParams.Criteria.Add(sMemoCriteria)
+                sDateCriteria = "Date ge DateTime'" & ModTransfer.clCommon.MYSQLDate(oParams.StartDate) & "'"
+                oParams.Criteria.Add(sDateCriteria)
 
 TryAgain:
 
@@ -366,6 +368,9 @@ TryAgain:
                 __LogErrors.AddGenericError(ex, Me.GetType.Name, Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unhandled Error", "")
                 Return Nothing
 
+            Finally
+                oParams.Criteria.Remove(sMemoCriteria)
+                oParams.Criteria.Remove(sDateCriteria)
             End Try
         End Function
         ''' <summary>
@@ -445,7 +450,10 @@ TryAgain:
                 Dim updated As MYOB.AccountRight.SDK.Contracts.Version2.Sale.CustomerPayment = New MYOB.AccountRight.SDK.Contracts.Version2.Sale.CustomerPayment
 
                 If IsNothing(UID) = True Then
-                    UID = Guid.Parse(GetRecordIDFromReceiptNumber(ReceiptNumber))
+                    Dim gFoundID As Guid
+                    If Guid.TryParse(GetRecordIDFromReceiptNumber(ReceiptNumber), gFoundID) Then
+                        UID = gFoundID
+                    End If
 
                 End If
 
@@ -466,7 +474,7 @@ TryAgain:
                         If pi.CanRead = True Then
                             Try
                                 If IsNothing(CallByName(Me, pi.Name, CallType.Get)) = False Then
-                                    CallByName(updated, pi.Name, CallType.Set, CallByName(Me, pi.Name, CallType.Get, ""))
+                                    CallByName(updated, pi.Name, CallType.Set, CallByName(Me, pi.Name, CallType.Get))
                                 End If
 
                             Catch ex As Exception
@@ -493,10 +501,10 @@ TryAgain:
                     If IsNothing(Me.PaymentMethod) = False Then
                         .PaymentMethod = Me.PaymentMethod
                     End If
-                    If IsNothing(Me.AmountReceived) = False Then
+                    If _AmountReceived.HasValue Then
                         .AmountReceived = Me.AmountReceived
                     End If
-                    If IsNothing(Me.AmountReceivedForeign) = False Then
+                    If _AmountReceivedForeign.HasValue Then
                         .AmountReceivedForeign = Me.AmountReceivedForeign
                     End If
 
@@ -605,7 +613,7 @@ TryAgain:
                 modBrivodex.bMYOBBrivodexStillRunning = True
 
                 pmts.Get(_ConnectedDatabase._company_file, sRecordID, _ConnectedDatabase._credentials, AddressOf modBrivodex.MYOBHuxleyonGetComplete, AddressOf modBrivodex.MYOBBrivodexOnError)
-                If modBrivodex.ProcessMYOBBrivodexOutput(Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, "DisplayID: " & Me.ReceiptNumber, __LogErrors.LogEntries) = False Then Return False
+                If modBrivodex.ProcessMYOBBrivodexOutput(Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, "DisplayID: " & Me.ReceiptNumber, __LogErrors.LogEntries) = False Then Return ""
                 Return DirectCast(modBrivodex.oMYOBBrivodexObject, MYOB.AccountRight.SDK.Contracts.Version2.Sale.CustomerPayment).RowVersion
 
             Catch ex As Exception

@@ -1051,6 +1051,7 @@ Namespace Tables.CYMELIA
                 ' The company name read above is passed on as the key of the record to load.
                 Call MyBase.Load(rsTemp.Fields("CompanyName").Value.ToString())
             End If
+            rsTemp.Close()
         End Sub
 
         ''' <summary>

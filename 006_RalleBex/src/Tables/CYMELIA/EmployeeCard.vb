@@ -1044,10 +1044,10 @@ Namespace Tables.CYMELIA
         ''' empty strCriteria returns every employee row.
         ''' </summary>
         Public Overrides Function GetRecords(Optional strCriteria As String = "", Optional Ordering As String = "", Optional MakeSafe As Boolean = True) As ADODB.Recordset
-            If Ordering = "" Then Ordering = "ORDER BY " & SafeName(_INDEX_FIELD)
-            ' Rows always come back sorted by Name, and CardRecordID breaks ties. Two employees
+            If Ordering = "" Then Ordering = "ORDER BY Name, " & SafeName(_INDEX_FIELD)
+            ' By default rows come back sorted by Name, and the key field breaks ties. Two employees
             ' with the same name therefore appear in a repeatable order across calls.
-            Return Common.DatabaseFunctions.GetMYOBRecordset("SELECT MYOB.Employees.* FROM MYOB.Employees " & strCriteria & " ORDER BY Name, CardRecordID;", 0)
+            Return Common.DatabaseFunctions.GetMYOBRecordset("SELECT MYOB.Employees.* FROM MYOB.Employees " & strCriteria & " " & Ordering & ";", 0)
         End Function
         Public Overridable Function GetDataObjects(Optional sCriteria As String = "", Optional sOrdering As String = "") As MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.Contact.Employee)
             Return Nothing

@@ -277,9 +277,9 @@ Public Class GeneralJournalLine : Inherits MYOB_Table
     End Function
 
     Public Overrides Function GetRecords(Optional ByVal strCriteria As String = "", Optional Ordering As String = "", Optional MakeSafe As Boolean = True) As ADODB.Recordset
-        ' The arguments are not passed on. This always runs the default query: no criteria,
+        ' The arguments are passed on to getQuery. Empty values run the default query: no criteria,
         ' ordered by the record ID.
-        Return Common.DatabaseFunctions.GetMYOBRecordset(getQuery("", "", True), 0)
+        Return Common.DatabaseFunctions.GetMYOBRecordset(getQuery(strCriteria, Ordering, MakeSafe), 0)
     End Function
     Public Overrides Function getQuery(Optional strCriteria As String = "", Optional Ordering As String = "", Optional MakeSafe As Boolean = True) As String
         Try

@@ -183,6 +183,7 @@ Public Class Location
 
             Return lstLocations
         Catch ex As Exception
+            __LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unhandled Error", "")
             Return Nothing
         End Try
     End Function

@@ -38,7 +38,7 @@ Public MustInherit Class ML_MYOB_Table
                 AlreadyVetted = ValidateOutputFields(False, False)
             End If
 
-            strInsert = "INSERT INTO " & _OUTPUT_TABLE & " (" & _FIELD_NAMES & ") VALUES "
+            strInsert = "INSERT INTO " & strTableToStore & " (" & _FIELD_NAMES & ") VALUES "
             For Each OneRow As Object In AttachedLines
                 ' Every row ends with Chr(4), so Split yields one empty element after the last
                 ' row.

@@ -182,10 +182,11 @@ Public Class PersonalCard
     ''' Reads every column of MYOB.PersonalCards.
     ''' </summary>
     Public Overrides Function GetRecords(Optional ByVal strCriteria As String = "", Optional ByVal Ordering As String = "", Optional ByVal MakeSafe As Boolean = True) As ADODB.Recordset
-        If Ordering = "" Then Ordering = "ORDER BY " & SafeName(_INDEX_FIELD)
+        If Ordering = "" Then Ordering = "ORDER BY Name, " & SafeName(_INDEX_FIELD)
         ' strCriteria is placed after the table name unchanged, so it must carry its own WHERE
-        ' keyword or be empty. Rows are always sorted by Name and then CardRecordID.
-        Dim strSQL As String = "SELECT MYOB.PersonalCards.* FROM MYOB.PersonalCards " & strCriteria & " ORDER BY Name, CardRecordID;"
+        ' keyword or be empty. Rows are sorted by Ordering, which defaults to Name and then the
+        ' index field.
+        Dim strSQL As String = "SELECT MYOB.PersonalCards.* FROM MYOB.PersonalCards " & strCriteria & " " & Ordering & ";"
 
         Return DatabaseFunctions.GetMYOBRecordset(strSQL, 0)
     End Function

@@ -193,7 +193,7 @@ Namespace Tables.CYMELIA
             Loop
 
             ' The left join keeps only line item numbers with no match in MYOB.Items.
-            strCheckSourceTable &= ") AS ItemsToCheck LEFT JOIN MYOB.Items AS Items ON ItemsToCheck.ItemNumber = Items.ItemNumber WHERE MYOB.Items.ItemNumber IS NULL "
+            strCheckSourceTable &= ") AS ItemsToCheck LEFT JOIN MYOB.Items AS Items ON ItemsToCheck.ItemNumber = Items.ItemNumber WHERE Items.ItemNumber IS NULL "
 
             rsItemCheck = GetRecordset(strCheckSourceTable, "")
             Do Until rsItemCheck.EOF

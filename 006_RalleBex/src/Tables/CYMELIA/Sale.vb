@@ -55,7 +55,7 @@ Namespace Tables.CYMELIA
                 Else
                     ' Keeps the numeric part at its stored width, so header "INV" and last
                     ' "INV0042" give "INV0043".
-                    Return sHeader & Right(StrDup(sInvoiceNo.Length, "0") & CStr(iLastInvoiceNumber + 1), sInvoiceNo.Length - sHeader.Length)
+                    Return sHeader & CStr(iLastInvoiceNumber + 1).PadLeft(sInvoiceNo.Length - sHeader.Length, "0"c)
                 End If
             Catch ex As Exception
                 Return sHeader & "0000001"

@@ -565,7 +565,7 @@ Throwaway:
                                                        System.Reflection.MethodBase.GetCurrentMethod().Name,
                                                        ErrorSeverity.MinorError,
                                                        "Unable to find the customer record for sale ",
-                                                       "Order ID: " & oWebsiteOrder.internal_id & ", Cust ID: " & .customer_entity.internal_id)
+                                                       "Order ID: " & oWebsiteOrder.internal_id & If(IsNothing(.customer_entity), "", ", Cust ID: " & .customer_entity.internal_id))
                     Return False
                 End If
                 If RecordID = "" Or RecordID = "0" Then

@@ -91,7 +91,7 @@ Public MustInherit Class ServiceSale
                     ' as 0.
                     dblPaymentAmount += Val(oLine.IncTaxAmount)
                 Next
-                DirectCast(AttachedLines(1), ItemSaleLine).AmountPaid = dblPaymentAmount ' sets the amount paid
+                DirectCast(AttachedLines(1), ServiceSaleLine).AmountPaid = dblPaymentAmount ' sets the amount paid
             End If
 
         Catch ex As Exception

@@ -152,7 +152,7 @@ Public Class CustomerCard
                                 .contacts.Add(New GEContactEntity With {.last_name = "", .first_name = sNames(UBound(sNames)),
                                    .email = _ad.email, .phone1 = _ad.phone1, .fax = _ad.fax})
                             Else
-                                .contacts.Add(New GEContactEntity With {.last_name = sNames(UBound(sNames)), .first_name = Left(_ad.contact_name, Len(_ad.contact_name) - Len(.last_name)).Trim,
+                                .contacts.Add(New GEContactEntity With {.last_name = sNames(UBound(sNames)), .first_name = Left(_ad.contact_name.Trim, Len(_ad.contact_name.Trim) - Len(.last_name)).Trim,
                                   .email = _ad.email, .phone1 = _ad.phone1, .fax = _ad.fax})
 
                             End If
@@ -164,7 +164,10 @@ Public Class CustomerCard
 
                     'add terms
                     If dTerms.ContainsKey(rs.Fields("TermsID").Value) Then
-                        .customer_terms = dTerms.Item(rs.Fields("TermsID").Value)
+                        Dim _t = dTerms.Item(rs.Fields("TermsID").Value)
+                        .customer_terms = New GETerms With {.terms_id = _t.terms_id, .balance_due_days = _t.balance_due_days,
+                            .discount_days = _t.discount_days, .discount_percentage = _t.discount_percentage,
+                            .terms_of_payment = _t.terms_of_payment}
                         Try
                             ' A missing or unconvertible VolumeDiscount is ignored.
                             _customer.customer_terms.volume_discount = rs.Fields("VolumeDiscount").Value

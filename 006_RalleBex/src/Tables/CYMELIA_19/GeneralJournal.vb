@@ -13,9 +13,9 @@ Public Class GeneralJournal
     End Sub
 
     Public Overrides Function GetRecords(Optional ByVal strCriteria As String = "", Optional ByVal Ordering As String = "", Optional ByVal MakeSafe As Boolean = True) As ADODB.Recordset
-        ' This always reads every journal in GeneralJournalNumber order; the arguments are not
-        ' passed on.
-        Return GetMYOBRecordset(getQuery(, , True), Common._CONST.TYPE.ForwardOnly)
+        ' The criteria and ordering are passed on to getQuery; an empty ordering reads in
+        ' GeneralJournalNumber order.
+        Return GetMYOBRecordset(getQuery(strCriteria, Ordering, MakeSafe), Common._CONST.TYPE.ForwardOnly)
 
     End Function
 

@@ -49,8 +49,8 @@ Public Class GeneralJournalLine
     End Function
     Public Overrides Function GetRecords(Optional ByVal strCriteria As String = "", Optional ByVal Ordering As String = "", Optional ByVal MakeSafe As Boolean = True) As ADODB.Recordset
 
-        ' This always reads every line in index order; the arguments are not passed on.
-        Return GetMYOBRecordset(getQuery(, , True), Common._CONST.TYPE.ForwardOnly)
+        ' The criteria and ordering are passed on to getQuery; an empty ordering reads in index order.
+        Return GetMYOBRecordset(getQuery(strCriteria, Ordering, MakeSafe), Common._CONST.TYPE.ForwardOnly)
     End Function
 
     Public Overrides Function getQuery(Optional ByVal strCriteria As String = "", Optional ByVal Ordering As String = "", Optional ByVal MakeSafe As Boolean = True) As String

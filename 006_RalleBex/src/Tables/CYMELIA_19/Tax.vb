@@ -25,6 +25,7 @@ Public Class Tax
             Dim sSQL As String = "SELECT * FROM MYOB.TaxCodes ORDER BY TaxCodeID"
 
             Dim rs As ADODB.Recordset = GetRecordset(sSQL, "")
+            Try
 
             Do While rs.EOF = False
                 Dim oTax As New GEMYOB19Tax
@@ -38,6 +39,9 @@ Public Class Tax
                 Application.DoEvents()
                 rs.MoveNext()
             Loop
+            Finally
+                If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+            End Try
 
             Return oTaxes
 

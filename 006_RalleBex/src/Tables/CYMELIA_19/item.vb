@@ -129,6 +129,7 @@ Namespace Tables.CYMELIA_19
                             arrItemPrices.Add(prevItemID, lstItemPrices)
                         End If
                         lstItemPrices = New List(Of Tables.GenericEntites.GEItemPrice)
+                        iBreakAmount = -1
                     End If
 
                     'New Price Level so reset the Break Amount
@@ -247,11 +248,11 @@ Namespace Tables.CYMELIA_19
 
                 While Not rsRecords.EOF
 
-                    Dim sPriceModifier As Double = 0
+                    Dim sPriceModifier As Double = 1
                     If dTaxCodeRate.ContainsKey(rsRecords.Fields("SellTaxCodeID").Value) Then
                         ' Turns a percentage rate into a multiplier: 10 gives 1.1, so an ex price
                         ' of 100 fills an inc price of 110. When SellTaxCodeID has no rate, the
-                        ' multiplier stays 0.
+                        ' multiplier stays 1.
                         sPriceModifier = dTaxCodeRate(rsRecords.Fields("SellTaxCodeID").Value) / 100 + 1
                     End If
 
@@ -542,7 +543,7 @@ Namespace Tables.CYMELIA_19
                 strSQL = "SELECT ItemID, ItemNumber, ItemName, QuantityOnHand, PurchaseOnOrder, SellOnOrder, MinLevelBeforeReorder, DefaultReorderQuantity FROM " & _INPUT_TABLE & " AS I " & sCriteria & " " & sOrdering & " "
                 Dim rsItems As ADODB.Recordset = GetRecordset(strSQL, "")
 
-                Dim arrHistoryLines(rsItems.RecordCount) As Tables.CYMELIA.ItemHistoryLine
+                Dim arrHistoryLines(rsItems.RecordCount - 1) As Tables.CYMELIA.ItemHistoryLine
 
                 With pbProgressBar
                     .Value = 0

@@ -1087,10 +1087,8 @@ Namespace Tables.MYOB
                 Dim rsOrderData As ADODB.Recordset = GetRecordset(strOrderSQL, "")
                 Dim strReorderSQL As String = "SELECT ItemID, ItemNumber, ItemName, QuantityOnHand, PurchaseOnOrder, SellOnOrder, MinLevelBeforeReorder, DefaultReorderQuantity FROM " & Me._INPUT_TABLE & " AS I " & sCriteria & " " & sOrdering & " "
                 Dim rsReorderData As ADODB.Recordset = GetRecordset(strReorderSQL, "")
-                ' An upper bound of RecordCount creates RecordCount + 1 slots. The loop fills 0 to
-                ' RecordCount - 1, so the last slot stays Nothing and callers must skip Nothing
-                ' entries.
-                Dim arrItemRows() As ItemHistoryLine = New ItemHistoryLine(rsReorderData.RecordCount) {}
+                ' One slot per item; the loop fills 0 to RecordCount - 1.
+                Dim arrItemRows() As ItemHistoryLine = New ItemHistoryLine(rsReorderData.RecordCount - 1) {}
 
                 pbProgressBar.Value = 0
                 pbProgressBar.Maximum = rsReorderData.RecordCount

@@ -78,10 +78,10 @@ End Class
 ''' </summary>
 Public Class PaymentDetails
     Public Property Method As String
-    Public Property CardNumber As Integer
+    Public Property CardNumber As String
     Public Property NameOnCard As String
-    Public Property BSBNumber As Integer
-    Public Property BankAccountNumber As Integer
+    Public Property BSBNumber As String
+    Public Property BankAccountNumber As String
     Public Property BankAccountName As String
     Public Property Notes As String
 End Class

@@ -16,14 +16,17 @@ Namespace Contracts.Version2.Sale
     Public Enum InvoiceLayoutType
         NoDefault
         Item
+        Service
     End Enum
 
     Public Enum OrderLayoutType
         Item
+        Service
     End Enum
 
     Public Enum QuoteLayoutType
         Item
+        Service
     End Enum
 
     Public Enum InvoiceLineType
@@ -206,6 +209,7 @@ Namespace Contracts.Version2.Sale
         Public Property LastModified As DateTime?
         Public Property RowVersion As String
         Public Property InvoiceDeliveryStatus As DocumentAction?
+        Public Property InvoiceType As InvoiceLayoutType?
     End Class
 
     Public Class ServiceOrder
@@ -231,6 +235,7 @@ Namespace Contracts.Version2.Sale
         Public Property LastModified As DateTime?
         Public Property RowVersion As String
         Public Property DeliveryStatus As DocumentAction?
+        Public Property OrderType As OrderLayoutType?
     End Class
 
     Public Class ServiceQuote
@@ -256,6 +261,7 @@ Namespace Contracts.Version2.Sale
         Public Property LastModified As DateTime?
         Public Property RowVersion As String
         Public Property DeliveryStatus As DocumentAction?
+        Public Property QuoteType As QuoteLayoutType?
     End Class
 
     Public Class MiscellaneousInvoice

@@ -78,7 +78,7 @@ Namespace Tables.CYMELIA_Brivodex
                             End If
                         Case 3
                             If Me._ConnectedDatabase._company_file.Uri.Host = "localhost" Then
-                                If sSaleType <> "S" Then
+                                If sSaleType <> "I" Then
                                     oBrivodexObject = New ServiceInvoiceService(Me._ConnectedDatabase._configuration)
                                 End If
                             Else
@@ -90,7 +90,7 @@ Namespace Tables.CYMELIA_Brivodex
                             End If
                         Case 4
                             If Me._ConnectedDatabase._company_file.Uri.Host = "localhost" Then
-                                If sSaleType <> "S" Then
+                                If sSaleType <> "I" Then
                                     oBrivodexObject = New ServiceOrderService(Me._ConnectedDatabase._configuration)
                                 End If
                             Else
@@ -792,6 +792,30 @@ Namespace Tables.CYMELIA_Brivodex
                             End If
                             ThisConnector.ItemQuote = New ItemQuote
                             ThisConnector.ItemQuote.QuoteType = QuoteLayoutType.Item
+                        Case eConnectorType.ServiceInvoice
+                            If _ConnectedDatabase._company_file.Uri.Host = "localhost" Then
+                                ThisConnector.ServiceInvoiceService = New ServiceInvoiceService(_ConnectedDatabase._configuration)
+                            Else
+                                ThisConnector.ServiceInvoiceService = New ServiceInvoiceService(_ConnectedDatabase._configuration, _ConnectedDatabase._web_factory, _ConnectedDatabase._oAuthKeyService)
+                            End If
+                            ThisConnector.ServiceInvoice = New ServiceInvoice
+                            ThisConnector.ServiceInvoice.InvoiceType = InvoiceLayoutType.Service
+                        Case eConnectorType.ServiceOrder
+                            If _ConnectedDatabase._company_file.Uri.Host = "localhost" Then
+                                ThisConnector.ServiceOrderService = New ServiceOrderService(_ConnectedDatabase._configuration)
+                            Else
+                                ThisConnector.ServiceOrderService = New ServiceOrderService(_ConnectedDatabase._configuration, _ConnectedDatabase._web_factory, _ConnectedDatabase._oAuthKeyService)
+                            End If
+                            ThisConnector.ServiceOrder = New ServiceOrder
+                            ThisConnector.ServiceOrder.OrderType = OrderLayoutType.Service
+                        Case eConnectorType.ServiceQuote
+                            If _ConnectedDatabase._company_file.Uri.Host = "localhost" Then
+                                ThisConnector.ServiceQuoteService = New ServiceQuoteService(_ConnectedDatabase._configuration)
+                            Else
+                                ThisConnector.ServiceQuoteService = New ServiceQuoteService(_ConnectedDatabase._configuration, _ConnectedDatabase._web_factory, _ConnectedDatabase._oAuthKeyService)
+                            End If
+                            ThisConnector.ServiceQuote = New ServiceQuote
+                            ThisConnector.ServiceQuote.QuoteType = QuoteLayoutType.Service
                         Case Else
                             If _ConnectedDatabase._company_file.Uri.Host = "localhost" Then
                                 ThisConnector.ItemInvoiceService = New ItemInvoiceService(_ConnectedDatabase._configuration)

@@ -841,7 +841,7 @@ Namespace Tables.CYMELIA_Brivodex
                         If oPro.CanRead Then
                             Try
                                 If IsNothing(CallByName(Me, oPro.Name, CallType.Get)) = False Then
-                                    CallByName(clCustomer, oPro.Name, CallType.Set, CallByName(Me, oPro.Name, CallType.Get, ""))
+                                    CallByName(clCustomer, oPro.Name, CallType.Set, CallByName(Me, oPro.Name, CallType.Get))
                                 End If
                             Catch ex As Exception
 
@@ -1251,8 +1251,8 @@ Namespace Tables.CYMELIA_Brivodex
                     If IsNothing(.tax_code) = False Then
                         Me.TaxCode = .tax_code
                     End If
-                    If IsNothing(.tax_code_id) = False Then
-                        Me.TaxIDNumber = .tax_code_id
+                    If IsNothing(.tax_number) = False Then
+                        Me.TaxIDNumber = .tax_number
                     End If
                     If IsNothing(.shipping_tax_code) = False Then
                         Me.FreightTaxCode = .shipping_tax_code
@@ -1334,7 +1334,7 @@ Namespace Tables.CYMELIA_Brivodex
                                            _ConnectedDatabase._credentials,
                                            AddressOf MYOBHuxleyonGetComplete,
                                            AddressOf MYOBBrivodexOnError)
-                If ProcessMYOBBrivodexOutput(Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, "DisplayID: " & Me.DisplayID, __LogErrors.LogEntries) = False Then Return False
+                If ProcessMYOBBrivodexOutput(Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, "DisplayID: " & Me.DisplayID, __LogErrors.LogEntries) = False Then Return ""
 
                 Return CType(oMYOBBrivodexObject, MYOB.AccountRight.SDK.Contracts.Version2.Contact.Customer).RowVersion
             Catch ex As Exception
@@ -1396,13 +1396,13 @@ Namespace Tables.CYMELIA_Brivodex
 
         ''' <summary>
         ''' On the first call, loads every card whose DisplayID starts with the same first character
-        ''' as customerid, plus the cash card, into __CustIDValues. Later calls read only that
-        ''' cache, so an ID with another first character returns "".
+        ''' as customerid, plus the cash card, into __CustIDValues. A later call for an ID the cache
+        ''' does not hold loads the cards of that ID's first character into it.
         ''' </summary>
         Public Overrides Function GetRecordIDFromCustID(customerid As String, sCashCardID As String) As String
             Try
 
-                If __CustIDValues Is Nothing Then
+                If __CustIDValues Is Nothing OrElse Not __CustIDValues.ContainsKey(customerid) Then
 
                     If IsNothing(_ConnectedDatabase._credentials) = False Then
 
@@ -1464,7 +1464,7 @@ Namespace Tables.CYMELIA_Brivodex
                             End If
                         Else
                             If clMYOBList.Count > 0 Then
-                                __CustIDValues = New Dictionary(Of String, String)
+                                If __CustIDValues Is Nothing Then __CustIDValues = New Dictionary(Of String, String)
                                 For Each prodEntity As MYOB.AccountRight.SDK.Contracts.Version2.Contact.Customer In clMYOBList
                                     Try
                                         ' If DisplayIDs are duplicated, Add throws and the first
@@ -1479,8 +1479,6 @@ Namespace Tables.CYMELIA_Brivodex
                         End If
                     End If
                 End If
-                ' An empty dictionary here, whether from no matches or no credentials, makes every
-                ' later call skip the request and return "".
                 If IsNothing(__CustIDValues) Then
                     __CustIDValues = New Dictionary(Of String, String)
                 End If

@@ -211,14 +211,14 @@ Public Class EmployeeCard
 
     Public Overrides Function Load(ByVal strIndex As String, Optional ByVal ExtraParams() As String = Nothing) As Boolean
         Try
-            Dim hxCustomerService As MYOB.AccountRight.SDK.Services.Contact.CustomerService
+            Dim hxCustomerService As MYOB.AccountRight.SDK.Services.Contact.EmployeeService
             ' A company file on localhost is opened without the OAuth key service, and any other
             ' host gets it along with the configuration. Every request in this class makes the
             ' same choice.
             If _ConnectedDatabase._company_file.Uri.Host = "localhost" Then
-                hxCustomerService = New MYOB.AccountRight.SDK.Services.Contact.CustomerService(_ConnectedDatabase._configuration)
+                hxCustomerService = New MYOB.AccountRight.SDK.Services.Contact.EmployeeService(_ConnectedDatabase._configuration)
             Else
-                hxCustomerService = New MYOB.AccountRight.SDK.Services.Contact.CustomerService(_ConnectedDatabase._configuration, Nothing, _ConnectedDatabase._oAuthKeyService)
+                hxCustomerService = New MYOB.AccountRight.SDK.Services.Contact.EmployeeService(_ConnectedDatabase._configuration, Nothing, _ConnectedDatabase._oAuthKeyService)
             End If
             ' The running flag is set before the request is issued, so it is already in place when
             ' a callback runs.
@@ -227,19 +227,19 @@ Public Class EmployeeCard
             ' CardID searches for an empty DisplayID.
             hxCustomerService.GetRange(_ConnectedDatabase._company_file, "$filter=DisplayID eq '" & If(CardID, "").Replace("'", "''") & "'", _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonGetComplete, AddressOf MYOBBrivodexOnError, Nothing)
             If Not ProcessMYOBBrivodexOutput(Me.GetType.Name, MethodInfo.GetCurrentMethod.Name, "DisplayID: " & CardID, __LogErrors.LogEntries) Then Return False
-            Dim pc As MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.Contact.Customer) = oMYOBBrivodexObject
+            Dim pc As MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.Contact.Employee) = oMYOBBrivodexObject
             ' Only an exact single match counts. No match, or a DisplayID shared by several cards,
             ' returns False.
             If pc.Count = 1 Then
 
-                Dim clCustomer As MYOB.AccountRight.SDK.Contracts.Version2.Contact.Customer = pc.Items(0)
+                Dim clCustomer As MYOB.AccountRight.SDK.Contracts.Version2.Contact.Employee = pc.Items(0)
 
                 ' Copies each readable Customer property onto the property of the same name here.
                 ' A failure on one property is ignored so the rest still load.
                 For Each pInfo As System.Reflection.PropertyInfo In clCustomer.GetType.GetProperties
                     If pInfo.CanRead Then
                         Try
-                            CallByName(Me, pInfo.Name, CallType.Set, CallByName(clCustomer, pInfo.Name, CallType.Get, ""))
+                            CallByName(Me, pInfo.Name, CallType.Set, CallByName(clCustomer, pInfo.Name, CallType.Get))
                         Catch ex2 As Exception
                         End Try
                     End If
@@ -274,6 +274,7 @@ Public Class EmployeeCard
                     Me.CompanyName = .company_name
 
                 End With
+                Return True
             End If
         Catch ex As Exception
             Return False
@@ -517,19 +518,19 @@ Public Class EmployeeCard
     End Function
     Public Overridable Function SetCardID(ByVal sInternalID As String, sCardID As String) As Boolean
         Try
-            Dim hxCustomerService As MYOB.AccountRight.SDK.Services.Contact.CustomerService
+            Dim hxCustomerService As MYOB.AccountRight.SDK.Services.Contact.EmployeeService
             If _ConnectedDatabase._company_file.Uri.Host = "localhost" Then
-                hxCustomerService = New MYOB.AccountRight.SDK.Services.Contact.CustomerService(_ConnectedDatabase._configuration)
+                hxCustomerService = New MYOB.AccountRight.SDK.Services.Contact.EmployeeService(_ConnectedDatabase._configuration)
             Else
-                hxCustomerService = New MYOB.AccountRight.SDK.Services.Contact.CustomerService(_ConnectedDatabase._configuration, Nothing, _ConnectedDatabase._oAuthKeyService)
+                hxCustomerService = New MYOB.AccountRight.SDK.Services.Contact.EmployeeService(_ConnectedDatabase._configuration, Nothing, _ConnectedDatabase._oAuthKeyService)
             End If
 
-            Dim hxCustomer As New MYOB.AccountRight.SDK.Contracts.Version2.Contact.Customer
+            Dim hxCustomer As New MYOB.AccountRight.SDK.Contracts.Version2.Contact.Employee
             ' A sInternalID that is not a GUID makes Guid.Parse throw; the error is logged and
             ' False is returned.
             hxCustomer.UID = Guid.Parse(sInternalID)
             hxCustomer.DisplayID = sCardID
-            ' Only UID and DisplayID are filled on the Customer that is sent.
+            ' Only UID and DisplayID are filled on the Employee that is sent.
             hxCustomerService.Update(_ConnectedDatabase._company_file, hxCustomer, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonSaveComplete, AddressOf MYOBBrivodexOnError)
             Return ProcessMYOBBrivodexOutput(Me.GetType.Name, MethodInfo.GetCurrentMethod.Name, "DisplayID: " & DisplayID, __LogErrors.LogEntries)
         Catch ex As Exception
@@ -554,7 +555,7 @@ Public Class EmployeeCard
                 For Each pInfo As System.Reflection.PropertyInfo In clEmployee.GetType.GetProperties
                     If pInfo.CanRead Then
                         Try
-                            CallByName(clEmployee, pInfo.Name, CallType.Set, CallByName(Me, pInfo.Name, CallType.Get, ""))
+                            CallByName(clEmployee, pInfo.Name, CallType.Set, CallByName(Me, pInfo.Name, CallType.Get))
                         Catch exIntializeInput As Exception
 
                         End Try
@@ -723,10 +724,20 @@ Public Class EmployeeCard
                     If Not IsNothing(.first_name) Then FirstName = .first_name
                     If Not IsNothing(.last_name) Then LastName = .last_name
                     If Not Me.IsIndividual Then Me.CompanyName = .company_name
+                    If Not Me.IsIndividual Then CoLastName = .company_name
                 End If
-                If Not IsNothing(.custom_field_1) Then Me.CustomField1.Value = .custom_field_1
-                If Not IsNothing(.custom_field_2) Then Me.CustomField2.Value = .custom_field_2
-                If Not IsNothing(.custom_field_3) Then Me.CustomField3.Value = .custom_field_3
+                If Not IsNothing(.custom_field_1) Then
+                    If IsNothing(Me.CustomField1) Then Me.CustomField1 = New LabelValue
+                    Me.CustomField1.Value = .custom_field_1
+                End If
+                If Not IsNothing(.custom_field_2) Then
+                    If IsNothing(Me.CustomField2) Then Me.CustomField2 = New LabelValue
+                    Me.CustomField2.Value = .custom_field_2
+                End If
+                If Not IsNothing(.custom_field_3) Then
+                    If IsNothing(Me.CustomField3) Then Me.CustomField3 = New LabelValue
+                    Me.CustomField3.Value = .custom_field_3
+                End If
                 Me.LoadAddressFromGE(.billing_address, 1)
                 If Not IsNothing(.phone1) Then Me.Address1Phone1 = .phone1
                 If Not IsNothing(.phone2) Then Me.Address1Phone2 = .phone2

@@ -98,8 +98,8 @@ Namespace Tables.CYMELIA_Brivodex
                 Dim l_start As Integer = 0
 
                 Do
-                    Dim strFilter As String = "?$skip=" &
-                        CStr(l_start) & "&$top=500"
+                    Dim strFilter As String = If(sCriteria = "", "?", sCriteria & "&") & "$skip=" &
+                        CStr(l_start) & "&$top=500" & sOrdering
 
                     ' The flag is raised before every request. oMYOBBrivodexObject is read only
                     ' after ProcessMYOBBrivodexOutput returns True, and a False ends the whole read
@@ -333,7 +333,7 @@ Namespace Tables.CYMELIA_Brivodex
                 If Not IsNothing(AttachedLines(1).DisplayNumber) Then
                     __LogErrors.AddGenericError(ex, Me.GetType.Name,
                             System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.MinorError,
-                            "Unhandled Error", "Display ID:" & AttachedLines(1).invoicenumber)
+                            "Unhandled Error", "Display ID:" & AttachedLines(1).DisplayNumber)
                 ElseIf Not IsNothing(AttachedLines(1).CustomersNumber) Then
                     __LogErrors.AddGenericError(ex, Me.GetType.Name,
                             System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.MinorError,

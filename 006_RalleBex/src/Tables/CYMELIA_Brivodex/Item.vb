@@ -272,7 +272,8 @@ Again:
                 oItemPage = oMYOBBrivodexObject
                 If Not IsNothing(oItemPage) Then
                     For Each itm As Contracts.Version2.Inventory.Item In oItemPage.Items
-                        oItems.Add(convertToGEItem(itm, oParams))
+                        Dim oGEItem As GEItem = convertToGEItem(itm, oParams)
+                        If Not IsNothing(oGEItem) Then oItems.Add(oGEItem)
                         Application.DoEvents()
                     Next
                 Else
@@ -722,6 +723,7 @@ Again:
             End If
 
         Catch ex As Exception
+            __LogErrors.AddGenericError(ex, Me.GetType().Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unhandled Error", "")
             Return Nothing
         End Try
     End Function
@@ -879,9 +881,9 @@ Again:
                 End Try
             Else
                 _PriceLevelMap = New Dictionary(Of String, String)
-                ' A missing file gives the default names under "PL" keys, not "PriceLevel" keys.
+                ' A missing file gives the default names under "PriceLevel" keys.
                 For i As Integer = Asc("A") To Asc("F")
-                    _PriceLevelMap.Add("PL" & Chr(i), "PriceLevel" & Chr(i))
+                    _PriceLevelMap.Add("PriceLevel" & Chr(i), "PriceLevel" & Chr(i))
                 Next
             End If
 
@@ -1012,7 +1014,7 @@ Again:
                 End Try
             End If
             If Not IsNothing(Buy) Then
-                newidem.IsSold = True      'We must set to this for MYOB to ignore the buy flag in v121 onwards
+                newidem.IsBought = True      'We must set to this for MYOB to ignore the buy flag in v121 onwards
                 Dim sBuy As String = Buy.ToUpper
                 If sBuy <> "Y" AndAlso sBuy <> "1" AndAlso sBuy <> "-1" Then
                     newidem.IsBought = False
@@ -1123,7 +1125,7 @@ Again:
 
             If Not IsNothing(prices.SellingPrices) Then
 
-                If Not IsNothing(SellingPrice) Then
+                If Not IsNothing(SellingPrice) AndAlso SellingPrice <> "" Then
                     ' SellingPrice goes to level A of the first break, but a PriceLevelAQtyBreak1
                     ' value set below replaces it whenever that break's QuantityOver is below 2.
                     prices.SellingPrices(0).Levels.LevelA = CDec(SellingPrice)
@@ -1281,7 +1283,7 @@ Again:
             objItemService.GetRange(_ConnectedDatabase._company_file, sCriteria, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonGetComplete, AddressOf MYOBBrivodexOnError, Nothing)
             ' This will wait until response comes back from the server
             If Not ProcessMYOBBrivodexOutput(Me.GetType().Name, System.Reflection.MethodBase.GetCurrentMethod().Name, "", __LogErrors.LogEntries) Then
-                Return False
+                Return Nothing
             End If
             Return CType(oMYOBBrivodexObject, PagedCollection(Of Contracts.Version2.Inventory.Item))
         Catch ex As Exception

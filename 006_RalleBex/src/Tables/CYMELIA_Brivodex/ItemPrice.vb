@@ -95,9 +95,14 @@ Namespace Tables.CYMELIA_Brivodex
                     ' The full list is passed, not just the changed items, because
                     ' getAllItemPricesFrom rebuilds the dictionary and keeps only UIDs found in
                     ' this list.
-                    getAllItemPricesFrom(ItemPricePricingService, clItemsList)
+                    Dim clPreviousPrices As Dictionary(Of String, PricingMatrixEntry) = _MYOB_Item_Prices
+                    If Not getAllItemPricesFrom(ItemPricePricingService, clItemsList) Then
+                        _MYOB_Item_Prices = clPreviousPrices
+                    End If
                 End If
             Catch ex As Exception
+                LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MajorError, "Unhandled error loading item prices", "")
+                Return False
             End Try
         End Function
 

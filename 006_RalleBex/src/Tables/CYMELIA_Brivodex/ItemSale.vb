@@ -208,7 +208,7 @@ Namespace Tables.CYMELIA_Brivodex
                         If Not IsNothing(clCategory) Then
                             Dim oLink As New GeneralLedger.CategoryLink
                             oLink.UID = clCategory.UID
-                            DirectCast(clService.CurrentSale, Sale.ItemInvoice).Category = oLink
+                            clService.CurrentSale.Category = oLink
                         End If
 
                     End If
@@ -271,7 +271,7 @@ Namespace Tables.CYMELIA_Brivodex
                             ' the quantity. Example: total 10, quantity 3 gives 3.3333.
                             If CBool(clService.CurrentSale.istaxinclusive) Then
                                 itmLine.Total = FormatNumber(Val(itmSaleData.IncTaxTotal), 2)
-                                If IsNothing(itmSaleData.ExTaxPrice) = False Then
+                                If IsNothing(itmSaleData.IncTaxPrice) = False Then
                                     itmLine.UnitPrice = FormatNumber(Val(itmSaleData.IncTaxPrice), 4)
                                 Else
                                     itmLine.UnitPrice = FormatNumber(itmSaleData.IncTaxTotal, 2) / itmSaleData.Quantity
@@ -558,7 +558,7 @@ Namespace Tables.CYMELIA_Brivodex
                             oPayment.DepositTo = Sale.DepositTo.UndepositedFunds
 
                             Dim clPaymentCard As New Contact.CardLink
-                            clPaymentCard.UID = Guid.Parse(kh.RecordID)
+                            clPaymentCard.UID = clCard.UID
                             oPayment.Customer = clPaymentCard
 
                             oPayment.Date = clService.CurrentSale.Date

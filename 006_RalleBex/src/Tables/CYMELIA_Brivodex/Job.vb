@@ -92,7 +92,7 @@ Public Class Job
     ''' </summary>
     Public Overloads Property UID As Guid?
         Get
-            If IsNothing(_JobID) Then Return Nothing
+            If String.IsNullOrEmpty(_JobID) Then Return Nothing
             Return Guid.Parse(_JobID)
         End Get
         Set(value As Guid?)

@@ -38,7 +38,8 @@ Public Class Location
 
 	Public Property IsActive As Boolean?
 		Get
-			' Only "N" counts as active, in any letter case.
+			' An unset flag, or "N" in any letter case, counts as active.
+			If String.IsNullOrEmpty(_IsInactive) Then Return True
 			Return _IsInactive.ToUpper = "N"
 		End Get
 		Set(value As Boolean?)
@@ -54,7 +55,7 @@ Public Class Location
 	Public Property TrackReimbursables As Boolean?
 	Public Property UID As Guid?
 		Get
-			If IsNothing(_LocationID) Then Return Nothing
+			If String.IsNullOrEmpty(_LocationID) Then Return Nothing
 			Return Guid.Parse(_LocationID)
 		End Get
 		Set(value As Guid?)
@@ -194,7 +195,7 @@ Public Class Location
 			Dim oJobs As PagedCollection(Of Job)
 			' The number is URL-encoded and placed inside quotes in the filter. For example, "A 1"
 			' becomes 'A+1'.
-			Dim sFilter As String = "$filter=Number eq '" & HttpUtility.UrlEncode(sNumber) & "'"
+			Dim sFilter As String = "$filter=Number eq '" & HttpUtility.UrlEncode(Replace(sNumber, "'", "''")) & "'"
 			Dim iCounter As Integer = 0
 
 			' Retry point. A failed request, a Nothing result and an exception all count toward

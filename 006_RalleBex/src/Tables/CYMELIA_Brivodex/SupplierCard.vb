@@ -307,7 +307,7 @@ Namespace Tables.CYMELIA_Brivodex
                         For Each itm In properties
                             If itm.CanRead Then
                                 Try
-                                    CallByName(Me, itm.Name, CallType.Set, CallByName(oContact, itm.Name, CallType.Get, ""))
+                                    CallByName(Me, itm.Name, CallType.Set, CallByName(oContact, itm.Name, CallType.Get))
                                 Catch ex As Exception
                                     'throw away any column errors.
                                 End Try
@@ -344,6 +344,7 @@ Namespace Tables.CYMELIA_Brivodex
                         DisplayID = .entity_number
                         CompanyName = .company_name
                     End With
+                    Return True
                 End If
             Catch ex As Exception
                 Return False
@@ -736,7 +737,7 @@ RateAndContinue:
                     For Each itm In properties
                         If itm.CanRead Then
                             Try
-                                CallByName(oContactCopy, itm.Name, CallType.Set, CallByName(Me, itm.Name, CallType.Get, ""))
+                                CallByName(oContactCopy, itm.Name, CallType.Set, CallByName(Me, itm.Name, CallType.Get))
                             Catch ex As Exception
                                 'throw away any column errors.
                             End Try
@@ -1042,8 +1043,8 @@ RateAndContinue:
                     If Not IsNothing(.tax_code) Then
                         TaxCode = .tax_code
                     End If
-                    If Not IsNothing(.tax_code_id) Then
-                        TaxIDNumber = .tax_code_id
+                    If Not IsNothing(.tax_number) Then
+                        TaxIDNumber = .tax_number
                     End If
                     If Not IsNothing(.shipping_tax_code) Then
                         FreightTaxCode = .shipping_tax_code
@@ -1108,7 +1109,7 @@ RateAndContinue:
                 bMYOBBrivodexStillRunning = True  '... very important, this variable allows the MYOBHuxleyonGetComplete method to set oMYOBBrivodexObject, so it can be tested to know the method has completed...
                 MYOBDID.Get(_ConnectedDatabase._company_file, sRecordID, _ConnectedDatabase._credentials, AddressOf modBrivodex.MYOBHuxleyonGetComplete, AddressOf modBrivodex.MYOBBrivodexOnError, Nothing)
                 If Not ProcessMYOBBrivodexOutput(Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, "DisplayID: " & DisplayID, __LogErrors.LogEntries) Then
-                    Return False
+                    Return ""
                 Else
                     Dim oMCusts As Contact.Supplier = DirectCast(oMYOBBrivodexObject, Contact.Supplier)
                     Return oMCusts.RowVersion
@@ -1175,7 +1176,7 @@ RateAndContinue:
         Public Overrides Function GetRecordIDFromSupplierID(ByVal supplierid As String, ByRef nvmSupplierValues As Specialized.NameValueCollection, Optional ByVal sCashCardID As String = "") As String
             Try
                 'Make sure you Load all the Supplier IDs in the Database if they haven't already been loaded
-                If _SupplierIDValues Is Nothing Then
+                If _SupplierIDValues Is Nothing OrElse Not _SupplierIDValues.ContainsKey(supplierid) Then
                     If Not IsNothing(_ConnectedDatabase._credentials) Then
                         Dim MYOBDID As Contact.SupplierService
                         If _ConnectedDatabase._company_file.Uri.Host = "localhost" Then
@@ -1233,7 +1234,7 @@ RateAndContinue:
                         iSkip = 0
                         ' A cash-card result is answered directly from the query and is not
                         ' cached, so each cash-card call queries the service again while the cache
-                        ' is still Nothing.
+                        ' does not hold that ID.
                         If supplierid = sCashCardID Then
                             'As the cashcustid is a single value, if oCustIDValues contains anything, it must return the RecordUid
                             If oSupplierIDValues.Count > 0 Then
@@ -1244,7 +1245,7 @@ RateAndContinue:
                         Else
                             'otherwise go on and load the collection into a name/value collection for use later
                             If oSupplierIDValues.Count > 0 Then
-                                _SupplierIDValues = New Generic.Dictionary(Of String, String)
+                                If _SupplierIDValues Is Nothing Then _SupplierIDValues = New Generic.Dictionary(Of String, String)
                                 For Each oSupplier As Contact.Supplier In oSupplierIDValues
                                     Try
                                         ' A duplicate DisplayID makes Add throw; the error is

@@ -92,9 +92,10 @@ Namespace Tables.CYMELIA_Brivodex
                     taxes = CType(oMYOBBrivodexObject, MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.TaxCode))
 
                     For Each tax As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.TaxCode In taxes.Items
-                        ' convertToGETax returns Nothing when a code cannot be loaded, so the list
-                        ' can hold Nothing entries.
-                        oList.Add(convertToGETax(tax, oParams))
+                        ' convertToGETax returns Nothing when a code cannot be loaded; such a code
+                        ' is left out of the list.
+                        Dim oGETax As Tables.GenericEntites.GETax = convertToGETax(tax, oParams)
+                        If Not IsNothing(oGETax) Then oList.Add(oGETax)
                         ' Lets the form keep repainting while many codes are converted.
                         System.Windows.Forms.Application.DoEvents()
                     Next
@@ -125,6 +126,7 @@ Namespace Tables.CYMELIA_Brivodex
 
 
             Catch ex As Exception
+                LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unhandled Error", "")
                 Return Nothing
             End Try
         End Function

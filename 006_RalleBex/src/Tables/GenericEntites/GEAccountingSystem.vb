@@ -158,7 +158,7 @@ Public MustInherit Class GEAccountingSystem
 
     ''' <summary>
     ''' Resolves the accounting card for the sale and fills in a default payment amount. Errors are
-    ''' swallowed.
+    ''' logged and give False.
     ''' </summary>
     Public Overridable Function LoadSaleDefaults(ByRef clWebsiteSale As GESale, ByRef oParams As GESaleParams, clValraliaOptions As RalleBex.RegOptions.clsApplicationOptions) As Boolean
         Try
@@ -208,8 +208,11 @@ Public MustInherit Class GEAccountingSystem
 
 
         Catch ex As Exception
+            _LogErrors.AddGenericError(ex, Me.GetType.Name, Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unhandled Error", "")
+            Return False
         End Try
 
+        Return True
     End Function
 
     ''' <summary>
@@ -253,12 +256,12 @@ Public MustInherit Class GEAccountingSystem
             End If
             dblRate = Math.Round(dblRate, 2)
             For Each item In _TaxCodeList
-                If item.Value = dblRate * 100 And item.Key = oParams.CustomerTaxCode Then
+                If item.Value = Math.Round(dblRate * 100, 2) And item.Key = oParams.CustomerTaxCode Then
                     Return item.Key
                 End If
             Next
             For Each item In _TaxCodeList
-                If item.Value = dblRate * 100 Then
+                If item.Value = Math.Round(dblRate * 100, 2) Then
                     Return item.Key
                 End If
             Next
@@ -407,7 +410,7 @@ Public MustInherit Class GEAccountingSystem
                     If _CardEmailList.Count = 0 Then
                         Dim clCustomerEntity = LoadSingleCardByEmail(sCardName)
 
-                        _CardIDList = New Dictionary(Of String, GECustomerEntity)
+                        _CardEmailList = New Dictionary(Of String, GECustomerEntity)
                         If Not IsNothing(clCustomerEntity) Then
                             Return clCustomerEntity.internal_id
                         End If
@@ -483,11 +486,14 @@ Public MustInherit Class GEAccountingSystem
 
             If PutCustomer(clCustomerEntity) Then
                 ' Switching to NEVER stops the nested lookup from generating again, and
-                ' ForceRefresh reloads the list so the new card is found by number. Both changes
-                ' remain on oParams for the caller.
+                ' ForceRefresh reloads the list so the new card is found by number. The option is
+                ' restored afterwards, while ForceRefresh remains on oParams for the caller.
+                Dim oCashCustomer = oParams.CashCustomer
                 oParams.CashCustomer = CashCustomerOption.CASH_CUST_OPT_NEVER
                 oParams.ForceRefresh = True
-                Return getAccountingCardInternalID(clCustomerEntity, False, oParams)
+                Dim oResult = getAccountingCardInternalID(clCustomerEntity, False, oParams)
+                oParams.CashCustomer = oCashCustomer
+                Return oResult
 
             Else
                 _LogErrors.AddGenericError(Nothing, Me.GetType.Name, Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unable to generate Cash Customer for Order", "Order ID:" & sOrderID)

@@ -24,37 +24,37 @@ Public Class GEBase
         Try
             If Not IsNothing(nvcRecordsetMapString) Then
                 For Each sRsKeyString As Object In nvcRecordsetMapString.Keys
-                    If Not IsNothing(rstRecordset.Fields.Item(nvcRecordsetMapString.Item(sRsKeyString))) Then
-                        Try
+                    Try
+                        If Not IsNothing(rstRecordset.Fields.Item(nvcRecordsetMapString.Item(sRsKeyString))) Then
                             ' Errors on a single field are ignored here without any message, and
                             ' that property keeps its previous value.
                             CallByName(Me, sRsKeyString, CallType.Set, rstRecordset.Fields.Item(nvcRecordsetMapString.Item(sRsKeyString)).Value.ToString)
-                        Catch ex As System.Exception
-                        End Try
-                    End If
+                        End If
+                    Catch ex As System.Exception
+                    End Try
                     ' Lets the form repaint while many fields load.
                     Application.DoEvents()
                 Next
             End If
             If Not IsNothing(nvcRecordsetMapNumber) Then
                 For Each sRsKeyNumber As Object In nvcRecordsetMapNumber.Keys
-                    If Not IsNothing(rstRecordset.Fields.Item(nvcRecordsetMapNumber.Item(sRsKeyNumber))) Then
-                        Try
+                    Try
+                        If Not IsNothing(rstRecordset.Fields.Item(nvcRecordsetMapNumber.Item(sRsKeyNumber))) Then
                             CallByName(Me, sRsKeyNumber, CallType.Set, Val(rstRecordset.Fields.Item(nvcRecordsetMapNumber.Item(sRsKeyNumber)).Value.ToString))
-                        Catch ex As System.Exception
-                        End Try
-                    End If
+                        End If
+                    Catch ex As System.Exception
+                    End Try
                     Application.DoEvents()
                 Next
             End If
             If Not IsNothing(nvcRecordsetMapDate) Then
                 For Each sRsKeyDate As Object In nvcRecordsetMapDate.Keys
-                    If Not IsNothing(rstRecordset.Fields.Item(nvcRecordsetMapDate.Item(sRsKeyDate))) Then
-                        Try
+                    Try
+                        If Not IsNothing(rstRecordset.Fields.Item(nvcRecordsetMapDate.Item(sRsKeyDate))) Then
                             CallByName(Me, sRsKeyDate, CallType.Set, Date.Parse(rstRecordset.Fields.Item(nvcRecordsetMapDate.Item(sRsKeyDate)).Value.ToString))
-                        Catch ex As System.Exception
-                        End Try
-                    End If
+                        End If
+                    Catch ex As System.Exception
+                    End Try
                     Application.DoEvents()
                 Next
             End If

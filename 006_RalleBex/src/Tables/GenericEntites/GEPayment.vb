@@ -143,7 +143,7 @@ Namespace Tables.GenericEntites
         ''' </summary>
         Public Property surcharge As Decimal
             Get
-                Return Me._surcharge
+                Return Me._surcharge.GetValueOrDefault()
             End Get
             Set(value As Decimal)
                 Me._surcharge = value

@@ -578,7 +578,7 @@ Public Class GEPurchase
 
                 'Add an additional line for the company name but we only need to do this if there is no value in the company name
                 'Some systems cannot handle a company name
-                If Trim(clAddress.address_line_1.ToUpper) <> Trim(clAddress.entity_name.ToUpper) Then
+                If Trim(clAddress.address_line_1.ToUpper) <> Trim(If(clAddress.entity_name, "").ToUpper) Then
                     If Trim(clAddress.address_line_1).Length > 0 Then
                         clCommon.AddToArray(clAddressLines, Trim(clAddress.address_line_1))
                     End If
@@ -699,7 +699,7 @@ Public Class GEPurchase
             If clAddressLines.Count > 1 Then
                 clAddress.address_line_1 = clAddressLines(0)
                 clAddress.address_line_2 = clAddressLines(1)
-                If clAddressLines.Count > 2 Then clAddress.address_line_3 = clAddressLines(2)
+                If clAddressLines.Count > 2 Then clAddress.address_line_3 = clAddressLines(2) Else clAddress.address_line_3 = ""
                 clAddress.address_line_4 = ""
                 For iCount = 3 To clAddressLines.GetUpperBound(0)
                     Try
@@ -806,7 +806,7 @@ Public Class GEPurchase
         '------------------------------------------------------------------------------
         Try
 
-            If _freight_exclusive_amount = 0 Then Return True
+            If _freight_exclusive_amount.GetValueOrDefault() = 0 Then Return True
             ' When there is freight but no freight SKU, nothing is added.
             If IsNothing(oParams.FreightItem) Then Return False
 

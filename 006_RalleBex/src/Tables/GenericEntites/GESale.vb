@@ -714,7 +714,7 @@ Public Class GESale
             If sAddress.Count > 1 Then
                 clAddress.address_line_1 = sAddress(0)
                 clAddress.address_line_2 = sAddress(1)
-                If sAddress.Count > 2 Then clAddress.address_line_3 = sAddress(2)
+                If sAddress.Count > 2 Then clAddress.address_line_3 = sAddress(2) Else clAddress.address_line_3 = ""
                 clAddress.address_line_4 = ""
 
                 ' Blank entries are skipped. Each kept entry is followed by one space, which is
@@ -788,7 +788,7 @@ Public Class GESale
     ''' </summary>
     Public Overridable Function AddFreightAsItem(oParams As GESaleParams) As Boolean
         Try
-            If _freight_exclusive_amount = 0 Then Return True
+            If _freight_exclusive_amount.GetValueOrDefault() = 0 Then Return True
             ' Freight cannot be posted without an item to post it against, so this fails and no
             ' line is added.
             If IsNothing(oParams.FreightItem) Then Return False
@@ -878,7 +878,7 @@ Public Class GESale
     ''' </summary>
     Public Overridable Function AddFeeItem(oParams As GESaleParams) As Boolean
         Try
-            If _fee_exclusive_amount = 0 Then Return True
+            If _fee_exclusive_amount.GetValueOrDefault() = 0 Then Return True
             If IsNothing(oParams.FeeItem) Then Return False
 
             Dim clLine As New GESaleItem()

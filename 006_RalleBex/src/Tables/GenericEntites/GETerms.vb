@@ -26,7 +26,7 @@ Namespace Tables.GenericEntites
                 Return Me._terms_id
             End Get
             Set(ByVal Value As Integer?)
-                Me._terms_id = Value
+                Me._terms_id = Value.GetValueOrDefault()
             End Set
         End Property
 

@@ -68,6 +68,10 @@ Public Class MYOB19Options
             ' Gives 1 to 3 for the item custom-field slot holding the "Item Dimensions" option, or
             ' 0 when no slot holds it.
             iCustomField = Me.GetCustomFieldNumber("Item Dimensions (L: D: H: W:)", clValraliaOptions)
+            If iCustomField = 0 Then
+                MsgBox("Item Dimensions is not assigned to a Custom Field. Please assign it and save the options first.", MsgBoxStyle.Exclamation)
+                Exit Sub
+            End If
             ' Only "No" stops here. "Yes" goes on to overwrite the chosen field for every item.
             If MsgBox("This will wipe the contents of Custom Field " & iCustomField.ToString().Trim & " and setup the template for adding Item Dimensions" & vbCrLf & "This function cannot be reversed and you will lose everything in Custom Field " & iCustomField.ToString().Trim & " for your Items." & vbCrLf & "Are you really sure you wish to continue?", MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
 
@@ -494,7 +498,6 @@ Public Class MYOB19Options
                 End If
             End Try
 
-            ' Any error in this block is swallowed without a message.
             Try
                 If Not IsNothing(clMYOBDB._Connection) Then
                     'price_levels
@@ -521,21 +524,25 @@ Public Class MYOB19Options
                         ' used instead.
                         Call AddToComboList("default_price_level", "0|Level 1|PLA,1|Level 2|PLB,2|Level 3|PLC,2|Level 4|PLD,2|Level 5|PLE,2|Level 6|PLF")
                     End If
+                    clRS.Close()
                 ElseIf Not IsNothing(clMYOBDB._credentials) Then
-                    Dim clAccountTable As New RalleBex.Tables.CYMELIA_Brivodex.Category("MYOB.Category", "AccountNumber", "MYOB.Import_Categories")
-                    clAccountTable._ConnectedDatabase = clMYOBDB
+                    If sCategories = "|No Category|" Then
+                        Dim clAccountTable As New RalleBex.Tables.CYMELIA_Brivodex.Category("MYOB.Category", "AccountNumber", "MYOB.Import_Categories")
+                        clAccountTable._ConnectedDatabase = clMYOBDB
 
-                    For Each clAccount As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Category In CType(clAccountTable.GetDataObject("", ""), MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Category)).Items
-                        iCount = iCount + 1
-                        sCategories = sCategories & "," & iCount.ToString() & "|" & clAccount.DisplayID.ToString() & "|" & clAccount.DisplayID.ToString()
-                    Next
+                        For Each clAccount As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Category In CType(clAccountTable.GetDataObject("", ""), MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Category)).Items
+                            iCount = iCount + 1
+                            sCategories = sCategories & "," & iCount.ToString() & "|" & clAccount.DisplayID.ToString() & "|" & clAccount.DisplayID.ToString()
+                        Next
+                    End If
                     Call AddToComboList("default_price_level", "0|Level 1|PLA,1|Level 2|PLB,2|Level 3|PLC,2|Level 4|PLD,2|Level 5|PLE,2|Level 6|PLF")
                 Else
                     Call AddToComboList("existing_departments", "0|Should be overwritten|0,1|Should be Ignored|1,2|Do not sync|2")
                     Call AddToComboList("default_price_level", "0|Level 1|PLA,1|Level 2|PLB,2|Level 3|PLC,2|Level 4|PLD,2|Level 5|PLE,2|Level 6|PLF")
                 End If
             Catch ex As Exception
-
+                MsgBox("Unhandled Error loading myob price level suboptions, " & ex.Message)
+                Call AddToComboList("default_price_level", "0|Level 1|PLA,1|Level 2|PLB,2|Level 3|PLC,2|Level 4|PLD,2|Level 5|PLE,2|Level 6|PLF")
             End Try
 
             'default_location

@@ -63,7 +63,7 @@ Namespace Tables.GenericEntites.MYOBBrivodex
                 If IsNothing(Me._ConnectedDatabase) Then
                     Throw New Exception($"Unable to Save Customer, no DB Connection set")
                 End If
-                If IsNothing(Me._ConnectedDatabase) Then
+                If IsNothing(NewCustomer) Then
                     Throw New Exception($"Unable to Save Customer, no customer record received")
                 End If
 
@@ -174,7 +174,7 @@ Namespace Tables.GenericEntites.MYOBBrivodex
             ' This replaces the cached department list with an empty one, so a later GetItems will
             ' not reload departments.
             clDepartments = New List(Of GEDepartment)
-            Dim clLists As New CYMELIA_Brivodex.CustomList
+            Dim clLists As New CYMELIA_Brivodex.CustomList With {._ConnectedDatabase = _ConnectedDatabase}
             Dim iCategoryListID As Integer
             Try
                 iCategoryListID = oParams.ItemCategory
@@ -399,7 +399,7 @@ Namespace Tables.GenericEntites.MYOBBrivodex
             ' afterwards.
             clManufacturers = New List(Of GEManufacturer)
 
-            Dim clLists As New CYMELIA_Brivodex.CustomList
+            Dim clLists As New CYMELIA_Brivodex.CustomList With {._ConnectedDatabase = _ConnectedDatabase}
             Dim iManufacturerListID As Integer
             Dim sCriteria As String
             Try
@@ -575,9 +575,8 @@ Namespace Tables.GenericEntites.MYOBBrivodex
                 Dim iPricelevelMap As Integer
 
 
-                iPricelevelMap = 64
-                iPricelevelMap = 64
-                While iPricelevelMap <= 69
+                iPricelevelMap = 65
+                While iPricelevelMap <= 70
 
                     Try
                         ' A level missing from the map is written as its own name, so every level
@@ -587,7 +586,7 @@ Namespace Tables.GenericEntites.MYOBBrivodex
                         line = "PriceLevel" & Chr(iPricelevelMap)
                     End Try
 
-                    strDump.Write("PriceLevel" & Chr(iPricelevelMap) & "|" & line)
+                    strDump.WriteLine("PriceLevel" & Chr(iPricelevelMap) & "|" & line)
 
                     iPricelevelMap += 1
                 End While

@@ -95,6 +95,7 @@ Namespace Tables.GenericEntites.MYOBBrivodex
                 ' False. For example, 3 and 2 on hand give 5. It stays Nothing when no such
                 ' location holds the item.
                 If _unsellableLocationQuantities.Count > 0 AndAlso Not IsNothing(clItem.LocationDetails) Then
+                    quantityUnsellableField = Nothing
                     For Each clLoc As MYOB.AccountRight.SDK.Contracts.Version2.Inventory.ItemLocationDetail In clItem.LocationDetails
                         If _unsellableLocationQuantities.Contains(clLoc.Location.UID) Then
                             If IsNothing(quantityUnsellableField) Then
@@ -167,7 +168,8 @@ Namespace Tables.GenericEntites.MYOBBrivodex
                 ' This runs after the dimensions block, so a non-empty weight field overrides any
                 ' W pair. It is outside the inner Try, so an index with no matching CustomField
                 ' property makes the whole load return False.
-                If iWeightField > 0 Then
+                If iWeightField > 0 AndAlso
+                    Not IsNothing(CallByName(clItem, "CustomField" & iWeightField, CallType.Get)) Then
                     Dim sWeight As String = CallByName(clItem, "CustomField" & iWeightField, CallType.Get).value
                     ' Val reads the leading number: "2.5kg" gives 2.5, and non-numeric text gives
                     ' 0.

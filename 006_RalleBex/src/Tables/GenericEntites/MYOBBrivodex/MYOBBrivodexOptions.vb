@@ -438,6 +438,7 @@ Public Class MYOBBrivodexOptions
                             AddToComboList("default_price_level", "0|Level 1|PLA,1|Level 2|PLB,2|Level 3|PLC,2|Level 4|PLD,2|Level 5|PLE,2|Level 6|PLF")
                             AddToComboList("special_price_level", "0|Level 1|PLA,1|Level 2|PLB,2|Level 3|PLC,2|Level 4|PLD,2|Level 5|PLE,2|Level 6|PLF")
                         End If
+                        Res.Close()
                     End If
 
 
@@ -447,6 +448,7 @@ Public Class MYOBBrivodexOptions
 
                     Dim datItems As PagedCollection(Of GeneralLedger.Category) = clCategory.GetDataObject("", "")
                     If Not IsNothing(datItems) Then
+                        strShippingMethod = "|No Category|"
                         For Each Item As GeneralLedger.Category In datItems.Items
                             lngRecCounter += 1
                             strShippingMethod &= "," & lngRecCounter & "|" & Item.DisplayID.ToString & "|" & Item.DisplayID.ToString
@@ -460,7 +462,9 @@ Public Class MYOBBrivodexOptions
                     AddToComboList("special_price_level", "0|Level 1|PLA,1|Level 2|PLB,2|Level 3|PLC,2|Level 4|PLD,2|Level 5|PLE,2|Level 6|PLF")
                 End If
             Catch ex As Exception
-
+                MsgBox("Unhandled Error loading myob price level suboptions, " & ex.Message)
+                AddToComboList("default_price_level", "0|Level 1|PLA,1|Level 2|PLB,2|Level 3|PLC,2|Level 4|PLD,2|Level 5|PLE,2|Level 6|PLF")
+                AddToComboList("special_price_level", "0|Level 1|PLA,1|Level 2|PLB,2|Level 3|PLC,2|Level 4|PLD,2|Level 5|PLE,2|Level 6|PLF")
             End Try
 
             ' These lists are added after both loading blocks, so each combo gets at least its

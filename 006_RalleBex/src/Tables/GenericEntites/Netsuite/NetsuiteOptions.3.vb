@@ -34,7 +34,7 @@ Namespace Tables.GenericEntites.Netsuite
             ' The connection is shared through NetsuiteDB and is built only once. Later loads
             ' reuse it and skip the URL rewrite.
             If IsNothing(NetsuiteDB._NetsuiteConnection) Then
-               NetsuiteDB._NetsuiteConnection = New clsUSNetsuiteService
+               Dim newConnection As New clsUSNetsuiteService
                ' The DoEvents calls throughout let the window repaint and take input between slow
                ' service calls. Other form events can therefore run while the lists are still
                ' loading.
@@ -44,10 +44,11 @@ Namespace Tables.GenericEntites.Netsuite
                ' The URL must contain "netsuite.com/" (matched case-insensitively), or urlParts
                ' has one element and urlParts(1) throws. This runs before the Try below, so that
                ' exception reaches the caller and is not shown in a message box here.
-               Dim urlParts() As String = Split(NetsuiteDB._NetsuiteConnection.Url, "netsuite.com/", -1, CompareMethod.Text)
-               NetsuiteDB._NetsuiteConnection.Url = NetsuiteDB._NetsuiteConnection.getDataCenterUrls(accountId).dataCenterUrls.webservicesDomain & "/" & urlParts(1)
+               Dim urlParts() As String = Split(newConnection.Url, "netsuite.com/", -1, CompareMethod.Text)
+               newConnection.Url = newConnection.getDataCenterUrls(accountId).dataCenterUrls.webservicesDomain & "/" & urlParts(1)
 
-               NetsuiteDB._NetsuiteConnection.NetsuiteConnectionOptions = _APPLICATION_OPTIONS.Accounting.Netsuite.NetsuiteConnection
+               newConnection.NetsuiteConnectionOptions = _APPLICATION_OPTIONS.Accounting.Netsuite.NetsuiteConnection
+               NetsuiteDB._NetsuiteConnection = newConnection
             End If
 
 

@@ -81,6 +81,8 @@ Partial Public Class NetsuiteOptions
                 Application.DoEvents()
             End If
 
+            Return True
+
         Catch ex As Exception
             Return False
         End Try
@@ -147,6 +149,8 @@ Partial Public Class NetsuiteOptions
 
                 AddToComboList(chkListBox.Name, sItemListString)
             End If
+
+            Return True
 
         Catch ex As Exception
             Return False

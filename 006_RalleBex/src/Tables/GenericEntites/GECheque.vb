@@ -29,13 +29,13 @@ Namespace Tables.GenericEntites
             MyBase.New()
         End Sub
         ''' <summary>
-        ''' The id is held as a String but exposed as Integer?. The getter converts with CInt, so it
-        ''' never returns Nothing, and stored text that is not numeric throws InvalidCastException.
+        ''' The id is held as a String but exposed as Integer?. The getter gives Nothing when unset
+        ''' and converts with CInt, so stored text that is not numeric throws InvalidCastException.
         ''' Setting 42 stores "42" and reads back 42.
         ''' </summary>
         Public Property internal_id As Integer?
             Get
-                Return CInt(Me._internal_id)
+                Return If(Me._internal_id Is Nothing, New Integer?(), CInt(Me._internal_id))
             End Get
             Set(value As Integer?)
                 ' Requires a value, because value.Value throws InvalidOperationException when

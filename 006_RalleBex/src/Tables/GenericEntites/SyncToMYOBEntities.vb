@@ -529,18 +529,18 @@ Namespace Tables.GenericEntites
 
         Public Property shipping_tax_code_id As String
             Get
-                Return _tax_code_id
+                Return _shipping_tax_code_id
             End Get
             Set(value As String)
-                _tax_code_id = value
+                _shipping_tax_code_id = value
             End Set
         End Property
         Public Property shipping_tax_number As String
             Get
-                Return _tax_number
+                Return _shipping_tax_number
             End Get
             Set(value As String)
-                _tax_number = value
+                _shipping_tax_number = value
             End Set
         End Property
 
@@ -708,7 +708,7 @@ Namespace Tables.GenericEntites
         Public Property internal_id As Integer?
             Get
 
-                Return CInt(_internal_id)
+                Return If(_internal_id Is Nothing, New Integer?(), CInt(_internal_id))
             End Get
             Set(value As Integer?)
                 ' Reading Value on an empty Nullable throws InvalidOperationException, so Nothing
@@ -1865,18 +1865,18 @@ Namespace Tables.GenericEntites
 
         Public Property shipping_tax_code_id As String
             Get
-                Return _tax_code_id
+                Return _shipping_tax_code_id
             End Get
             Set(value As String)
-                _tax_code_id = value
+                _shipping_tax_code_id = value
             End Set
         End Property
         Public Property shipping_tax_number As String
             Get
-                Return _tax_number
+                Return _shipping_tax_number
             End Get
             Set(value As String)
-                _tax_number = value
+                _shipping_tax_number = value
             End Set
         End Property
 

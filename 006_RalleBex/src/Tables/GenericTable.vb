@@ -256,9 +256,16 @@ Public MustInherit Class GenericTable
                         strSQL = "SELECT * FROM " & SafeName(TargetTable) & " WHERE " & SafeName(KeyField) & " = 0;"
                         rstResults = _ConnectedDatabase.GetRecordset(strSQL, "")
                         If rstResults.EOF Then
-                            strSQL = "SELECT MAX(" & SafeName(KeyField) & ") AS LastValue FROM " & SafeName(TargetTable) & ";"
-                            rstResults = _ConnectedDatabase.GetRecordset(strSQL, "")
-                            Call Load(rstResults.Fields("LastValue").Value)
+                            Dim ExplicitKey As Object = CallByName(Me, KeyField, CallType.Get)
+                            If SpecifiedKeyValue <> "" Then
+                                Call Load(SpecifiedKeyValue)
+                            ElseIf ExplicitKey IsNot Nothing AndAlso ExplicitKey.ToString() <> "" AndAlso ExplicitKey.ToString() <> "0" AndAlso ExplicitKey.ToString() <> "{SKIP}" AndAlso ExplicitKey.ToString() <> "{SPECIFIED}" AndAlso Array.IndexOf(Split(UCase(_FIELD_NAMES), ","), UCase(KeyField)) >= 0 Then
+                                Call Load(ExplicitKey.ToString())
+                            Else
+                                strSQL = "SELECT MAX(" & SafeName(KeyField) & ") AS LastValue FROM " & SafeName(TargetTable) & ";"
+                                rstResults = _ConnectedDatabase.GetRecordset(strSQL, "")
+                                Call Load(rstResults.Fields("LastValue").Value)
+                            End If
                             TransactionStatus = True
                         Else
                             ' See if we can find an existing row with a zero id
@@ -271,7 +278,7 @@ Public MustInherit Class GenericTable
                                 strSQL = "UPDATE " & SafeName(TargetTable) & " SET " & SafeName(KeyField) & " = '" & newIndex & "' WHERE " & SafeName(KeyField) & " = 0;"
                                 _ConnectedDatabase.ExecuteSQL(strSQL, False)
                             Else
-                                strSQL = "SELECT Cast(MD5(NOW()) AS Char) AS LastValue;"
+                                strSQL = "SELECT Cast(MD5(UUID()) AS Char) AS LastValue;"
                                 rstResults = GetRecordset(strSQL, "")
                                 newIndex = rstResults.Fields("LastValue").Value.ToString() ' here we are using a mysql function on the server to generate what is hopefully a unique key which we will transform into the key on the first empty ( an empty is a record with its primary id set to 0 )
                                 strSQL = "UPDATE " & SafeName(TargetTable) & " SET " & SafeName(KeyField) & " = '" & newIndex & "'  WHERE " & SafeName(KeyField) & " = 0;"

@@ -216,6 +216,7 @@ Public MustInherit Class MS_SQL_Table
                 arrFIELDNAMES.Add(Item.Name)
                 Application.DoEvents()
             Next
+            rsOUTPUT.Close()
 
             'now loop through the Insert into data fields and only keep the ones that are on the table
             sFieldNames = Split(_FIELD_NAMES, ",")
@@ -227,6 +228,7 @@ Public MustInherit Class MS_SQL_Table
             If Left(_FIELD_NAMES, 1) = "," Then _FIELD_NAMES = Right(_FIELD_NAMES, Len(_FIELD_NAMES) - 1)
             ' Set only when filtering finished. On an error _FIELD_NAMES is left unfiltered.
             AlreadyVetted = True
+            Return True
 
         Catch ex As Exception
 

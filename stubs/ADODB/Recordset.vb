@@ -29,6 +29,12 @@ Public Class Recordset
         End Set
     End Property
 
+    Public ReadOnly Property BOF As Boolean
+        Get
+            Return Position < 0 OrElse Table.Rows.Count = 0
+        End Get
+    End Property
+
     Public ReadOnly Property EOF As Boolean
         Get
             Return Position >= Table.Rows.Count

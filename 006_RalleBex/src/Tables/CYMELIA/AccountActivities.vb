@@ -153,14 +153,15 @@ Namespace Tables.CYMELIA
                             End If
                             ' The grouped journal totals are scanned again from the start for
                             ' every account.
-                            balancesData.MoveFirst()
+                            If Not (balancesData.BOF And balancesData.EOF) Then balancesData.MoveFirst()
                             Do Until balancesData.EOF
                                 iPer = balancesData.Fields("Period").Value
                                 If iPer > 12 Then iPer = iPer - 12
                                 ' InStr returns a position, and True is -1, so the position And
                                 ' True stays non-zero while the position And False is 0. The test
-                                ' passes only when the ID is found and the period matches.
-                                If InStr(sChildren, "," & balancesData.Fields("AccountID").Value & ",") And iPer = iPeriod Then
+                                ' passes only when the ID is found and the period matches, or, for asset,
+                                ' liability and equity accounts, the period is an earlier one.
+                                If InStr(sChildren, "," & balancesData.Fields("AccountID").Value & ",") And (iPer = iPeriod Or (iPer < iPeriod And InStr("|A|L|EQ|", "|" & objData.Fields("AccountClassificationID").Value.ToString & "|") > 0)) Then
                                     dAmount += balancesData.Fields("Amount").Value.ToString
                                 End If
                                 balancesData.MoveNext()

@@ -150,10 +150,9 @@ Public Class AccountActivities
             ' Worked example for the later-year path. Take LastMonthInFinancialYear 6 and year
             ' 2025, read as 1 June 2025. Adding a month and taking away a day gives 30 June 2025.
             ' Going back a year and forward a day gives 2024-07-01, the first day of that
-            ' financial year. The string puts the day first, so Date.Parse reads it that way only
-            ' under a day-first culture.
+            ' financial year. The date is built from its parts, so the culture does not change it.
             If CDbl(dfi.CurrentFinancialYear) < iFinancialYear Then
-                Dim dNextYearStart As Date = DateAdd(DateInterval.Day, -1, DateAdd(DateInterval.Month, 1, Date.Parse("1/" & dfi.LastMonthInFinancialYear & "/" & iFinancialYear)))
+                Dim dNextYearStart As Date = DateAdd(DateInterval.Day, -1, DateAdd(DateInterval.Month, 1, New Date(iFinancialYear, CInt(dfi.LastMonthInFinancialYear), 1)))
                 Dim sNextYearStart As String = DateAdd(DateInterval.Day, 1, DateAdd(DateInterval.Year, -1, dNextYearStart)).ToString("yyyy-MM-dd")
                 ' The local copy is refreshed only when period 1 is asked for. A request for
                 ' periods 2 to 12 reuses whatever MYOB_JournalRecords already holds.
@@ -191,12 +190,12 @@ Public Class AccountActivities
                     If sChildrenIDs = ",," Then sChildrenIDs = "," & rAccounts.Fields("AccountID").Value.ToString & ","
 
                     'Loop through activities
-                    rActivities.MoveFirst()
+                    If Not (rActivities.BOF And rActivities.EOF) Then rActivities.MoveFirst()
                     While Not rActivities.EOF
                         iMonth = CInt(rActivities.Fields("Period").Value)
                         If iMonth > 12 Then iMonth -= 12
 
-                        If InStr(sChildrenIDs, "," & rActivities.Fields("AccountID").Value & ",") And iMonth = iPeriod Then
+                        If InStr(sChildrenIDs, "," & rActivities.Fields("AccountID").Value & ",") And (iMonth = iPeriod Or (iMonth < iPeriod And InStr("|A|L|EQ|", "|" & rAccounts.Fields("AccountClassificationID").Value.ToString & "|") > 0)) Then
                             AmountSum += rActivities.Fields("Amount").Value.ToString
                         End If
 
@@ -220,7 +219,7 @@ Public Class AccountActivities
                         .AccountName = rAccounts.Fields("AccountName").Value.ToString
                         .AccountNumber = rAccounts.Fields("AccountNumber").Value.ToString
                         .FinancialYear = iFinancialYear
-                        .Period = iMonth
+                        .Period = iPeriod
 
                         Select Case rAccounts.Fields("AccountClassificationID").Value.ToString
                             Case "I", "IO"
@@ -256,6 +255,7 @@ incAccountRec:
             ' matched.
             If CDbl(dfi.CurrentFinancialYear) >= iFinancialYear Then
                 Dim OpenningBalanceSum As Double = 0
+                Dim iLastAccountID As Integer = -1
 
                 'Loop through activities for the current financial year
                 While Not rOpeningBalances.EOF
@@ -271,8 +271,11 @@ incAccountRec:
                         End If
                     End While
 
-                    ' The running total is reset to the opening balance only on a period-1 row.
-                    If iMonth = "1" Then OpenningBalanceSum = CDbl(rAccounts.Fields("OpeningBalance").Value)
+                    If rAccounts.EOF Then Exit While
+
+                    ' The running total is reset to the opening balance on a period-1 row or on the first row of an account.
+                    If iMonth = "1" Or CInt(rOpeningBalances.Fields("AccountID").Value) <> iLastAccountID Then OpenningBalanceSum = CDbl(rAccounts.Fields("OpeningBalance").Value)
+                    iLastAccountID = CInt(rOpeningBalances.Fields("AccountID").Value)
 
                     If rAccounts.Fields("AccountID").Value = rOpeningBalances.Fields("AccountID").Value Then
                         'Add Record

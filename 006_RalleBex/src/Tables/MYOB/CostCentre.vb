@@ -147,9 +147,10 @@ Namespace Tables.MYOB
         ''' <remarks></remarks>
         Public Overrides Function GetRecords(Optional strCriteria As String = "", Optional Ordering As String = "", Optional MakeSafe As Boolean = True) As ADODB.Recordset
             Dim strHeader As String = _INPUT_TABLE
-            ' The ordering uses SafeName on the index field rather than the bracketed form that
-            ' GetSimpleRecords builds.
-            Dim strSQL As String = "SELECT * FROM " & _INPUT_TABLE & " ORDER BY " & SafeName(_INDEX_FIELD) & ";"
+            ' The default ordering uses SafeName on the index field rather than the bracketed form that
+            ' GetSimpleRecords builds. strCriteria and Ordering carry their own WHERE and ORDER BY.
+            If Ordering = "" Then Ordering = "ORDER BY " & SafeName(_INDEX_FIELD)
+            Dim strSQL As String = "SELECT * FROM " & _INPUT_TABLE & " " & strCriteria & " " & Ordering & ";"
             Return GetRecordset(strSQL)
         End Function
 #End Region

@@ -169,7 +169,7 @@ Public Class ItemSale
 
     ' Closes the union of checked item numbers. The left join keeps only those with no row in
     ' MYOB.Items.
-    SQL = SQL & ") AS ItemsToCheck LEFT JOIN MYOB.Items AS Items ON ItemsToCheck.ItemNumber = Items.ItemNumber WHERE MYOB.Items.ItemNumber IS NULL "
+    SQL = SQL & ") AS ItemsToCheck LEFT JOIN MYOB.Items AS Items ON ItemsToCheck.ItemNumber = Items.ItemNumber WHERE Items.ItemNumber IS NULL "
     rs = GetRecordset(SQL, "")
     Do While Not rs.EOF
       ' The invoice appears in the message text, not in the log entry's record field.

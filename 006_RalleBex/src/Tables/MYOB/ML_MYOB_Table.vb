@@ -24,7 +24,7 @@ Public MustInherit Class ML_MYOB_Table
                 AlreadyVetted = ValidateOutputFields(False)
             End If
 
-            Dim strSqlHeader As String = "INSERT INTO " & _OUTPUT_TABLE & " (" & _FIELD_NAMES & ") VALUES "
+            Dim strSqlHeader As String = "INSERT INTO " & strOutputTable & " (" & _FIELD_NAMES & ") VALUES "
             For Each RowIteration In AttachedLines
                 ' Chr(4) separates rows, so commas and parentheses inside values do not split
                 ' them. The trailing separator leaves an empty last element after Split, and with

@@ -128,7 +128,9 @@ Namespace Tables.CYMELIA
                     End If
                 Next
             End If
-            Return False
+            Dim bolFound As Boolean = Not RecordSet.EOF
+            RecordSet.Close()
+            Return bolFound
         End Function
 
         Public Overrides Function Store(Optional bolUpdateDuplicates As Boolean = False, Optional SpecifiedKeyValue As String = "", Optional SaveParent As Boolean = False) As Boolean
@@ -188,7 +190,8 @@ Namespace Tables.CYMELIA
                 ' Chop the last comma from our string of fields  (General Code)
                 _FIELD_VALUES = clPrisaVel.Chop(strBuffer)
             Catch ex As Exception
-                _LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unhandled Error", "")
+                _FIELD_VALUES = ""
+                _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unhandled Error", "")
             End Try
         End Sub
 
@@ -252,6 +255,8 @@ Namespace Tables.CYMELIA
                     Return ReturnValue
                 End If
             Catch ex As Exception
+                _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unhandled Error", "")
+                Return False
             End Try
         End Function
 
@@ -279,6 +284,7 @@ Namespace Tables.CYMELIA
                             ' read, so UI events can run in the middle of this loop.
                             Application.DoEvents()
                         Next
+                        .Close()
                     End With
                 Else
                     ' OA_COLUMNS is queried with the "Myob." prefix removed. Replace is

@@ -251,10 +251,10 @@ Public Class PersonalCard
 
     Public Overrides Function GetRecords(Optional ByVal strCriteria As String = "", Optional ByVal Ordering As String = "", Optional ByVal MakeSafe As Boolean = True) As ADODB.Recordset
         If Ordering = "" Then Ordering = "ORDER BY " & SafeName(_INDEX_FIELD)
-        ' Rows are always sorted by Name, then CardRecordID. strCriteria is inserted raw before
+        ' Rows are sorted by Ordering, which defaults to the index field. strCriteria is inserted raw before
         ' the sort, so it must be empty or a full WHERE clause, and must not contain its own ORDER
         ' BY.
-        Return DatabaseFunctions.GetMYOBRecordset("SELECT MYOB.PersonalCards.* FROM MYOB.PersonalCards " & strCriteria & " ORDER BY Name, CardRecordID;", 0)
+        Return DatabaseFunctions.GetMYOBRecordset("SELECT MYOB.PersonalCards.* FROM MYOB.PersonalCards " & strCriteria & " " & Ordering & ";", 0)
     End Function
 
     Public Overridable Function GetDataObjects(Optional ByVal sCriteria As String = "", _

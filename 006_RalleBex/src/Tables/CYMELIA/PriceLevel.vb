@@ -18,16 +18,21 @@ Public Class PriceLevel
 #End Region
 
 #Region "Public Table Fields"
-    Public ReadOnly Property PriceLevelID() As String
+    Public Property PriceLevelID() As String
         Get
             Return _PriceLevelID
         End Get
+        Set(ByVal value As String)
+            _PriceLevelID = value
+        End Set
     End Property
-    Public ReadOnly Property Description() As String
+    Public Property Description() As String
         Get
             Return _Description
         End Get
-
+        Set(ByVal value As String)
+            _Description = value
+        End Set
     End Property
 
     Public Property IsInactive() As String

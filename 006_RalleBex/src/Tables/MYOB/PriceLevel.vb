@@ -37,12 +37,15 @@ Namespace Tables.MYOB
         ''' <value></value>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public ReadOnly Property PriceLevelID() As String
+        Public Property PriceLevelID() As String
             Get
-                ' PriceLevelID and Description have no setter, so Load's clearing and copying both
-                ' fail silently for them. This class never fills them from the table.
+                ' PriceLevelID and Description have setters, so Load can clear them and fill
+                ' them from the table.
                 Return _PriceLevelID
             End Get
+            Set(ByVal strNewValue As String)
+                _PriceLevelID = strNewValue
+            End Set
         End Property
 
         ''' <summary>
@@ -51,10 +54,13 @@ Namespace Tables.MYOB
         ''' <value></value>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public ReadOnly Property Description() As String
+        Public Property Description() As String
             Get
                 Return _Description
             End Get
+            Set(ByVal strNewValue As String)
+                _Description = strNewValue
+            End Set
         End Property
 
         ''' <summary>

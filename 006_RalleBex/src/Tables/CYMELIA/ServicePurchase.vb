@@ -397,25 +397,25 @@ Public Class ServicePurchaseLine
         End Set
     End Property
     ''' <summary>
-    ''' Percent signs are stripped here. There is no guard, unlike the money fields above, so
-    ''' reading an unset value or assigning Nothing throws.
+    ''' Percent signs are stripped here. Reading an unset value returns ""; assigning Nothing
+    ''' throws.
     ''' </summary>
     Private _PercentDiscount As String
     Public Property PercentDiscount() As String
         Get
-            Return _PercentDiscount.Replace("%", "")
+            Return If(_PercentDiscount, "").Replace("%", "")
         End Get
         Set(ByVal Value As String)
             _PercentDiscount = Value.Replace("%", "")
         End Set
     End Property
     ''' <summary>
-    ''' This property is also unguarded: reading it before it is set, or assigning Nothing, throws.
+    ''' Reading it before it is set returns ""; assigning Nothing throws.
     ''' </summary>
     Private _AmountPaid As String
     Public Property AmountPaid() As String
         Get
-            Return _AmountPaid.Replace("$", "")
+            Return If(_AmountPaid, "").Replace("$", "")
         End Get
         Set(ByVal Value As String)
             _AmountPaid = Value.Replace("$", "")
@@ -500,12 +500,12 @@ Public Class ServicePurchaseLine
     End Property
 
     ''' <summary>
-    ''' This property is unguarded: reading it before it is set, or assigning Nothing, throws.
+    ''' Reading it before it is set returns ""; assigning Nothing throws.
     ''' </summary>
     Protected _FreightExTaxAmount As String
     Public Property FreightExTaxAmount() As String
         Get
-            Return _FreightExTaxAmount.Replace("$", "")
+            Return If(_FreightExTaxAmount, "").Replace("$", "")
         End Get
         Set(ByVal Value As String)
             _FreightExTaxAmount = Value.Replace("$", "")

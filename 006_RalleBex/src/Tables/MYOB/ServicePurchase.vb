@@ -420,12 +420,12 @@ Namespace Tables.MYOB
         End Property
 
         ''' <summary>
-        ''' This property has no Try block. Reading it before a value is set, or setting Nothing,
-        ''' throws NullReferenceException to the caller. "5%" is kept as "5".
+        ''' This property has no Try block. Reading it before a value is set returns "". Setting
+        ''' Nothing throws NullReferenceException to the caller. "5%" is kept as "5".
         ''' </summary>
         Public Property PercentDiscount() As String
             Get
-                Return _PercentDiscount.Replace("%", "")
+                Return If(_PercentDiscount, "").Replace("%", "")
             End Get
             Set(value As String)
                 _PercentDiscount = value.Replace("%", "")
@@ -433,11 +433,11 @@ Namespace Tables.MYOB
         End Property
 
         ''' <summary>
-        ''' No Try block. A Nothing value throws both when stored and when read.
+        ''' No Try block. Storing a Nothing value throws; reading it while Nothing returns "".
         ''' </summary>
         Public Property AmountPaid() As String
             Get
-                Return _AmountPaid.Replace("$", "")
+                Return If(_AmountPaid, "").Replace("$", "")
             End Get
             Set(value As String)
                 _AmountPaid = value.Replace("$", "")
@@ -518,12 +518,12 @@ Namespace Tables.MYOB
 
         ''' <summary>
         ''' This field and FreightIncTaxAmount below are part of the write list. The getter strips
-        ''' "$" with no guard, so it throws while the value is Nothing.
+        ''' "$" and returns "" while the value is Nothing.
         ''' </summary>
         Protected _FreightExTaxAmount As String
         Public Property FreightExTaxAmount() As String
             Get
-                Return _FreightExTaxAmount.Replace("$", "")
+                Return If(_FreightExTaxAmount, "").Replace("$", "")
             End Get
             Set(value As String)
                 _FreightExTaxAmount = value.Replace("$", "")

@@ -662,7 +662,7 @@ Namespace Tables.MYOB
 					Next
 					' Only the line at Item(1) receives the total, so CStr(161) gives "161" on
 					' that one line. Any error in the loop or the cast lands in the catch below.
-					CType(AttachedLines.Item(1), MYOB_19.ItemSaleLine).AmountPaid = CStr(PayAmount)
+					CType(AttachedLines.Item(1), MYOB_19.ServiceSaleLine).AmountPaid = CStr(PayAmount)
 				End If
 			Catch ex As Exception
 				' A failure here is logged as minor and marks the result False, but the sale is

@@ -1338,7 +1338,7 @@ Public Class SupplierCard
         ' in Location order. An Ordering passed in replaces this and must include its own ORDER BY
         ' keyword.
         If Ordering = "" Then
-            Ordering = "ORDER BY CardRecordID, Location"
+            Ordering = "ORDER BY MYOB.Suppliers.CardRecordID, Location"
         End If
         ' The LEFT JOIN keeps suppliers that have no address rows; their address columns come back
         ' null. A supplier with several addresses appears once per address. strCriteria is

@@ -168,7 +168,7 @@ Public Class SupplierCard
         ' rows together by Location. A caller's Ordering replaces this entirely and must begin
         ' with ORDER BY. strCriteria sits between the join and the ordering, so it must be a full
         ' WHERE clause or empty.
-        If (Ordering = "") Then Ordering = "ORDER BY CardRecordID, Location"
+        If (Ordering = "") Then Ordering = "ORDER BY MYOB.Suppliers.CardRecordID, Location"
         Return GetMYOBRecordset("SELECT * FROM MYOB.Suppliers LEFT JOIN MYOB.Address ON MYOB.Suppliers.CardRecordID = MYOB.Address.CardRecordID " & strCriteria & " " & Ordering & ";", 0)
     End Function
 

@@ -425,6 +425,7 @@ Public Class CustomList
             Return rs
 
         Catch ex As Exception
+            LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unhandled Error")
             Return Nothing
         End Try
 
@@ -497,7 +498,7 @@ Public Class CustomList
                     objStreamReader = File.OpenText(sCacheFile)
                 Catch ex As Exception
                     LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unable to open myob cache (" & sCacheFile & ") for reading")
-                    Return False
+                    Return "|"
                 End Try
 
                 Dim buffer As String
@@ -514,7 +515,7 @@ Public Class CustomList
                     objStreamReader.Close()
                 Catch ex As Exception
                     LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unable to close myob cache (" & sCacheFile & ") after reading")
-                    Return False
+                    Return strGroupsList
                 End Try
 
             End If

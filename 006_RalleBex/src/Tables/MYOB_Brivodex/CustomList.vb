@@ -146,6 +146,7 @@ Public Class CustomList
             Return rs
 
         Catch ex As Exception
+            AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unhandled Error", "")
             Return Nothing
         End Try
     End Function
@@ -195,7 +196,7 @@ Public Class CustomList
                     ofData = File.OpenText(CStr(_MYOB_CACHE_FILE))
                 Catch ex As Exception
                     AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unable to open myob category cache (" & _MYOB_CACHE_FILE & ") for reading", "")
-                    Return False
+                    Return "|"
                 End Try
 
                 Do Until ofData.Peek = -1
@@ -210,7 +211,7 @@ Public Class CustomList
                     ofData.Close()
                 Catch ex As Exception
                     AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unable to close myob category cache (" & _MYOB_CACHE_FILE & ") after reading", "")
-                    Return False
+                    Return strData
                 End Try
             End If
             Return strData

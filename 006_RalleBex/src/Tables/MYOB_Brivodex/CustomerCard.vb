@@ -244,11 +244,12 @@ Public Class CustomerCard
                 For Each prop As System.Reflection.PropertyInfo In myob_customer_1.GetType.GetProperties
                     If prop.CanRead Then
                         Try
-                            CallByName(Me, prop.Name, CallType.Set, CallByName(myob_customer_1, prop.Name, CallType.Get, ""))
+                            CallByName(Me, prop.Name, CallType.Set, CallByName(myob_customer_1, prop.Name, CallType.Get))
                         Catch ex As Exception
                         End Try
                     End If
                 Next
+                Me.UId = myob_customer_1.UID.ToString()
                 Return True
 
             End If
@@ -285,7 +286,7 @@ Public Class CustomerCard
 
                         If prop.CanRead Then
                             Try
-                                CallByName(Me.SellingDetails, prop.Name, CallType.Set, CallByName(.SellingDetails, prop.Name, CallType.Get, ""))
+                                CallByName(Me.SellingDetails, prop.Name, CallType.Set, CallByName(.SellingDetails, prop.Name, CallType.Get))
 
                             Catch ex As Exception
                             End Try
@@ -379,7 +380,7 @@ Public Class CustomerCard
                 For Each prop As System.Reflection.PropertyInfo In myob_customer_1.GetType.GetProperties
                     If prop.CanRead Then
                         Try
-                            CallByName(myob_customer_1, prop.Name, CallType.Set, CallByName(Me, prop.Name, CallType.Get, ""))
+                            CallByName(myob_customer_1, prop.Name, CallType.Set, CallByName(Me, prop.Name, CallType.Get))
 
                         Catch ex As Exception
                         End Try
@@ -565,16 +566,16 @@ Public Class CustomerCard
                         ByVal customerid As String, _
                         ByRef nvmCustValues As System.Collections.Specialized.NameValueCollection, ByVal sCashCardID As String) As String
         Try
-            ' The cache is built once and handed back through ByRef, and later calls reuse it as
-            ' is. With no credentials and no cache, the lookup below throws and the function
-            ' returns "".
-            If (nvmCustValues Is Nothing) = True AndAlso Not IsNothing(_ConnectedDatabase._credentials) Then
+            ' The cache is handed back through ByRef and reused by later calls, and is read again
+            ' when it does not hold the ID. With no credentials and no cache, the lookup below
+            ' throws and the function returns "".
+            If (nvmCustValues Is Nothing OrElse nvmCustValues.Item(customerid) Is Nothing) = True AndAlso Not IsNothing(_ConnectedDatabase._credentials) Then
                 Dim MService As Global.MYOB.AccountRight.SDK.Services.Contact.CustomerService = New Global.MYOB.AccountRight.SDK.Services.Contact.CustomerService(_ConnectedDatabase._configuration, Nothing, _ConnectedDatabase._oAuthKeyService)
                 Dim filt As String = ""
                 If sCashCardID.Trim <> "" Then
                     ' Only cards whose DisplayID starts with the first character of this
-                    ' customerid are read, plus the cash card. A later lookup through the same
-                    ' cache for an ID with another first character returns Nothing. Quotes are
+                    ' customerid are read, plus the cash card. A later lookup for an ID the
+                    ' cache does not hold rebuilds it for that ID's first character. Quotes are
                     ' doubled to stay inside the OData string literal.
                     filt = "$filter=startswith(DisplayID, '" & Replace(Left(customerid.Trim, 1), "'", "''") & "') eq true or DisplayID eq '" & Replace(sCashCardID, "'", "''") & "'"
                 Else

@@ -158,7 +158,7 @@ Public Class Item
                                             rsNew!PriceIsInclusive = BooleanToYN(CallByName(oRecord, fld.Name, CallType.Get).IsTaxInclusive.ToString)
                                             rsNew!SellPriceInclusive = BooleanToYN(CallByName(oRecord, fld.Name, CallType.Get).IsTaxInclusive.ToString)
                                         Catch ex As Exception
-
+                                            LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.Warning, "Mapping " & fld.Name & " failed", "")
                                         End Try
                                     Case "BuyingDetails"
                                         Try
@@ -204,7 +204,7 @@ Public Class Item
                                         Try
                                             rsNew.Fields(fld.Name).Value = CallByName(oRecord, fld.Name, CallType.Get)
                                         Catch ex As Exception
-                                            Console.Write("Got Here" + ex.Message)
+                                            LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.Warning, "Mapping " & fld.Name & " failed", "")
                                         End Try
                                 End Select
                             End If
@@ -462,21 +462,30 @@ Public Class Item
     End Function
 
     ''' <summary>
-    ''' Passes the criteria straight to GetRange, so they must include their own leading "?". Any
-    ''' failure returns Nothing without logging.
+    ''' Passes the criteria to GetRange with any ordering option appended, so they must include
+    ''' their own leading "?". Any failure is logged and returns Nothing.
     ''' </summary>
     Public Overrides Function GetDataObject(Optional sCriteria As String = "", Optional sOrdering As String = "") As Object
         Try
-            Return New ItemService(_ConnectedDatabase._configuration, Nothing, _ConnectedDatabase._oAuthKeyService).GetRange(_ConnectedDatabase._company_file, sCriteria, _ConnectedDatabase._credentials)
+            Dim sQuery As String = sCriteria
+            If Len(Trim(sOrdering)) > 0 Then
+                If Len(Trim(sQuery)) = 0 Then
+                    sQuery = "?" & Trim(sOrdering)
+                Else
+                    sQuery = Trim(sQuery) & "&" & Trim(sOrdering)
+                End If
+            End If
+            Return New ItemService(_ConnectedDatabase._configuration, Nothing, _ConnectedDatabase._oAuthKeyService).GetRange(_ConnectedDatabase._company_file, sQuery, _ConnectedDatabase._credentials)
 
         Catch ex As Exception
+            LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unhandled Error", "")
             Return Nothing
         End Try
     End Function
 
     ''' <summary>
-    ''' Returns only the Number of every item the service returns, in the service's default order,
-    ''' with the same 500-item paging as getBaseItems.
+    ''' Returns only the Number of every inventoried item, ordered by Number, with the same
+    ''' 500-item paging as getBaseItems.
     ''' </summary>
     Public Overrides Function getInventoriedItems() As ArrayList
         Try
@@ -486,7 +495,7 @@ Public Class Item
             Dim arlitems As New ArrayList
 
             Do
-                Dim strFilter As String = "?$skip=" & iSkip & "&$top=500"
+                Dim strFilter As String = "?$filter=IsInventoried eq true&$orderby=Number&$skip=" & iSkip & "&$top=500"
 
                 Dim collection = oService.GetRange(_ConnectedDatabase._company_file, strFilter, _ConnectedDatabase._credentials)
 

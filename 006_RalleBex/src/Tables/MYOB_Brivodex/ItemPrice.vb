@@ -24,12 +24,12 @@ Public Class ItemPrice
             ' The full list is fetched only on the first call. Later calls filter the held list,
             ' so prices changed on the service are not seen until a new instance is made.
             If IsNothing(MyobItemPrices) Then
-                MyobItemPrices = New ArrayList
+                Dim oFetchedPrices As New ArrayList
                 Do While True
                     oItemPricesPaged = New Global.MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of Global.MYOB.AccountRight.SDK.Contracts.Version2.Inventory.ItemPriceMatrix)
                     oItemPricesPaged = oItemPrices.GetRange(_ConnectedDatabase._company_file, "?$skip=" & i & "&$top=500", _ConnectedDatabase._credentials)
                     For Each oItemPrice As Global.MYOB.AccountRight.SDK.Contracts.Version2.Inventory.ItemPriceMatrix In oItemPricesPaged.Items
-                        MyobItemPrices.Add(oItemPrice)
+                        oFetchedPrices.Add(oItemPrice)
                     Next
                     ' With a Count of 1200, requests skip 0, 500, 1000 and 1500. At 1500 i is no
                     ' longer below Count, so the loop ends.
@@ -39,6 +39,7 @@ Public Class ItemPrice
                         Exit Do
                     End If
                 Loop
+                MyobItemPrices = oFetchedPrices
             End If
             ' An empty argument returns the held ArrayList itself, so changes made by the caller
             ' also change the held list.

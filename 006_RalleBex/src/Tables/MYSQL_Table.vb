@@ -1,6 +1,7 @@
 Imports RalleBex.clsLogFile
 Imports RalleBex.Common
 Imports MySql.Data.MySqlClient
+Imports System.Linq
 
 Namespace Tables
     ''' <summary>
@@ -146,7 +147,7 @@ Namespace Tables
                         ' Only Int32 and Double go unquoted. Long, Decimal, Boolean and every
                         ' other type are quoted as text.
                         Case New Integer().GetType.Name, New Double().GetType.Name
-                            sValue = SafeName(kvp.Key) & " = " & kvp.Value & " "
+                            sValue = SafeName(kvp.Key) & " = " & Convert.ToString(kvp.Value, Globalization.CultureInfo.InvariantCulture) & " "
                         Case New DateTime().GetType.Name
 
                             sValue = SafeName(kvp.Key) & " = '" & ModTransfer.clCommon.MYSQLDateTime(kvp.Value) & "' "
@@ -224,8 +225,10 @@ Namespace Tables
                             If Not IsNothing(oClassType) Then
                                 Select Case oClassType.Name
                                     ' Values are joined in their default string form and then
-                                    ' quoted, e.g. '42' or 'True'.
-                                    Case "Integer", "Int32", "Boolean", "Double"
+                                    ' quoted, e.g. '42'. Booleans are written as '1' or '0'.
+                                    Case "Boolean"
+                                        Fields = Fields & _NUMERIC_DELIMITER & If(CBool(CallByName(Me, MapFieldName(sFieldNames(x)), CallType.Get)), "1", "0") & _NUMERIC_DELIMITER & ","
+                                    Case "Integer", "Int32", "Double"
                                         Fields = Fields & _NUMERIC_DELIMITER & CallByName(Me, MapFieldName(sFieldNames(x)), CallType.Get) & _NUMERIC_DELIMITER & ","
                                     Case "Date", "DateTime"
                                         'Updated Way to get a Null date when the date is undefined.
@@ -292,12 +295,14 @@ Skip:
                             If CallByName(Me, MapFieldName(sFieldNames(x)), CallType.Get) IsNot Nothing Then
                                 ' The format follows the runtime type of the value, not the
                                 ' declared type. A Date? holding a value is written as a date,
-                                ' while Double and Boolean fall to the text branch.
+                                ' while Double falls to the text branch.
                                 Select Case CallByName(Me, MapFieldName(sFieldNames(x)), CallType.Get).GetType.Name
                                     Case "Integer", "Int32"
                                         sFields = sFields & SafeName(UndoMapFieldName(sFieldNames(x))) & " = " & _NUMERIC_DELIMITER & CallByName(Me, MapFieldName(sFieldNames(x)), CallType.Get) & _NUMERIC_DELIMITER & ","
                                     Case "Date", "DateTime"
                                         sFields = sFields & SafeName(UndoMapFieldName(sFieldNames(x))) & " = '" & DatabaseFunctions.clPrisaVel.MYSQLDateTime(CDate(CallByName(Me, MapFieldName(sFieldNames(x)), CallType.Get))) & "',"
+                                    Case "Boolean"
+                                        sFields = sFields & SafeName(UndoMapFieldName(sFieldNames(x))) & " = " & _NUMERIC_DELIMITER & If(CBool(CallByName(Me, MapFieldName(sFieldNames(x)), CallType.Get)), "1", "0") & _NUMERIC_DELIMITER & ","
                                     Case Else
                                         'Text fields
                                         sFields = sFields & SafeName(UndoMapFieldName(sFieldNames(x))) & " = '" & DatabaseFunctions.clPrisaVel.MYSQLText(CStr(CallByName(Me, MapFieldName(sFieldNames(x)), CallType.Get))) & "',"
@@ -348,13 +353,18 @@ Skip:
                 'Get a list of the fields in the output table.
 
                 alOutputFields.Insert(0, "")
-                ' The schema is read on the first call only and reused after that.
-                If DatabaseFields Is Nothing Then
+                ' The output table schema is read on the first call only and reused after that.
+                ' The parent table schema is read each time.
+                Dim oTableFields As DatabaseField() = DatabaseFields
+                If SaveParent = True Then
+                    oTableFields = _ConnectedDatabase.GetTablesSchema(sect.Replace("`", ""))
+                ElseIf DatabaseFields Is Nothing Then
                     ' Backticks are stripped because the schema lookup takes the bare table name.
                     DatabaseFields = _ConnectedDatabase.GetTablesSchema(sect.Replace("`", ""))
+                    oTableFields = DatabaseFields
                 End If
 
-                For Each dField As DatabaseField In DatabaseFields
+                For Each dField As DatabaseField In oTableFields
                     alOutputFields.Add(dField.FieldName)
                     ' DoEvents runs queued window messages, so UI event handlers can re-enter
                     ' while this loop runs.
@@ -366,13 +376,13 @@ Skip:
                 '************************************************************
 
                 Dim sFieldNames As String() = Split(_FIELD_NAMES.Replace("`", ""), ",")
-                ' Matching uses ArrayList.IndexOf, which is exact and case-sensitive: "Name" does
-                ' not match a column called "name".
+                ' Matching against the table columns ignores letter case: "Name" matches a column
+                ' called "name".
                 For x As Integer = sFieldNames.GetLowerBound(0) To sFieldNames.GetUpperBound(0)
 
                     If bUpdate = False And sFieldNames(x).ToString = _INDEX_FIELD Then
                         'Skip -- This is auto generated and should be skipped.
-                    ElseIf alOutputFields.IndexOf(sFieldNames(x).ToString) >= 0 Then
+                    ElseIf alOutputFields.Cast(Of Object)().Any(Function(f) String.Equals(Convert.ToString(f), sFieldNames(x).ToString, StringComparison.OrdinalIgnoreCase)) Then
                         sResolvedFields &= sFieldNames(x) & ","
                     ElseIf _DEST_MAPPING_FIELDS.IndexOf(sFieldNames(x).ToString) >= 0 Then
                         sResolvedFields &= sFieldNames(x) & ","

@@ -17,12 +17,12 @@ Public Class NetsuiteCheque
                 ' Otherwise a setting left by an earlier call would apply here.
                 _NetSuiteConnection.searchPreferences = New SearchPreferences
                 _NetSuiteConnection.searchPreferences.bodyFieldsOnly = bBodyFieldsOnly
+                _NetSuiteConnection.searchPreferences.pageSize = 500
+                _NetSuiteConnection.searchPreferences.pageSizeSpecified = True
                 ' DoEvents keeps the Windows Forms UI responding while the blocking web service
                 ' call runs.
                 Application.DoEvents()
                 Dim srch As SearchResult = _NetSuiteConnection.RunSearch(esb)
-                srch.pageSize = 500
-                srch.pageSizeSpecified = True
 
                 Application.DoEvents()
                 If srch.status.isSuccess = True Then
@@ -88,15 +88,23 @@ Public Class NetsuiteCheque
 
                 Application.DoEvents()
                 If srch.status.isSuccess = True Then
-                    Dim ras() As Record = srch.recordList
-                    Dim lr As List(Of Check)
-                    If IsNothing(ras) = False AndAlso ras.Length > 0 Then
-
-                        lr = (From e In ras Select CType(e, Check)).ToList()
-                        Return lr
-                    Else
-                        Return New List(Of Check)
-                    End If
+                    Dim lr As New List(Of Check)
+                    For i As Integer = 1 To srch.totalPages
+                        If i > 1 Then
+                            srch = _NetSuiteConnection.RunSearchMoreWithId(srch.searchId, i)
+                            If srch.status.isSuccess = False Then
+                                For Each status In srch.status.statusDetail
+                                    _LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, status.message, "")
+                                Next
+                                Return Nothing
+                            End If
+                        End If
+                        Dim ras() As Record = srch.recordList
+                        If IsNothing(ras) = False AndAlso ras.Length > 0 Then
+                            lr.AddRange(From e In ras Select CType(e, Check))
+                        End If
+                    Next
+                    Return lr
                 Else
                     For Each status In srch.status.statusDetail
 
@@ -125,6 +133,7 @@ Public Class NetsuiteCheque
 
         Do
             Try
+                lCheques.Clear()
 
                 _NetSuiteConnection.searchPreferences = New SearchPreferences
                 _NetSuiteConnection.searchPreferences.bodyFieldsOnly = False
@@ -251,6 +260,12 @@ LoopThrough:
 
                         If i > 1 Then
                             srch = _NetSuiteConnection.RunSearchMoreWithId(srch.searchId, i)
+                            If Not srch.status.isSuccess Then
+                                For Each status As StatusDetail In srch.status.statusDetail
+                                    _LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, status.message, "")
+                                Next
+                                Return Nothing
+                            End If
 
                         End If
 

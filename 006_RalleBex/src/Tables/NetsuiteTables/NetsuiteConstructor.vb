@@ -223,6 +223,7 @@ Namespace Tables.NetsuiteTables
 
             Do
                 Try
+                    SOResults = Nothing
                     ' This replaces the shared connection's preferences, and bodyFieldsOnly stays
                     ' False for later searches on the same connection until another method resets
                     ' it.
@@ -234,9 +235,9 @@ Namespace Tables.NetsuiteTables
                         System.Windows.Forms.Application.DoEvents()
                         If SearchResults.status.isSuccess = True Then
 
-                            ' A page of exactly 1000 rows is treated as possibly followed by more.
+                            ' A page whose index is below totalPages is followed by more.
                             ' searchId together with pageIndex + 1 requests the next page.
-                            For Each itm As EmployeeSearchRow In SearchResults.searchRowList
+                            For Each itm As EmployeeSearchRow In If(SearchResults.searchRowList, New SearchRow() {})
                                 Dim SOItem As New EmployeeResult
                                 With SOItem
 
@@ -286,14 +287,14 @@ Namespace Tables.NetsuiteTables
                                 clCommon.AddToArray(SOResults, SOItem)
 
                             Next
-                            If SearchResults.searchRowList.Count() >= 1000 Then
-                                ' if search results return 1000 results, then there may be more data to retrieve
+                            If SearchResults.pageIndex < SearchResults.totalPages Then
+                                ' if this is not the last page, then there is more data to retrieve
                                 SearchResults = _NetSuiteConnection.RunSearchMoreWithId(SearchResults.searchId, SearchResults.pageIndex + 1)
                                 System.Windows.Forms.Application.DoEvents()
 
                             Else
 
-                                Exit Do ' per NetSuite documentation, a page size less than 1000 is the last page, exit loop when this occurs
+                                Exit Do ' the last page has been read, exit loop when this occurs
 
                             End If
                         Else

@@ -138,9 +138,10 @@ Retry:
         Dim irCount As Integer = 0
         Dim records As New List(Of ContactSearchRowBasic)
 
-' A retry runs the whole search again from the first page, adding to the same records list.
+' A retry runs the whole search again from the first page, into an emptied records list.
 Retry:
         Try
+            records.Clear()
             _NetSuiteConnection.searchPreferences = New SearchPreferences()
             _NetSuiteConnection.searchPreferences.bodyFieldsOnly = False
             Windows.Forms.Application.DoEvents()
@@ -153,6 +154,7 @@ Retry:
             Dim moreResults As Boolean = False
             Do While results.status.isSuccess
                 Dim rows() As SearchRow = results.searchRowList
+                If IsNothing(rows) Then Return records
                 ' Each row is cast to ContactSearchRow; any other row type throws and is handled
                 ' by the catch.
                 For Each row As ContactSearchRow In rows
@@ -223,6 +225,7 @@ Retry:
 
 Retry:
         Try
+            records.Clear()
             _NetSuiteConnection.searchPreferences = New SearchPreferences()
             _NetSuiteConnection.searchPreferences.bodyFieldsOnly = False
             Windows.Forms.Application.DoEvents()
@@ -235,6 +238,7 @@ Retry:
             Dim moreResults As Boolean = False
             Do While results.status.isSuccess
                 Dim rows() As SearchRow = results.searchRowList
+                If IsNothing(rows) Then Return records
                 For Each row As ContactSearchRow In rows
                     ' A contact is kept only when both its own id and its customer id are present,
                     ' so both fields of ContactIDs are always filled together.

@@ -157,6 +157,7 @@ Namespace Tables.NetsuiteTables
                 Try
                     _NetSuiteConnection.searchPreferences = New com.netsuite.webservices.SearchPreferences
                     _NetSuiteConnection.searchPreferences.bodyFieldsOnly = False
+                    sbList = Nothing
                     Application.DoEvents()
                     Dim searchResults As com.netsuite.webservices.SearchResult = _NetSuiteConnection.RunSearch(nsCredit)
 
@@ -166,9 +167,8 @@ Namespace Tables.NetsuiteTables
                         If searchResults.status.isSuccess Then
 
                             Dim invItems() As com.netsuite.webservices.SearchRow = searchResults.searchRowList
-                            ' A missing searchRowList throws here, and the whole search then
-                            ' restarts through the retry handler.
-                            For Each sr As com.netsuite.webservices.TransactionSearchRow In invItems
+                            ' A missing searchRowList is treated as a page with no rows.
+                            For Each sr As com.netsuite.webservices.TransactionSearchRow In If(invItems, New com.netsuite.webservices.SearchRow() {})
                                 ' Only internalId, externalId and tranDate are filled here.
                                 ' entity_internalid and isModified keep their defaults of 0 and
                                 ' False.
@@ -218,10 +218,10 @@ Namespace Tables.NetsuiteTables
                                 End With
                                 ModTransfer.clCommon.AddToArray(sbList, sale)
                             Next
-                            ' A page holding 1000 or more rows leads to a request for the next
-                            ' page. For example, 2350 rows arrive as 1000, 1000 and 350, which
-                            ' takes three requests, and the 350-row page ends the loop.
-                            If searchResults.searchRowList.Count >= 1000 Then
+                            ' A page below totalPages leads to a request for the next page. For
+                            ' example, 2350 rows arrive as 1000, 1000 and 350, which takes three
+                            ' requests, and the last page ends the loop.
+                            If searchResults.pageIndex < searchResults.totalPages Then
                                 searchResults = _NetSuiteConnection.RunSearchMoreWithId(searchResults.searchId, searchResults.pageIndex + 1)
                                 Application.DoEvents()
                             Else
@@ -285,6 +285,12 @@ Namespace Tables.NetsuiteTables
                         Dim totalPages As Integer = searchRes.totalPages
                         For p = 1 To totalPages
                             If p > 1 Then searchRes = _NetSuiteConnection.RunSearchMoreWithId(searchRes.searchId, p)
+                            If Not searchRes.status.isSuccess Then
+                                For Each status As com.netsuite.webservices.StatusDetail In searchRes.status.statusDetail
+                                    DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, status.message, "")
+                                Next
+                                Return Nothing
+                            End If
                             Dim itemsArr() As com.netsuite.webservices.SearchRow = searchRes.searchRowList
                             ' Pages that come back empty are skipped and add nothing.
                             If Not IsNothing(itemsArr) AndAlso itemsArr.Length > 0 Then

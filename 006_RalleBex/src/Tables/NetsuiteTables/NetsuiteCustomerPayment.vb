@@ -25,6 +25,7 @@ Namespace Tables.NetsuiteTables
             Do
                 Try
 
+                    allPayments = Nothing
                     ' Preferences are replaced on the shared connection, so settings left by an
                     ' earlier search do not carry over.
                     _NetSuiteConnection.searchPreferences = New SearchPreferences
@@ -153,6 +154,7 @@ Namespace Tables.NetsuiteTables
             Do
                 Try
 
+                    allItems.Clear()
                     ' Resets preferences left on the shared connection by earlier searches.
                     _NetSuiteConnection.searchPreferences = New SearchPreferences
 
@@ -180,29 +182,47 @@ Namespace Tables.NetsuiteTables
                                 Dim oItem As New FulFillComponentItem
                                 With oItem
 
-                                    ' One Try covers all fields. The first column that fails
-                                    ' leaves that field and every later one at its default, and
-                                    ' the row is still added.
+                                    ' Each field has its own Try. A column that fails leaves
+                                    ' only that field at its default, and the row is still
+                                    ' added.
                                     Try
                                         If Not IsNothing(Row.basic.entity(0).searchValue.internalId) Then
                                             .entity_internalid = Row.basic.entity(0).searchValue.internalId
                                         End If
+                                    Catch ex As Exception
+                                    End Try
+                                    Try
                                         If Not IsNothing(Row.basic.tranId) Then
                                             .fullfillment_doc = Row.basic.tranId(0).searchValue
 
                                         End If
+                                    Catch ex As Exception
+                                    End Try
+                                    Try
                                         If Not IsNothing(Row.basic.internalId) Then
                                             .fullfillment_id = Row.basic.internalId(0).searchValue.internalId
                                         End If
+                                    Catch ex As Exception
+                                    End Try
+                                    Try
                                         If Not IsNothing(Row.createdFromJoin.tranId(0).searchValue) Then
                                             .sales_doc = Row.createdFromJoin.tranId(0).searchValue
                                         End If
+                                    Catch ex As Exception
+                                    End Try
+                                    Try
                                         If Not IsNothing(Row.createdFromJoin.internalId(0).searchValue) Then
                                             .sales_id = Row.createdFromJoin.internalId(0).searchValue.internalId
                                         End If
+                                    Catch ex As Exception
+                                    End Try
+                                    Try
                                         If Not IsNothing(Row.itemNumberJoin.inventoryNumber(0).searchValue) Then
                                             .serial_no = Row.itemNumberJoin.inventoryNumber(0).searchValue
                                         End If
+                                    Catch ex As Exception
+                                    End Try
+                                    Try
                                         If Not IsNothing(Row.itemJoin.itemId(0).searchValue) Then
                                             .sku = Row.itemJoin.itemId(0).searchValue
                                         End If
@@ -222,6 +242,10 @@ Namespace Tables.NetsuiteTables
                             Application.DoEvents()
                         Else
 
+
+                            If searchByNameResult.status.statusDetail(0).code = StatusDetailCodeType.INVALID_SEARCH_PAGE_INDEX AndAlso allItems.Count > 0 Then
+                                Return allItems
+                            End If
 
                             DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unable to retrieve Item Fulfillments , " & searchByNameResult.status.statusDetail(0).code & " " & searchByNameResult.status.statusDetail(0).message, "")
 

@@ -48,6 +48,7 @@ Public Class NetsuiteFile
         Dim iTries = 0
         Do
             Try
+                rec = Nothing
                 ' A new preferences object is set for each attempt. bodyFieldsOnly stays on the
                 ' shared connection for later searches too.
                 _NetSuiteConnection.searchPreferences = New com.netsuite.webservices.SearchPreferences()
@@ -74,7 +75,7 @@ Public Class NetsuiteFile
                         Next
                     End If
 
-                    If results.recordList.Count > 1000 Then
+                    If results.pageIndex < results.totalPages Then
                         results = _NetSuiteConnection.RunSearchMoreWithId(results.searchId, results.pageIndex + 1)
                         Application.DoEvents()
                     Else
@@ -92,7 +93,7 @@ Public Class NetsuiteFile
                     Return Nothing
                 End If
 
-                If Not IsNothing(rec) And rec.Length > 0 Then
+                If Not IsNothing(rec) AndAlso rec.Length > 0 Then
                     Dim recFinal As com.netsuite.webservices.Record() = Nothing
                     With prgProgressBar
                         .Value = 0

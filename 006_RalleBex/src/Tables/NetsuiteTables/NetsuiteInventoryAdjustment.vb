@@ -19,7 +19,7 @@ Public Class NetsuiteInventoryAdjustment
                 esb.type = New SearchEnumMultiSelectField
                 esb.type.operator = SearchEnumMultiSelectFieldOperator.anyOf
                 esb.type.operatorSpecified = True
-                esb.type.searchValue = {"_itemFulfillment"}
+                esb.type.searchValue = {"_inventoryAdjustment"}
 
                 ' The preferences are replaced before each attempt, so this call's bodyFieldsOnly
                 ' value applies to this search.
@@ -71,6 +71,7 @@ Public Class NetsuiteInventoryAdjustment
         Dim results() As AdjustmentResult = Nothing
         Do While True
             Try
+                results = Nothing
                 _NetSuiteConnection.searchPreferences = New SearchPreferences
                 _NetSuiteConnection.searchPreferences.bodyFieldsOnly = False
                 Application.DoEvents()
@@ -143,9 +144,9 @@ Public Class NetsuiteInventoryAdjustment
                             clCommon.AddToArray(Of AdjustmentResult)(results, result)
 
                         Next
-                        ' The next page is requested only when this page held 1000 or more rows. A
-                        ' shorter page is taken as the last one.
-                        If sr.searchRowList.Count >= 1000 Then
+                        ' The next page is requested only when this page is below totalPages. The
+                        ' last page ends the loop.
+                        If sr.pageIndex < sr.totalPages Then
                             sr = _NetSuiteConnection.RunSearchMoreWithId(sr.searchId, sr.pageIndex + 1)
                             Application.DoEvents()
                         Else
@@ -156,6 +157,7 @@ Public Class NetsuiteInventoryAdjustment
                         Return Nothing
                     End If
                 Loop
+                If IsNothing(results) Then Return New List(Of AdjustmentResult)
                 Return results.Select(Function(e) e).ToList
 
 

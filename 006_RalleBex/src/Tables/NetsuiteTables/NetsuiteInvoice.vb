@@ -98,11 +98,12 @@ StartProcedure:
     ''' </summary>
     Function getInvoicesFromSavedSearch(nsSale As com.netsuite.webservices.TransactionSearchAdvanced) As List(Of InvoiceResult)
 
-        ' These are declared above the label so the retry count and collected rows survive the
-        ' GoTo.
+        ' These are declared above the label so the retry count survives the GoTo. The collected
+        ' rows are cleared at the start of each attempt.
         Dim intRetries As Integer = 0
         Dim nsResults As InvoiceResult() = Nothing
 StartProcedure:
+        nsResults = Nothing
 
         Dim _NSResultList As List(Of InvoiceResult)
 
@@ -171,7 +172,7 @@ StartProcedure:
                                 Try
                                     If Not IsNothing(nsTX.createdFromJoin) Then .sale_externalid = nsTX.createdFromJoin.externalId(0).searchValue.externalId Else .sale_externalid = ""
                                 Catch ex As Exception
-                                    .sale_externalid = 0
+                                    .sale_externalid = ""
                                 End Try
 
                                 Try
@@ -191,9 +192,10 @@ StartProcedure:
                             nvcIDColl.Add("I:" & nsTX.basic.internalId(0).searchValue.internalId, "OK")
                         End If
                     Next
-                    ' A page with fewer than 1000 rows is treated as the last one. A full page
-                    ' asks for the next pageIndex of the same searchId.
-                    If srResults.searchRowList.Count < 1000 Then Exit Do
+                    ' A page with fewer than 1000 rows, or the last page reported by totalPages, is
+                    ' treated as the last one. Otherwise the next pageIndex of the same searchId is
+                    ' requested.
+                    If srResults.searchRowList.Count < 1000 OrElse srResults.pageIndex >= srResults.totalPages Then Exit Do
                     srResults = _NetSuiteConnection.RunSearchMoreWithId(srResults.searchId, srResults.pageIndex + 1)
                     Application.DoEvents()
                 Else

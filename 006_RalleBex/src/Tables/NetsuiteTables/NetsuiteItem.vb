@@ -287,6 +287,7 @@ Namespace Tables.NetsuiteTables
       Do
         Try
 
+          records = Nothing
           _NetSuiteConnection.searchPreferences = New com.netsuite.webservices.SearchPreferences
           _NetSuiteConnection.searchPreferences.bodyFieldsOnly = bodyFieldsOnly
           Application.DoEvents()
@@ -308,8 +309,8 @@ Namespace Tables.NetsuiteTables
               Next
             End If
 
-            '' Check last search response to see if there are still more records to fetch (more than 1000). Otherwise no need to runSearchMoreWithId.
-            If searchResponse.recordList.Count > 1000 Then
+            '' Check last search response to see if there are still more pages to fetch. Otherwise no need to runSearchMoreWithId.
+            If searchResponse.pageIndex < searchResponse.totalPages Then
 
               searchResponse = _NetSuiteConnection.RunSearchMoreWithId(searchResponse.searchId, searchResponse.pageIndex + 1)
 
@@ -329,7 +330,7 @@ Namespace Tables.NetsuiteTables
           Next
           Return Nothing
 BTLimitedTo1000Done:
-          If Not IsNothing(records) And records.Length > 0 Then
+          If Not IsNothing(records) AndAlso records.Length > 0 Then
             Dim custList As List(Of Customer) = records.Select(Function(e) DirectCast(e, com.netsuite.webservices.Customer)).ToList()
 
             Return custList

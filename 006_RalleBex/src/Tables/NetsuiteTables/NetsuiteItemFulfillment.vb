@@ -70,20 +70,24 @@ Namespace Tables.NetsuiteTables
                     sr.pageSizeSpecified = True
 
                     If sr.status.isSuccess Then
-                        Dim records = sr.recordList
-                        ' The cast relies on every record being an ItemFulfillment, which follows
-                        ' from the type filter set above.
-                        If IsNothing(records) = False AndAlso records.Length > 0 Then Return records.Select(Function(e) CType(e, com.netsuite.webservices.ItemFulfillment)).ToList()
-                        Return New List(Of com.netsuite.webservices.ItemFulfillment)
-                    Else
-                        ' Each status detail is logged as its own error. The method then returns
-                        ' Nothing.
-                        For Each statusDetail As com.netsuite.webservices.StatusDetail In sr.status.statusDetail
-
-                            DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, statusDetail.message, "")
-
-                        Next
+                        Dim fulfillments As New List(Of com.netsuite.webservices.ItemFulfillment)
+                        Do
+                            Dim records = sr.recordList
+                            ' The cast relies on every record being an ItemFulfillment, which follows
+                            ' from the type filter set above.
+                            If IsNothing(records) = False AndAlso records.Length > 0 Then fulfillments.AddRange(records.Select(Function(e) CType(e, com.netsuite.webservices.ItemFulfillment)))
+                            If sr.pageIndex >= sr.totalPages Then Return fulfillments
+                            sr = _NetSuiteConnection.RunSearchMoreWithId(sr.searchId, sr.pageIndex + 1)
+                            Application.DoEvents()
+                        Loop While sr.status.isSuccess
                     End If
+                    ' Each status detail is logged as its own error. The method then returns
+                    ' Nothing.
+                    For Each statusDetail As com.netsuite.webservices.StatusDetail In sr.status.statusDetail
+
+                        DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, statusDetail.message, "")
+
+                    Next
 
                     Return Nothing
                 Catch ex As Exception
@@ -119,6 +123,7 @@ Namespace Tables.NetsuiteTables
                     _NetSuiteConnection.searchPreferences = New com.netsuite.webservices.SearchPreferences
                     _NetSuiteConnection.searchPreferences.bodyFieldsOnly = False
 
+                    ItemFulFillments = Nothing
                     Dim sr As com.netsuite.webservices.SearchResult = _NetSuiteConnection.RunSearch(nsSale)
                     Do
                         ' Each page is mapped in turn. The loop stops at the first page with fewer
@@ -200,7 +205,7 @@ Namespace Tables.NetsuiteTables
                             ' Only the first status detail is examined. Codes other than
                             ' INVALID_SEARCH_PAGE_INDEX go to the general log below.
                             If sr.status.statusDetail(0).code = com.netsuite.webservices.StatusDetailCodeType.INVALID_SEARCH_PAGE_INDEX Then
-                                If Not IsNothing(fulFillList) Then Return fulFillList
+                                If Not IsNothing(ItemFulFillments) Then Return ItemFulFillments.ToList()
                                 DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unable to retreive stock levels, " & CStr(sr.status.statusDetail(0).code) & " " & sr.status.statusDetail(0).message, "")
                                 Return Nothing
                             End If
@@ -209,7 +214,8 @@ Namespace Tables.NetsuiteTables
                         End If
                     Loop
 
-                    ' This is the only exit that returns collected rows.
+                    ' This is the main exit that returns collected rows.
+                    If IsNothing(ItemFulFillments) Then Return New List(Of FulFillResult)
                     fulFillList = ItemFulFillments.Select(Function(e) e).ToList()
                     Return fulFillList
                 Catch ex As Exception
@@ -257,27 +263,44 @@ Namespace Tables.NetsuiteTables
                     tra.criteria.basic.createdFrom.operator = com.netsuite.webservices.SearchMultiSelectFieldOperator.anyOf
                     tra.criteria.basic.createdFrom.operatorSpecified = True
 
+                    lsFocm.Clear()
                     Dim sr As com.netsuite.webservices.SearchResult = _NetSuiteConnection.RunSearch(tra)
                     Do
-                        ' Paging follows the same rule as above: it stops at the first page with
-                        ' fewer than 1000 rows.
+                        ' Paging stops at the last page reported by totalPages.
                         If sr.status.isSuccess Then
                             For Each trans As com.netsuite.webservices.TransactionSearchRow In sr.searchRowList
                                 Dim Fcom As New FulFillComponentItem
                                 With Fcom
 
-                                    ' A single Try covers all fields. The first one that throws
-                                    ' leaves the rest at 0 or Nothing, and the item is still
-                                    ' added.
+                                    ' Each field has its own Try. A field that throws is left
+                                    ' at 0 or Nothing, and the item is still added.
                                     Try
                                         If Not IsNothing(trans.basic.entity(0).searchValue.internalId) Then
                                             .entity_internalid = CInt(trans.basic.entity(0).searchValue.internalId)
                                         End If
+                                    Catch ex As Exception
+                                    End Try
+                                    Try
                                         If Not IsNothing(trans.basic.tranId) Then .fullfillment_doc = trans.basic.tranId(0).searchValue
+                                    Catch ex As Exception
+                                    End Try
+                                    Try
                                         If Not IsNothing(trans.basic.internalId) Then .fullfillment_id = CInt(trans.basic.internalId(0).searchValue.internalId)
+                                    Catch ex As Exception
+                                    End Try
+                                    Try
                                         If Not IsNothing(trans.createdFromJoin.tranId(0).searchValue) Then .sales_doc = trans.createdFromJoin.tranId(0).searchValue
+                                    Catch ex As Exception
+                                    End Try
+                                    Try
                                         If Not IsNothing(trans.createdFromJoin.internalId(0).searchValue) Then .sales_id = CInt(trans.createdFromJoin.internalId(0).searchValue.internalId)
+                                    Catch ex As Exception
+                                    End Try
+                                    Try
                                         If Not IsNothing(trans.itemNumberJoin.inventoryNumber(0).searchValue) Then .serial_no = trans.itemNumberJoin.inventoryNumber(0).searchValue
+                                    Catch ex As Exception
+                                    End Try
+                                    Try
                                         If Not IsNothing(trans.itemJoin.itemId(0).searchValue) Then .sku = trans.itemJoin.itemId(0).searchValue
 
                                     Catch ex As Exception
@@ -288,9 +311,8 @@ Namespace Tables.NetsuiteTables
                             Next
 
 
-                            '"Count" here is to see whether whether you've gotten the maximum number of records controlled by pageSize in this set of search results, 
-                            'which would indicate that there could be more search results to get. 
-                            If sr.searchRowList.Count < 1000 Then Exit Do
+                            'a pageIndex below totalPages indicates that there are more search results to get.
+                            If sr.pageIndex >= sr.totalPages Then Exit Do
 
                             ' if there are more records to get, run runSearchMore, which is very similar to runSearch. You just need to pass the searchId and pageIndex to it. 
                             sr = _NetSuiteConnection.RunSearchMoreWithId(sr.searchId, sr.pageIndex + 1)

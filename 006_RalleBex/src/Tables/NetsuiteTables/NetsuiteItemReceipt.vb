@@ -18,7 +18,7 @@ Public Class NetsuiteItemReceipt
                 esb.type = New SearchEnumMultiSelectField
                 esb.type.operator = SearchEnumMultiSelectFieldOperator.anyOf
                 esb.type.operatorSpecified = True
-                esb.type.searchValue = {"_itemFulfillment"}
+                esb.type.searchValue = {"_itemReceipt"}
 
                 _NetSuiteConnection.searchPreferences = New SearchPreferences
                 _NetSuiteConnection.searchPreferences.bodyFieldsOnly = bodyFieldsOnly
@@ -75,7 +75,7 @@ Public Class NetsuiteItemReceipt
                     For Each nsFulfillment As com.netsuite.webservices.TransactionSearchRow In sr.searchRowList
                         ' InStr returns 0 when the marker is absent, and only then is a new result
                         ' built.
-                        If InStr(foundIDs, "|" & nsFulfillment.basic.internalId(0).searchValue.internalId & "|") <= 0 Then
+                        If IsNothing(nsFulfillment.basic.internalId) OrElse InStr(foundIDs, "|" & nsFulfillment.basic.internalId(0).searchValue.internalId & "|") <= 0 Then
                             Dim SaleReceiptSet As New ReceiptResult
 
                             With SaleReceiptSet
@@ -140,9 +140,9 @@ Public Class NetsuiteItemReceipt
                         Application.DoEvents()
 
                     Next
-                    ' A page of 1000 or more rows leads to a request for the next page index.
-                    ' Anything shorter ends the loop.
-                    If sr.searchRowList.Count >= 1000 Then
+                    ' A page below totalPages leads to a request for the next page index.
+                    ' The last page ends the loop.
+                    If sr.pageIndex < sr.totalPages Then
                         sr = _NetSuiteConnection.RunSearchMoreWithId(sr.searchId, sr.pageIndex + 1)
                         Application.DoEvents()
                     Else
@@ -154,6 +154,7 @@ Public Class NetsuiteItemReceipt
                 End If
 
             Loop
+            If IsNothing(results) Then Return New List(Of ReceiptResult)
             Return results.Select(Function(e) e).ToList
         Catch ex As Exception
             _LogErrors.AddGenericError(ex, Me.GetType.Name, MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unhandled Error", "")

@@ -45,12 +45,12 @@ Public Class NetsuiteNote
                     arrSearchRows = _response.searchRowList.ToArray
                 End If
 
-                ' With a nonzero MaxPages, paging stops once the current page index plus one is no
+                ' With a nonzero MaxPages, paging stops once the current page index is no
                 ' longer below it.
-                If MaxPages = 0 Or MaxPages > _response.pageIndex + 1 Then
-                    ' Only a full page of 1000 rows asks for the next page; a shorter page ends
+                If MaxPages = 0 Or MaxPages > _response.pageIndex Then
+                    ' Only a page below totalPages asks for the next page; the last page ends
                     ' the loop.
-                    If _response.searchRowList.Count >= 1000 Then
+                    If _response.pageIndex < _response.totalPages Then
                         _response = _NetSuiteConnection.RunSearchMoreWithId(_response.searchId, _response.pageIndex + 1)
                         System.Windows.Forms.Application.DoEvents()
                         GoTo DO_IT_AGAIN
@@ -181,6 +181,7 @@ Public Class NetsuiteNote
 
         Try
 
+            ObjRecords = Nothing
             _NetSuiteConnection.searchPreferences = New SearchPreferences
             _NetSuiteConnection.searchPreferences.bodyFieldsOnly = bodyFieldsOnly
 
@@ -202,8 +203,8 @@ Public Class NetsuiteNote
                     Next
                 End If
 
-                ' A page with fewer than 1000 records is treated as the last one.
-                If _response.recordList.Count >= 1000 Then
+                ' The page at totalPages is treated as the last one.
+                If _response.pageIndex < _response.totalPages Then
 
                     _response = _NetSuiteConnection.RunSearchMoreWithId(_response.searchId, _response.pageIndex + 1)
                     System.Windows.Forms.Application.DoEvents()
@@ -224,7 +225,7 @@ Public Class NetsuiteNote
                 Return Nothing
             End If
 
-            If Not IsNothing(ObjRecords) And ObjRecords.Length > 0 Then
+            If Not IsNothing(ObjRecords) AndAlso ObjRecords.Length > 0 Then
 
                 Return ObjRecords.Select(Function(e) CType(e, Note)).ToList
 

@@ -78,7 +78,7 @@ Public Class SerializedNetsuiteItem
                     End If
 
                     ' MaxPages = 0 means no page limit.
-                    If MaxPages = 0 Or MaxPages > (nsResult.pageIndex + 1) Then
+                    If MaxPages = 0 Or MaxPages > nsResult.pageIndex Then
 
                         ' A page with fewer than 1000 rows is taken to be the last one. This
                         ' relies on the search returning pages of 1000 rows.
@@ -788,9 +788,15 @@ Public Class SerializedNetsuiteItem
                 For ii = 1 To nsResult.totalPages
                     If ii > 1 Then
                         nsResult = _NetSuiteConnection.RunSearchMoreWithId(nsResult.searchId, ii)
+                        If Not nsResult.status.isSuccess Then
+                            For Each sd As StatusDetail In nsResult.status.statusDetail
+                                DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType().Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, ErrorSeverity.MinorError, sd.message, "")
+                            Next
+                            Return Nothing
+                        End If
                     End If
                     Dim aResults As SearchRow() = nsResult.searchRowList
-                    If Not IsNothing(aResults) And aResults.Length > 0 Then
+                    If Not IsNothing(aResults) AndAlso aResults.Length > 0 Then
                         For Each ign As ItemSearchRow In aResults
                             clCommon.AddToArray(prGetItems, ign.basic)
                         Next
@@ -832,6 +838,7 @@ Public Class SerializedNetsuiteItem
         Dim iErrCount = 0
         Retry:
         Try
+            nsRecords = Nothing
             _NetSuiteConnection.searchPreferences = New SearchPreferences
             _NetSuiteConnection.searchPreferences.bodyFieldsOnly = bBodyFieldsOnly
             Application.DoEvents()
@@ -862,8 +869,8 @@ Public Class SerializedNetsuiteItem
                             Application.DoEvents()
                         Next
                     End If
-                    ' A page with fewer than 1000 records is treated as the last one.
-                    If nsResult.recordList.Count < 1000 Then
+                    ' The page at totalPages is treated as the last one.
+                    If nsResult.pageIndex >= nsResult.totalPages Then
                         Exit Do
                     Else
 
@@ -875,7 +882,7 @@ Public Class SerializedNetsuiteItem
             Loop
             ' The progress bar is reset and sized to the record count before the copy loop steps
             ' it forward once per record.
-            If Not IsNothing(nsRecords) And nsRecords.Length > 0 Then
+            If Not IsNothing(nsRecords) AndAlso nsRecords.Length > 0 Then
 
                 Dim prgEM As Record() = Nothing
                 With prgProgressBar
@@ -924,6 +931,7 @@ Public Class SerializedNetsuiteItem
             Dim iErrCount = 0
             Retry:
             Try
+                nsRecords = Nothing
                 _NetSuiteConnection.searchPreferences = New SearchPreferences
                 _NetSuiteConnection.searchPreferences.bodyFieldsOnly = bBodyFieldsOnly
                 Application.DoEvents()
@@ -954,8 +962,8 @@ Public Class SerializedNetsuiteItem
                                 Application.DoEvents()
                             Next
                         End If
-                        ' A page with fewer than 1000 records ends the paging.
-                        If nsResult.recordList.Count < 1000 Then
+                        ' The page at totalPages ends the paging.
+                        If nsResult.pageIndex >= nsResult.totalPages Then
                             Exit Do
                         Else
 
@@ -965,7 +973,7 @@ Public Class SerializedNetsuiteItem
 
                     End If
                 Loop
-                If Not IsNothing(nsRecords) And nsRecords.Length > 0 Then
+                If Not IsNothing(nsRecords) AndAlso nsRecords.Length > 0 Then
 
                     Dim prgEM As Record() = Nothing
                     With prgProgressBar

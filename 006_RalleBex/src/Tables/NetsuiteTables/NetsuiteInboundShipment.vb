@@ -137,6 +137,12 @@ Public Class NetsuiteInboundShipment
                     For pIndex As Integer = 1 To nsr.totalPages
                         If pIndex > 1 Then
                             nsr = _NetSuiteConnection.RunSearchMoreWithId(nsr.searchId, pIndex)
+                            If Not nsr.status.isSuccess Then
+                                For Each rStatus As StatusDetail In nsr.status.statusDetail
+                                    _LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, rStatus.message, "")
+                                Next
+                                Return Nothing
+                            End If
                         End If
                         Dim srrl As SearchRow() = nsr.searchRowList
                         If Not IsNothing(srrl) AndAlso srrl.Length > 0 Then

@@ -212,6 +212,12 @@ Public Class NetsuitePurchaseOrder
                     For p As Integer = 1 To iMaxPages
                         If p > 1 Then
                             sr = _NetSuiteConnection.RunSearchMoreWithId(sr.searchId, p)
+                            If Not sr.status.isSuccess Then
+                                For Each statusdetail As StatusDetail In sr.status.statusDetail
+                                    DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, statusdetail.message, "")
+                                Next
+                                Return Nothing
+                            End If
                         End If
                         Dim rows() As SearchRow = sr.searchRowList
                         If IsNothing(rows) = False AndAlso rows.Length > 0 Then

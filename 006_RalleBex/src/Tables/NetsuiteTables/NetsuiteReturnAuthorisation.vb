@@ -189,9 +189,8 @@ Public Class NetsuiteReturnAuthorisation
                         clCommon.AddToArray(Of ReturnAuthorizationResult)(ra, nra)
 
                     Next
-                    ' A page of fewer than 1000 rows is taken as the last one. A full page of
-                    ' exactly 1000 rows triggers one more request.
-                    If nsr.searchRowList.Count < 1000 Then
+                    ' Paging stops once the current page index reaches the total page count.
+                    If nsr.pageIndex >= nsr.totalPages Then
                         Exit Do
                     End If
                     ' Get the next page
@@ -203,7 +202,7 @@ Public Class NetsuiteReturnAuthorisation
                 End If
             Loop
 
-            Return (From e In ra Select e).ToList
+            Return (From e In If(ra, New ReturnAuthorizationResult() {}) Select e).ToList
         Catch ex As Exception
             _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, "Unhandled Error", "")
             Return Nothing
@@ -239,6 +238,12 @@ Public Class NetsuiteReturnAuthorisation
                     For pIndex As Integer = 1 To nsr.totalPages
                         If pIndex > 1 Then
                             nsr = _NetSuiteConnection.RunSearchMoreWithId(nsr.searchId, pIndex)
+                            If Not nsr.status.isSuccess Then
+                                For Each rStatus As StatusDetail In nsr.status.statusDetail
+                                    _LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, rStatus.message, "")
+                                Next
+                                Return Nothing
+                            End If
                         End If
                         Dim srrl As SearchRow() = nsr.searchRowList
                         If Not IsNothing(srrl) AndAlso srrl.Length > 0 Then

@@ -117,6 +117,7 @@ Retry:
             Dim genSales As New List(Of Tables.GenericEntites.GESale)
 Retry:
             Try
+                genSales.Clear()
                 _NetSuiteConnection.searchPreferences = New SearchPreferences
                 ' Each search replaces the connection's preferences, so this call always runs with
                 ' body fields only switched off, whatever earlier calls set.
@@ -236,6 +237,12 @@ Retry:
                     For iPageNo As Int32 = 1 To response.totalPages
                         If iPageNo > 1 Then
                             response = _NetSuiteConnection.RunSearchMoreWithId(response.searchId, iPageNo)
+                            If Not response.status.isSuccess Then
+                                For Each status As StatusDetail In response.status.statusDetail
+                                    DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, ErrorSeverity.MinorError, status.message, "")
+                                Next
+                                Return Nothing
+                            End If
                         End If
                         Dim lResults As SearchRow() = response.searchRowList
                         If Not IsNothing(lResults) AndAlso lResults.Length > 0 Then

@@ -28,6 +28,13 @@ Retry:
                 rRef.typeSpecified = True
                 Dim rr As ReadResponse = _NetSuiteConnection.RunGet(rRef)
 
+                If Not rr.status.isSuccess Then
+                    For Each status As StatusDetail In rr.status.statusDetail
+                        DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod().Name, ErrorSeverity.MinorError, status.message, "")
+                    Next
+                    Return Nothing
+                End If
+
                 Return rr.record
             Catch ex As Exception
                 ' The first call can be followed by up to three retries. The error handler can

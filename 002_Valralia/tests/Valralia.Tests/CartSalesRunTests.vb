@@ -30,4 +30,22 @@ Public Class CartSalesRunTests
         Assert.Equal(10.0, clSale.sale_exclusive_total)
     End Sub
 
+    <Fact>
+    Public Sub WooCommerceOrderWithAnUntaxedFeeIsWrittenAsXeroInvoice()
+        ' A fee that carries no tax comes from the shop with an empty taxes list.
+        Dim sStatus = "csr" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim sNumber = New Random().Next(1000000, 9999999).ToString
+        Using wc As New Net.WebClient
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            wc.UploadString("http://127.0.0.1:8085/woo/wp-json/wc/v3/orders", "{""status"": """ & sStatus & """, ""number"": """ & sNumber & """, ""customer_id"": 7, ""billing"": {""first_name"": ""Cy"", ""last_name"": ""Ng""}, ""shipping"": {""first_name"": ""Cy""}, ""shipping_total"": ""0.00"", ""shipping_tax"": ""0.00"", ""total"": ""12.00"", ""total_tax"": ""0.00"", ""meta_data"": [], ""fee_lines"": [{""name"": ""Handling"", ""total"": ""2.00"", ""taxes"": []}], ""line_items"": [{""product_id"": 11, ""sku"": ""WC-1"", ""name"": ""Jar"", ""quantity"": 4, ""price"": 2.5, ""subtotal"": ""10.00"", ""total"": ""10.00"", ""total_tax"": ""0.00""}]}")
+        End Using
+        Dim sCart = CartCustomersRunTests.NewWooCommerceXeroProfile(sStatus)
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Xero", "Sales"}, "invoice_numbers", "C")
+        Valralia.clCommon.SetRegValue(sCart.Concat({"WooCommerce", "Sales"}).ToArray, "transferred_status", "completed")
+
+        Dim oXero = CartCustomersRunTests.RunWithXero(Function(oCart) oCart.getSaleClass)
+
+        Assert.Contains(oXero.GetSales(New RalleBex.GESaleParams), Function(s) s.document_number = "W" & sNumber)
+    End Sub
+
 End Class

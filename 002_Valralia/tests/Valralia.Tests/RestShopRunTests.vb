@@ -110,6 +110,45 @@ Public Class RestShopRunTests
     End Sub
 
     <Fact>
+    Public Sub Magento2GuestOrdersEachGetAGeneratedCashCard()
+        Dim sSku = "M2G-" & New Random().Next(1000, 9999)
+        Dim sFileId = NewCompanyFile(
+            {"GeneralLedger/TaxCode", "{""Code"":""GST"",""Rate"":10,""Type"":3}"},
+            {"Inventory/Item", "{""Number"":""" & sSku & """,""Name"":""Jar"",""IsActive"":true,""IsSold"":true,""IsInventoried"":true,""QuantityOnHand"":20}"})
+
+        ' Two guest orders (no customer id), each with its invoice, under a status of their own.
+        Dim sStatus = "m2g" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Using wc As New Net.WebClient
+            For i = 1 To 2
+                wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+                Dim oOrder = JObject.Parse(wc.UploadString("http://127.0.0.1:8085/magento2/rest/V1/orders", "{""entity"": {""status"": """ & sStatus & """, ""store_id"": 1, ""customer_id"": 0, ""billing_address"": {""firstname"": ""Guest"", ""lastname"": ""G" & i & """, ""street"": [""1 Main St""], ""city"": ""Perth"", ""postcode"": ""6000"", ""country_id"": ""AU"", ""email"": ""g" & i & "@example.com"", ""telephone"": ""08 1234""}, ""items"": [{""item_id"": 1, ""sku"": """ & sSku & """, ""original_price"": 2.5}], ""extension_attributes"": {""shipping_assignments"": [{""shipping"": {""address"": {""firstname"": ""Guest"", ""street"": [""1 Main St""], ""city"": ""Perth"", ""postcode"": ""6000""}}}]}, ""payment"": {""method"": ""checkmo"", ""amount_paid"": 11, ""additional_information"": []}}}"))
+                wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+                wc.UploadString("http://127.0.0.1:8085/magento2/rest/V1/invoices", "{""entity"": {""order_id"": " & CStr(oOrder("entity_id")) & ", ""created_at"": """ & Now.ToString("yyyy-MM-dd HH:mm:ss") & """, ""subtotal"": 10, ""subtotal_incl_tax"": 11, ""grand_total"": 11, ""tax_amount"": 1, ""shipping_amount"": 0, ""shipping_incl_tax"": 0, ""shipping_tax_amount"": 0, ""items"": [{""sku"": """ & sSku & """, ""name"": ""Jar"", ""qty"": 4, ""price"": 2.5, ""price_incl_tax"": 2.75, ""row_total"": 10, ""row_total_incl_tax"": 11, ""order_item_id"": 1}]}}")
+            Next
+        End Using
+
+        ' The profile: Magento 2 with MYOB AccountRight Live, a cash card generated for each guest.
+        NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Magento2)
+        SetReg("Accounting\MYOBBrivodex\General", "id_header", "W")
+        SetReg("Accounting\MYOBBrivodex\Sales", "invoice_numbers", "C")
+        SetReg("Accounting\MYOBBrivodex\Sales", "cash_customer", CInt(GEAccountingSystem.CashCustomerOption.CASH_CUST_OPT_GENERATE))
+        SetReg("Accounting\MYOBBrivodex\Customers", "cust_taxcode", "GST")
+        For Each kv In New Dictionary(Of String, String) From {{"api_url", "http://127.0.0.1:8085/magento2/"}, {"api_token", "t"}, {"store_id", "1"}}
+            SetReg("ShoppingCart\Magento2\Connection", kv.Key, kv.Value)
+        Next
+        SetReg("ShoppingCart\Magento2\Sales", "order_status", sStatus)
+        SetReg("ShoppingCart\Magento2\Sales", "transferred_status", "complete")
+
+        Dim oMYOB = ConnectMYOB()
+        Assert.True(Valralia.Magento2Conn.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Magento2._getCon))
+        Dim oStep = New Valralia.GenericTransfers.Magento.V2.GCMagentoV2().getSaleClass
+        Using pw As New RalleBex.ProgressWindow
+            RunStep(oStep, oMYOB, Valralia.Magento2Conn, pw)
+            Assert.True(pw.Succeeded = 2, LogOf(oStep))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MYOBLiveItemIsWrittenAsMagento2Product()
         Dim sSku = "M2I-" & New Random().Next(100000, 999999)
         ' The item in MYOB, in the category list (custom list 3 in this profile), 6 on hand.

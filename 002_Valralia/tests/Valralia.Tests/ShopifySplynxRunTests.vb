@@ -170,4 +170,29 @@ Public Class ShopifySplynxRunTests
         Assert.Equal({"10", "DISC"}, {CStr(clSale.item_list.Single(Function(l) l.sku = sSku).tax_exclusive_total), clSale.item_list.Single(Function(l) l.sku <> sSku).sku})
     End Sub
 
+    <Fact>
+    Public Sub ShopifyOrderIsWrittenAsMYOBLiveOrderInTheSaleCategory()
+        Dim iCustomer = New Random().Next(1000000, 9999999)
+        Dim sSku = "SHO-" & iCustomer
+        ' The unfulfilled order, seeded through the shop's own API.
+        Dim oOrder = Post("shopify/admin/api/2024-01/orders.json", "{""order"": {""customer"": {""id"": " & iCustomer & ", ""first_name"": ""Cy"", ""last_name"": ""Ng"", ""email"": ""cy@example.com"", ""default_address"": {""address1"": ""1 Main St"", ""city"": ""Perth"", ""zip"": ""6000"", ""country_code"": ""AU""}}, ""line_items"": [{""sku"": """ & sSku & """, ""name"": ""Jar"", ""quantity"": 4, ""price"": ""2.50"", ""tax_lines"": [{""rate"": 0.1, ""price"": ""1.00""}]}], ""shipping_lines"": [], ""tax_lines"": [{""rate"": 0.1, ""price"": ""1.00""}]}}")("order")
+        Dim sFileId = RestShopRunTests.NewCompanyFile(
+            {"GeneralLedger/TaxCode", "{""Code"":""GST"",""Rate"":10,""Type"":3}"},
+            {"GeneralLedger/Category", "{""DisplayID"":""WEB"",""Name"":""Web sales""}"},
+            {"Inventory/Item", "{""Number"":""" & sSku & """,""Name"":""Jar"",""IsActive"":true,""IsSold"":true,""IsInventoried"":true,""QuantityOnHand"":20}"},
+            {"Contact/Customer", "{""DisplayID"":""W" & iCustomer & """,""LastName"":""Ng"",""FirstName"":""Cy"",""IsIndividual"":true,""IsActive"":true}"})
+
+        ' The profile: Shopify with MYOB AccountRight Live, sales written as orders in the category WEB.
+        NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Shopify)
+        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\Sales", "sale_status", "O")
+        RestShopRunTests.SetReg("Accounting\MYOBBrivodex\Sales", "category_text", "WEB")
+
+        Dim oMYOB = RestShopRunTests.ConnectMYOB()
+        Assert.True(Valralia.ShopifyConnection.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Shopify._getCon))
+        Dim sLog = RunStep(New Valralia.GenericTransfers.Shopify.GCShopify().getSaleClass, oMYOB)
+
+        Dim sNumber = "W" & Right("0000000" & CStr(oOrder("order_number")), 7)
+        Assert.True(oMYOB.GetSales(New RalleBex.GESaleParams).Any(Function(s) s.document_number = sNumber), sLog)
+    End Sub
+
 End Class

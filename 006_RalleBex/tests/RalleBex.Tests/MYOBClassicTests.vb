@@ -55,6 +55,26 @@ Public Class MYOBClassicTests
     End Sub
 
     <Fact>
+    Public Sub NextItemKeepsItsBasePrice()
+        Exec("DELETE FROM Items WHERE ItemID IN (9101, 9102)")
+        Exec("DELETE FROM ItemPrices WHERE ItemID IN (9101, 9102)")
+        Exec("DELETE FROM PriceLevels WHERE PriceLevelID = ?", "PLA")
+        Exec("INSERT INTO PriceLevels (PriceLevelID, Description) VALUES (?, ?)", "PLA", "Level A")
+        For Each iID In {9101, 9102}
+            Exec("INSERT INTO ItemPrices (ItemID, QuantityBreak, QuantityBreakAmount, PriceLevelNameID, SellingPrice, PriceIsInclusive) VALUES (?, 1, 0, 'PLA', 11, 'Y')", iID)
+            Exec("INSERT INTO Items (ItemID, ItemNumber, ItemName, IsInactive, ItemIsSold, ItemIsInventoried, SellTaxCodeID, CustomList1ID) VALUES (?, ?, 'Widget', 'N', 'Y', 'Y', 0, 1)", iID, "T-" & iID)
+        Next
+        Dim oSystem = Connect()
+        Dim oParams As New GEItemParams
+        oParams.Criteria = oSystem.GetItemCriteria(1, 0, Nothing)
+        oParams.Criteria.Add("ItemNumber = 'T-9102'")
+
+        Dim oItem = Assert.Single(oSystem.GetItems(oParams))
+
+        Assert.Equal(11.0, Assert.Single(oItem.pricing).incPrice.Value, 6)
+    End Sub
+
+    <Fact>
     Public Sub SaleIsWrittenToTheItemSalesImport()
         Exec("DELETE FROM Customers WHERE CardIdentification = ?", "CUST01")
         Exec("DELETE FROM Import_Item_Sales WHERE CustomersNumber = ?", "PO-77")

@@ -55,7 +55,7 @@ Public Class NetsuiteSiteCategory
     End Function
 
     ''' <summary>
-    ''' Reads by a reference built from the external ID and the site category type. A failed read
+    ''' Reads by a reference built from the internal or external ID and the site category type. A failed read
     ''' logs each status message and returns Nothing.
     ''' </summary>
     Public Overridable Function getCategory(Optional ByVal sInternalID As String = "", Optional ByVal sExternalID As String = "") As com.netsuite.webservices.SiteCategory
@@ -64,7 +64,8 @@ Public Class NetsuiteSiteCategory
             Try
 
                 Dim oRecord As New com.netsuite.webservices.RecordRef
-                oRecord.externalId = sExternalID
+                If sExternalID <> "" Then oRecord.externalId = sExternalID
+                If sInternalID <> "" Then oRecord.internalId = sInternalID
                 oRecord.type = com.netsuite.webservices.RecordType.siteCategory
                 oRecord.typeSpecified = True
 

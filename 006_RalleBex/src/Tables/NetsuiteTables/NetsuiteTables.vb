@@ -175,7 +175,7 @@ Check_Again:
         ''' </summary>
         Protected Function GetPaymentMethodList(ByVal oParams As GENetsuiteParams) As Boolean
 
-            Dim recType As RecordType = RecordType.estimate
+            Dim recType As RecordType = RecordType.paymentMethod
 
             Dim sSuspendCode As Integer = 0
 Check_Again:
@@ -184,7 +184,7 @@ Check_Again:
 
                 Dim selValFieldDesc As New GetSelectValueFieldDescription
 
-                selValFieldDesc.field = "shipmethod"
+                selValFieldDesc.field = "paymentmethod"
                 selValFieldDesc.recordType = recType
                 selValFieldDesc.recordTypeSpecified = True
 
@@ -406,6 +406,11 @@ Suspend:
 
                     If selValRes.status.isSuccess Then
                         refShippingMethods = selValRes.baseRefList
+                    Else
+                        For Each st As StatusDetail In selValRes.status.statusDetail
+                            _LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.MinorError, st.message, "")
+                        Next
+                        Return Nothing
                     End If
                 End If
 

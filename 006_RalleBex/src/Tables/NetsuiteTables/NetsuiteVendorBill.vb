@@ -84,22 +84,31 @@ Public Class NetsuiteVendorBill
                 esb.type.operatorSpecified = True
                 esb.type.searchValue = {"_vendorBill"}
 
-                _NetSuiteConnection.searchPreferences = New SearchPreferences With {.bodyFieldsOnly = bodyFieldsOnly}
+                _NetSuiteConnection.searchPreferences = New SearchPreferences With {.bodyFieldsOnly = bodyFieldsOnly, .pageSize = 500, .pageSizeSpecified = True}
                 Application.DoEvents()
                 Dim sr As SearchResult = _NetSuiteConnection.RunSearch(esb)
-                sr.pageSize = 500
-                sr.pageSizeSpecified = True
                 Application.DoEvents()
                 If sr.status.isSuccess = True Then
-                    Dim records() As Record = sr.recordList
-                    If IsNothing(records) = False AndAlso records.Length > 0 Then
-                        Dim listResults As List(Of VendorBill) = records.Select(Function(e) CType(e, VendorBill)).ToList
-                        Return listResults
-                    Else
-                        ' An empty list means the search succeeded with no matches. Nothing means
-                        ' it failed.
-                        Return New List(Of VendorBill)()
-                    End If
+                    ' An empty list means the search succeeded with no matches. Nothing means
+                    ' it failed.
+                    Dim listResults As New List(Of VendorBill)()
+                    Dim iMaxPages As Integer = sr.totalPages
+                    For p As Integer = 1 To iMaxPages
+                        If p > 1 Then
+                            sr = _NetSuiteConnection.RunSearchMoreWithId(sr.searchId, p)
+                            If Not sr.status.isSuccess Then
+                                For Each statusdetail As StatusDetail In sr.status.statusDetail
+                                    DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, statusdetail.message, "")
+                                Next
+                                Return Nothing
+                            End If
+                        End If
+                        Dim records() As Record = sr.recordList
+                        If IsNothing(records) = False AndAlso records.Length > 0 Then
+                            listResults.AddRange(records.Select(Function(e) CType(e, VendorBill)))
+                        End If
+                    Next
+                    Return listResults
                 Else
                     For Each statusdetail As StatusDetail In sr.status.statusDetail
                         DatabaseFunctions._LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.MinorError, statusdetail.message, "")

@@ -77,7 +77,7 @@ Namespace Tables.XeroTables
     Public Class LineItems
 
         Public Property Description As String
-        Public Property Quantity As Integer?
+        Public Property Quantity As Decimal?
         Public Property UnitAmount As Decimal?
         Public Property ItemCode As String
         Public Property AccountCode As String

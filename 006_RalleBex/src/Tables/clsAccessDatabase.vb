@@ -88,11 +88,16 @@ Namespace Tables
                 If IsNothing(DatabaseFunctions.conAccessConnection) Then
                     DatabaseFunctions.conAccessConnection = Me
                 End If
-                Dim rs As ADODB.Recordset = DatabaseFunctions.GetAccessRecordset(strSQL)
+                Dim rs As New ADODB.Recordset
+                rs.Open(strSQL, _Connection, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
                 Dim MyDataAdapter As New OleDbDataAdapter
                 Dim table As DataTable = New DataTable
                 ' This overload of Fill copies the rows of an ADO Recordset into the DataTable.
-                MyDataAdapter.Fill(table, rs)
+                Try
+                    MyDataAdapter.Fill(table, rs)
+                Finally
+                    If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
+                End Try
                 Return table
             Catch ex As Exception
                 Return Nothing
@@ -101,7 +106,7 @@ Namespace Tables
 
         ''' <summary>
         ''' Lists every table name the ADO schema reports, whatever its TABLE_TYPE. Any failure
-        ''' gives an empty list, which looks the same as a database with no tables.
+        ''' is passed on to the caller.
         ''' </summary>
         Public Overridable Function getTables() As List(Of String)
             Try
@@ -114,7 +119,7 @@ Namespace Tables
                 rsTables.Close()
                 Return tables
             Catch ex As Exception
-                Return New List(Of String)
+                Throw
             End Try
         End Function
 
@@ -127,7 +132,7 @@ Namespace Tables
                 Next
                 Return False
             Catch ex As Exception
-                Return False
+                Throw
             End Try
         End Function
 

@@ -34,16 +34,19 @@ Namespace Tables
 			Public strSQL As String
 			Public rstReturnValue As ADODB.Recordset
 			Public ADODBConnection As ADODB.Connection
+			Public exError As Exception
 
 			''' <summary>
-			''' Runs on a worker thread. ThreadComplete is raised only when Open succeeds. Any error
-			''' is swallowed, so the waiting caller just runs until its timeout.
+			''' Runs on a worker thread. ThreadComplete is raised when Open finishes. An error is
+			''' kept in exError so that the waiting caller can report it.
 			''' </summary>
 			Public Sub BackgroundGetRecordset()
 				Try
 					rstReturnValue.Open(strSQL, ADODBConnection, ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
 					RaiseEvent ThreadComplete(rstReturnValue)
-				Catch ex As Exception
+				Catch ex As Exception When Not TypeOf ex Is System.Threading.ThreadAbortException
+					exError = ex
+					RaiseEvent ThreadComplete(rstReturnValue)
 				End Try
 			End Sub
 			Public Event ThreadComplete(ByVal rstReturnValue As ADODB.Recordset)
@@ -54,7 +57,7 @@ Namespace Tables
 		''' check, within about 100 ms.
 		''' </summary>
 		Protected Sub ASyncRecordComplete(ByVal rstReturnValue As ADODB.Recordset) Handles rAsyncRecordset.ThreadComplete
-			iCurrentRun = iTIMEOUT
+			System.Threading.Interlocked.Exchange(iCurrentRun, iTIMEOUT)
 		End Sub
 
 		Protected Function ChangeRecordsetToDataTable(ByVal ColumnsSchema As ADODB.Recordset) As DatabaseField()
@@ -319,10 +322,13 @@ Namespace Tables
 						_Connection = Nothing
 					Catch ex As Exception
 						_LogErrors.AddGenericError(ex, "clsDatabase", "Disconnect", ErrorSeverity.MinorError, "Unable to disconnect from Database", "")
+						Return False
 					End Try
 				End If
 			Catch ex As Exception
+				Return False
 			End Try
+			Return True
 
 		End Function
 
@@ -382,7 +388,7 @@ Namespace Tables
 					'Allow other events to run
 					System.Windows.Forms.Application.DoEvents()
 					'Increment the run counter
-					iCurrentRun += 1
+					System.Threading.Interlocked.Increment(iCurrentRun)
 					'If it has finished then we don't need to continue
 					If iCurrentRun < iTIMEOUT Then
 						'Sleep for up to a second
@@ -400,6 +406,7 @@ Namespace Tables
 				Loop
 				'	Abort it in case it is blocking
 				workerThread.Abort()
+				If rAsyncRecordset.exError IsNot Nothing Then Throw rAsyncRecordset.exError
 				'Get the recordset
 				rstReturnValue = rAsyncRecordset.rstReturnValue
 				' MoveLast on an empty set would raise an error, hence the EOF check. Moving to
@@ -465,7 +472,7 @@ Namespace Tables
 				Return Nothing
 			Catch ex As Exception
 				'Unhandled error, just return nothing
-				_LogErrors.AddGenericError(Nothing, "clsDatabase", "GetTablesSchema", ErrorSeverity.MinorError, "Unhandled error determining fields for the table " & sTableName, "")
+				_LogErrors.AddGenericError(ex, "clsDatabase", "GetTablesSchema", ErrorSeverity.MinorError, "Unhandled error determining fields for the table " & sTableName, "")
 				Return Nothing
 			End Try
 		End Function
@@ -479,8 +486,8 @@ Namespace Tables
 			While Not ColumnsSchema.EOF
 				i += 1
 				typeField.FieldName = ColumnsSchema.Fields("COLUMN_NAME").Value.ToString() 'Name
-				typeField.FieldType = ColumnsSchema.Fields("COLUMN_NAME").Type
-				typeField.FieldSize = ColumnsSchema.Fields("COLUMN_NAME").DefinedSize
+				typeField.FieldType = ColumnsSchema.Fields("DATA_TYPE").Value
+				typeField.FieldSize = If(IsDBNull(ColumnsSchema.Fields("CHARACTER_MAXIMUM_LENGTH").Value), 0, CInt(Math.Min(CLng(ColumnsSchema.Fields("CHARACTER_MAXIMUM_LENGTH").Value), Integer.MaxValue)))
 				sFields(i) = typeField
 				ColumnsSchema.MoveNext()
 			End While

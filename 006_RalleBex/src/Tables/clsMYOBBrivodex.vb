@@ -125,6 +125,7 @@ Namespace Tables
                 Dim myHttpWebResponseXX As System.Net.HttpWebResponse = CType(myHttpWebRequestXX.GetResponse(), System.Net.HttpWebResponse)
 
                 MsgBox(myHttpWebResponseXX.StatusDescription)
+                myHttpWebResponseXX.Close()
 
                 Return True
             Catch Ex As Exception
@@ -168,6 +169,7 @@ Namespace Tables
                 End If
 
                 companies = cfService.GetRange()
+                _company_file = Nothing
 
                 For Each company As CompanyFile In companies
                     ' This is a suffix match on the path, and the first match wins. For example,

@@ -65,6 +65,10 @@ Namespace Tables
 		Public Overrides Function Reconnect() As Boolean
 			Try
 				Dim Connected As Boolean = False
+				Dim myConnectionString As String = ""
+				If _Connection IsNot Nothing Then
+					myConnectionString = _Connection.ConnectionString
+				End If
 				_Connection = Nothing
 				_Connection_V2 = Nothing
 				_ODBC_Connection = Nothing
@@ -80,6 +84,7 @@ Namespace Tables
 				_Connection = New Connection
 
 				Try
+					_Connection.ConnectionString = myConnectionString
 					_Connection.CursorLocation = CursorLocationEnum.adUseClient
 					_Connection.Open()
 					System.Windows.Forms.Application.DoEvents()
@@ -117,11 +122,15 @@ Namespace Tables
 					" WHERE " & strSearchField & " = '" & clPrisaVel.AccessText(strValue) & "';"
 			Dim myRecordset As ADODB.Recordset
 			myRecordset = GetRecordset(myStr)
-			If Not myRecordset.EOF Then
-				Return myRecordset.Fields("ReturnedField").Value.ToString()
-			Else
-				Return ""
-			End If
+			Try
+				If Not myRecordset.EOF Then
+					Return myRecordset.Fields("ReturnedField").Value.ToString()
+				Else
+					Return ""
+				End If
+			Finally
+				myRecordset.Close()
+			End Try
 		End Function
 
 		Public Overrides Function GetFieldValue(ByVal strTable As String, ByVal strSearchField As String,

@@ -676,13 +676,14 @@ Module DatabaseFunctions
             ' Value check to return blank values.
             If rsTemp.EOF = False Then
 
-                Return CType(rsTemp.Fields("ReturnedField").Value, String)
+                GetMyobFieldValue = CType(rsTemp.Fields("ReturnedField").Value, String)
 
             Else
 
-                Return ""
+                GetMyobFieldValue = ""
 
             End If
+            rsTemp.Close()
         Catch ex As Exception
 
             Return ""

@@ -116,6 +116,7 @@ Public Class clsMYOBDatabase
         Else
             GetMyobFieldValue = ""
         End If
+        rscData.Close()
 
     End Function
 

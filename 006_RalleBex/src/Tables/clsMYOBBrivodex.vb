@@ -196,14 +196,14 @@ Namespace Tables
         End Function
 
         ''' <summary>
-        ''' Only drops references and sends nothing to the server. There is no Return, so the result
-        ''' is the default False.
+        ''' Only drops references and sends nothing to the server, then returns True.
         ''' </summary>
         Public Overrides Function Disconnect() As Boolean
             _configuration = Nothing
             _company_file = Nothing
             _cfService = Nothing
             _credentials = Nothing
+            Return True
         End Function
 
         ''' <summary>Delegate for success. This allow you to display exception etc.</summary>

@@ -82,7 +82,7 @@ Namespace Tables
 
         ''' <summary>
         ''' A failed logout is only written to the console, so the local references are still
-        ''' cleared. There is no Return, so the result is False.
+        ''' cleared and the result is True.
         ''' </summary>
         Public Overrides Function Disconnect() As Boolean
             Try
@@ -94,6 +94,7 @@ Namespace Tables
             _company_file = Nothing
             _cfService = Nothing
             _credentials = Nothing
+            Return True
         End Function
 
         ''' <summary>Delegate for success. This allow you to display exception etc.</summary>

@@ -128,11 +128,12 @@ Namespace Tables
         End Function
 
         ''' <summary>
-        ''' Only the WooCommerce connection is dropped, and _WordpressConnection is kept. There is
-        ''' no Return, so the result is False.
+        ''' Only the WooCommerce connection is dropped, and _WordpressConnection is kept. The result
+        ''' is True.
         ''' </summary>
         Public Overrides Function Disconnect() As Boolean
             _WooCommerceConnection = Nothing
+            Return True
         End Function
 
         Public Overrides Function GetFieldValue(sTable As String, sSearchField As String, sReturnField As String, sSearchValue As String) As String

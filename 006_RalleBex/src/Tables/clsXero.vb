@@ -71,7 +71,7 @@ doConnect:
         _company_file = Nothing
         _cfService = Nothing
         _credentials = Nothing
-
+        Return True
     End Function
 #Region "Callbacks"
     Private Sub OnComplete(statusCode As HttpStatusCode, companyFiles As CompanyFile())

@@ -18,7 +18,7 @@ Partial Class Transfer
         ' current culture's date separator, and HH is a 24-hour clock.
         Dim xml As String = $"<iFlowJSON>
                 <iFlow>
-                    <name>{transaction.txType + IIf(transaction.txSubType = "", "", " - " + transaction.txSubType)}</name>
+                    <name>{System.Security.SecurityElement.Escape(transaction.txType + IIf(transaction.txSubType = "", "", " - " + transaction.txSubType))}</name>
                     <importResource>3</importResource>
                     <tokenBank>{GetBankNameFromAccountName(acctName)}</tokenBank>
                     <fileName>{transaction.txId}</fileName>
@@ -35,14 +35,14 @@ Partial Class Transfer
                             ""tokenContract"": """",
                             ""accountContract"": """",
                             ""timestamp"":""{transaction.timeStampUTC.ToString("MM/dd/yyyy HH:mm:ss")}"",
-                            ""block_number"":{IIf(transaction.block_number = 0, "", transaction.block_number)},
+                            ""block_number"":{IIf(transaction.block_number = 0, "null", transaction.block_number)},
                             ""tx_hash"":""{transaction.txId}"",
-                            ""sender"":""{transaction.counterParty}"",
+                            ""sender"":""{EscapeJsonXml(transaction.counterParty)}"",
                             ""receiver"":""{transaction.txAccount}"",
                             ""amount"":{transaction.txAmount},
                             ""transaction_type"":""{transaction.txType}"",
-                            ""transaction_subtype"":""{transaction.txSubType}"",
-                            ""transaction_memo"":""{transaction.txMemo}""
+                            ""transaction_subtype"":""{EscapeJsonXml(transaction.txSubType)}"",
+                            ""transaction_memo"":""{EscapeJsonXml(transaction.txMemo)}""
                         }}
                     ]
                 </tokens>    
@@ -90,14 +90,14 @@ Partial Class Transfer
                             ""tokenContract"": """",
                             ""accountContract"": """",
                             ""timestamp"":""{transaction.timeStamp.ToString("MM/dd/yyyy HH:mm:ss")}"",
-                            ""block_number"":{IIf(transaction.block_number = 0, "", transaction.block_number)},
+                            ""block_number"":{IIf(transaction.block_number = 0, "null", transaction.block_number)},
                             ""tx_hash"":""{transaction.tx_hash}"",
-                            ""sender"":""{transaction.sender}"",
+                            ""sender"":""{EscapeJsonXml(transaction.sender)}"",
                             ""receiver"":""{transaction.receiver}"",
                             ""amount"":{transaction.amount},
                             ""transaction_type"":""{transaction.transaction_type}"",
-                            ""transaction_subtype"":""{transaction.transaction_subtype}"",
-                                ""transaction_memo"":""{transaction.transaction_memo}""
+                            ""transaction_subtype"":""{EscapeJsonXml(transaction.transaction_subtype)}"",
+                                ""transaction_memo"":""{EscapeJsonXml(transaction.transaction_memo)}""
                         }}
                     ]
                 </tokens>    
@@ -106,7 +106,7 @@ Partial Class Transfer
                         {{
                             ""actionName"": ""{action}"",
                             ""commitContractToTokenId"": """",
-                            ""transType"":""{transType}"",
+                            ""transType"":""{EscapeJsonXml(transType)}"",
                             ""workFlowParameter"":""{workFlowParameter}"",
                         }}
                     ]
@@ -148,6 +148,12 @@ Partial Class Transfer
             Throw
         End Try
 
+    End Function
+
+    Private Function EscapeJsonXml(ByVal value As String) As String
+        If value Is Nothing Then Return ""
+        Dim json As String = value.Replace("\", "\\").Replace("""", "\""").Replace(vbCr, "\r").Replace(vbLf, "\n").Replace(vbTab, "\t")
+        Return System.Security.SecurityElement.Escape(json)
     End Function
 
 End Class

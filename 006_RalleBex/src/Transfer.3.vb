@@ -18,8 +18,8 @@ Partial Class Transfer
 
 
                 ' The references exist before any lookup, so they are non-null even if a
-                ' lookup throws. The empty catch then lets the partly filled item be added
-                ' anyway.
+                ' lookup throws. A failed lookup is passed on to the caller, so no partly
+                ' filled item is added.
                 expense.[class] = New RecordRef
                 expense.department = New RecordRef
                 expense.customer = New RecordRef
@@ -51,7 +51,7 @@ Partial Class Transfer
                 expense.location.internalId = GetLocationInternalID(split.LocationName)
 
             Catch ex As Exception
-
+                Throw
             End Try
             array = PrisaVel.Utils.AddNetSuiteArrayItem(array, expense)
 

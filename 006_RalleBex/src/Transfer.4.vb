@@ -73,7 +73,8 @@ Partial Class Transfer
             End If
 
         Catch ex As Exception
-
+            Console_Writer(issueType.INTERNAL, "SyncSplits", ex.Message)
+            SaveLogMessageDb(ex.Message, "SyncSplits", LogType.JAVA, MessageSource.JAVA, LogMessageType.INTERNAL)
         End Try
     End Sub
 

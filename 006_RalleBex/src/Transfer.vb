@@ -17,11 +17,11 @@ Partial Class Transfer
             ' The highest Tether block number already in the cache is the lower bound, so only
             ' later blocks are fetched and compared.
             Dim FromBlockNumber As Int64 = PrisaVel.Utils.GetSQLItem("Select max(CAST([block_number] AS INT)) from [api-eth-usdb-usb-bank-acct-trans] where vendor='Tether'", ETH)
-            Dim HasNewTrans As Boolean = PrisaVel.Utils.GetSQLItem($"Select count(tx_hash) from [api-eth-usdb-usb-bank-acct-trans] where vendor='Tether' and CAST([block_number] AS INT) > {FromBlockNumber}", ETH) > 0
-            ' Without ns, the run stops here when no row lies above that block.
-            If Not HasNewTrans And Not ns Then Exit Sub
             Dim data As New List(Of BankTransaction)
             data = GetTetherTransactions(FromBlockNumber)
+            Dim HasNewTrans As Boolean = data.Count > 0
+            ' Without ns, the run stops here when no fetched transaction lies above that block.
+            If Not HasNewTrans And Not ns Then Exit Sub
             ' This is the upper bound for the cache import. Max on an empty list throws
             ' InvalidOperationException, and the catch below then ends the run.
             Dim ToBlockNumber As Int64 = (From t In data).Max(Function(x) x.block_number)
@@ -63,7 +63,8 @@ Partial Class Transfer
                 End If
             End If
         Catch ex As Exception
-
+            Console_Writer(issueType.INTERNAL, "SyncBanks", ex.Message)
+            SaveLogMessageDb(ex.Message, "SyncBanks", LogType.JAVA, MessageSource.JAVA, LogMessageType.INTERNAL)
         End Try
     End Sub
 

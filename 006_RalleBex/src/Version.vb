@@ -38,6 +38,9 @@ Public Class Version
             Dim oReader As New System.IO.StreamReader(oStream)
 
             sVersion = oReader.ReadToEnd()
+            oReader.Close()
+            oStream.Close()
+            oResponse.Close()
 
             Dim aVerInfo As String() = sVersion.Split(".")
 
@@ -47,9 +50,6 @@ Public Class Version
             results.Minor = aVerInfo(1)
             results.Build = aVerInfo(2)
             results.Revision = aVerInfo(3)
-
-            oReader.Close()
-            oStream.Close()
 
 
         Catch ex As Exception
@@ -94,8 +94,6 @@ Public Class Version
 
 
             Dim sResponse As String = ""
-
-            Clipboard.SetText(postData)
 
             Try
 

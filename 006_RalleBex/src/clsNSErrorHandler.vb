@@ -16,11 +16,11 @@ Public Class clsNSErrorHandler
     ''' </summary>
     Public Function HandleNetsuiteError(ByVal sMessage As String) As NetsuiteErrorHandling
         Try
-            If sMessage.ToLower.IndexOf("content type") > 0 Then
+            If sMessage.ToLower.IndexOf("content type") >= 0 Then
                 Return NetsuiteErrorHandling.Retry
-            ElseIf sMessage.ToLower.IndexOf("gateway") > 0 Then
+            ElseIf sMessage.ToLower.IndexOf("gateway") >= 0 Then
                 Return NetsuiteErrorHandling.Retry
-            ElseIf sMessage.ToLower.IndexOf("timed out") > 0 Then
+            ElseIf sMessage.ToLower.IndexOf("timed out") >= 0 Then
                 Return NetsuiteErrorHandling.Retry
             ElseIf sMessage.ToList.IndexOf("s"c) > 0 Then
                 Return NetsuiteErrorHandling.Retry

@@ -103,6 +103,7 @@ Partial Public Class clsUSXeroService
                         refreshToken = CType(token, Newtonsoft.Json.Linq.JProperty).Value
                     Case "error"
                         Dim sError As String = CType(token, Newtonsoft.Json.Linq.JProperty).Value
+                        Throw New InvalidOperationException("Xero token exchange failed: " & sError)
                 End Select
             Next
 
@@ -188,6 +189,7 @@ Partial Public Class clsUSXeroService
 
                 Return True
             End If
+            context.Response.Close()
             Return False
         Catch ex As Exception
             Return False

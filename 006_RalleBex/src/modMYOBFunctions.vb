@@ -54,6 +54,7 @@ Module modMYOBFunctions
                         rs.MoveNext()
 
                     Loop
+                    rs.Close()
 
                 End If
 
@@ -74,6 +75,7 @@ Module modMYOBFunctions
         Catch ex As Exception
 
 
+            nvcExistingMYOBCustomers = Nothing
             ' On any error the raw registry setting is returned.
             Return sText
         End Try
@@ -110,15 +112,17 @@ Module modMYOBFunctions
 
                     rs = MYOB_Database.GetRecordset("SELECT CardRecordID, ShippingMethodID FROM MYOB.Customers ORDER BY CardRecordID", "")
 
-                    nvcExistingMYOBCustomerShipping = New System.Collections.Specialized.NameValueCollection
+                    Dim nvcLoaded As New System.Collections.Specialized.NameValueCollection
 
                     Do While rs.EOF = False
 
-                        nvcExistingMYOBCustomerShipping.Add("C" & rs.Fields("CardRecordID").Value.ToString, rs.Fields("ShippingMethodID").Value.ToString)
+                        nvcLoaded.Add("C" & rs.Fields("CardRecordID").Value.ToString, rs.Fields("ShippingMethodID").Value.ToString)
                         Application.DoEvents()
                         rs.MoveNext()
 
                     Loop
+                    rs.Close()
+                    nvcExistingMYOBCustomerShipping = nvcLoaded
 
                 End If
 
@@ -149,15 +153,17 @@ Module modMYOBFunctions
 
                     rs = MYOB_Database.GetRecordset("SELECT * FROM MYOB.ShippingMethods ORDER BY ShippingMethodID", "")
 
-                    nvcShippingMethods = New System.Collections.Specialized.NameValueCollection
+                    Dim nvcLoaded As New System.Collections.Specialized.NameValueCollection
 
                     Do While rs.EOF = False
 
-                        nvcShippingMethods.Add("SM" & rs.Fields("ShippingMethodID").Value.ToString, rs.Fields("ShippingMethod").Value.ToString)
+                        nvcLoaded.Add("SM" & rs.Fields("ShippingMethodID").Value.ToString, rs.Fields("ShippingMethod").Value.ToString)
                         Application.DoEvents()
                         rs.MoveNext()
 
                     Loop
+                    rs.Close()
+                    nvcShippingMethods = nvcLoaded
 
                 End If
 
@@ -279,6 +285,7 @@ Module modMYOBFunctions
                     rs.MoveNext()
 
                 Loop
+                rs.Close()
 
             End If
 
@@ -296,6 +303,7 @@ Module modMYOBFunctions
             Return oReturn
         Catch ex As Exception
 
+            nvcExistingMYOBCustomerSalesperson = Nothing
             ' Any error returns the object with whatever names had been set before the failure.
             Return oReturn
         End Try

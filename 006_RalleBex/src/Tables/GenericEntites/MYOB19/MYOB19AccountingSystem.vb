@@ -852,15 +852,17 @@ Namespace Tables.GenericEntites.MYOB19
                     If nvcExistingMYOBCustomerShipping Is Nothing Then
                         Dim sSQL As String = "SELECT CardRecordID, ShippingMethodID FROM MYOB.Customers ORDER BY CardRecordID"
                         Dim rsList As Recordset = _ConnectedDatabase.GetRecordset(sSQL, "")
-                        nvcExistingMYOBCustomerShipping = New System.Collections.Specialized.NameValueCollection
+                        Dim nvcLoaded As New System.Collections.Specialized.NameValueCollection
                         Do Until rsList.EOF
                             ' Keys carry a "C" prefix, so card 42 becomes "C42", and lookups below
                             ' must build the same form. Shipping method keys use "SM" the same
                             ' way.
-                            nvcExistingMYOBCustomerShipping.Add("C" & rsList.Fields("CardRecordID").Value.ToString, rsList.Fields("ShippingMethodID").Value.ToString)
+                            nvcLoaded.Add("C" & rsList.Fields("CardRecordID").Value.ToString, rsList.Fields("ShippingMethodID").Value.ToString)
                             Application.DoEvents()
                             rsList.MoveNext()
                         Loop
+                        rsList.Close()
+                        nvcExistingMYOBCustomerShipping = nvcLoaded
                     End If
 
                     '* Check customer is on list
@@ -875,12 +877,14 @@ Namespace Tables.GenericEntites.MYOB19
                             If nvcShippingMethods Is Nothing Then
                                 Dim sSQL As String = "SELECT * FROM MYOB.ShippingMethods ORDER BY ShippingMethodID"
                                 Dim rsList As Recordset = _ConnectedDatabase.GetRecordset(sSQL, "")
-                                nvcShippingMethods = New System.Collections.Specialized.NameValueCollection
+                                Dim nvcLoaded As New System.Collections.Specialized.NameValueCollection
                                 Do Until rsList.EOF
-                                    nvcShippingMethods.Add("SM" & rsList.Fields("ShippingMethodID").Value.ToString, rsList.Fields("ShippingMethod").Value.ToString)
+                                    nvcLoaded.Add("SM" & rsList.Fields("ShippingMethodID").Value.ToString, rsList.Fields("ShippingMethod").Value.ToString)
                                     Application.DoEvents()
                                     rsList.MoveNext()
                                 Loop
+                                rsList.Close()
+                                nvcShippingMethods = nvcLoaded
                             End If
 
                             If Not nvcShippingMethods.GetValues("SM" & iShippingMethodID) Is Nothing Then

@@ -302,7 +302,7 @@ Public Class SerializedNetsuiteItem
 
                             Try
                                 ' bin_InternalID is assigned again by the binNumberJoin block
-                                ' below, so that block decides its final value.
+                                ' below when that join is present.
                                 If Not IsNothing(Item.inventoryDetailJoin) Then
                                     .bin_InternalID = Item.inventoryDetailJoin.binNumber(0).searchValue.internalId
                                 Else
@@ -315,7 +315,7 @@ Public Class SerializedNetsuiteItem
                             Try
                                 If Not IsNothing(Item.binNumberJoin) Then
                                     .bin_InternalID = Item.binNumberJoin.internalId(0).searchValue.internalId
-                                Else
+                                ElseIf IsNothing(Item.inventoryDetailJoin) Then
                                     .bin_InternalID = 0
                                 End If
                             Catch ex As Exception

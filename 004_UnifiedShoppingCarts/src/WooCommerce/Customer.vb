@@ -55,6 +55,7 @@ Namespace WooCommerce
                 Return 0
 
             Catch ex As Exception
+                _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unhandled Error", "")
                 Return 0
             End Try
         End Function
@@ -128,8 +129,8 @@ Namespace WooCommerce
                                 With newaddress
                                     .attn_name = Item.shipping.company
                                     ' attn_name is the shipping company followed by the trimmed
-                                    ' full name when a first name is given.
-                                    If Not IsNothing(Item.shipping.first_name) AndAlso Item.shipping.first_name.Trim.Length > 0 Then .attn_name &= " " & Trim(Item.shipping.first_name & " " & Item.shipping.last_name)
+                                    ' full name when a first or last name is given.
+                                    If Trim(Item.shipping.first_name & " " & Item.shipping.last_name).Length > 0 Then .attn_name &= " " & Trim(Item.shipping.first_name & " " & Item.shipping.last_name)
 
                                     'prisavel allows 3 lines of addresses but woocommerce has only two
                                     'if address 1 is nothing but address 2 is not

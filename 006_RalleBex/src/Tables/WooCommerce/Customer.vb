@@ -19,7 +19,7 @@ Public Class Customer
 
     ''' <summary>
     ''' Pages through the customers and returns the id of the first one whose "external_id" meta
-    ''' matches, 0 when none is found, and 0 on any exception without logging it.
+    ''' matches, 0 when none is found, and 0 on any exception after logging it.
     ''' </summary>
     Public Function getInternalID(externalid As Integer, ByRef _LogErrors As clsErrorLogging) As Integer
 
@@ -53,7 +53,8 @@ Public Class Customer
             Return 0
 
         Catch ex As Exception
-
+            _LogErrors.AddGenericError(ex, Me.GetType.Name, MethodBase.GetCurrentMethod.Name,
+                                       ErrorSeverity.MinorError, "Unhandled Error", "")
             Return 0
 
         End Try
@@ -111,8 +112,8 @@ Public Class Customer
                         With newShippingAddress
                             .attn_name = customerEntry.shipping.company
                             ' Company "X", first "Ann", last "Lee" gives "X Ann Lee". A blank
-                            ' first name drops the last name too.
-                            If Not IsNothing(customerEntry.shipping.first_name) AndAlso customerEntry.shipping.first_name.Trim.Length > 0 Then
+                            ' or missing first or last name is simply skipped.
+                            If Trim(customerEntry.shipping.first_name & " " & customerEntry.shipping.last_name).Length > 0 Then
                                 .attn_name &= " " & Trim(customerEntry.shipping.first_name & " " & customerEntry.shipping.last_name)
                             End If
                             .address_line_1 = customerEntry.shipping.address_1

@@ -44,7 +44,7 @@ Namespace Tables.WooCommerce
                 Loop
                 Return 0
             Catch ex As Exception
-
+                _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unhandled Error", "")
                 Return 0
             End Try
 

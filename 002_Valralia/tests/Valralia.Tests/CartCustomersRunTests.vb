@@ -35,6 +35,21 @@ Public Class CartCustomersRunTests
     End Sub
 
     <Fact>
+    Public Sub WooCommerceShippingAttentionKeepsALastNameWithoutAFirstName()
+        Dim sLast = "Lee" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        Dim iCustomer As Integer
+        Using wc As New Net.WebClient
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            iCustomer = JObject.Parse(wc.UploadString("http://127.0.0.1:8085/woo/wp-json/wc/v3/customers", "{""first_name"": """", ""last_name"": """ & sLast & """, ""billing"": {}, ""shipping"": {""company"": ""Acme"", ""first_name"": """", ""last_name"": """ & sLast & """}, ""meta_data"": []}"))("id")
+        End Using
+
+        Dim oCustomer As New UnifiedShoppingCarts.WooCommerce.Customer With {._WooCommerceService = New WooCommerceNET.RestAPI("http://127.0.0.1:8085/woo/wp-json/wc/v3/", "ck", "cs")}
+        Dim lCustomers = oCustomer.getItems(New Dictionary(Of String, String) From {{"include", iCustomer.ToString}}, New RalleBex.clsErrorLogging, New RalleBex.GECustomerParams)
+
+        Assert.Equal("Acme " & sLast, lCustomers.Single.shipping_addresses(0).attn_name)
+    End Sub
+
+    <Fact>
     Public Sub TheTaxStepPutsTheMYOBTaxCodeIntoVirtuemart()
         ' VirtueMart on a database of its own made from stubs/mariadb/virtuemart.sql; MYOB 19 (Classic) holds the tax code.
         Const SHOP_DATABASE As String = "valralia_cart_tax_tests"

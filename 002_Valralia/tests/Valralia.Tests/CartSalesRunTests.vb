@@ -48,4 +48,23 @@ Public Class CartSalesRunTests
         Assert.Contains(oXero.GetSales(New RalleBex.GESaleParams), Function(s) s.document_number = "W" & sNumber)
     End Sub
 
+    <Fact>
+    Public Sub XeroInvoiceWithAFractionalQuantityIsReadBack()
+        ' An invoice keyed in Xero itself, with a line of 1.5 units at 4.00.
+        Dim sNumber = "FQ" & New Random().Next(1000000, 9999999).ToString
+        Dim sUrl = "http://127.0.0.1:8085/xero/api.xro/2.0/Invoices"
+        Using wc As New Net.WebClient
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            Dim sId = JObject.Parse(wc.UploadString(sUrl, "{""Type"": ""ACCREC"", ""InvoiceNumber"": """ & sNumber & """, ""Date"": ""2024-05-01"", ""LineItems"": [{""Description"": ""Jar"", ""Quantity"": 1.5, ""UnitAmount"": 4}]}"))("Invoices")(0)("InvoiceID").ToString
+            Try
+                Dim oXero As New Xero.XeroAccountingSystem With {._ConnectedDatabase = New clsXero With {._XeroConnection = New RalleBex.clsUSXeroService With {.accessToken = Guid.NewGuid.ToString("N"), .tenantID = Guid.NewGuid.ToString}}}
+                Assert.Equal(6.0, oXero.GetSales(New RalleBex.GESaleParams).Single(Function(s) s.document_number = sNumber).sale_exclusive_total)
+            Finally
+                ' Whole units again, as the stand-in is shared by the other runs.
+                wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+                wc.UploadString(sUrl & "/" & sId, "{""LineItems"": [{""Description"": ""Jar"", ""Quantity"": 1, ""UnitAmount"": 4}]}")
+            End Try
+        End Using
+    End Sub
+
 End Class

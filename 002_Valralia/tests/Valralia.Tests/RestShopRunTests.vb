@@ -67,6 +67,14 @@ Public Class RestShopRunTests
     End Function
 
     <Fact>
+    Public Sub ConnectingAgainToAFileNotThereFails()
+        Dim db As New clsMYOBBrivodex
+        Assert.True(db.NewConnect(New RalleBex.GEMYOBBrivodexParams With {.brivodex_data_file = NewCompanyFile(), .Username = "Administrator", .Password = "", .Server = "localhost"}))
+        ' The profile now names a company file that is no longer there.
+        Assert.False(db.NewConnect(New RalleBex.GEMYOBBrivodexParams With {.brivodex_data_file = Guid.NewGuid.ToString, .Username = "Administrator", .Password = "", .Server = "localhost"}))
+    End Sub
+
+    <Fact>
     Public Sub Magento2OrderIsWrittenAsMYOBLiveSale()
         Dim iCustomer = New Random().Next(1000, 9999)
         Dim sSku = "M2S-" & iCustomer

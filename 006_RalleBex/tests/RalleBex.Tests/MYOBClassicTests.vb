@@ -28,6 +28,15 @@ Public Class MYOBClassicTests
     End Sub
 
     <Fact>
+    Public Sub FailedQueryRaisesItsCause()
+        Dim db = Connect()._ConnectedDatabase
+
+        Dim ex = Assert.ThrowsAny(Of Exception)(Function() db.GetRecordset("SELECT NoSuchField FROM MYOB.Customers"))
+
+        Assert.Contains("NoSuchField", ex.Message)
+    End Sub
+
+    <Fact>
     Public Sub ItemIsReadThroughTheClassicTables()
         Exec("DELETE FROM Items WHERE ItemID = ?", 9100)
         Exec("DELETE FROM ItemPrices WHERE ItemID = ?", 9100)

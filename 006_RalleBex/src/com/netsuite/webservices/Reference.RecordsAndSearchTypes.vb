@@ -6621,8 +6621,8 @@ Namespace com.netsuite.webservices
         Inherits Record
     End Class
     
-    ' Transfer.3.vb fills a CheckItem like an expense line: with an account and a
-    ' descriptionSpecified flag, which the generated class lacks.
+    ' GetCheckPaySplitItems fills a CheckItem like an expense line: with an account and a
+    ' descriptionSpecified flag.
     Partial Public Class CheckItem
         
         Private accountField As RecordRef

@@ -243,8 +243,7 @@ Partial Public Class clsUSXeroService
     Private Function getBase64Encoded() As String
         Dim encodingString = XeroConnectionOptions.XeroConnection.client_id & ":" & XeroConnectionOptions.XeroConnection.client_secret
         Dim byteString As Byte() = System.Text.Encoding.ASCII.GetBytes(encodingString)
-        Dim base64String As String = Convert.ToBase64String(byteString)
-        Return base64String
+        Return Convert.ToBase64String(byteString)
     End Function
 
     ''' <summary>

@@ -10,9 +10,9 @@ Partial Class Transfer
 
         Dim array As CheckItem() = {}
 
-        Dim splits2 = (From s In splits Where s.Account <> "")
+        Dim splitsWithAccount = (From s In splits Where s.Account <> "")
 
-        For Each split In splits2
+        For Each split In splitsWithAccount
             Dim expense As New CheckItem
             Try
 

@@ -16,7 +16,7 @@ Partial Class Transfer
         ' The name joins type and subtype: "Payment" and "Fee" give "Payment - Fee", and with
         ' no subtype it is just "Payment". In the timestamp format, "/" is replaced by the
         ' current culture's date separator, and HH is a 24-hour clock.
-        Dim xml As String = $"<iFlowJSON>
+        Return $"<iFlowJSON>
                 <iFlow>
                     <name>{System.Security.SecurityElement.Escape(transaction.txType + IIf(transaction.txSubType = "", "", " - " + transaction.txSubType))}</name>
                     <importResource>3</importResource>
@@ -57,8 +57,6 @@ Partial Class Transfer
                     ]
                 </actions>
             </iFlowJSON>"
-
-        Return xml
     End Function
 
     ''' <summary>
@@ -71,7 +69,7 @@ Partial Class Transfer
             Dim transType As String = transaction.transaction_subtype,
             acctName As String = IIf(Trim(bankAccount.accountName) = "", bankAccount.displayName, bankAccount.accountName)
 
-            Dim xml As String = $"<iFlowJSON>
+            Return $"<iFlowJSON>
                 <iFlow>
                     <name>{action}</name>
                     <importResource>3</importResource>
@@ -112,8 +110,6 @@ Partial Class Transfer
                     ]
                 </actions>
             </iFlowJSON>"
-
-            Return xml
         Catch ex As Exception
         End Try
 
@@ -140,9 +136,7 @@ Partial Class Transfer
 
             ' OrElse short-circuits here. On the machine named NS-Development, or for a Tether
             ' account in USDT, the result is True and nothing is queued.
-            Dim Success As Boolean = (My.Computer.Name = "NS-Development" Or (acctName = "Tether" And transaction.currency = "USDT")) OrElse TransactionsConnection.QueueToNetSuite(transaction, xml, ETH_USDB_LK, Refresh:=Refresh)
-
-            Return Success
+            Return (My.Computer.Name = "NS-Development" Or (acctName = "Tether" And transaction.currency = "USDT")) OrElse TransactionsConnection.QueueToNetSuite(transaction, xml, ETH_USDB_LK, Refresh:=Refresh)
         Catch ex As Exception
             ' Unlike the sync routines, this method passes errors on to its caller.
             Throw

@@ -22,7 +22,7 @@ Module modBrivodex
     ''' ProcessMYOBBrivodexOutput waits only while this is True, and the callbacks here only ever set
     ''' it False.
     ''' </summary>
-    Public bMYOBBrivodexStillRunning As Boolean = False '04-Apr-2025 chg 131 and this actually needs to be false 
+    Public bMYOBBrivodexStillRunning As Boolean = False
     Public bMYOBBrivodexFunctionStatus As Boolean = True
     Public MYOBBrivodexLogErrors As New clsErrorLogging
     Public oMYOBBrivodexObject As Object = Nothing

@@ -98,7 +98,7 @@ Module modMYOBFunctions
 
         Dim hmKey() As String = {PROFILE, "Accounting", "MYOB19", "Sales"}
         Dim sText As Object = clCommon.GetRegValue(hmKey, "ship_via", "")
-        Dim iShippiMthID As Integer = iRecordID
+        Dim iShippingMethodID As Integer = iRecordID
 
         Try
 
@@ -131,7 +131,7 @@ Module modMYOBFunctions
                 Else
                     ' The stored text is converted implicitly to Integer. Text that cannot convert
                     ' ends in the catch block and returns an empty string.
-                    iShippiMthID = nvcExistingMYOBCustomerShipping.GetValues("C" & iRecordID)(0)
+                    iShippingMethodID = nvcExistingMYOBCustomerShipping.GetValues("C" & iRecordID)(0)
                 End If
 
 
@@ -143,7 +143,7 @@ Module modMYOBFunctions
 
 
             ' Zero or negative method IDs mean no method, and an empty string is returned.
-            If iShippiMthID > 0 Then
+            If iShippingMethodID > 0 Then
 
 
                 If nvcShippingMethods Is Nothing Then
@@ -167,10 +167,10 @@ Module modMYOBFunctions
 
                 End If
 
-                If nvcShippingMethods.GetValues("SM" & iShippiMthID) Is Nothing Then
+                If nvcShippingMethods.GetValues("SM" & iShippingMethodID) Is Nothing Then
                     Return ""
                 Else
-                    Return nvcShippingMethods.GetValues("SM" & iShippiMthID)(0)
+                    Return nvcShippingMethods.GetValues("SM" & iShippingMethodID)(0)
                 End If
 
 
@@ -315,9 +315,7 @@ Module modMYOBFunctions
         ' ******** MYOB API DOES NOT SUPPORT LINK Customer->Salesperson
         ' Therefore, when using MYOB API, this function always returns blanks. So, no salesperson link for customers will be available to this API.
 
-        Dim oReturn As New GESalesPerson
-
-        Return oReturn
+        Return New GESalesPerson
 
 
     End Function

@@ -241,7 +241,6 @@ Module DatabaseFunctions
 
                 End Try
 
-                ' Reimplement v4.0
                 If conMYOBDatabaseConnection.Errors.Count > 0 Then
 
                     bolSQLReturnValue = False
@@ -253,7 +252,6 @@ Module DatabaseFunctions
 
                 Else
 
-                    ' Reimplement v4.0
                     conMYOBDatabaseConnection.CommitTrans()
                     If conMYOBDatabaseConnection.Errors.Count > 0 Then
                         _QueryLog = "Failed - " & strQueryTitle & vbCrLf &
@@ -970,7 +968,7 @@ Module DatabaseFunctions
 
                 result.AddNew(System.Reflection.Missing.Value, System.Reflection.Missing.Value)
                 For columnIndex As Integer = 0 To inColumns.Count - 1
-                    ' V17 change to handle datetime strings.
+                    ' MySQL datetime values are stored as MySQL datetime text.
 
                     If dr(columnIndex).GetType.Name.ToUpper = "MYSQLDATETIME" Then
                         Try
@@ -1119,7 +1117,7 @@ Module DatabaseFunctions
 
                         ElseIf propType.FullName = dtmCheck.GetType.FullName Or propType.FullName = dtmZero.GetType.FullName Then
 
-                            ' V17.5 changes for handling null / areas left blank and causing the pack to fail.
+                            ' Null or blank dates are set to Nothing instead of failing the conversion.
                             If DateTime.TryParse(propValue.ToString, dtmCheck) Then
 
                                 objBoxedDateTime = Convert.ChangeType(propValue, propType)
@@ -1142,7 +1140,6 @@ Module DatabaseFunctions
 
                             End If
 
-                            ' End change v17.5
                         Else
 
                             objBoxedDateTime = Convert.ChangeType(propValue, propType)

@@ -4,7 +4,7 @@ Option Explicit On
 Namespace My.Resources
 
     ''' <summary>
-    ''' The logos of the accounting systems (blank placeholders: the first commit holds no images).
+    ''' The logos of the accounting systems (blank placeholder images).
     ''' </summary>
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>
     Friend Module Resources

@@ -27,7 +27,7 @@ Public Class frmSPLynxConnect
     Private _MYOB_Username As String
     Public Property MYOB_Username() As String
         Get
-            Return CType(_MYOB_Username, String)
+            Return _MYOB_Username
         End Get
         Set(ByVal Value As String)
             _MYOB_Username = Value
@@ -37,7 +37,7 @@ Public Class frmSPLynxConnect
     Private _MYOB_Password As String
     Public Property MYOB_Password() As String
         Get
-            Return CType(_MYOB_Password, String)
+            Return _MYOB_Password
         End Get
         Set(ByVal Value As String)
             _MYOB_Password = Value
@@ -47,7 +47,7 @@ Public Class frmSPLynxConnect
     Private _csOAuthServer As String
     Public Property csOAuthServer() As String
         Get
-            Return CType(_csOAuthServer, String)
+            Return _csOAuthServer
         End Get
         Set(ByVal Value As String)
             _csOAuthServer = Value
@@ -57,7 +57,7 @@ Public Class frmSPLynxConnect
     Private _csOAuthScope As String
     Public Property csOAuthScope() As String
         Get
-            Return CType(_csOAuthScope, String)
+            Return _csOAuthScope
         End Get
         Set(ByVal Value As String)
             _csOAuthScope = Value
@@ -77,7 +77,7 @@ Public Class frmSPLynxConnect
     Private _URL As String
     Public Property URL() As String
         Get
-            Return CType(_URL, String)
+            Return _URL
         End Get
         Set(ByVal Value As String)
             _URL = Value

@@ -60,13 +60,13 @@ Namespace Tables.GenericEntites.Netsuite
                ' The email and account id come from the registry under
                ' PROFILE\Accounting\Netsuite\Connection, and are empty when missing. Sandbox mode
                ' is always off for this connection.
-               Dim clonnect As New GENetsuiteParams With {
+               Dim clConnectParams As New GENetsuiteParams With {
                      .Email = clCommon.GetRegValue(wsRegKey, "email", ""),
                      .AccountID = clCommon.GetRegValue(wsRegKey, "account_id", ""),
                      .SandboxMode = False
                   }
                ' If the connection fails, no list on the form is filled.
-               If Not NetsuiteDB.NewConnect(clonnect) Then
+               If Not NetsuiteDB.NewConnect(clConnectParams) Then
                   MsgBox("Sorry, unable to connect to Netsuite, can't load options ")
                   Exit Sub
                End If

@@ -165,7 +165,7 @@ Partial Public Class NetsuiteOptions
             FormObjects.FirstPanel = grpPanel1
             ' Eight panels. This count must match the last argument of every SlidePanels call and
             ' the highest panel index, 8 (Dashboard).
-            SetupPanels(FormObjects, 8)
+            SetupPanels(FormObjects, OPTIONS_TOTAL_PANELS)
 
             CenterToParent()
 
@@ -184,27 +184,27 @@ Partial Public Class NetsuiteOptions
     Private Sub lblSales_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblSales.Click
         ' Panel indices: 1 Connection, 2 General, 3 Departments, 4 Items, 5 Customers, 6 Sales, 7
         ' Manufacturer, 8 Dashboard.
-        SlidePanels(6, Me, grpPanel1, 8)
+        SlidePanels(OPTIONS_PANEL_SALES, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub lblItems_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblItems.Click
-        SlidePanels(4, Me, grpPanel1, 8)
+        SlidePanels(OPTIONS_PANEL_ITEMS, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub lblCustomers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblCustomers.Click
-        SlidePanels(5, Me, grpPanel1, 8)
+        SlidePanels(OPTIONS_PANEL_CUSTOMERS, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub lblDepartments_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblDepartments.Click
-        SlidePanels(3, Me, grpPanel1, 8)
+        SlidePanels(OPTIONS_PANEL_DEPARTMENTS, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub lblGeneral_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblGeneral.Click
-        SlidePanels(2, Me, grpPanel1, 8)
+        SlidePanels(OPTIONS_PANEL_GENERAL, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub lblConnection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblConnection.Click
-        SlidePanels(1, Me, grpPanel1, 8)
+        SlidePanels(OPTIONS_PANEL_CONNECTION, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 #End Region
 
@@ -222,11 +222,11 @@ Partial Public Class NetsuiteOptions
 #End Region
 
     Private Sub labManufacturer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labManufacturer.Click
-        SlidePanels(7, Me, grpPanel1, 8)
+        SlidePanels(OPTIONS_PANEL_MANUFACTURERS, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub labDashboard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labDashboard.Click
-        SlidePanels(8, Me, grpPanel1, 8)
+        SlidePanels(OPTIONS_PANEL_DASHBOARD, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub freight_as_item_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles freight_as_item.SelectedIndexChanged

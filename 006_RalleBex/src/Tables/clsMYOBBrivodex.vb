@@ -120,12 +120,12 @@ Namespace Tables
         ''' </summary>
         Public Overridable Function ForceDisconnect()
             Try
-                Dim myHttpWebRequestXX As System.Net.HttpWebRequest = System.Net.HttpWebRequest.Create(New Uri(If(ModTransfer.AppSetting("MYOBSecureUrl"), "https://secure.myob.com/") & "oauth2/Account/LogOff"))
-                myHttpWebRequestXX.Method = "Get"
-                Dim myHttpWebResponseXX As System.Net.HttpWebResponse = CType(myHttpWebRequestXX.GetResponse(), System.Net.HttpWebResponse)
+                Dim myHttpWebRequest As System.Net.HttpWebRequest = System.Net.HttpWebRequest.Create(New Uri(If(ModTransfer.AppSetting("MYOBSecureUrl"), "https://secure.myob.com/") & "oauth2/Account/LogOff"))
+                myHttpWebRequest.Method = "Get"
+                Dim myHttpWebResponse As System.Net.HttpWebResponse = CType(myHttpWebRequest.GetResponse(), System.Net.HttpWebResponse)
 
-                MsgBox(myHttpWebResponseXX.StatusDescription)
-                myHttpWebResponseXX.Close()
+                MsgBox(myHttpWebResponse.StatusDescription)
+                myHttpWebResponse.Close()
 
                 Return True
             Catch Ex As Exception

@@ -43,9 +43,7 @@ doConnect:
             _XeroConnection = New clsUSXeroService With {.XeroConnectionOptions = New RegOptions.clsApplicationOptions.AccountingOptions.AccountingOptionsXero(PROFILE, REGKEY_OPTIONS)}
             _XeroConnection.XeroConnectionOptions.XeroConnection.client_id = ConnectionParams.client_id
             _XeroConnection.XeroConnectionOptions.XeroConnection.client_secret = ConnectionParams.client_secret
-            Dim connected As Boolean = _XeroConnection.Connect()
-
-            Return connected
+            Return _XeroConnection.Connect()
 
         Catch ex As Exception
             If tries < 3 And ex.Message.IndexOf("password") < 1 Then

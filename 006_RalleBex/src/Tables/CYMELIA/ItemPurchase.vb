@@ -669,8 +669,7 @@ Namespace Tables.CYMELIA
                                  "LEFT JOIN MYOB.Taxcodes AS Tax ON Tax.TaxCodeID = PurchaseLine.TaxCodeID  " &
                                   strCriteria & " " &
                                   Ordering & ";"
-            Dim rst = GetRecordset(strSQL)
-            Return rst
+            Return GetRecordset(strSQL)
         End Function
 
     End Class

@@ -208,8 +208,7 @@ Public Class ItemSaleLine
     Public Overrides Function GetWriteFields() As String()
         ' Split on "|" with no trimming, so field names must not have spaces around the
         ' separators.
-        Dim strFieldList As String() = "CoLastName|FirstName|AddressLine1|AddressLine2|AddressLine3|AddressLine4|InvoiceNumber|SaleDate|CustomersNumber|ShipVia|DeliveryStatus|ItemNumber|Quantity|Description|Price|IncTaxPrice|Discount|Total|IncTaxTotal|Job|Comment|Memo|SalespersonLastName|SalespersonFirstName|ShippingDate|TaxCode|GSTAmount|FreightAmount|FreightTaxCode|FreightGSTAmount|SaleStatus|CurrencyCode|ExchangeRate|PaymentIsDue|DiscountDays|BalanceDueDays|PercentDiscount|PercentMonthlyCharge|ReferralSource|AmountPaid|PaymentMethod|PaymentNotes|NameOnCard|CardNumber|ExpiryDate|AuthorisationCode|DrawerChequeNumber|Inclusive|Category|Location|CardID|RecordID".Split("|")
-        Return strFieldList
+        Return "CoLastName|FirstName|AddressLine1|AddressLine2|AddressLine3|AddressLine4|InvoiceNumber|SaleDate|CustomersNumber|ShipVia|DeliveryStatus|ItemNumber|Quantity|Description|Price|IncTaxPrice|Discount|Total|IncTaxTotal|Job|Comment|Memo|SalespersonLastName|SalespersonFirstName|ShippingDate|TaxCode|GSTAmount|FreightAmount|FreightTaxCode|FreightGSTAmount|SaleStatus|CurrencyCode|ExchangeRate|PaymentIsDue|DiscountDays|BalanceDueDays|PercentDiscount|PercentMonthlyCharge|ReferralSource|AmountPaid|PaymentMethod|PaymentNotes|NameOnCard|CardNumber|ExpiryDate|AuthorisationCode|DrawerChequeNumber|Inclusive|Category|Location|CardID|RecordID".Split("|")
     End Function
 
     ''' <summary>
@@ -233,8 +232,7 @@ Public Class ItemSaleLine
             Ordering = "ORDER BY " & SafeName(_INDEX_FIELD)
         End If
 
-        Dim strSelect As String = "SELECT * " & _TRANSLATION_FIELDS & " FROM " & _INPUT_TABLE & " " & strCriteria & " " & Ordering & ";"
-        Return strSelect
+        Return "SELECT * " & _TRANSLATION_FIELDS & " FROM " & _INPUT_TABLE & " " & strCriteria & " " & Ordering & ";"
 
     End Function
     ''' <summary>
@@ -312,7 +310,7 @@ Public Class ItemSaleLine
                 ' False. Without a list, any SKU is accepted.
                 If Not IsNothing(oParams.SkuList) Then
                     If Not oParams.SkuList.ContainsKey(oWebsiteOrderItem.sku) Then
-                        MyBase.__LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unable to find SKU in MYOB", "Sku: " & CStr(oWebsiteOrderItem.sku))
+                        MyBase.__LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unable to find SKU in MYOB", "Sku: " & oWebsiteOrderItem.sku)
                         Return False
                     End If
 

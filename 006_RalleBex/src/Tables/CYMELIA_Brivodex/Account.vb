@@ -265,7 +265,7 @@ Namespace Tables.CYMELIA_Brivodex
 
                         If Not IsNothing(oaccounts) Then
 
-                            _account_list = CType(oaccounts, MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Account)).Items.ToList
+                            _account_list = oaccounts.Items.ToList
 
                         Else
                             Return Nothing

@@ -843,19 +843,19 @@ Namespace Tables.CYMELIA_Brivodex
 
                     For iExceptionCount As Integer = 0 To 2
                         bMYOBBrivodexStillRunning = True
-                        Select Case CType(Me, InvoiceServiceConnector).ConnectorType
+                        Select Case Me.ConnectorType
                             Case eConnectorType.ItemOrder
-                                CType(Me, InvoiceServiceConnector).ItemOrderService.GetRange(_ConnectedDatabase._company_file, sQuery, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonGetComplete, AddressOf MYOBBrivodexOnError)
+                                Me.ItemOrderService.GetRange(_ConnectedDatabase._company_file, sQuery, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonGetComplete, AddressOf MYOBBrivodexOnError)
                             Case eConnectorType.ItemQuote
-                                CType(Me, InvoiceServiceConnector).ItemQuoteService.GetRange(_ConnectedDatabase._company_file, sQuery, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonGetComplete, AddressOf MYOBBrivodexOnError)
+                                Me.ItemQuoteService.GetRange(_ConnectedDatabase._company_file, sQuery, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonGetComplete, AddressOf MYOBBrivodexOnError)
                             Case eConnectorType.ItemInvoice
-                                CType(Me, InvoiceServiceConnector).ItemInvoiceService.GetRange(_ConnectedDatabase._company_file, sQuery, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonGetComplete, AddressOf MYOBBrivodexOnError)
+                                Me.ItemInvoiceService.GetRange(_ConnectedDatabase._company_file, sQuery, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonGetComplete, AddressOf MYOBBrivodexOnError)
                             Case eConnectorType.ServiceQuote
-                                CType(Me, InvoiceServiceConnector).ServiceQuoteService.GetRange(_ConnectedDatabase._company_file, sQuery, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonGetComplete, AddressOf MYOBBrivodexOnError)
+                                Me.ServiceQuoteService.GetRange(_ConnectedDatabase._company_file, sQuery, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonGetComplete, AddressOf MYOBBrivodexOnError)
                             Case eConnectorType.ServiceOrder
-                                CType(Me, InvoiceServiceConnector).ServiceOrderService.GetRange(_ConnectedDatabase._company_file, sQuery, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonGetComplete, AddressOf MYOBBrivodexOnError)
+                                Me.ServiceOrderService.GetRange(_ConnectedDatabase._company_file, sQuery, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonGetComplete, AddressOf MYOBBrivodexOnError)
                             Case eConnectorType.ServiceInvoice
-                                CType(Me, InvoiceServiceConnector).ServiceInvoiceService.GetRange(_ConnectedDatabase._company_file, sQuery, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonGetComplete, AddressOf MYOBBrivodexOnError)
+                                Me.ServiceInvoiceService.GetRange(_ConnectedDatabase._company_file, sQuery, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonGetComplete, AddressOf MYOBBrivodexOnError)
                         End Select
                         If ProcessMYOBBrivodexOutput(Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, "", __logErrors.LogEntries) Then
 

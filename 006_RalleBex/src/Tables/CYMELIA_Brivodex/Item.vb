@@ -952,16 +952,16 @@ Again:
                 oItemService = New ItemService(_ConnectedDatabase._configuration, Nothing, _ConnectedDatabase._oAuthKeyService)
             End If
 
-            Dim newidem As New Contracts.Version2.Inventory.Item
+            Dim oMYOBItem As New Contracts.Version2.Inventory.Item
             If Not IsNothing(ItemNumber) Then
                 ' An existing item with the same number is updated rather than duplicated.
-                newidem = GetItemBySku(ItemNumber)
+                oMYOBItem = GetItemBySku(ItemNumber)
             End If
-            If IsNothing(newidem) Then
-                newidem = New Contracts.Version2.Inventory.Item
+            If IsNothing(oMYOBItem) Then
+                oMYOBItem = New Contracts.Version2.Inventory.Item
             End If
             Dim itemProperty As System.Reflection.PropertyInfo
-            Dim itemPropertyInfos As System.Reflection.PropertyInfo() = newidem.GetType().GetProperties()
+            Dim itemPropertyInfos As System.Reflection.PropertyInfo() = oMYOBItem.GetType().GetProperties()
 
             ' Copies every same-named property of this record onto the SDK item. Nothing values
             ' are skipped so that they do not clear existing fields, and properties that cannot be
@@ -970,7 +970,7 @@ Again:
                 If itemProperty.CanRead Then
                     Try
                         If Not IsNothing(CallByName(Me, itemProperty.Name, CallType.Get)) Then
-                            CallByName(newidem, itemProperty.Name, CallType.Set, CallByName(Me, itemProperty.Name, CallType.Get))
+                            CallByName(oMYOBItem, itemProperty.Name, CallType.Set, CallByName(Me, itemProperty.Name, CallType.Get))
                         End If
                     Catch ex As Exception
                     End Try
@@ -978,81 +978,81 @@ Again:
             Next
 
             If Not IsNothing(SellingPrice) Then
-                newidem.BaseSellingPrice = SellingPrice
+                oMYOBItem.BaseSellingPrice = SellingPrice
             End If
-            If IsNothing(newidem.SellingDetails) Then
-                newidem.SellingDetails = New Contracts.Version2.Inventory.ItemSellingDetails
+            If IsNothing(oMYOBItem.SellingDetails) Then
+                oMYOBItem.SellingDetails = New Contracts.Version2.Inventory.ItemSellingDetails
             End If
             If Not IsNothing(SellingPrice) Then
                 If SellingPrice <> "" Then
-                    newidem.SellingDetails.BaseSellingPrice = Val(SellingPrice)
+                    oMYOBItem.SellingDetails.BaseSellingPrice = Val(SellingPrice)
                 End If
             End If
             If Not IsNothing(SellPriceInclusive) Then
-                newidem.SellingDetails.IsTaxInclusive = SellPriceInclusive.ToUpper.ToString = "Y"
+                oMYOBItem.SellingDetails.IsTaxInclusive = SellPriceInclusive.ToUpper.ToString = "Y"
             End If
             If Not IsNothing(TaxCodeWhenSold) Then
-                newidem.SellingDetails.TaxCode = New Contracts.Version2.GeneralLedger.TaxCodeLink With {.Code = TaxCodeWhenSold}
+                oMYOBItem.SellingDetails.TaxCode = New Contracts.Version2.GeneralLedger.TaxCodeLink With {.Code = TaxCodeWhenSold}
             End If
-            If Not IsNothing(newidem.SellingDetails.TaxCode) Then
+            If Not IsNothing(oMYOBItem.SellingDetails.TaxCode) Then
                 ' The tax code must exist among the loaded tax codes. Otherwise Find returns
                 ' Nothing, the line throws, and Store returns False.
-                newidem.SellingDetails.TaxCode.UID = Guid.Parse(_tax_rates.Find(Function(l As GEMYOBBrivodexTax) l.tax_code = newidem.SellingDetails.TaxCode.Code).internalIdField)
+                oMYOBItem.SellingDetails.TaxCode.UID = Guid.Parse(_tax_rates.Find(Function(l As GEMYOBBrivodexTax) l.tax_code = oMYOBItem.SellingDetails.TaxCode.Code).internalIdField)
             End If
             If Not IsNothing(Sell) Then
-                newidem.IsSold = True
+                oMYOBItem.IsSold = True
                 Dim sSell As String = Sell.ToUpper
                 ' Y, 1 and -1 count as true in any case. Any other text clears the flag.
                 If sSell <> "Y" AndAlso sSell <> "1" AndAlso sSell <> "-1" Then
-                    newidem.IsSold = False
+                    oMYOBItem.IsSold = False
                 End If
             End If
             If Not IsNothing(IncomeAccountID) Then
                 Try
-                    newidem.IncomeAccount = New Contracts.Version2.GeneralLedger.AccountLink With {.UID = IncomeAccountID.Value}
+                    oMYOBItem.IncomeAccount = New Contracts.Version2.GeneralLedger.AccountLink With {.UID = IncomeAccountID.Value}
                 Catch ex As Exception
                 End Try
             End If
             If Not IsNothing(Buy) Then
-                newidem.IsBought = True      'We must set to this for MYOB to ignore the buy flag in v121 onwards
+                oMYOBItem.IsBought = True      'We must set to this for MYOB to ignore the buy flag in v121 onwards
                 Dim sBuy As String = Buy.ToUpper
                 If sBuy <> "Y" AndAlso sBuy <> "1" AndAlso sBuy <> "-1" Then
-                    newidem.IsBought = False
+                    oMYOBItem.IsBought = False
                 End If
             End If
-            If IsNothing(newidem.BuyingDetails) Then
-                newidem.BuyingDetails = New Contracts.Version2.Inventory.ItemBuyingDetails
+            If IsNothing(oMYOBItem.BuyingDetails) Then
+                oMYOBItem.BuyingDetails = New Contracts.Version2.Inventory.ItemBuyingDetails
             End If
             If Not IsNothing(TaxCodeWhenBought) Then
-                newidem.BuyingDetails.TaxCode = New Contracts.Version2.GeneralLedger.TaxCodeLink With {.Code = TaxCodeWhenBought}
+                oMYOBItem.BuyingDetails.TaxCode = New Contracts.Version2.GeneralLedger.TaxCodeLink With {.Code = TaxCodeWhenBought}
             End If
-            If Not IsNothing(newidem.BuyingDetails.TaxCode) Then
-                newidem.BuyingDetails.TaxCode.UID = Guid.Parse(_tax_rates.Find(Function(l As GEMYOBBrivodexTax) l.tax_code = newidem.BuyingDetails.TaxCode.Code).internalIdField)
+            If Not IsNothing(oMYOBItem.BuyingDetails.TaxCode) Then
+                oMYOBItem.BuyingDetails.TaxCode.UID = Guid.Parse(_tax_rates.Find(Function(l As GEMYOBBrivodexTax) l.tax_code = oMYOBItem.BuyingDetails.TaxCode.Code).internalIdField)
             End If
 
             If Not IsNothing(StandardCost) Then
                 If StandardCost <> "" Then
-                    newidem.BuyingDetails.StandardCost = Val(StandardCost)
+                    oMYOBItem.BuyingDetails.StandardCost = Val(StandardCost)
                 End If
             End If
             If Not IsNothing(ExpenseAccountID) Then
                 Try
-                    newidem.ExpenseAccount = New Contracts.Version2.GeneralLedger.AccountLink With {.UID = ExpenseAccountID.Value}
+                    oMYOBItem.ExpenseAccount = New Contracts.Version2.GeneralLedger.AccountLink With {.UID = ExpenseAccountID.Value}
                 Catch ex As Exception
                 End Try
             End If
             If Not IsNothing(Inventory) Then
-                newidem.IsInventoried = True
+                oMYOBItem.IsInventoried = True
                 Dim sInventory As String = Inventory.ToUpper
                 If sInventory <> "Y" AndAlso sInventory <> "1" AndAlso sInventory <> "-1" Then
-                    newidem.IsInventoried = False
+                    oMYOBItem.IsInventoried = False
                 End If
             End If
             ' Reads the field rather than AsetAccountID, so an asset account given only by its
             ' display text is not looked up here.
             If Not IsNothing(_AssetAccountID) Then
                 Try
-                    newidem.AssetAccount = New Contracts.Version2.GeneralLedger.AccountLink With {.UID = _AssetAccountID.Value}
+                    oMYOBItem.AssetAccount = New Contracts.Version2.GeneralLedger.AccountLink With {.UID = _AssetAccountID.Value}
                 Catch ex As Exception
                 End Try
             End If
@@ -1060,9 +1060,9 @@ Again:
 
             Dim bnew As Boolean = False
             ' A missing or empty UID means the item does not exist yet and must be inserted.
-            If IsNothing(newidem.UID) Then
+            If IsNothing(oMYOBItem.UID) Then
                 bnew = True
-            ElseIf newidem.UID = Guid.Empty Then
+            ElseIf oMYOBItem.UID = Guid.Empty Then
                 bnew = True
             End If
 
@@ -1070,9 +1070,9 @@ Again:
             If bnew Then ' Create item
                 ' if UID is not assigned, this is a brand new item
 
-                oItemService.Insert(_ConnectedDatabase._company_file, newidem, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonSaveComplete, AddressOf MYOBBrivodexOnError, Services.ErrorLevel.Detailed)
+                oItemService.Insert(_ConnectedDatabase._company_file, oMYOBItem, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonSaveComplete, AddressOf MYOBBrivodexOnError, Services.ErrorLevel.Detailed)
             Else
-                oItemService.Update(_ConnectedDatabase._company_file, newidem, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonSaveComplete, AddressOf MYOBBrivodexOnError, Services.ErrorLevel.Detailed)
+                oItemService.Update(_ConnectedDatabase._company_file, oMYOBItem, _ConnectedDatabase._credentials, AddressOf MYOBHuxleyonSaveComplete, AddressOf MYOBBrivodexOnError, Services.ErrorLevel.Detailed)
             End If
 
             bRetVal = ProcessMYOBBrivodexOutput(Me.GetType().Name, System.Reflection.MethodBase.GetCurrentMethod().Name, "DisplayID: " & ItemNumber, __LogErrors.LogEntries)

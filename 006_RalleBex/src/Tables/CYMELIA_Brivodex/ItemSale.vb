@@ -100,13 +100,13 @@ Namespace Tables.CYMELIA_Brivodex
                     Dim ItemOrderLines() As Sale.ItemOrderLine = New Sale.ItemOrderLine() {}
                     Dim ItemInvoiceLines As New List(Of Sale.ItemInvoiceLine)
 
-                    Dim kh As CYMELIA.ItemSaleLine = DirectCast(AttachedLines(1), CYMELIA.ItemSaleLine)
+                    Dim oFirstLine As CYMELIA.ItemSaleLine = DirectCast(AttachedLines(1), CYMELIA.ItemSaleLine)
 
                     ' A missing DeliveryStatus leaves DocumentAction.Nothing. An unrecognised code
                     ' is sent as PrintAndEmail.
                     Dim eDeliveryStatus As Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction = Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction.[Nothing]
-                    If Not IsNothing(kh.DeliveryStatus) Then
-                        Select Case kh.DeliveryStatus
+                    If Not IsNothing(oFirstLine.DeliveryStatus) Then
+                        Select Case oFirstLine.DeliveryStatus
                             Case "A"
                                 eDeliveryStatus = Global.MYOB.AccountRight.SDK.Contracts.Version2.Sale.DocumentAction.[Nothing]
                             Case "B"
@@ -160,11 +160,11 @@ Namespace Tables.CYMELIA_Brivodex
                     ' A RecordID that parses as a GUID is used as the customer UID directly.
                     ' Otherwise the card is looked up by CardID, and a result that is not a GUID
                     ' rejects the sale.
-                    If Not Guid.TryParse(kh.RecordID, clCard.UID) Then
+                    If Not Guid.TryParse(oFirstLine.RecordID, clCard.UID) Then
                         Dim clCustomer As New CustomerCard("MYOB.Category", "AccountNumber", "MYOB.Import_Categories")
                         clCustomer._ConnectedDatabase = _ConnectedDatabase
-                        If Not Guid.TryParse(clCustomer.GetRecordID(0, "", kh.CardID), clCard.UID) Then
-                            __LogErrors.AddGenericError(Nothing, Me.GetType.Name, Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unable to find Customer", "ID: " & kh.CardID)
+                        If Not Guid.TryParse(clCustomer.GetRecordID(0, "", oFirstLine.CardID), clCard.UID) Then
+                            __LogErrors.AddGenericError(Nothing, Me.GetType.Name, Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unable to find Customer", "ID: " & oFirstLine.CardID)
                             Return False
                         End If
                     End If
@@ -172,39 +172,39 @@ Namespace Tables.CYMELIA_Brivodex
 
                     ' Invoice numbers longer than 8 characters are rejected before any document is
                     ' built. A Nothing number passes this check.
-                    If Not IsNothing(kh.InvoiceNumber) AndAlso kh.InvoiceNumber.Length > 8 Then
-                        __LogErrors.AddGenericError(Nothing, Me.GetType.Name, Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Invoice number is too long, cannot add invoice", "Invoice: " & kh.InvoiceNumber.Length)
+                    If Not IsNothing(oFirstLine.InvoiceNumber) AndAlso oFirstLine.InvoiceNumber.Length > 8 Then
+                        __LogErrors.AddGenericError(Nothing, Me.GetType.Name, Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Invoice number is too long, cannot add invoice", "Invoice: " & oFirstLine.InvoiceNumber.Length)
                         Return False
                     End If
 
-                    clService.CurrentSale.Number = kh.InvoiceNumber
-                    clService.CurrentSale.Date = kh.SaleDate
+                    clService.CurrentSale.Number = oFirstLine.InvoiceNumber
+                    clService.CurrentSale.Date = oFirstLine.SaleDate
 
                     clService.CurrentSale.Customer = clCard
 
                     ' VB Trim strips spaces only, so an empty address line still leaves its CR/LF
                     ' pair in the ship-to text.
-                    clService.CurrentSale.ShipToAddress = Trim(Trim(kh.AddressLine1 & Chr(13) & Chr(10) & kh.AddressLine2) & Chr(13) & Chr(10) & kh.AddressLine3) & Chr(13) & Chr(10) & kh.AddressLine4
+                    clService.CurrentSale.ShipToAddress = Trim(Trim(oFirstLine.AddressLine1 & Chr(13) & Chr(10) & oFirstLine.AddressLine2) & Chr(13) & Chr(10) & oFirstLine.AddressLine3) & Chr(13) & Chr(10) & oFirstLine.AddressLine4
 
                     ' Only "Y" marks the sale as tax inclusive. Any other value, including
                     ' Nothing, is tax exclusive.
-                    clService.CurrentSale.IsTaxInclusive = (kh.Inclusive = "Y")
+                    clService.CurrentSale.IsTaxInclusive = (oFirstLine.Inclusive = "Y")
 
-                    clService.CurrentSale.CustomerPurchaseOrderNumber = kh.CustomersNumber
+                    clService.CurrentSale.CustomerPurchaseOrderNumber = oFirstLine.CustomersNumber
 
-                    clService.CurrentSale.comment = kh.Comment
-                    If Not IsNothing(kh.Memo) Then
-                        clService.CurrentSale.journalmemo = kh.Memo
+                    clService.CurrentSale.comment = oFirstLine.Comment
+                    If Not IsNothing(oFirstLine.Memo) Then
+                        clService.CurrentSale.journalmemo = oFirstLine.Memo
                     End If
-                    If Not IsNothing(kh.ReferralSource) Then
-                        clService.CurrentSale.ReferralSource = kh.ReferralSource
+                    If Not IsNothing(oFirstLine.ReferralSource) Then
+                        clService.CurrentSale.ReferralSource = oFirstLine.ReferralSource
                     End If
 
 
-                    If Not IsNothing(kh.Category) Then
+                    If Not IsNothing(oFirstLine.Category) Then
                         ' The category is matched by DisplayID. An unknown category is silently
                         ' left off.
-                        Dim clCategory As GeneralLedger.Category = _CategoryList.Find(Function(x) x.DisplayID = kh.Category)
+                        Dim clCategory As GeneralLedger.Category = _CategoryList.Find(Function(x) x.DisplayID = oFirstLine.Category)
                         If Not IsNothing(clCategory) Then
                             Dim oLink As New GeneralLedger.CategoryLink
                             oLink.UID = clCategory.UID
@@ -216,22 +216,22 @@ Namespace Tables.CYMELIA_Brivodex
                     ' Freight is sent in the same tax basis as the sale. Val turns an empty or
                     ' non-numeric amount into 0.
                     If CBool(clService.CurrentSale.istaxinclusive) Then
-                        clService.CurrentSale.freight = Val(kh.FreightIncTaxAmount)
+                        clService.CurrentSale.freight = Val(oFirstLine.FreightIncTaxAmount)
                     Else
-                        clService.CurrentSale.freight = Val(kh.FreightExTaxAmount)
+                        clService.CurrentSale.freight = Val(oFirstLine.FreightExTaxAmount)
                     End If
                     ' A blank freight tax code falls back to the header TaxCode. A Nothing freight
                     ' tax code sets no freight tax link. An unknown code rejects the sale.
-                    If Not IsNothing(kh.FreightTaxCode) Then
-                        If kh.FreightTaxCode.Trim.Length = 0 Then
-                            kh.FreightTaxCode = kh.TaxCode
+                    If Not IsNothing(oFirstLine.FreightTaxCode) Then
+                        If oFirstLine.FreightTaxCode.Trim.Length = 0 Then
+                            oFirstLine.FreightTaxCode = oFirstLine.TaxCode
                         End If
-                        If kh.FreightTaxCode.Length > 0 Then
-                            Dim clTaxCode As GenericEntites.GETax = _TaxCodeList.Find(Function(x) x.tax_code = kh.FreightTaxCode)
+                        If oFirstLine.FreightTaxCode.Length > 0 Then
+                            Dim clTaxCode As GenericEntites.GETax = _TaxCodeList.Find(Function(x) x.tax_code = oFirstLine.FreightTaxCode)
                             If Not IsNothing(clTaxCode) Then
                                 clService.CurrentSale.freighttaxcode = New GeneralLedger.TaxCodeLink With {.UID = Guid.Parse(clTaxCode.internalIdField)}
                             Else
-                                __LogErrors.AddGenericError(Nothing, Me.GetType.Name, Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unable to find the freight tax item [" & kh.FreightTaxCode & "] in MYOB, cannot add invoice", "")
+                                __LogErrors.AddGenericError(Nothing, Me.GetType.Name, Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Unable to find the freight tax item [" & oFirstLine.FreightTaxCode & "] in MYOB, cannot add invoice", "")
                                 Return False
                             End If
                         End If
@@ -568,16 +568,16 @@ Namespace Tables.CYMELIA_Brivodex
                             ' The new document is found again by its number when one was given.
                             ' Otherwise it is found by the customer purchase order number. If
                             ' neither is present, the payment is abandoned.
-                            If IsNothing(kh.InvoiceNumber) Then
-                                If Not IsNothing(kh.CustomersNumber) Then
+                            If IsNothing(oFirstLine.InvoiceNumber) Then
+                                If Not IsNothing(oFirstLine.CustomersNumber) Then
                                     sCriteria = "$filter=CustomerPurchaseOrderNumber eq '" &
-                                                Replace(kh.CustomersNumber, "'", "''") & "'"
+                                                Replace(oFirstLine.CustomersNumber, "'", "''") & "'"
                                 Else
                                     __LogErrors.AddGenericError(Nothing, Me.GetType.Name, Reflection.MethodBase.GetCurrentMethod.Name, ErrorSeverity.MinorError, "Error attaching payment to order, no invoice number supplied", "")
                                     Return False
                                 End If
                             Else
-                                sCriteria = "$filter=Number eq '" & Replace(kh.InvoiceNumber, "'", "''") & "'"
+                                sCriteria = "$filter=Number eq '" & Replace(oFirstLine.InvoiceNumber, "'", "''") & "'"
                             End If
 
                             Select Case clService.ConnectorType

@@ -414,11 +414,9 @@ Public Class SerializedNetsuiteItem
             ' Nothing is kept for failure, so a successful search with no rows returns an empty
             ' list.
             If Not IsNothing(aItems) Then
-                Dim aReturn As List(Of StockLevelResult) = (From e As StockLevelResult In aItems.ToList Select e).ToList
-                Return aReturn
+                Return (From e As StockLevelResult In aItems.ToList Select e).ToList
             Else
-                Dim aReturn As New List(Of StockLevelResult)
-                Return aReturn
+                Return New List(Of StockLevelResult)
             End If
 
 
@@ -600,11 +598,9 @@ Public Class SerializedNetsuiteItem
                 ' the search succeeded but produced no kits.
                 If Not bMissingKitMember Then
                     If Not IsNothing(aItems) Then
-                        Dim aReturn = (From e As StockLevelResult In aItems.ToList Select e).ToList
-                        Return aReturn
+                        Return (From e As StockLevelResult In aItems.ToList Select e).ToList
                     Else
-                        Dim aReturn = New List(Of StockLevelResult)
-                        Return aReturn
+                        Return New List(Of StockLevelResult)
                     End If
                 Else
                     Return Nothing

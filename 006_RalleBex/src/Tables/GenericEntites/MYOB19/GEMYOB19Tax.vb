@@ -381,7 +381,7 @@ Namespace Tables.GenericEntites.MYOB19
 						' Available value is the average unit value times the available quantity,
 						' e.g. 500 / 10 * 4 = 200. The quantityOnHandField > 0 check rules out
 						' dividing by zero and negative stock.
-						Me.valueAvailableField = CType(CType(CType(Me.valueOnHandField, Double) / CType(Me.quantityOnHandField, Double), Double) * CType(Me.quantityAvailableField, Double), Double)
+						Me.valueAvailableField = CType(Me.valueOnHandField, Double) / CType(Me.quantityOnHandField, Double) * CType(Me.quantityAvailableField, Double)
 					End If
 				End If
 

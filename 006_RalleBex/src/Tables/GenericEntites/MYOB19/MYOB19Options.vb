@@ -722,28 +722,28 @@ Public Class MYOB19Options
 
     Private Sub lblSales_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblSales.Click
         ' Panels are numbered in header order: Connection 1, General 2, Departments 3, Items 4,
-        ' Customers 5, Sales 6. Sales is the last, so it uses the total.
-        SlidePanels(OPTIONS_TOTAL_PANELS, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
+        ' Customers 5, Sales 6.
+        SlidePanels(OPTIONS_PANEL_SALES, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub lblItems_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblItems.Click
-        SlidePanels(4, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
+        SlidePanels(OPTIONS_PANEL_ITEMS, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub lblCustomers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblCustomers.Click
-        SlidePanels(5, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
+        SlidePanels(OPTIONS_PANEL_CUSTOMERS, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub lblDepartments_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblDepartments.Click
-        SlidePanels(3, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
+        SlidePanels(OPTIONS_PANEL_DEPARTMENTS, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub lblGeneral_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblGeneral.Click
-        SlidePanels(2, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
+        SlidePanels(OPTIONS_PANEL_GENERAL, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub lblConnection_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblConnection.Click
-        SlidePanels(1, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
+        SlidePanels(OPTIONS_PANEL_CONNECTION, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click

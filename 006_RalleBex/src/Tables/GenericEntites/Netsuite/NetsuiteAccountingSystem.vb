@@ -85,10 +85,10 @@ Partial Public Class NetsuiteAccountingSystem
             Dim clSalesTaxItem As New NetsuiteSalesTaxCode
             clSalesTaxItem._NetSuiteConnection = Me._ConnectedDatabase._NetsuiteConnection
 
-            Dim stSaiesTaxSearch As New com.netsuite.webservices.TaxGroupSearchBasic
-            stSaiesTaxSearch.isInactive = New com.netsuite.webservices.SearchBooleanField
-            stSaiesTaxSearch.isInactive.searchValue = False
-            stSaiesTaxSearch.isInactive.searchValueSpecified = True
+            Dim stSalesTaxSearch As New com.netsuite.webservices.TaxGroupSearchBasic
+            stSalesTaxSearch.isInactive = New com.netsuite.webservices.SearchBooleanField
+            stSalesTaxSearch.isInactive.searchValue = False
+            stSalesTaxSearch.isInactive.searchValueSpecified = True
 
             clSearchResults = clSalesTaxItem.getItems({}, True)
 
@@ -144,10 +144,10 @@ Partial Public Class NetsuiteAccountingSystem
                 Dim itmSalesTaxCode As New RalleBex.Tables.NetsuiteTables.NetsuiteSalesTaxCode
 
                 itmSalesTaxCode._NetSuiteConnection = _ConnectedDatabase._NetsuiteConnection
-                Dim stSaiesTaxSearch As New com.netsuite.webservices.TaxGroupSearchBasic
-                stSaiesTaxSearch.isInactive = New com.netsuite.webservices.SearchBooleanField
-                stSaiesTaxSearch.isInactive.searchValue = False
-                stSaiesTaxSearch.isInactive.searchValueSpecified = True
+                Dim stSalesTaxSearch As New com.netsuite.webservices.TaxGroupSearchBasic
+                stSalesTaxSearch.isInactive = New com.netsuite.webservices.SearchBooleanField
+                stSalesTaxSearch.isInactive.searchValue = False
+                stSalesTaxSearch.isInactive.searchValueSpecified = True
 
                 clSearchResults = itmSalesTaxCode.getItems({}, True)
 

@@ -137,22 +137,22 @@ Public Class XeroOptions
 
   Private Sub lblSales_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblSales.Click
     ' The panel number matches the grpPanel number, so 6 is grpPanel6, tagged "Sales".
-    SlidePanels(6, Me, Me.grpPanel1, OPTIONS_TOTAL_PANELS)
+    SlidePanels(OPTIONS_PANEL_SALES, Me, Me.grpPanel1, OPTIONS_TOTAL_PANELS)
   End Sub
   Private Sub lblItems_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblItems.Click
-    SlidePanels(4, Me, Me.grpPanel1, OPTIONS_TOTAL_PANELS)
+    SlidePanels(OPTIONS_PANEL_ITEMS, Me, Me.grpPanel1, OPTIONS_TOTAL_PANELS)
   End Sub
   Private Sub lblCustomers_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblCustomers.Click
-    SlidePanels(5, Me, Me.grpPanel1, OPTIONS_TOTAL_PANELS)
+    SlidePanels(OPTIONS_PANEL_CUSTOMERS, Me, Me.grpPanel1, OPTIONS_TOTAL_PANELS)
   End Sub
   Private Sub lblDepartments_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblDepartments.Click
-    SlidePanels(3, Me, Me.grpPanel1, OPTIONS_TOTAL_PANELS)
+    SlidePanels(OPTIONS_PANEL_DEPARTMENTS, Me, Me.grpPanel1, OPTIONS_TOTAL_PANELS)
   End Sub
   Private Sub lblGeneral_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblGeneral.Click
-    SlidePanels(2, Me, Me.grpPanel1, OPTIONS_TOTAL_PANELS)
+    SlidePanels(OPTIONS_PANEL_GENERAL, Me, Me.grpPanel1, OPTIONS_TOTAL_PANELS)
   End Sub
   Private Sub lblConnection_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblConnection.Click
-    SlidePanels(1, Me, Me.grpPanel1, OPTIONS_TOTAL_PANELS)
+    SlidePanels(OPTIONS_PANEL_CONNECTION, Me, Me.grpPanel1, OPTIONS_TOTAL_PANELS)
   End Sub
   Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
     Me.Close()
@@ -164,7 +164,7 @@ Public Class XeroOptions
     Me.Close()
   End Sub
   Private Sub labManufacturer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles labManufacturer.Click
-    SlidePanels(7, Me, Me.grpPanel1, OPTIONS_TOTAL_PANELS)
+    SlidePanels(OPTIONS_PANEL_MANUFACTURERS, Me, Me.grpPanel1, OPTIONS_TOTAL_PANELS)
   End Sub
   Private Sub labDashboard_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles labDashboard.Click
     SlidePanels(OPTIONS_PANEL_DASHBOARD, Me, Me.grpPanel1, OPTIONS_TOTAL_PANELS)

@@ -326,7 +326,7 @@ Public Class oc_category
                 'They specify how they handle ID collisions. Basically one pick select or Update. I changed the enumeration so 0 means update and 1 means skip.
                 'Then we convert the 0 based enum to a boolean value. BTW I know you asked for a boolean based enumeration. 
                 'But you could add all kinds of complexity there which I was trying to avoid.
-                bUpdateDuplicates = CBool(oParams.ExistingCategories = 0)
+                bUpdateDuplicates = CBool(oParams.ExistingCategories = ExistingCategoryOptions.Overwrite)
             End If
             With OCCategory
                 'The internalID is the link from USDB to the other entity. 

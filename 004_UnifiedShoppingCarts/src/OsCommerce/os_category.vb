@@ -191,7 +191,7 @@ Public Class os_category
             If Not IsNothing(oParams.ExistingCategories) Then
                 Dim iFlag As ExistingCategoryOptions? = oParams.ExistingCategories
                 Dim iTest As Integer? = If(iFlag Is Nothing, CType(Nothing, Integer?), CInt(iFlag))
-                bSkipEntry = If(iTest Is Nothing, CType(Nothing, Boolean?), CInt(iTest) <> 0)
+                bSkipEntry = If(iTest Is Nothing, CType(Nothing, Boolean?), CInt(iTest) <> ExistingCategoryOptions.Overwrite)
             End If
 
             With clCategory

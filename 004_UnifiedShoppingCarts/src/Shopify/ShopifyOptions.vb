@@ -218,7 +218,7 @@ Public Class ShopifyOptions
 
         If Not IsNothing(transfer_images.SelectedItem) Then
             ' The dimension boxes are visible only when the resize value parses True.
-            bSetVisible = Boolean.Parse(CType(resize_images.SelectedItem, Object).value)
+            bSetVisible = Boolean.Parse(resize_images.SelectedItem.value)
         End If
 
         lblThumbnail.Visible = bSetVisible
@@ -361,7 +361,7 @@ Public Class ShopifyOptions
         Try
             ' Boolean.Parse needs the "True"/"False" values from the lists. Any error leaves the
             ' certificate controls as they are.
-            Dim bShowPanels As Boolean = Boolean.Parse(CType(use_ssl.SelectedItem, Object).value)
+            Dim bShowPanels As Boolean = Boolean.Parse(use_ssl.SelectedItem.value)
 
             btnBrowsePFX.Visible = bShowPanels
             pfx_cert.Visible = bShowPanels
@@ -377,7 +377,7 @@ Public Class ShopifyOptions
 
     Private Sub transfer_images_SelectedIndexChanged(sender As Object, e As EventArgs) Handles transfer_images.SelectedIndexChanged
         ' The resize choice is shown only while the selected transfer value is "True".
-        lblresize_images.Visible = Boolean.Parse(CType(transfer_images.SelectedItem, Object).value)
+        lblresize_images.Visible = Boolean.Parse(transfer_images.SelectedItem.value)
         resize_images.Visible = lblresize_images.Visible
     End Sub
     Private Sub resize_images_SelectedIndexChanged(sender As Object, e As EventArgs) Handles resize_images.SelectedIndexChanged

@@ -66,8 +66,8 @@ Public Class Order
             Dim sHeader As String = oParams.Header
             ' Pages start at 1. The loop ends on the first page that returns no orders for the
             ' status.
-            Dim iceTimer As Integer = 1
-            slParams.Add("page", iceTimer.ToString)
+            Dim iPage As Integer = 1
+            slParams.Add("page", iPage.ToString)
             slParams.Add("status", sStatus)
             Dim colList As New List(Of RalleBex.Tables.GenericEntites.GESale)
             Dim fQuit As Boolean = False
@@ -365,11 +365,11 @@ Public Class Order
                         Application.DoEvents()
                     Next
                     Application.DoEvents()
-                    iceTimer = iceTimer + 1
+                    iPage = iPage + 1
                     ' The dictionary is rebuilt because adding "page" again without clearing would
                     ' throw on the duplicate key.
                     slParams.Clear()
-                    slParams.Add("page", iceTimer.ToString)
+                    slParams.Add("page", iPage.ToString)
                     slParams.Add("status", sStatus)
 
                 Else

@@ -70,13 +70,13 @@ Namespace WooCommerce
             Try
                 Dim nList As New List(Of GEItem)
 
-                Dim _piperPage As Integer = 1
-                Dim _piperPageSize As Integer = 100
+                Dim iPage As Integer = 1
+                Dim iPageSize As Integer = 100
                 Dim bContinue As Boolean = True
                 Dim oParams As New Dictionary(Of String, String)
 
 
-                oParams.Add("per_page", _piperPageSize)
+                oParams.Add("per_page", iPageSize)
 
                 Do Until bContinue = False
                     ' Dictionary.Add throws on an existing key, so the previous page number is
@@ -84,7 +84,7 @@ Namespace WooCommerce
                     If oParams.ContainsKey("page") Then
                         oParams.Remove("page")
                     End If
-                    oParams.Add("page", _piperPage)
+                    oParams.Add("page", iPage)
 
                     wc = New WooCommerceNET.WooCommerce.v3.WCObject(_WooCommerceService)
                     Dim taskGet As Task(Of List(Of WooCommerceNET.WooCommerce.v3.Product))
@@ -182,10 +182,10 @@ Namespace WooCommerce
                     Next
                     ' A short page ends the loop. When the total is an exact multiple of 100, one
                     ' extra empty page is requested.
-                    If taskGet.Result.Count < _piperPageSize Then
+                    If taskGet.Result.Count < iPageSize Then
                         bContinue = False
                     Else
-                        _piperPage = _piperPage + 1
+                        iPage = iPage + 1
                     End If
                 Loop
 
@@ -639,7 +639,7 @@ Namespace WooCommerce
                 Dim bFound As Boolean = False
 
 
-                Dim nVails As New ProductVariants With {
+                Dim nVariant As New ProductVariants With {
                         .sku = SubProduct.sku,
                         .qty = Int(Val(SubProduct.getStockLevel(oItemParams.qty_stock_on_hand.Value))),
                         .variation_id = clVariation.id,
@@ -650,7 +650,7 @@ Namespace WooCommerce
                     If v.name <> "version_" & SubProduct.sku.ToUpper.Trim Then
                         lstAtt.Add(v)
                     Else
-                        v.options = nVails.toList
+                        v.options = nVariant.toList
                         lstAtt.Add(v)
                         bFound = True
 

@@ -59,21 +59,19 @@ Public Class MagentoOptions
     Private clMySQLDB As New RalleBex.Tables.clsMYSQL_NET
 
     Private Sub lblSales_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblSales.Click
-        ' The first argument is the panel to open, matching OPTIONS_PANEL_SALES. The last is
-        ' OPTIONS_TOTAL_PANELS.
-        SlidePanels(4, Me, grpPanel1, 4)
+        SlidePanels(OPTIONS_PANEL_SALES, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub lblItems_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblItems.Click
-        SlidePanels(3, Me, grpPanel1, 4)
+        SlidePanels(OPTIONS_PANEL_ITEMS, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub lblDepartments_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblDepartments.Click
-        SlidePanels(2, Me, grpPanel1, 4)
+        SlidePanels(OPTIONS_PANEL_DEPARTMENTS, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub lblConnection_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblConnection.Click
-        SlidePanels(1, Me, grpPanel1, 4)
+        SlidePanels(OPTIONS_PANEL_CONNECTION, Me, grpPanel1, OPTIONS_TOTAL_PANELS)
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
@@ -90,7 +88,7 @@ Public Class MagentoOptions
             FormObjects.CancelButton = btnCancel
             FormObjects.OKButton = btnOK
             FormObjects.FirstPanel = grpPanel1
-            SetupPanels(FormObjects, 4)
+            SetupPanels(FormObjects, OPTIONS_TOTAL_PANELS)
             Me.CenterToParent()
             LoadFormFields()
             showDetailPanels(True)

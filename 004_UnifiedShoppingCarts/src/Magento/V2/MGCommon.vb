@@ -231,7 +231,7 @@ Public Class Connection
         If createRequest("categories/", RestSharp.Method.Get) Then
             ' This blocks until the response arrives.
             Dim apiResponse = Client.ExecuteAsync(Request).Result
-            If apiResponse.StatusCode = 200 Then
+            If apiResponse.StatusCode = System.Net.HttpStatusCode.OK Then
                 Return True
             Else
                 ' The reason is the transport error if there is one, else the HTTP status text,

@@ -17,7 +17,6 @@ Public Class MGCustomer
             ' carries no items left from an earlier search.
             Dim js As New MGCustomer
             js.customer = Me.customer
-            Dim str As String = JsonConvert.SerializeObject(js, Formatting.Indented)
             MGConnection.Request.AddStringBody(JsonConvert.SerializeObject(js, Formatting.Indented), RestSharp.DataFormat.Json)
             ' Result blocks until the reply arrives. Faults surface wrapped in an
             ' AggregateException.
@@ -72,8 +71,7 @@ Public Class MGCustomer
             Dim response As RestSharp.RestResponse = MGConnection.Client.ExecuteAsync(MGConnection.Request).Result
             If response.IsSuccessful Then
                 Dim sResult As String = response.Content.ToString
-                Dim co As CustomerAddress = JsonConvert.DeserializeObject(Of CustomerAddress)(response.Content)
-                Return co
+                Return JsonConvert.DeserializeObject(Of CustomerAddress)(response.Content)
             Else
                 ' This throw is caught just below and wrapped again, so callers see the "Unhandled
                 ' Error" message with this one as the inner exception.

@@ -144,7 +144,7 @@ Namespace Shopify.Tables
 											 .Images = oImages}
 
 				If Not (IsNothing(grItem.manufacturer)) Then
-					oProduct.Vendor = CStr(grItem.manufacturer.displayNameField)
+					oProduct.Vendor = grItem.manufacturer.displayNameField
 				End If
 
 				Try

@@ -401,8 +401,7 @@ Namespace Virtuemart.V2
             Try
                 If iOrderID = 0 Then iOrderID = virtuemart_order_id
                 Dim sSQL As String = "SELECT * FROM " & JOOMLA_TABLE_HEADER & "virtuemart_order_histories AS oh WHERE oh.virtuemart_order_id = " & iOrderID & " ORDER BY virtuemart_order_history_id;"
-                Dim tHistory As DataTable = GetDataTable(sSQL)
-                Return tHistory
+                Return GetDataTable(sSQL)
             Catch ex As Exception
                 Return Nothing
             End Try

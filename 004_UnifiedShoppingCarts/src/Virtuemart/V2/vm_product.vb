@@ -451,7 +451,7 @@ Namespace Virtuemart.V2
 
                 Return bResult
             Catch ex As Exception
-                _LogErrors.AddGenericError(New ErrorLogAddition With {.exException = ex, .sComponentModuleName = Me.GetType.Name, .sComponentFunctionName = System.Reflection.MethodInfo.GetCurrentMethod.Name, .clServerity = ErrorSeverity.Errors, .sExplanation = "Unhandled Error", .iErrorID = 10000000, .sID = "Sku: " & grItem.sku})
+                _LogErrors.AddGenericError(New ErrorLogAddition With {.exException = ex, .sComponentModuleName = Me.GetType.Name, .sComponentFunctionName = System.Reflection.MethodInfo.GetCurrentMethod.Name, .clServerity = ErrorSeverity.Errors, .sExplanation = "Unhandled Error", .iErrorID = GenericErrorIDs.UnhandledError, .sID = "Sku: " & grItem.sku})
                 Return False
             End Try
 

@@ -11,66 +11,66 @@ Partial Public Class frmOptions
     Private Sub btnBrowseSSLKey_Click(sender As System.Object, e As System.EventArgs) Handles btnBrowseSSLKey.Click
         ' OpenFileDialog1 is shared by every browse button, so its FileName and filter carry over
         ' between them.
-        Dim btnBrowseSSL As OpenFileDialog = OpenFileDialog1
+        Dim dlgOpenFile As OpenFileDialog = OpenFileDialog1
 
         ' An existing path preselects that file. Otherwise the dialog starts in the cert folder
         ' under the program directory.
         If txtSSLKey.Text <> "" Then
-            btnBrowseSSL.FileName = txtSSLKey.Text
+            dlgOpenFile.FileName = txtSSLKey.Text
         Else
             Try
-                btnBrowseSSL.InitialDirectory = My.Application.Info.DirectoryPath + "\cert"
+                dlgOpenFile.InitialDirectory = My.Application.Info.DirectoryPath + "\cert"
             Catch ex As Exception
             End Try
         End If
-        btnBrowseSSL.Filter = "SSL Key (*.PEM)|*.PEM|All Files (*.*)|*.*"
-        btnBrowseSSL.DefaultExt = "pem"
-        Dim dlgResult As DialogResult = btnBrowseSSL.ShowDialog()
-        If dlgResult = System.Windows.Forms.DialogResult.OK AndAlso (btnBrowseSSL.FileName <> "") Then
-            txtSSLKey.Text = btnBrowseSSL.FileName
+        dlgOpenFile.Filter = "SSL Key (*.PEM)|*.PEM|All Files (*.*)|*.*"
+        dlgOpenFile.DefaultExt = "pem"
+        Dim dlgResult As DialogResult = dlgOpenFile.ShowDialog()
+        If dlgResult = System.Windows.Forms.DialogResult.OK AndAlso (dlgOpenFile.FileName <> "") Then
+            txtSSLKey.Text = dlgOpenFile.FileName
         End If
-        btnBrowseSSL = Nothing
+        dlgOpenFile = Nothing
     End Sub
 
     Private Sub btnBrowseSSLCert_Click(sender As System.Object, e As System.EventArgs) Handles btnBrowseSSLCert.Click
-        Dim btnBrowseSSL As OpenFileDialog = OpenFileDialog1
+        Dim dlgOpenFile As OpenFileDialog = OpenFileDialog1
 
         If txtSSLCert.Text <> "" Then
-            btnBrowseSSL.FileName = txtSSLCert.Text
+            dlgOpenFile.FileName = txtSSLCert.Text
         Else
             Try
-                btnBrowseSSL.InitialDirectory = My.Application.Info.DirectoryPath + "\cert"
+                dlgOpenFile.InitialDirectory = My.Application.Info.DirectoryPath + "\cert"
             Catch ex As Exception
             End Try
         End If
-        btnBrowseSSL.Filter = "SSL Cert (*.PEM)|*.PEM|All Files (*.*)|*.*"
-        btnBrowseSSL.DefaultExt = "pem"
-        Dim dlgResult As DialogResult = btnBrowseSSL.ShowDialog()
-        If dlgResult = System.Windows.Forms.DialogResult.OK AndAlso (btnBrowseSSL.FileName <> "") Then
-            txtSSLCert.Text = btnBrowseSSL.FileName
+        dlgOpenFile.Filter = "SSL Cert (*.PEM)|*.PEM|All Files (*.*)|*.*"
+        dlgOpenFile.DefaultExt = "pem"
+        Dim dlgResult As DialogResult = dlgOpenFile.ShowDialog()
+        If dlgResult = System.Windows.Forms.DialogResult.OK AndAlso (dlgOpenFile.FileName <> "") Then
+            txtSSLCert.Text = dlgOpenFile.FileName
         End If
-        btnBrowseSSL = Nothing
+        dlgOpenFile = Nothing
     End Sub
 
     Private Sub btnBrowseSSLCA_Click(sender As System.Object, e As System.EventArgs) Handles btnBrowseSSLCA.Click
-        Dim btnBrowseSSL As OpenFileDialog = OpenFileDialog1
+        Dim dlgOpenFile As OpenFileDialog = OpenFileDialog1
 
         If txtSSLCa.Text <> "" Then
-            btnBrowseSSL.FileName = txtSSLCa.Text
+            dlgOpenFile.FileName = txtSSLCa.Text
         Else
             Try
-                btnBrowseSSL.InitialDirectory = My.Application.Info.DirectoryPath + "\cert"
+                dlgOpenFile.InitialDirectory = My.Application.Info.DirectoryPath + "\cert"
             Catch ex As Exception
             End Try
 
         End If
-        btnBrowseSSL.Filter = "SSL CA (*.PEM)|*.PEM|All Files (*.*)|*.*"
-        btnBrowseSSL.DefaultExt = "pem"
-        Dim dlgResult As DialogResult = btnBrowseSSL.ShowDialog()
-        If dlgResult = System.Windows.Forms.DialogResult.OK AndAlso (btnBrowseSSL.FileName <> "") Then
-            txtSSLCa.Text = btnBrowseSSL.FileName
+        dlgOpenFile.Filter = "SSL CA (*.PEM)|*.PEM|All Files (*.*)|*.*"
+        dlgOpenFile.DefaultExt = "pem"
+        Dim dlgResult As DialogResult = dlgOpenFile.ShowDialog()
+        If dlgResult = System.Windows.Forms.DialogResult.OK AndAlso (dlgOpenFile.FileName <> "") Then
+            txtSSLCa.Text = dlgOpenFile.FileName
         End If
-        btnBrowseSSL = Nothing
+        dlgOpenFile = Nothing
 
     End Sub
 
@@ -214,7 +214,7 @@ Partial Public Class frmOptions
     End Sub
     Private Sub cash_customer_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cash_customer.SelectedIndexChanged
         ' The text is compared in upper case. Any other text, including empty, shows the id box.
-        Select Case cash_customer.Text.ToString.ToUpper
+        Select Case cash_customer.Text.ToUpper
             Case "NEVER", "GENERATE"
                 cash_customer_id.Visible = False
             Case Else
@@ -226,14 +226,14 @@ Partial Public Class frmOptions
     End Sub
     Private Sub btnBrowseCustomPath_Click(sender As System.Object, e As System.EventArgs) Handles btnBrowseCustomPath.Click
         ' FolderBrowserDialog1 is shared with the log path button.
-        Dim btnFolder As FolderBrowserDialog = FolderBrowserDialog1
-        btnFolder.SelectedPath = custom_path.Text
-        btnFolder.ShowNewFolderButton = True
-        btnFolder.ShowDialog()
-        If btnFolder.SelectedPath <> "" Then
-            custom_path.Text = btnFolder.SelectedPath
+        Dim dlgFolder As FolderBrowserDialog = FolderBrowserDialog1
+        dlgFolder.SelectedPath = custom_path.Text
+        dlgFolder.ShowNewFolderButton = True
+        dlgFolder.ShowDialog()
+        If dlgFolder.SelectedPath <> "" Then
+            custom_path.Text = dlgFolder.SelectedPath
         End If
-        btnFolder = Nothing
+        dlgFolder = Nothing
     End Sub
     Private Sub CheckIfItemDimensionsSetup()
 
@@ -254,32 +254,32 @@ Partial Public Class frmOptions
         grpLogging.Visible = enable_logging.Checked
     End Sub
     Private Sub btnLogPath_Click(sender As System.Object, e As System.EventArgs) Handles btnLogPath.Click
-        Dim btnFolder As FolderBrowserDialog = FolderBrowserDialog1
-        btnFolder.SelectedPath = log_path.Text
-        btnFolder.ShowNewFolderButton = True
-        btnFolder.ShowDialog()
-        If btnFolder.SelectedPath <> "" Then
-            log_path.Text = btnFolder.SelectedPath
+        Dim dlgFolder As FolderBrowserDialog = FolderBrowserDialog1
+        dlgFolder.SelectedPath = log_path.Text
+        dlgFolder.ShowNewFolderButton = True
+        dlgFolder.ShowDialog()
+        If dlgFolder.SelectedPath <> "" Then
+            log_path.Text = dlgFolder.SelectedPath
         End If
-        btnFolder = Nothing
+        dlgFolder = Nothing
     End Sub
     Private Sub btnBrowsePFX_Click(sender As System.Object, e As System.EventArgs) Handles btnBrowsePFX.Click
-        Dim btnBrowseSSL As OpenFileDialog = OpenFileDialog1
+        Dim dlgOpenFile As OpenFileDialog = OpenFileDialog1
         If PFXCert.Text <> "" Then
-            btnBrowseSSL.FileName = PFXCert.Text
+            dlgOpenFile.FileName = PFXCert.Text
         Else
             Try
-                btnBrowseSSL.InitialDirectory = My.Application.Info.DirectoryPath + "\cert"
+                dlgOpenFile.InitialDirectory = My.Application.Info.DirectoryPath + "\cert"
             Catch ex As Exception
             End Try
         End If
-        btnBrowseSSL.Filter = "PFC Certs (*.PFX)|*.PFX|All Files (*.*)|*.*"
-        btnBrowseSSL.DefaultExt = "pfx"
-        Dim dlgResult As DialogResult = btnBrowseSSL.ShowDialog()
-        If dlgResult = System.Windows.Forms.DialogResult.OK AndAlso (btnBrowseSSL.FileName <> "") Then
-            PFXCert.Text = btnBrowseSSL.FileName
+        dlgOpenFile.Filter = "PFC Certs (*.PFX)|*.PFX|All Files (*.*)|*.*"
+        dlgOpenFile.DefaultExt = "pfx"
+        Dim dlgResult As DialogResult = dlgOpenFile.ShowDialog()
+        If dlgResult = System.Windows.Forms.DialogResult.OK AndAlso (dlgOpenFile.FileName <> "") Then
+            PFXCert.Text = dlgOpenFile.FileName
         End If
-        btnBrowseSSL = Nothing
+        dlgOpenFile = Nothing
     End Sub
     Private Sub myob_version_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles myob_version.SelectedIndexChanged
         ' Skips updates while bolAlreadyLoaded is False, so the values filled during load do not
@@ -413,7 +413,7 @@ Partial Public Class frmOptions
     End Sub
 
     Private Sub labManufacturer_Click(sender As Object, e As EventArgs) Handles labManufacturer.Click
-        SlidePanels(4)
+        SlidePanels(PANEL_MANUFACTURERS)
     End Sub
     Private iSlideCount As Integer = 0
     Protected Sub SlidePanels(iPanelNumber As Integer)
@@ -425,7 +425,7 @@ Partial Public Class frmOptions
 
             ' Panels grpPanel1 to grpPanel8 must all exist. Find(...)(0) throws on a missing name,
             ' the empty Catch swallows it, and the slide stops partway with no message.
-            For i As Integer = 1 To 8 Step 1
+            For i As Integer = 1 To TOTAL_PANELS Step 1
                 grpPanel = DirectCast(Me.Controls.Find("grpPanel" & i, True)(0), GroupBox)
                 ' Every panel, the chosen one included, is collapsed here. The loop below grows
                 ' the chosen one from that height.
@@ -443,7 +443,7 @@ Partial Public Class frmOptions
                 grpPanel.Height += 20
                 ' On each step, every later panel is placed again from the chosen panel's new
                 ' bottom, so they slide down with it.
-                For i As Integer = iPanelNumber + 1 To 8 Step 1
+                For i As Integer = iPanelNumber + 1 To TOTAL_PANELS Step 1
                     Dim grpItem As GroupBox = DirectCast(Me.Controls.Find("grpPanel" & i, True)(0), GroupBox)
                     grpItem.Top = grpPanel.Top + grpPanel.Height + ((i - iPanelNumber - 1) * PANEL_COLLAPSED_HEIGHT)
                 Next
@@ -458,27 +458,27 @@ Partial Public Class frmOptions
         End Try
     End Sub
     Private Sub labInvoices_Click(sender As Object, e As EventArgs) Handles labInvoices.Click
-        SlidePanels(6)
+        SlidePanels(PANEL_INVOICES)
     End Sub
 
     Private Sub labItems_Click(sender As Object, e As EventArgs) Handles labItems.Click
-        SlidePanels(5)
+        SlidePanels(PANEL_ITEMS)
     End Sub
 
     Private Sub labGeneral_Click(sender As Object, e As EventArgs) Handles labGeneral.Click
-        SlidePanels(2)
+        SlidePanels(PANEL_GENERAL)
     End Sub
 
     Private Sub labConnection_Click(sender As Object, e As EventArgs) Handles labConnection.Click
-        SlidePanels(1)
+        SlidePanels(PANEL_CONNECTION)
     End Sub
 
     Private Sub labDepartments_Click(sender As Object, e As EventArgs) Handles labDepartments.Click
-        SlidePanels(3)
+        SlidePanels(PANEL_DEPARTMENTS)
     End Sub
 
     Private Sub labCustomers_Click(sender As Object, e As EventArgs) Handles labCustomers.Click
-        SlidePanels(7)
+        SlidePanels(PANEL_CUSTOMERS)
     End Sub
 
     Private Sub trmStart_Tick(sender As Object, e As EventArgs) Handles trmStart.Tick
@@ -498,7 +498,7 @@ Partial Public Class frmOptions
     End Sub
 
     Private Sub labDashboard_Click(sender As Object, e As EventArgs) Handles labDashboard.Click
-        SlidePanels(8)
+        SlidePanels(PANEL_DASHBOARD)
     End Sub
 
     Private Sub ns_auth_type_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ns_auth_type.SelectedIndexChanged

@@ -87,7 +87,7 @@ Partial Public Class frmOptions
         Try
             Dim myCust As New clsMYOBPricingLevel
             For i As Integer = 0 To MyTabPage.Controls.Count - 1
-                Dim ctrl As Control = CType(MyTabPage.Controls(i), Control)
+                Dim ctrl As Control = MyTabPage.Controls(i)
                 ' Only the list named lstPricingLevelNames is passed on. Other controls on this
                 ' page are not saved.
                 If ctrl.Name = "lstPricingLevelNames" Then
@@ -173,7 +173,7 @@ Partial Public Class frmOptions
             Try
                 ' Controls whose name starts with "_" are never saved. A control with an empty
                 ' name throws here and is skipped by the Catch below.
-                If ctrl.Name.ToString.Substring(0, 1) <> "_" Then
+                If ctrl.Name.Substring(0, 1) <> "_" Then
                     ctrlType = ctrl.GetType.Name
                     ' Matching is on the exact type name, so a control of a derived class is not
                     ' saved.

@@ -210,7 +210,7 @@ Partial Public Class frmOptions
                                                 MyTabPage.Visible = True
                                                 ' Appends the page name minus its first three
                                                 ' characters, so "tabOrders" adds ";Orders".
-                                                strEnabledPages &= ";" & CStr(clCommon.Right(MyTabPage.Name, MyTabPage.Name.Length - 3))
+                                                strEnabledPages &= ";" & clCommon.Right(MyTabPage.Name, MyTabPage.Name.Length - 3)
                                                 tabOptions.Controls.Add(MyTabPage)
                                                 Exit For
                                             Next

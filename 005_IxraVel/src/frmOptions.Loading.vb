@@ -250,7 +250,7 @@ Reset:      For Each MyTabPage As TabPage In tabOptions.Controls
             ' Panels 2 to 8 are stacked under grpPanel1, 25 high each; panel 4 sits at
             ' grpPanel1.Top + PANEL_EXPANDED_HEIGHT + 50. A missing panel throws, and the
             ' remaining panels are left as they were.
-            For i As Integer = 2 To 8
+            For i As Integer = 2 To TOTAL_PANELS
                 Dim pnlControl As GroupBox = Me.Controls.Find("grpPanel" & i, True)(0)
                 pnlControl.Left = grpPanel1.Left
                 pnlControl.Top = grpPanel1.Top + PANEL_EXPANDED_HEIGHT + Math.Max(0, (i - 2) * 25)

@@ -164,8 +164,8 @@ Partial Public Class frmOptions
                 ' The first field matches the value rather than counting up, so the positions are
                 ' 0, 1, 5 and 10.
                 AddToComboList("ns_warranty_rounding", "0|No Rounding|0,1|Up Nearest $1|1,5|Up Nearest $5|5,10|Up Nearest $10|10")
-                Dim sitem As Integer = CInt(clCommon.GetReg(PROFILE & "\Netsuite", "ns_inv_item_freight_saved_search", CInt(0)))
-                Dim citem As Integer = CInt(clCommon.GetReg(PROFILE & "\Netsuite", "ns_inv_item_coupon_saved_search", CInt(0)))
+                Dim sitem As Integer = CInt(clCommon.GetReg(PROFILE & "\Netsuite", "ns_inv_item_freight_saved_search", 0))
+                Dim citem As Integer = CInt(clCommon.GetReg(PROFILE & "\Netsuite", "ns_inv_item_coupon_saved_search", 0))
                 Application.DoEvents()
 
                 ' A stored id of 0 (the registry default) means no freight search was chosen, so

@@ -13,7 +13,7 @@ Partial Public Class frmOptions
 		Dim sCustomerPaymentTerms As String
 		Dim iCounter As Integer
 		Dim sIDFields As String
-		Dim cINC As String
+		Dim sCashCustomer As String
 		Dim sIncomeAccount As String
 		Dim sLocation As String
 		Dim sDefaultPriceLevel As String
@@ -32,7 +32,7 @@ Partial Public Class frmOptions
 
 		' An unset version falls back to "19", which matches the "Accounting (12-19.5)" choice
 		' offered in myob_version.
-		sMYOB_VERSION = clCommon.GetReg(PROFILE & "\MYOB", "myob_version", "19")
+		sMYOB_VERSION = clCommon.GetReg(PROFILE & "\MYOB", "myob_version", MYOB_VERSION_19)
 		Try
 			' This choice of connection object decides every version branch below.
 			Select Case sMYOB_VERSION
@@ -118,7 +118,7 @@ Partial Public Class frmOptions
 			' Connect to MYOB and get the main headers details etc if necessary
 			'==================================================================================
 			sLocation = "0|*None|"
-			cINC = "0|Never|0,1|Always|1,2|Cash Sales|2,3|Not In MYOB|3,4|Generate|4"
+			sCashCustomer = "0|Never|0,1|Always|1,2|Cash Sales|2,3|Not In MYOB|3,4|Generate|4"
 			sIDFields = ""
 			For i = 0 To 25
 				If sIDFields = "" Then
@@ -263,8 +263,8 @@ Partial Public Class frmOptions
 								myob_acc._ConnectedDatabase = clMYOBDB
 								' The SDK returns a paged collection, and only its Items array is
 								' read here.
-								Dim accTypes() As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Account = CType(myob_acc.GetDataObject("", ""), MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Account)).Items
-								For Each account As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Account In accTypes
+								Dim accounts() As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Account = CType(myob_acc.GetDataObject("", ""), MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Account)).Items
+								For Each account As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Account In accounts
 									Try
 
 										' Substring(0, 1) throws on an empty DisplayID. The inner
@@ -306,8 +306,8 @@ Partial Public Class frmOptions
 								Dim myob_job2 As RalleBex.Tables.CYMELIA_Brivodex.Job
 								myob_job2 = New RalleBex.Tables.CYMELIA_Brivodex.Job
 								myob_job2._ConnectedDatabase = clMYOBDB
-								Dim accTypes() As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Job = CType(myob_job2.GetDataObject("", ""), MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Job)).Items
-								For Each job As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Job In accTypes
+								Dim jobs() As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Job = CType(myob_job2.GetDataObject("", ""), MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Job)).Items
+								For Each job As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Job In jobs
 									iCounter = iCounter + 1
 									sJobs = sJobs & "," & iCounter.ToString & "|" & job.Number.ToString & "|" & job.Number.ToString
 
@@ -413,8 +413,8 @@ Partial Public Class frmOptions
 								Dim myob_cat As RalleBex.Tables.CYMELIA_Brivodex.Category
 								myob_cat = New RalleBex.Tables.CYMELIA_Brivodex.Category("MYOB.Category", "AccountNumber", "MYOB.Import_Categories")
 								myob_cat._ConnectedDatabase = clMYOBDB
-								Dim accTypes() As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Category = CType(myob_cat.GetDataObject("", ""), MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Category)).Items
-								For Each Category As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Category In accTypes
+								Dim categories() As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Category = CType(myob_cat.GetDataObject("", ""), MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Category)).Items
+								For Each Category As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Category In categories
 									iCounter = iCounter + 1
 									sCategories = sCategories & "," & iCounter.ToString & "|" & Category.DisplayID.ToString & "|" & Category.DisplayID.ToString
 								Next
@@ -442,8 +442,8 @@ Partial Public Class frmOptions
 								Dim myob_tax As RalleBex.Tables.CYMELIA_Brivodex.Tax
 								myob_tax = New RalleBex.Tables.CYMELIA_Brivodex.Tax
 								myob_tax._ConnectedDatabase = clMYOBDB
-								Dim accTypes() As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.TaxCode = CType(myob_tax.GetDataObject("", ""), MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.TaxCode)).Items
-								For Each taxcode As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.TaxCode In accTypes
+								Dim taxCodes() As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.TaxCode = CType(myob_tax.GetDataObject("", ""), MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.TaxCode)).Items
+								For Each taxcode As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.TaxCode In taxCodes
 									iCounter = iCounter + 1
 									' This list has no placeholder, so only the first code is
 									' written without a leading comma.
@@ -524,8 +524,8 @@ Partial Public Class frmOptions
 					Dim myob_category As RalleBex.Tables.CYMELIA_Brivodex.Category
 					myob_category = New RalleBex.Tables.CYMELIA_Brivodex.Category("MYOB.Category", "AccountNumber", "MYOB.Import_Categories")
 					myob_category._ConnectedDatabase = clMYOBDB
-					Dim accTypes() As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Category = CType(myob_category.GetDataObject("", ""), MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Category)).Items
-					For Each Category As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Category In accTypes
+					Dim categories() As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Category = CType(myob_category.GetDataObject("", ""), MYOB.AccountRight.SDK.Contracts.Version2.PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Category)).Items
+					For Each Category As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Category In categories
 						iCounter = iCounter + 1
 						sCategories = sCategories & "," & iCounter.ToString & "|" & Category.DisplayID.ToString & "|" & Category.DisplayID.ToString
 					Next
@@ -548,7 +548,7 @@ Partial Public Class frmOptions
 			' ("*None", "Use Items", "No Category") therefore still appear when nothing was
 			' connected or a load failed.
 			AddToComboList("default_location", sLocation)
-			AddToComboList("cash_customer", cINC)
+			AddToComboList("cash_customer", sCashCustomer)
 			AddToComboList("id_header", sIDFields)
 			AddToComboList("income_account", sIncomeAccount)
 

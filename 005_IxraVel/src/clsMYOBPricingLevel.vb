@@ -169,7 +169,7 @@ Public Class clsMYOBPricingLevel
         ' ======================================================================================
 
         Dim objLine As Object        ' The currently processed line in the file
-        Dim fsTranslationsFile As StreamWriter
+        Dim fsPricingLevelsFile As StreamWriter
 
         Try
             '... Write price level map to disk
@@ -177,7 +177,7 @@ Public Class clsMYOBPricingLevel
             Try
                 ' The StreamWriter constructor overwrites any existing file. Whatever the list
                 ' holds, in its display order, becomes the whole map.
-                fsTranslationsFile = New StreamWriter(String.Concat(VALRALIA_TEMP_PATH, "\", PROFILE, "pricelevelmap.txt"))
+                fsPricingLevelsFile = New StreamWriter(String.Concat(VALRALIA_TEMP_PATH, "\", PROFILE, "pricelevelmap.txt"))
 
             Catch err As Exception
                 _LogErrors.AddGenericError(err, "clsMYOBPricingLevel", "setPricingLevels", ErrorSeverity.ssError, "Unable to open Price Level Map  (" & VALRALIA_TEMP_PATH & "\" & PROFILE & "pricelevelmap.txt) for writing", "")
@@ -187,9 +187,9 @@ Public Class clsMYOBPricingLevel
             ' Lines are written exactly as shown in the list. On reading, their order decides the
             ' letters A to F.
             For Each objLine In lstListBox.Items
-                fsTranslationsFile.WriteLine(objLine.ToString)
+                fsPricingLevelsFile.WriteLine(objLine.ToString)
             Next objLine
-            fsTranslationsFile.Close()
+            fsPricingLevelsFile.Close()
             Return True
         Catch err As Exception
             _LogErrors.AddGenericError(err, "clsMYOBPricingLevel", "setPricingLevels", ErrorSeverity.ssWarning, "Unable to close  Price Level Map (" & VALRALIA_TEMP_PATH & "\" & PROFILE & "pricelevelmap.txt) after writing", "")

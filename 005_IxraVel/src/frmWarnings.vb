@@ -120,13 +120,13 @@ Public Class frmWarnings
             txtLog.Visible = True
             With lsvOutput
                 Dim i As Integer
-                Dim severities() As String
+                Dim sEntries() As String
                 .Clear()
-                severities = Split(_StringOnlyOutputErrors, "|")
+                sEntries = Split(_StringOnlyOutputErrors, "|")
                 txtLog.Text = ""
-                For i = severities.GetLowerBound(0) To severities.GetUpperBound(0)
-                    txtLog.Text += severities(i).ToString()
-                    .Items.Add(severities(i).ToString(), 0)
+                For i = sEntries.GetLowerBound(0) To sEntries.GetUpperBound(0)
+                    txtLog.Text += sEntries(i)
+                    .Items.Add(sEntries(i), 0)
                 Next
                 If (ShowEmail) Then
                     btnSend.Top = Me.Height - 113

@@ -40,7 +40,7 @@ Public Class clsPrisaVel
             Dim iMax As Integer
             Dim wmi As Object
 
-            'Initialize WMI Object (no WMI here: the stand-in answers from unixODBC's driver list)
+            'Initialize WMI Object
             wmi = New StdRegProv
 
             Dim strKeyPath As String = "SOFTWARE\ODBC\ODBCINST.INI\ODBC Drivers"
@@ -658,7 +658,6 @@ Public Class clsPrisaVel
     End Function
 
     Function ExtractName(strInputPath As String) As String
-        Dim oDir As Array = Split(strInputPath, "\")
         Return Microsoft.VisualBasic.Right(strInputPath, Len(strInputPath) - Len(ExtractPath(strInputPath)))
     End Function
 
@@ -720,7 +719,7 @@ Public Class clsPrisaVel
 
     Sub TransparentControls(ByVal MyParent As Object)
         For Each cControl As Control In MyParent.Controls 'Make all controls transparent
-            Select Case cControl.GetType.Name.ToString.ToUpper
+            Select Case cControl.GetType.Name.ToUpper
                 Case "LABEL", "PICTUREBOX"
                     cControl.BackColor = Color.Transparent
                 Case "PANEL", "GROUPBOX", "SPLITTERPANEL", "SPLITCONTAINER"
@@ -880,8 +879,7 @@ Public Class clsPrisaVel
         Try
 
             If data Is Nothing Then Throw New ArgumentNullException("data")
-            Dim b64s As String = Convert.ToBase64String(data)
-            Return b64s
+            Return Convert.ToBase64String(data)
         Catch ex As Exception
             Return Nothing
         End Try
@@ -891,8 +889,7 @@ Public Class clsPrisaVel
         Try
 
             If base64 Is Nothing Then Throw New ArgumentNullException("base64")
-            Dim arr() As Byte = Convert.FromBase64String(base64)
-            Return arr
+            Return Convert.FromBase64String(base64)
         Catch ex As Exception
             Return Nothing
         End Try

@@ -464,8 +464,8 @@ Partial Module modTransfer
 
             End If
 
-            lsvListView.Items(0).ImageIndex = 1
-            ChangeStep(0, lsvListView, -1)
+            lsvListView.Items(0).ImageIndex = _PROCESSING_IMAGE
+            ChangeStep(0, lsvListView, TransferStatus.NotSet)
 
             Dim VMParams As GEParams = Nothing
             Dim cartVersion As UnifiedShoppingCarts.clsGEVersionControl = Nothing
@@ -792,7 +792,7 @@ ContinuousSync:
                         ' steps. The delay loop below then ends at once and no repeat follows.
                         If bolGlobalCancel Then
 
-                            lsvListView.Items(iItem + iCnt).ImageIndex = 3
+                            lsvListView.Items(iItem + iCnt).ImageIndex = _SKIPPED_IMAGE
                             Exit For
                         End If
 

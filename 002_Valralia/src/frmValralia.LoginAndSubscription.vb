@@ -584,15 +584,15 @@ Partial Public Class frmValralia
             With pnlSync
                 .Width = _RIGHT_PANEL_WIDTH
 
-                prgTaskProgress.Width = (.Width - (200 * CURRENT_SCREEN_SCALING))
+                prgTaskProgress.Width = (.Width - (_CONST_PROGRESS_MARGIN * CURRENT_SCREEN_SCALING))
 
                 ' Sync buttons are placed at scaled offsets from the panel's right edge. Example:
                 ' a 1000 pixel panel at scale 1.24 puts Full Sync near 790.
-                btnContinuous.Left = (.Width - (419 * CURRENT_SCREEN_SCALING))
-                btnQuickSync.Left = (.Width - (294 * CURRENT_SCREEN_SCALING))
-                btnFullSync.Left = (.Width - (169 * CURRENT_SCREEN_SCALING))
+                btnContinuous.Left = (.Width - (_CONST_BTNCONTINOUS_MARGIN * CURRENT_SCREEN_SCALING))
+                btnQuickSync.Left = (.Width - (_CONST_BTNQUICK_MARGIN * CURRENT_SCREEN_SCALING))
+                btnFullSync.Left = (.Width - (_CONST_BTNFULLSYNC_MARGIN * CURRENT_SCREEN_SCALING))
 
-                btnCancel.Left = (.Width - (97 * CURRENT_SCREEN_SCALING))
+                btnCancel.Left = (.Width - (_CONST_BTNCANCEL_MARGIN * CURRENT_SCREEN_SCALING))
 
             End With
 
@@ -607,9 +607,9 @@ Partial Public Class frmValralia
             picButtonOptionsCustom.Left = pnlOptions.Width - 100
             picButtonOptionsLog.Left = pnlOptions.Width - 100
 
-            lblVersion.Width = 120 * CURRENT_SCREEN_SCALING
-            lblUpdateVersion.Width = 620 * CURRENT_SCREEN_SCALING
-            lblSubscription.Width = 340 * CURRENT_SCREEN_SCALING
+            lblVersion.Width = _VERSION_DEFAULT_LABEL_WIDTH * CURRENT_SCREEN_SCALING
+            lblUpdateVersion.Width = _VERSION_UPDATE_DEFAULT_LABEL_WIDTH * CURRENT_SCREEN_SCALING
+            lblSubscription.Width = _SUBSCRIPTION_DEFAULT_UPDATE_LABEL_WIDTH * CURRENT_SCREEN_SCALING
 
 
             Return True

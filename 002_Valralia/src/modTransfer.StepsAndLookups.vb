@@ -50,23 +50,23 @@ Partial Module modTransfer
     ''' <summary>
     ''' intStepID is 1-based, so step 1 is item 0. The default of -1 means no status was passed.
     ''' </summary>
-    Private Function ChangeStep(intStepID As Integer, lsvView As ComponentOwl.BetterListView.BetterListView, Optional tsCurrentStatus As IxraVel.TransferStatus = -1) As Boolean
+    Private Function ChangeStep(intStepID As Integer, lsvView As ComponentOwl.BetterListView.BetterListView, Optional tsCurrentStatus As IxraVel.TransferStatus = IxraVel.TransferStatus.NotSet) As Boolean
 
         Try
             With lsvView
                 Select Case tsCurrentStatus
-                    Case -1
-                        .Items(intStepID - 1).ImageIndex = 2
+                    Case IxraVel.TransferStatus.NotSet
+                        .Items(intStepID - 1).ImageIndex = _PASSED_IMAGE
                     Case IxraVel.TransferStatus.SUCCESS
-                        .Items(intStepID - 1).ImageIndex = 3
+                        .Items(intStepID - 1).ImageIndex = _SKIPPED_IMAGE
                     Case Else
-                        .Items(intStepID - 1).ImageIndex = 5
+                        .Items(intStepID - 1).ImageIndex = _FAILED_IMAGE
                 End Select
 
                 ' After the last step there is no next item to mark, so this check avoids indexing
                 ' past the end.
                 If intStepID < .Items.Count Then
-                    .Items(intStepID).ImageIndex = 1
+                    .Items(intStepID).ImageIndex = _PROCESSING_IMAGE
                 End If
                 Application.DoEvents()
             End With

@@ -133,7 +133,7 @@ Partial Public Class frmValralia
 
         ' c is reused, and its name and Items are reassigned below, so each list is added through
         ' ShallowCopy rather than as c itself.
-        clCommon.AddToArray(ComboItemList, CType(CType(c, clsUSClonableObject).ShallowCopy(), ComboBoxLists))
+        clCommon.AddToArray(ComboItemList, CType(c.ShallowCopy(), ComboBoxLists))
 
         Dim av() As String
 
@@ -144,7 +144,7 @@ Partial Public Class frmValralia
         c.name = "vm_version"
         c.Items = av
 
-        clCommon.AddToArray(ComboItemList, CType(CType(c, clsUSClonableObject).ShallowCopy(), ComboBoxLists))
+        clCommon.AddToArray(ComboItemList, CType(c.ShallowCopy(), ComboBoxLists))
 
 
         'UBERCART
@@ -153,7 +153,7 @@ Partial Public Class frmValralia
         c.name = "uc_version"
         c.Items = av
 
-        clCommon.AddToArray(ComboItemList, CType(CType(c, clsUSClonableObject).ShallowCopy(), ComboBoxLists))
+        clCommon.AddToArray(ComboItemList, CType(c.ShallowCopy(), ComboBoxLists))
 
 
         'MAGENTO
@@ -176,7 +176,7 @@ Partial Public Class frmValralia
         av = av_string.Split(",")
         c.name = "magento_version"
         c.Items = av
-        clCommon.AddToArray(ComboItemList, CType(CType(c, clsUSClonableObject).ShallowCopy(), ComboBoxLists))
+        clCommon.AddToArray(ComboItemList, CType(c.ShallowCopy(), ComboBoxLists))
 
 
         ' ReDim without Preserve allocates a new array, so the Magento array already stored in

@@ -347,25 +347,25 @@ Partial Public Class frmValralia
             ' cart_type is stored as a number; when missing, the "" default gives Val 0, which
             ' matches no cart, so ConnectedShoppingCart is cleared.
             Select Case Val(clCommon.GetRegValue({sProfile, "ShoppingCart"}, "cart_type", ""))
-                Case 8
+                Case UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Fairscan
                     ConnectedShoppingCart = New Fairscan.GCFairscan
-                Case 1
+                Case UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Magento1
                     ConnectedShoppingCart = New Magento.V1.GCMagentoV1
-                Case 2
+                Case UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Magento2
                     ConnectedShoppingCart = New Magento.V2.GCMagentoV2
-                Case 3
+                Case UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Opencart
                     ConnectedShoppingCart = New Opencart.GCOpenCart
-                Case 4
+                Case UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.OsCommerce
                     ConnectedShoppingCart = New OsCommerce.OSCommerceCart
-                Case 9
+                Case UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Shopify
                     ConnectedShoppingCart = New Shopify.GCShopify
-                Case 10
+                Case UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.SPLynx
                     ConnectedShoppingCart = New SPLynx.GCSPLynx
-                Case 5
+                Case UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Virtuemart
                     ConnectedShoppingCart = New Virtuemart.GCVirtuemart
-                Case 6
+                Case UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.WooCommerce
                     ConnectedShoppingCart = New GenericTransfers.Woocommerce.GCWooCommerce
-                Case 7
+                Case UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Zencart
                     ConnectedShoppingCart = New Zencart.ZCZenCart
                 Case Else
                     ConnectedShoppingCart = Nothing

@@ -1,4 +1,0 @@
-Partial Class frmOptionForm
-    Inherits System.Windows.Forms.Form
-
-End Class

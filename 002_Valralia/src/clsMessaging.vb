@@ -55,8 +55,7 @@ Public Class clsMessaging
                   {"title", "Valralia Sync Completed"}
                 }
 
-                Dim DataTransferSuccess As Boolean = NewMsg.postData(Variables)
-                Return DataTransferSuccess
+                Return NewMsg.postData(Variables)
 
             Catch ex As Exception
                 Return False

@@ -372,8 +372,7 @@ Public Class clsPurchase_Serial
             ' work in batches.
             Dim strSQL As String = "SELECT DISTINCT s.*  FROM " & VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetConnectionOpt.table_prefix & "us_purchase_serial as s  WHERE bin_external_id = 0 and external_id > 0 ORDER BY serial_no " & _
             "LIMIT 0, 100"
-            Dim dt As DataTable = GetDataTable(strSQL)
-            Return dt
+            Return GetDataTable(strSQL)
         Catch ex As Exception
             Return Nothing
         End Try

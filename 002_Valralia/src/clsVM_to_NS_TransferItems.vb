@@ -349,7 +349,7 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
                         Return False
                 End Select
 
-                nsiItem = CType(nsSearchItem, NetsuiteTable).getItem(recRecord)
+                nsiItem = nsSearchItem.getItem(recRecord)
                 If Not IsNothing(nsiItem) Then Exit For
             Next
 

@@ -352,7 +352,7 @@ Partial Public Class frmValralia
         Me.lblVersion.AutoSize = False
         Me.lblVersion.BackColor = System.Drawing.Color.Transparent
         Me.lblVersion.Font = New System.Drawing.Font("Calibri", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblVersion.ForeColor = System.Drawing.Color.FromArgb(CType(CType(_VERSION_DEFAULT_LABEL_WIDTH, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(135, Byte), Integer))
+        Me.lblVersion.ForeColor = System.Drawing.Color.FromArgb(CType(CType(120, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(135, Byte), Integer))
         Me.lblVersion.Name = "lblVersion"
         Me.lblVersion.Size = New System.Drawing.Size(_VERSION_DEFAULT_LABEL_WIDTH, 19)
         Me.lblVersion.Text = "Version 4.0.0.0"
@@ -411,7 +411,7 @@ Partial Public Class frmValralia
         '
         Me.labApplication.BackColor = System.Drawing.Color.Transparent
         Me.labApplication.Font = New System.Drawing.Font("Calibri", 15.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.labApplication.ForeColor = System.Drawing.Color.FromArgb(CType(CType(_VERSION_DEFAULT_LABEL_WIDTH, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(130, Byte), Integer))
+        Me.labApplication.ForeColor = System.Drawing.Color.FromArgb(CType(CType(120, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(130, Byte), Integer))
         Me.labApplication.Location = New System.Drawing.Point(90, 21)
         Me.labApplication.Name = "labApplication"
         Me.labApplication.Padding = New System.Windows.Forms.Padding(20, 0, 0, 0)
@@ -561,7 +561,7 @@ Partial Public Class frmValralia
         '
         Me.lblProfile.AutoSize = True
         Me.lblProfile.Font = New System.Drawing.Font("Calibri", 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.lblProfile.ForeColor = System.Drawing.Color.FromArgb(CType(CType(_VERSION_DEFAULT_LABEL_WIDTH, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(135, Byte), Integer))
+        Me.lblProfile.ForeColor = System.Drawing.Color.FromArgb(CType(CType(120, Byte), Integer), CType(CType(130, Byte), Integer), CType(CType(135, Byte), Integer))
         Me.lblProfile.Location = New System.Drawing.Point(239, 21)
         Me.lblProfile.Name = "lblProfile"
         Me.lblProfile.Size = New System.Drawing.Size(213, 23)
@@ -640,7 +640,7 @@ Partial Public Class frmValralia
         Me.pnlStatus.Controls.Add(Me.lblStatusTaskOutput)
         Me.pnlStatus.Controls.Add(Me.lblStatusProcessName)
         Me.pnlStatus.Controls.Add(Me.prgTaskProgress)
-        Me.pnlStatus.Location = New System.Drawing.Point(0, _VERSION_DEFAULT_LABEL_WIDTH)
+        Me.pnlStatus.Location = New System.Drawing.Point(0, 120)
         Me.pnlStatus.Name = "pnlStatus"
         Me.pnlStatus.Size = New System.Drawing.Size(888, 151)
         Me.pnlStatus.TabIndex = 23
@@ -727,7 +727,7 @@ Partial Public Class frmValralia
         Me.pic_accounting_connect.Image = My.Resources.Resources.plugs
         Me.pic_accounting_connect.Location = New System.Drawing.Point(697, 28)
         Me.pic_accounting_connect.Name = "pic_accounting_connect"
-        Me.pic_accounting_connect.Size = New System.Drawing.Size(_VERSION_DEFAULT_LABEL_WIDTH, 64)
+        Me.pic_accounting_connect.Size = New System.Drawing.Size(120, 64)
         Me.pic_accounting_connect.TabIndex = 4
         Me.pic_accounting_connect.TabStop = False
         Me.pic_accounting_connect.Visible = False
@@ -737,7 +737,7 @@ Partial Public Class frmValralia
         Me.pic_cart_connect.Image = My.Resources.Resources.plugs
         Me.pic_cart_connect.Location = New System.Drawing.Point(66, 28)
         Me.pic_cart_connect.Name = "pic_cart_connect"
-        Me.pic_cart_connect.Size = New System.Drawing.Size(_VERSION_DEFAULT_LABEL_WIDTH, 64)
+        Me.pic_cart_connect.Size = New System.Drawing.Size(120, 64)
         Me.pic_cart_connect.TabIndex = 3
         Me.pic_cart_connect.TabStop = False
         Me.pic_cart_connect.Visible = False
@@ -747,7 +747,7 @@ Partial Public Class frmValralia
         Me.picTransferDirection.Image = My.Resources.Resources.transfer_direction_both
         Me.picTransferDirection.Location = New System.Drawing.Point(384, 28)
         Me.picTransferDirection.Name = "picTransferDirection"
-        Me.picTransferDirection.Size = New System.Drawing.Size(_VERSION_DEFAULT_LABEL_WIDTH, 64)
+        Me.picTransferDirection.Size = New System.Drawing.Size(120, 64)
         Me.picTransferDirection.TabIndex = 2
         Me.picTransferDirection.TabStop = False
         '
@@ -755,7 +755,7 @@ Partial Public Class frmValralia
         '
         Me.picAccounting.Location = New System.Drawing.Point(567, 28)
         Me.picAccounting.Name = "picAccounting"
-        Me.picAccounting.Size = New System.Drawing.Size(_VERSION_DEFAULT_LABEL_WIDTH, 64)
+        Me.picAccounting.Size = New System.Drawing.Size(120, 64)
         Me.picAccounting.TabIndex = 1
         Me.picAccounting.TabStop = False
         '
@@ -763,7 +763,7 @@ Partial Public Class frmValralia
         '
         Me.picCart.Location = New System.Drawing.Point(196, 28)
         Me.picCart.Name = "picCart"
-        Me.picCart.Size = New System.Drawing.Size(_VERSION_DEFAULT_LABEL_WIDTH, 64)
+        Me.picCart.Size = New System.Drawing.Size(120, 64)
         Me.picCart.TabIndex = 0
         Me.picCart.TabStop = False
         '
@@ -792,7 +792,7 @@ Partial Public Class frmValralia
         Me.pnlHome.Controls.Add(Me.picHomeLogo)
         Me.pnlHome.Controls.Add(Me.lblHomeSubscriptionStatus)
         Me.pnlHome.Controls.Add(Me.lblHomeRenewLink)
-        Me.pnlHome.Location = New System.Drawing.Point(1152, _VERSION_DEFAULT_LABEL_WIDTH)
+        Me.pnlHome.Location = New System.Drawing.Point(1152, 120)
         Me.pnlHome.Name = "pnlHome"
         Me.pnlHome.Size = New System.Drawing.Size(888, 548)
         Me.pnlHome.TabIndex = 18
@@ -846,7 +846,7 @@ Partial Public Class frmValralia
         Me.PictureBox2.InitialImage = My.Resources.Resources.usllogo
         Me.PictureBox2.Location = New System.Drawing.Point(712, 409)
         Me.PictureBox2.Name = "PictureBox2"
-        Me.PictureBox2.Size = New System.Drawing.Size(164, _CONST_BTNCANCEL_MARGIN)
+        Me.PictureBox2.Size = New System.Drawing.Size(164, 97)
         Me.PictureBox2.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
         Me.PictureBox2.TabIndex = 26
         Me.PictureBox2.TabStop = False
@@ -888,7 +888,7 @@ Partial Public Class frmValralia
         '
         Me.pnlProfile.Location = New System.Drawing.Point(95, 407)
         Me.pnlProfile.Name = "pnlProfile"
-        Me.pnlProfile.Size = New System.Drawing.Size(_CONST_PROGRESS_MARGIN, 100)
+        Me.pnlProfile.Size = New System.Drawing.Size(200, 100)
         Me.pnlProfile.TabIndex = 20
         '
         'pnlUpdates
@@ -1113,7 +1113,7 @@ Partial Public Class frmValralia
         Me.pnlOptionsAccounting.Controls.Add(Me.Label5)
         Me.pnlOptionsAccounting.Controls.Add(Me.Label6)
         Me.pnlOptionsAccounting.Controls.Add(Me.picIconOptionAccounting)
-        Me.pnlOptionsAccounting.Location = New System.Drawing.Point(0, _CONST_PROGRESS_MARGIN)
+        Me.pnlOptionsAccounting.Location = New System.Drawing.Point(0, 200)
         Me.pnlOptionsAccounting.Name = "pnlOptionsAccounting"
         Me.pnlOptionsAccounting.Size = New System.Drawing.Size(888, 75)
         Me.pnlOptionsAccounting.TabIndex = 23
@@ -1132,7 +1132,7 @@ Partial Public Class frmValralia
         Me.picAccountingOption.Image = My.Resources.Resources.select_icon
         Me.picAccountingOption.Location = New System.Drawing.Point(390, 4)
         Me.picAccountingOption.Name = "picAccountingOption"
-        Me.picAccountingOption.Size = New System.Drawing.Size(_VERSION_DEFAULT_LABEL_WIDTH, 64)
+        Me.picAccountingOption.Size = New System.Drawing.Size(120, 64)
         Me.picAccountingOption.TabIndex = 25
         Me.picAccountingOption.TabStop = False
         '
@@ -1193,7 +1193,7 @@ Partial Public Class frmValralia
         Me.picCartOption.Image = My.Resources.Resources.select_icon
         Me.picCartOption.Location = New System.Drawing.Point(390, 5)
         Me.picCartOption.Name = "picCartOption"
-        Me.picCartOption.Size = New System.Drawing.Size(_VERSION_DEFAULT_LABEL_WIDTH, 64)
+        Me.picCartOption.Size = New System.Drawing.Size(120, 64)
         Me.picCartOption.TabIndex = 26
         Me.picCartOption.TabStop = False
         '

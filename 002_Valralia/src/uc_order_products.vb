@@ -131,7 +131,6 @@ Public Class uc_order_products
         ' With MakeSafe False the table name is used unquoted.
         If MakeSafe Then strInputTable = SafeName(_INPUT_TABLE)
         strSQL = "SELECT * FROM " & strInputTable & " " & strCriteria & " " & Ordering & ";"
-        Dim rst As ADODB.Recordset = GetRecordset(strSQL)
-        Return rst
+        Return GetRecordset(strSQL)
     End Function
 End Class

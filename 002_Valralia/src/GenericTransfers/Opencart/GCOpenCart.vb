@@ -220,8 +220,7 @@ Public Class GCOpenCart
                 ._ConnectedDatabase = Me.MYSQLDB
                 }
                 Dim oParams As New GEItemParams
-                Dim objItems = item.getItems(oParams, _LogErrors)
-                Return objItems
+                Return item.getItems(oParams, _LogErrors)
             Catch ex As Exception
                 ' A failed product load is logged and returns Nothing.
                 _LogErrors.AddGenericError(ex, Me.GetType().Name, MethodBase.GetCurrentMethod().Name, ErrorSeverity.Important, "Unhandled error getting products", "")

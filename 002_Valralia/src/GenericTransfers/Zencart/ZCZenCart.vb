@@ -361,7 +361,7 @@ Public Class ZCZenCart
 				Application.DoEvents()
 				' This starts at -1 and becomes 0 on any failure, so the result stays -1 only when
 				' every product was found and its stock stored.
-				Dim lngReturn As IxraVel.TransferStatus = 0 - 1
+				Dim lngReturn As IxraVel.TransferStatus = IxraVel.TransferStatus.Success
 
 				Dim clAMItem As New UnifiedShoppingCarts.ZenCart.zc_product(modTransfer.VALRALIA_OPTIONS.ShoppingCart.Zencart.GetConnectionOpt.table_prefix) With {._ConnectedDatabase = MYSQLDB}
 				Dim bSetProductOnline As Boolean = modTransfer.VALRALIA_OPTIONS.ShoppingCart.Current.Items.always_in_stock

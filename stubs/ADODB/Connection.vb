@@ -13,7 +13,7 @@ Public Class Connection
     Public ReadOnly Property State As Integer
         Get
             If _db IsNot Nothing AndAlso _db.State = ConnectionState.Open Then Return ObjectStateEnum.adStateOpen
-            Return 0
+            Return ObjectStateEnum.adStateClosed
         End Get
     End Property
 
@@ -96,8 +96,8 @@ Public Class Connection
         Dim hStmt As IntPtr
         If SQLAllocHandle(3, CType(oHandle, Runtime.InteropServices.SafeHandle).DangerousGetHandle, hStmt) <> 0 Then Throw New InvalidOperationException("SQLAllocHandle failed")
         Try
-            Dim r = Function(i As Integer) If(aRestrictions.Length > i, aRestrictions(i), Nothing)
-            If SQLTables(hStmt, r(0), -3, r(1), -3, r(2), -3, r(3), -3) < 0 Then Throw New InvalidOperationException("SQLTables failed")
+            Dim restriction = Function(i As Integer) If(aRestrictions.Length > i, aRestrictions(i), Nothing)
+            If SQLTables(hStmt, restriction(0), -3, restriction(1), -3, restriction(2), -3, restriction(3), -3) < 0 Then Throw New InvalidOperationException("SQLTables failed")
             Dim aBuffer(1023) As Byte
             Dim iFetch As Short = SQLFetch(hStmt)
             Do While iFetch = 0 OrElse iFetch = 1

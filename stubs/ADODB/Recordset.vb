@@ -83,8 +83,7 @@ Public Class Recordset
 
     Public Sub Open(Optional Source As Object = Nothing, Optional ActiveConnection As Object = Nothing, Optional CursorType As CursorTypeEnum = CursorTypeEnum.adOpenForwardOnly, Optional LockType As LockTypeEnum = LockTypeEnum.adLockReadOnly, Optional Options As Integer = -1)
         If TypeOf Source Is String AndAlso TypeOf ActiveConnection Is Connection Then
-            Dim rs As Recordset = CType(ActiveConnection, Connection).Execute(CStr(Source))
-            Table = rs.Table
+            Table = CType(ActiveConnection, Connection).Execute(CStr(Source)).Table
         End If
         Position = 0
         _open = True

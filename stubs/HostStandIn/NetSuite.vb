@@ -472,17 +472,17 @@ Public Module NetSuite
                     Return If(op = "noneOf", Not hit, hit)
                 End If
         End Select
-        Dim own2 = Field(rec, name)
-        If own2 Is Nothing AndAlso name = "amount" Then own2 = Field(rec, "total")
-        If own2 Is Nothing AndAlso name = "dateCreated" Then own2 = Field(rec, "createdDate")
+        Dim ownField = Field(rec, name)
+        If ownField Is Nothing AndAlso name = "amount" Then ownField = Field(rec, "total")
+        If ownField Is Nothing AndAlso name = "dateCreated" Then ownField = Field(rec, "createdDate")
         If values.Any(Function(v) v.Attribute("internalId") IsNot Nothing OrElse v.Attribute("externalId") IsNot Nothing) Then
             ' multi-select of references: anyOf / noneOf
-            Dim ids = If(own2 Is Nothing, New List(Of String),
-                         own2.DescendantsAndSelf().Select(Function(e) e.Attribute("internalId")?.Value).Where(Function(v) v IsNot Nothing).ToList())
+            Dim ids = If(ownField Is Nothing, New List(Of String),
+                         ownField.DescendantsAndSelf().Select(Function(e) e.Attribute("internalId")?.Value).Where(Function(v) v IsNot Nothing).ToList())
             Dim hit = values.Any(Function(v) ids.Contains(v.Attribute("internalId")?.Value))
             Return If(op = "noneOf", Not hit, hit)
         End If
-        Dim text = If(own2 Is Nothing, Nothing, If(own2.Attribute("internalId")?.Value, own2.Value))
+        Dim text = If(ownField Is Nothing, Nothing, If(ownField.Attribute("internalId")?.Value, ownField.Value))
         If op = "anyOf" OrElse op = "noneOf" Then
             Dim hit = text IsNot Nothing AndAlso values.Any(Function(v) String.Equals(v.Value, text, StringComparison.OrdinalIgnoreCase))
             Return If(op = "noneOf", Not hit, hit)

@@ -1319,7 +1319,7 @@ CREATE TABLE IF NOT EXISTS `Sales` (
   `TotalTax` DECIMAL(15,2) NULL,
   `Date` DATETIME NULL
 );
--- The sale date that the sales step's search reads ([Date] >= ...), on databases made before it was here.
+-- The sale date that the sales step's search reads ([Date] >= ...), also added to a Sales table that lacks it.
 ALTER TABLE `Sales` ADD COLUMN IF NOT EXISTS `Date` DATETIME NULL;
 CREATE TABLE IF NOT EXISTS `SalesHistory` (
   `SalesHistoryID` INT NOT NULL AUTO_INCREMENT PRIMARY KEY,

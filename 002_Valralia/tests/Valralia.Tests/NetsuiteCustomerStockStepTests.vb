@@ -132,7 +132,7 @@ Public Class NetsuiteCustomerStockStepTests
         For i = 0 To aOptions.GetUpperBound(0)
             Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Netsuite", CStr(aOptions(i, 0))}, CStr(aOptions(i, 1)), aOptions(i, 2))
         Next
-        Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart"}, "cart_type", 5)
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart"}, "cart_type", CInt(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Virtuemart))
         For Each kv In New Dictionary(Of String, String) From {{"server", "127.0.0.1"}, {"port", "3306"}, {"database", sDatabase}, {"username", "backend"}, {"table_prefix", "jos_"}}
             Valralia.clCommon.SetRegValue({Valralia.sProfile, "ShoppingCart", "Virtuemart", "Connection"}, kv.Key, kv.Value)
         Next

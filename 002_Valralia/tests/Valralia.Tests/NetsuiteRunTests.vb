@@ -24,7 +24,7 @@ Public Class NetsuiteRunTests
         For Each sKey In {"dashboard_item_search_ids", "dashboard_transaction_search_ids"}
             Valralia.clCommon.SetRegValue({Valralia.sProfile, "Accounting", "Netsuite", "Dashboard"}, sKey, "")
         Next
-        Valralia.clCommon.SetRegValue({"Profiles", "Profile" & Valralia.PROFILE_ID, "ShoppingCart"}, "cart_type", 5)
+        Valralia.clCommon.SetRegValue({"Profiles", "Profile" & Valralia.PROFILE_ID, "ShoppingCart"}, "cart_type", CInt(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Virtuemart))
         Valralia.ConnectedAccountingSystem = New Netsuite.NetsuiteAccountingSystem
 
         ' The run's message boxes (the cart database here is not set up) are closed as they open.

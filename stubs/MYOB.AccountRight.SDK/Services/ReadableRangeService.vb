@@ -96,8 +96,7 @@ Namespace Services
 
         ''' <summary>POSTs a new record (no UID) or PUTs an existing one; returns the record's location.</summary>
         Friend Function Save(cf As Contracts.CompanyFile, entity As T, credentials As CompanyFileCredentials, isNew As Boolean) As String
-            Dim response As ApiResponse = SaveRequest(cf, entity, credentials, isNew)
-            Return response.Location
+            Return SaveRequest(cf, entity, credentials, isNew).Location
         End Function
 
         Friend Sub Save(cf As Contracts.CompanyFile, entity As T, credentials As CompanyFileCredentials, isNew As Boolean,

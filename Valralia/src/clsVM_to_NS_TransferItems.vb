@@ -425,7 +425,7 @@ Public Class clsVM_to_NS_TransferItems : Inherits clsTransferItems
 
                             ' Only &lt; and &gt; are decoded; other entities stay as they are. If
                             ' several fields match, the last one wins.
-                            .product_desc = clCommon.MYSQLText(CustomListValue.value.ToString.ToString.Replace("&lt;", "<").Replace("&gt;", ">"))
+                            .product_desc = clCommon.MYSQLText(CustomListValue.value.ToString.Replace("&lt;", "<").Replace("&gt;", ">"))
 
                         End If
 

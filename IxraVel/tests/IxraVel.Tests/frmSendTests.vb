@@ -12,6 +12,8 @@ Public Class frmSendTests
         Dim sMarker As String = "Report " & Guid.NewGuid.ToString("N")
         Dim iMessages As Integer = 0
         Dim bSent As Boolean = False
+        ' The report attaches the program's saved settings, so there is one saved as the program saves them.
+        Call New PrisaVel.clsPrisaVel(False).SaveReg("General", "report_marker", sMarker)
         Using oWarnings As New frmWarnings With {.StringOnlyOutputErrors = "Item not saved", .ShowEmail = True}, oTimer As New Timer With {.Interval = 200}
             ' The report form is filled and sent once; each message box is counted and closed.
             AddHandler oTimer.Tick, Sub()

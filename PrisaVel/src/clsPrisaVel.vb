@@ -695,7 +695,7 @@ Public Class clsPrisaVel
     Function FromUnixTime(STime As Long) As Date
         Try
 
-            If STime > 1500000000 Then
+            If STime > Integer.MaxValue Then
                 Try
                     Dim Ndays As Double = STime / 100000000
                     STime = STime - (100000000 * Math.Truncate(Ndays))
@@ -703,7 +703,7 @@ Public Class clsPrisaVel
 
                 End Try
             End If
-            While STime > 1500000000
+            While STime > Integer.MaxValue
                 STime = STime - 100000000
             End While
 

@@ -63,4 +63,11 @@ Public Class PrisaVelTests
     Public Sub AppendURL_JoinsTheBaseAndThePiece()
         Assert.Equal("http://shop.example/api/orders/", New clsPrisaVel(False).AppendURL("http://shop.example/api", "/orders"))
     End Sub
+
+    <Fact>
+    Public Sub FromUnixTime_ReadsBackACurrentTime()
+        Dim cl As New clsPrisaVel(False)
+        Dim dTime As Date = #3/1/2024 10:30:00 AM#
+        Assert.Equal(dTime, cl.FromUnixTime(cl.ToUnixTime(dTime)))
+    End Sub
 End Class

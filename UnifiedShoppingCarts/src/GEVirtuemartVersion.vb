@@ -256,38 +256,38 @@ Public Class GEVirtuemartVersion : Inherits clsGEVersionControl
 			Call geVersion.SetTasks(geVersionParams.AvailableFunctions.RunNonQuery, "", "", "", "ALTER TABLE " & TableHeader & "users MODIFY external_id VARCHAR(38);")
 
 
-		ElseIf iVersion < CreateBuildString(3.0, 3, 9, 8) Then
-
-			Call geVersion.SetVersion(3.0, 3, 9, 8)
-
-			Call geVersion.SetTasks(geVersionParams.AvailableFunctions.RunNonQuery, "", "", "", "ALTER TABLE " & TableHeader & "virtuemart_shipmentmethods MODIFY external_id VARCHAR(38);")
-
-
 		ElseIf iVersion < CreateBuildString(3.0, 3, 9, 9) Then
 
 			Call geVersion.SetVersion(3.0, 3, 9, 9)
 
-			Call geVersion.SetTasks(geVersionParams.AvailableFunctions.RunNonQuery, "", "", "", "ALTER TABLE " & TableHeader & "virtuemart_paymentmethods MODIFY external_id VARCHAR(38);")
+			Call geVersion.SetTasks(geVersionParams.AvailableFunctions.RunNonQuery, "", "", "", "ALTER TABLE " & TableHeader & "virtuemart_shipmentmethods MODIFY external_id VARCHAR(38);")
 
 
 		ElseIf iVersion < CreateBuildString(3.0, 3, 9, 10) Then
 
 			Call geVersion.SetVersion(3.0, 3, 9, 10)
 
-			Call geVersion.SetTasks(geVersionParams.AvailableFunctions.AddField, "external_id", "VARCHAR(38)", TableHeader & "virtuemart_calcs", "")
+			Call geVersion.SetTasks(geVersionParams.AvailableFunctions.RunNonQuery, "", "", "", "ALTER TABLE " & TableHeader & "virtuemart_paymentmethods MODIFY external_id VARCHAR(38);")
 
 
 		ElseIf iVersion < CreateBuildString(3.0, 3, 9, 11) Then
 
 			Call geVersion.SetVersion(3.0, 3, 9, 11)
 
-			' Column placement needs product_sku to exist on virtuemart_products.
-			Call geVersion.SetTasks(geVersionParams.AvailableFunctions.AddField, "search_product_sku", "VARCHAR(38) NOT NULL AFTER `product_sku`", TableHeader & "virtuemart_products", "")
+			Call geVersion.SetTasks(geVersionParams.AvailableFunctions.AddField, "external_id", "VARCHAR(38)", TableHeader & "virtuemart_calcs", "")
 
 
 		ElseIf iVersion < CreateBuildString(3.0, 3, 9, 12) Then
 
 			Call geVersion.SetVersion(3.0, 3, 9, 12)
+
+			' Column placement needs product_sku to exist on virtuemart_products.
+			Call geVersion.SetTasks(geVersionParams.AvailableFunctions.AddField, "search_product_sku", "VARCHAR(38) NOT NULL AFTER `product_sku`", TableHeader & "virtuemart_products", "")
+
+
+		ElseIf iVersion < CreateBuildString(3.0, 3, 9, 13) Then
+
+			Call geVersion.SetVersion(3.0, 3, 9, 13)
 
 			Call geVersion.SetTasks(geVersionParams.AvailableFunctions.AddField, "version", "VARCHAR(8) NOT NULL", TableHeader & "virtuemart_products", "")
 

@@ -85,4 +85,10 @@ Public Class VirtuemartTablesTests
         End Using
         Assert.Equal("Special Category for VM-TEST-2", oNames.Rows(0)(0).ToString)
     End Sub
+
+    <Fact>
+    Public Sub Upgrade_WidensTheShipmentMethodsExternalId()
+        ' Step 3.0.2.58 adds the column as an integer; a later step widens it with the other tables'.
+        Assert.Equal("varchar(38)", Connect().getDataTable("SHOW COLUMNS FROM jos_virtuemart_shipmentmethods LIKE 'external_id'", "").Rows(0)("Type").ToString)
+    End Sub
 End Class

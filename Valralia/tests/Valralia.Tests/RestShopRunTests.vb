@@ -190,6 +190,43 @@ Public Class RestShopRunTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub MYOBLiveItemOnTwoWebsitesGetsABasePricePerStore()
+        Dim sSku = "M2W-" & New Random().Next(100000, 999999)
+        Dim sSecond = "ws" & New Random().Next(100000, 999999)
+        Dim sFileId = NewCompanyFile(
+            {"Inventory/Item", "{""Number"":""" & sSku & """,""Name"":""Red jar"",""IsActive"":true,""IsSold"":true,""IsInventoried"":true,""QuantityOnHand"":6,""QuantityAvailable"":6,""CustomList3"":{""Label"":""Category"",""Value"":""Jars""},""SellingDetails"":{""BaseSellingPrice"":12.5}}"})
+
+        ' The shop's two websites, which the real shop has from its set-up.
+        Using wc As New Net.WebClient
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            wc.UploadString("http://127.0.0.1:8085/magento2/rest/V1/store/websites", "{""website"": {""code"": ""base"", ""name"": ""Main Website""}}")
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            wc.UploadString("http://127.0.0.1:8085/magento2/rest/V1/store/websites", "{""website"": {""code"": """ & sSecond & """, ""name"": ""Second Website""}}")
+        End Using
+
+        NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Magento2)
+        SetReg("Accounting\MYOBBrivodex\Items", "custom_list_3", 1)
+        SetReg("Accounting\MYOBBrivodex\Items", "default_price_level", "PLA")
+        For Each kv In New Dictionary(Of String, String) From {{"api_url", "http://127.0.0.1:8085/magento2/"}, {"api_token", "t"}, {"store_id", "1"}, {"website_id", "base," & sSecond}}
+            SetReg("ShoppingCart\Magento2\Connection", kv.Key, kv.Value)
+        Next
+
+        Dim oMYOB = ConnectMYOB()
+        Assert.True(Valralia.Magento2Conn.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Magento2._getCon))
+        Dim oStep = New Valralia.GenericTransfers.Magento.V2.GCMagentoV2().getItemClass
+        Using pw As New RalleBex.ProgressWindow
+            Assert.True(RunStep(oStep, oMYOB, Valralia.Magento2Conn, pw) = IxraVel.TransferStatus.Success, LogOf(oStep))
+        End Using
+
+        Using wc As New Net.WebClient
+            Dim oSaved = JObject.Parse(wc.DownloadString("http://127.0.0.1:8085/magento2/rest/V1/products/" & sSku))
+            Dim oPrices = JObject.Parse(wc.DownloadString("http://127.0.0.1:8085/magento2/rest/V1/products/base-prices?searchCriteria[filter_groups][0][filters][0][field]=sku&searchCriteria[filter_groups][0][filters][0][value]=" & sSku))("items")
+            Assert.Equal(oSaved("extension_attributes")("website_ids").Select(Function(w) CStr(w)), oPrices.Select(Function(p) CStr(p("store_id"))))
+            Assert.All(oPrices, Sub(p) Assert.Equal("12.5", CStr(p("price"))))
+        End Using
+    End Sub
+
     ' An XML-RPC call to the Magento 1 stand-in (values as JSON); the answer's first value.
     Private Shared Function Rpc(sMethod As String, ParamArray args As JToken()) As String
         Dim ToXml As Func(Of JToken, XElement) = Nothing

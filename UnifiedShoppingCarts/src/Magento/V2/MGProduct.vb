@@ -49,6 +49,7 @@ Public Class MGProduct
                     If Not IsNothing(top.product.extension_attributes) Then
 
                         If Not IsNothing(top.product.extension_attributes.website_ids) Then
+                            top.store_ids = top.product.extension_attributes.website_ids
                             ' With a single website no per-store prices are sent and the product's
                             ' own price stands.
                             If top.product.extension_attributes.website_ids.Count > 1 And Not IsNothing(top.store_ids) Then
@@ -87,7 +88,7 @@ Public Class MGProduct
     End Function
 
     ''' <summary>
-    ''' One base price per store, sent as a JSON list. Unset fields are dropped from the body.
+    ''' One base price per store, sent as the JSON list "prices". Unset fields are dropped from the body.
     ''' </summary>
     Public Class MG2_prices
         Public Property price As Decimal?
@@ -105,7 +106,7 @@ Public Class MGProduct
             settings.DefaultValueHandling = DefaultValueHandling.Ignore
             settings.Formatting = Formatting.Indented
 
-            Dim Body As String = JsonConvert.SerializeObject(base_prices, settings)
+            Dim Body As String = JsonConvert.SerializeObject(New With {.prices = base_prices}, settings)
 
             MGConnection.Request.AddStringBody(Body, DataFormat.Json)
 
@@ -146,7 +147,8 @@ Public Class MGProduct
     Public Class TopProduct
         Public product As MGProductObject
         ''' <summary>
-        ''' Entries take the form "storeid:anything". Only the part before the first colon is read.
+        ''' Set from the product's website ids once it is stored. Entries take the form
+        ''' "storeid:anything". Only the part before the first colon is read.
         ''' </summary>
         Public store_ids() As String
     End Class

@@ -150,7 +150,7 @@ Public Class DBVersionControl
             Return GenericUpgrades()
 
         Catch ex As Exception
-            Return False
+            Return True
         End Try
     End Function
 
@@ -244,8 +244,8 @@ Public Class DBVersionControl
     End Function
 
     ''' <summary>
-    ''' Has no schema steps of its own. It stamps the assembly version, and True means the stamp was
-    ''' stored.
+    ''' Has no schema steps of its own. It stamps the assembly version and returns True (stop),
+    ''' whether or not the stamp was stored.
     ''' </summary>
     Function GenericUpgrades() As Boolean
         Try
@@ -260,10 +260,11 @@ Public Class DBVersionControl
                 Return True
             End If
 
-            Return False
+            ' A stamp that was not stored is given up as well; another pass would only repeat it.
+            Return True
 
         Catch ex As Exception
-            Return False
+            Return True
         End Try
     End Function
 

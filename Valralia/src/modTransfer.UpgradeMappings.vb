@@ -301,7 +301,7 @@ Partial Module modTransfer
                   {"MYOB\invoice_late_charge", "invoice_late_charge"},
                   {"MYOB\invoice_numbers", "invoice_numbers"},
                   {"MYOB\invoice_payment_terms", "invoice_payment_terms"},
-                  {"MYOB\job_id", "job_id "},
+                  {"MYOB\job_id", "job_id"},
                   {"MYOB\payment_methods", "payment_methods"},
                   {"MYOB\reorder_invoice_lines", "reorder_invoice_lines"},
                   {"MYOB\sale_status", "sale_status"},

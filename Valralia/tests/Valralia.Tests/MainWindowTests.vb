@@ -109,4 +109,54 @@ Public Class MainWindowTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ConvertingAnOldMYOBProfileKeepsItsSalesJob()
+        ' A profile of an older version, with MYOB AccountRight 19 and a job for the sales.
+        NewProfile()
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "General"}, "version", "3.5")
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "MYOB"}, "myob_version", "19")
+        Valralia.clCommon.SetRegValue({Valralia.sProfile, "MYOB"}, "job_id", "JOB42")
+        Using oTimer As New Timer With {.Interval = 200}
+            ' The question whether to convert it is answered Yes.
+            AddHandler oTimer.Tick, Sub()
+                                        For Each oOpen As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
+                                            Dim oYes = oOpen.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                                            If oYes IsNot Nothing Then oYes.PerformClick() Else oOpen.Close()
+                                        Next
+                                    End Sub
+            oTimer.Start()
+            Valralia.CheckOldVersion()
+        End Using
+        Assert.Equal("JOB42", CStr(Valralia.clCommon.GetRegValue({Valralia.sProfile, "Accounting", "MYOB19", "Sales"}, "job_id", "")))
+    End Sub
+
+    <Fact>
+    Public Sub TheSiteVersionCheckAsksOnceWhenTheSiteDatabaseKeepsFailing()
+        ' The site's database, connected and then gone, so each query of the check fails.
+        SqlShopSalesRunTests.ShopCommand("", "DROP DATABASE IF EXISTS valralia_version_tests; CREATE DATABASE valralia_version_tests").ExecuteNonQuery()
+        Dim oSite As New RalleBex.Tables.clsMYSQL_NET
+        Assert.True(oSite.NewConnect(New RalleBex.GEMysqlParams With {.Server = "127.0.0.1", .Port = "3306", .Database = "valralia_version_tests", .Username = "backend", .Password = "backend"}))
+        SqlShopSalesRunTests.ShopCommand("", "DROP DATABASE valralia_version_tests").ExecuteNonQuery()
+        Dim oVersion As New Valralia.DBVersionControl With {._ConnectedDatabase = oSite}
+        Dim iMessages As Integer = 0
+        Dim dComesBack As Date = Now.AddSeconds(10)
+        Using pw As New RalleBex.ProgressWindow, oTimer As New Timer With {.Interval = 200}
+            AddHandler oTimer.Tick, Sub()
+                                        ' The message that the database could not be upgraded is counted and closed.
+                                        For Each oOpen As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
+                                            iMessages += 1
+                                            oOpen.Close()
+                                        Next
+                                        ' Ten seconds on, the site's database is back.
+                                        If Now > dComesBack AndAlso iMessages = 0 Then
+                                            SqlShopSalesRunTests.ShopCommand("", "CREATE DATABASE IF NOT EXISTS valralia_version_tests").ExecuteNonQuery()
+                                            oSite.ExecuteSQL("USE valralia_version_tests")
+                                        End If
+                                    End Sub
+            oTimer.Start()
+            Assert.False(oVersion.oldCheckVersion(pw))
+        End Using
+        Assert.Equal(1, iMessages)
+    End Sub
+
 End Class

@@ -51,8 +51,8 @@ Public MustInherit Class clsTransferItemsIn
     End Sub
 
     ''' <summary>
-    ''' Returns Nothing on cancel, on a missing category list or on any error, so callers cannot
-    ''' use the result to tell these apart.
+    ''' Returns Success once the items are sent, and Nothing on cancel, on a missing category list or
+    ''' on any error, so callers cannot use the result to tell these apart.
     ''' </summary>
     Public Overrides Function RunFunction(ByRef pwProgressWindow As ProgressWindow, ByRef FormProgressBar As ProgressBar, ByRef lblStatusLabel As ToolStripStatusLabel) As TransferStatus
         Try
@@ -218,6 +218,7 @@ Public MustInherit Class clsTransferItemsIn
             If MyFTPControl.IsConnected() Then
                 MyFTPControl.Disconnect()
             End If
+            Return TransferStatus.Success
 
         Catch ex As Exception
             _LogErrors.AddGenericError(ex, Me.GetType().Name, MethodBase.GetCurrentMethod().Name, ErrorSeverity.Severe, "Unhandled Error", "")

@@ -39,10 +39,10 @@ Partial Public MustInherit Class clsTransferManufacturers
 
                 dtExceptions = DatabaseManufacturerRecord.GetDataRecords("", "", True)
 
-                If bolGlobalCancel Then Exit Try
+                If bolGlobalCancel Then Return TransferStatus.Cancel
 
                 rstMYOBManufacturer = MYOBTable.GetRecords(RalleBex.Tables.CYMELIA.ListTypes.Item, CStr(ManufacturerID), "", False)
-                If rstMYOBManufacturer.EOF Then Exit Try
+                If rstMYOBManufacturer.EOF Then Return TransferStatus.Success
 
                 ManufacturerIDList = New ArrayList
 
@@ -50,7 +50,7 @@ Partial Public MustInherit Class clsTransferManufacturers
 
                 For Each r As DataRow In dtExceptions.Rows
                     ManufacturerIDList.Add(r.Item("CustomListID").ToString)
-                    If bolGlobalCancel Then Exit Try
+                    If bolGlobalCancel Then Return TransferStatus.Cancel
                 Next
 
                 FormProgressBar.Value = 0
@@ -59,7 +59,7 @@ Partial Public MustInherit Class clsTransferManufacturers
 
                 Do While rstMYOBManufacturer.EOF = False
 
-                    If bolGlobalCancel Then Exit Try
+                    If bolGlobalCancel Then Return TransferStatus.Cancel
 
                     If ManufacturerIDList.IndexOf(rstMYOBManufacturer.Fields("CustomListID").Value.ToString.Trim) <= 0 Then
                         If AddGenericItem(New RalleBex.Tables.GenericEntites.GEManufacturer With {.internalIdField = rstMYOBManufacturer.Fields("CustomListID").Value.ToString.Trim, .displayNameField = rstMYOBManufacturer.Fields("CustomListText").Value.ToString.Trim}) Then
@@ -83,8 +83,12 @@ Partial Public MustInherit Class clsTransferManufacturers
                 _LogErrors.AddGenericError(Nothing, Me.GetType().Name, System.Reflection.MethodBase.GetCurrentMethod().Name, RalleBex.ErrorSeverity.Warning, "Unable to transfer manufacturers.  You haven't selected a custom list in MYOB for the manufacturers", "")
             End If
 
+            If Failed > 0 Then Return TransferStatus.Failure
+            Return TransferStatus.Success
+
         Catch e As Exception
             _LogErrors.AddGenericError(e, Me.GetType().Name, System.Reflection.MethodBase.GetCurrentMethod().Name, RalleBex.ErrorSeverity.Errors, "Unhandled Error", "")
+            Return TransferStatus.Failure
         Finally
             If rstMYOBManufacturer IsNot Nothing AndAlso (rstMYOBManufacturer.State And ADODB.ObjectStateEnum.adStateOpen) <> 0 Then
                 rstMYOBManufacturer.Close()

@@ -246,6 +246,7 @@ TryAgain:
             Dim frmWarnings As New frmWarnings
             Dim ApplicationInfo As ApplicationServices.AssemblyInfo = My.Application.Info
             frmWarnings.ShowEmail = False
+            frmWarnings.StringOnlyOutputErrors = sFailure
             frmWarnings.ShowDialog()
             Return True
 

@@ -409,6 +409,7 @@ RetryAsSaleItem:
 
             If sFailure.Trim.Length > 0 Then
                 Dim frmWarning As New frmWarnings
+                frmWarning.StringOnlyOutputErrors = sFailure
                 frmWarning.ShowDialog()
             End If
 

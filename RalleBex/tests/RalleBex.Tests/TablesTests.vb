@@ -35,4 +35,24 @@ Public Class TablesTests
         Assert.Equal("?$filter=PurchaseID > 5 and IsHistorical = 'N'", oParams.GetBrivodexCriteria)
         Assert.Equal("", New GEPurchaseParams().getSQLCriteria)
     End Sub
+
+    <Fact>
+    Public Sub LocationFindsTheJobByItsNumber()
+        ' A company file of its own in the MYOB AccountRight stand-in (stubs/HostStandIn, local route), with one job.
+        Dim sFileId As String
+        Using wc As New Net.WebClient
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            sFileId = Newtonsoft.Json.Linq.JObject.Parse(wc.UploadString("http://localhost:8080/accountright", "{""Name"":""Jobs" & Guid.NewGuid.ToString("N") & """,""Username"":""Administrator"",""Password"":""""}"))("Id").ToString
+            wc.Headers("x-myobapi-cftoken") = Convert.ToBase64String(Text.Encoding.UTF8.GetBytes("Administrator:"))
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            wc.UploadString("http://localhost:8080/accountright/" & sFileId & "/GeneralLedger/Job", "{""Number"":""J100"",""Name"":""Fit-out"",""IsActive"":true}")
+        End Using
+        Dim db As New clsMYOBBrivodex
+        Assert.True(db.NewConnect(New RalleBex.GEMYOBBrivodexParams With {.brivodex_data_file = sFileId, .Username = "Administrator", .Password = "", .Server = "localhost"}))
+
+        Dim oJob = New Tables.CYMELIA_Brivodex.Location With {._ConnectedDatabase = db}.GetJobByNumber("J100")
+
+        Assert.NotNull(oJob)
+        Assert.Equal("Fit-out", oJob.Name)
+    End Sub
 End Class

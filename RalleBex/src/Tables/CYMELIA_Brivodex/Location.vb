@@ -183,7 +183,7 @@ Public Class Location
 		End Try
 	End Function
 
-	Public Function GetJobByNumber(sNumber As String) As Job
+	Public Function GetJobByNumber(sNumber As String) As MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Job
 		Try
 			Dim resource As JobService
 			If _ConnectedDatabase._company_file.Uri.Host = "localhost" Then
@@ -192,7 +192,7 @@ Public Class Location
 				resource = New JobService(_ConnectedDatabase._configuration, Nothing, _ConnectedDatabase._oAuthKeyService)
 			End If
 
-			Dim oJobs As PagedCollection(Of Job)
+			Dim oJobs As PagedCollection(Of MYOB.AccountRight.SDK.Contracts.Version2.GeneralLedger.Job)
 			' The number is URL-encoded and placed inside quotes in the filter. For example, "A 1"
 			' becomes 'A+1'.
 			Dim sFilter As String = "$filter=Number eq '" & HttpUtility.UrlEncode(Replace(sNumber, "'", "''")) & "'"

@@ -114,4 +114,27 @@ Public Class MYOBClassicTests
             Assert.Equal("9200", oRow("CardRecordId"))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub NextInvoiceNumberIsNotOneAlreadyIssued()
+        Exec("DELETE FROM Sales WHERE InvoiceNumber LIKE 'Q%'")
+        Exec("INSERT INTO Sales (InvoiceNumber) VALUES (?)", "Q0000001")
+        ' The last number, by MYOB's MAX, has a letter after its digits.
+        Exec("INSERT INTO Sales (InvoiceNumber) VALUES (?)", "Q0000001B")
+        Dim oSale As New Tables.CYMELIA_19.ItemSale With {._ConnectedDatabase = Connect()._ConnectedDatabase}
+
+        Assert.NotEqual("Q0000001", oSale.GetNextInvoiceNumber("Q"))
+    End Sub
+
+    <Fact>
+    Public Sub CustomListEntryIsReadRightAfterConnecting()
+        Exec("DELETE FROM CustomLists WHERE CustomListNumber = ?", "3")
+        Exec("INSERT INTO CustomLists (CustomListID, CustomListType, CustomListText, CustomListNumber, CustomListName) VALUES (?, 'Item', ?, '3', 'Item Manufacturer')", "25103", "Acme Tools")
+
+        Dim oManufacturer = Connect().GetManufacturer(New GEManufacturerParams With {.ItemManufacturer = "3"})
+        Dim oDepartment = Connect().GetDepartment(New GEDepartmentParams With {.ItemCategory = "3"})
+
+        Assert.Equal("25103", oManufacturer.externalIdField)
+        Assert.Equal("Acme Tools", oDepartment.displayNameField)
+    End Sub
 End Class

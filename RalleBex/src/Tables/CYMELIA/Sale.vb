@@ -47,7 +47,7 @@ Namespace Tables.CYMELIA
                 If sInvoiceNo.Trim.Length = 0 Then Return ""
 
                 ' Everything after the header must parse as an integer. Otherwise the catch below
-                ' returns the header plus "0000001".
+                ' returns an empty result, as a header plus "0000001" may already be in use.
                 Dim iLastInvoiceNumber As Integer = CInt(Right(sInvoiceNo, sInvoiceNo.Length - sHeader.Length))
                 If iLastInvoiceNumber = 0 Then
                     ' A zero suffix restarts at seven digits, whatever width was stored.
@@ -58,7 +58,7 @@ Namespace Tables.CYMELIA
                     Return sHeader & CStr(iLastInvoiceNumber + 1).PadLeft(sInvoiceNo.Length - sHeader.Length, "0"c)
                 End If
             Catch ex As Exception
-                Return sHeader & "0000001"
+                Return ""
             End Try
         End Function
 #End Region

@@ -86,6 +86,7 @@ Namespace Tables.GenericEntites.MYOB19
             Dim oReturn As New List(Of GEDepartment)
 
             Dim clTable As New RalleBex.Tables.CYMELIA.CustomList
+            clTable._ConnectedDatabase = _ConnectedDatabase
 
             '* Get from DB
             Try
@@ -285,6 +286,7 @@ Namespace Tables.GenericEntites.MYOB19
             Dim oReturn As New List(Of GEManufacturer)
 
             Dim clTable As New RalleBex.Tables.CYMELIA.CustomList
+            clTable._ConnectedDatabase = _ConnectedDatabase
 
             '* Get from DB
             Try

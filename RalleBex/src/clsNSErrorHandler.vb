@@ -23,11 +23,11 @@ Public Class clsNSErrorHandler
             ElseIf sMessage.ToLower.IndexOf("timed out") >= 0 Then
                 Return NetsuiteErrorHandling.Retry
             ElseIf sMessage.ToList.IndexOf("s"c) > 0 Then
-                Return NetsuiteErrorHandling.Retry
+                Return NetsuiteErrorHandling.Fail
             ElseIf sMessage.ToList.IndexOf("r"c) > 0 Then
-                Return NetsuiteErrorHandling.Retry
+                Return NetsuiteErrorHandling.Fail
             ElseIf sMessage.ToList.IndexOf("o"c) > 0 Then
-                Return NetsuiteErrorHandling.Retry
+                Return NetsuiteErrorHandling.Fail
             ElseIf sMessage.ToList.IndexOf("p"c) > 0 Then
                 Return NetsuiteErrorHandling.Fail
             Else

@@ -34,4 +34,12 @@ Public Class ErrorLoggingTests
         Assert.False(clLog.AbortSync)
         Assert.Empty(clLog.LogEntries)
     End Sub
+
+    <Fact>
+    Public Sub PermanentNetsuiteErrorFailsAndOnlyATransientOneIsRetried()
+        Dim clHandler As New clsNSErrorHandler
+
+        Assert.Equal(clsNSErrorHandler.NetsuiteErrorHandling.Fail, clHandler.HandleNetsuiteError("Invalid login attempt."))
+        Assert.Equal(clsNSErrorHandler.NetsuiteErrorHandling.Retry, clHandler.HandleNetsuiteError("The operation has timed out"))
+    End Sub
 End Class

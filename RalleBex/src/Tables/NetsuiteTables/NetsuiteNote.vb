@@ -109,8 +109,8 @@ Public Class NetsuiteNote
 
                 If Not IsNothing(ObjRecords) AndAlso ObjRecords.Length > 0 Then
 
-                    ' Every record is cast to Note, so a record of any other type throws and is
-                    ' retried.
+                    ' Every record is cast to Note, so a record of any other type throws and the
+                    ' search fails.
                     Dim ObjNotes As List(Of Note) = ObjRecords.Select(Function(e) CType(e, Note)).ToList
 
                     If ObjNotes.Count > 0 Then

@@ -27,7 +27,7 @@ Restart:
                 Dim aItems() As Record = sr.recordList
                 If Not IsNothing(aItems) AndAlso aItems.Length > 0 Then
                     ' DirectCast throws if any record is not an InventoryNumber. The exception is
-                    ' handled like a web service error, so the whole search is retried.
+                    ' handled like a web service error: a cast error is not retried but logged.
                     Return aItems.Select(Function(e) DirectCast(e, InventoryNumber)).ToList()
                 Else
                     Console.WriteLine("No search results returned")
@@ -76,7 +76,7 @@ Restart:
                     If aSearchRows.Length > 0 Then
                         Dim oInventoryNumbers As New List(Of InventoryNumber)
                         ' Every row must be an InventoryNumberSearchRow, or the cast in For Each
-                        ' throws and the search is retried.
+                        ' throws and the search fails in the catch below.
                         For Each oSR As InventoryNumberSearchRow In aSearchRows
                             ' Rows without basic or item-join columns are skipped without logging,
                             ' so the returned list can be shorter than the search rows.
@@ -208,14 +208,12 @@ Restart:
 Restart:
         Try
             Dim sRecord As String = ""
-            Dim customRecordRef1 As CustomRecordRef = New CustomRecordRef
-            customRecordRef1.typeId = "customer"
-            Dim response1 As ReadResponseList = _NetSuiteConnection.RunGetList(New BaseRef() {customRecordRef1})
+            ' The custom records come from the same search as getItems.
+            Dim lRecords As List(Of CustomRecord) = getCustomRecords(New CustomRecordSearchBasic)
             Dim icount As Integer = 0
-            If response1.status.isSuccess Then
-                For Each rrRecord As ReadResponse In response1.readResponse
+            If Not IsNothing(lRecords) Then
+                For Each oRec As CustomRecord In lRecords
                     icount += 1
-                    Dim oRec As CustomRecord = rrRecord.record
                     ' The comma is added only before the second and later entries, so the string
                     ' never starts with a separator.
                     If sRecord.Trim.Length > 0 Then
@@ -226,8 +224,8 @@ Restart:
                 Next
                 Return sRecord
             Else
-                ' A failed status returns Nothing without logging, while an exception is logged.
-                ' Success with no records returns an empty string.
+                ' A failed search returns Nothing, logged by getCustomRecords. Success with no
+                ' records returns an empty string.
                 Return Nothing
             End If
         Catch e As Exception
@@ -365,15 +363,16 @@ Restart:
             Dim bscBins As New BinSearchBasic()
 
 
-            _NetSuiteConnection.searchPreferences = New SearchPreferences()
+            _NetSuiteConnection.searchPreferences = New SearchPreferences() With {.pageSize = 500, .pageSizeSpecified = True}
             Application.DoEvents()
             Dim sr As SearchResult = _NetSuiteConnection.RunSearch(bscBins)
             Application.DoEvents()
-            ' This runs after the search has returned, on the result object, so it does not change
-            ' the request already sent.
-            sr.pageSize = 500 : sr.pageSizeSpecified = True
             If sr.status.isSuccess Then
                 Dim aItems() As Record = sr.recordList
+                ' The later pages of the same search follow the first.
+                For iPage As Integer = 2 To sr.totalPages
+                    aItems = aItems.Concat(_NetSuiteConnection.RunSearchMoreWithId(sr.searchId, iPage).recordList).ToArray()
+                Next
                 If Not IsNothing(aItems) AndAlso aItems.Length > 0 Then
                     Return aItems.Select(Function(e) DirectCast(e, Bin)).ToList()
                 Else

@@ -13,16 +13,19 @@ Public Class NetsuiteSiteCategory
         Do
             Try
                 Dim oItemSearch As New com.netsuite.webservices.SiteCategorySearchBasic()
+                _NetSuiteConnection.searchPreferences = New com.netsuite.webservices.SearchPreferences With {.pageSize = 500, .pageSizeSpecified = True}
 
                 ' Lets the Windows Forms message loop run so the UI stays responsive around the
                 ' blocking service call.
                 Application.DoEvents()
                 Dim oResult As com.netsuite.webservices.SearchResult = _NetSuiteConnection.RunSearch(oItemSearch)
-                oResult.pageSize = 500
-                oResult.pageSizeSpecified = True
                 Application.DoEvents()
                 If (oResult.status.isSuccess) Then
                     Dim oSearchResults As com.netsuite.webservices.Record() = oResult.recordList
+                    ' The later pages of the same search follow the first.
+                    For iPage As Integer = 2 To oResult.totalPages
+                        oSearchResults = oSearchResults.Concat(_NetSuiteConnection.RunSearchMoreWithId(oResult.searchId, iPage).recordList).ToArray()
+                    Next
                     If Not IsNothing(oSearchResults) AndAlso oSearchResults.Length > 0 Then
 
                         Return oSearchResults.Select(Function(el) CType(el, com.netsuite.webservices.SiteCategory)).ToList()

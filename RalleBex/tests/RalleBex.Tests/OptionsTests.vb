@@ -27,6 +27,30 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
+    Public Sub SandboxChosenOnTheNetsuiteFormIsReadBackAsSandboxMode()
+        ' The form is saved unloaded, without its sign-in method, so the profile is set back afterwards
+        ' for the NetSuite tests that read it.
+        Dim sProfile As String = modOptionFormMethods._PROFILE_PATH
+        modOptionFormMethods._PROFILE_PATH = "Profiles\ProfileTest" & Guid.NewGuid.ToString("N") & "\"
+        ModTransfer.REGKEY_OPTIONS = modOptionFormMethods._REGKEY_OPTIONS
+        Try
+            Using frmNetsuite As New Tables.GenericEntites.Netsuite.NetsuiteOptions
+                Dim cboSandbox = DirectCast(frmNetsuite.Controls.Find("sandbox_mode", True).Single(), ComboBox)
+                cboSandbox.SelectedItem = cboSandbox.Items.Cast(Of Object).Single(Function(o) o.ToString = "Sandbox")
+                Dim frmOptions As Form = frmNetsuite
+
+                Assert.True(modOptionFormMethods.SaveFormControlValues(frmOptions))
+            End Using
+            Dim clConnection As New clsApplicationOptions.AccountingOptions.AccountingOptionsNetsuiteConnection(
+                New String() {ModTransfer.PROFILE, "Accounting", "Netsuite", "Connection"}, ModTransfer.REGKEY_OPTIONS)
+
+            Assert.True(clConnection.sandbox_mode)
+        Finally
+            modOptionFormMethods._PROFILE_PATH = sProfile
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ValueThatDoesNotFitThePropertyKeepsItsDefault()
         Dim sProfile As String = "Profiles\ProfileTest" & Guid.NewGuid.ToString("N") & "\"
         ModTransfer.clCommon.SetRegValue(New String() {sProfile, "Transfers"}, "continuous_delay", "soon")

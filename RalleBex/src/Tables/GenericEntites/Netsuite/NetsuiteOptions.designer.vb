@@ -217,7 +217,7 @@ Partial Class NetsuiteOptions
         '
         Me.sandbox_mode.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.sandbox_mode.FormattingEnabled = True
-        Me.sandbox_mode.Items.AddRange(New Object() {"Token Based", "Username/Password"})
+        Me.sandbox_mode.Items.AddRange(New Object() {New PrisaVel.ComboItem With {.id = "0", .name = "Production", .value = "0"}, New PrisaVel.ComboItem With {.id = "1", .name = "Sandbox", .value = "1"}})
         Me.sandbox_mode.Location = New System.Drawing.Point(575, 47)
         Me.sandbox_mode.Name = "sandbox_mode"
         Me.sandbox_mode.Size = New System.Drawing.Size(121, 21)

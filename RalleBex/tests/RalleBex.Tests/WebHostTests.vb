@@ -19,4 +19,21 @@ Public Class WebHostTests
             IO.File.Delete(sFile)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub XeroSaleIsInvoicedToTheOrdersCustomer()
+        Dim clXero As New clsUSXeroService With {.accessToken = "token", .tenantID = "tenant"}
+        Dim sName As String = "Customer " & Guid.NewGuid.ToString("N")
+        Assert.True(clXero.putContact(New Tables.XeroTables.Contact With {.Name = sName}))
+        Dim sContactID As String = clXero.getContacts().Single(Function(c) c.company_name = sName).internal_id
+        Dim oSystem As New Tables.GenericEntites.Xero.XeroAccountingSystem With {._ConnectedDatabase = New Tables.clsXero With {._XeroConnection = clXero}}
+        Dim sDocument As String = "T" & Guid.NewGuid.ToString("N").Substring(0, 8)
+
+        Assert.True(oSystem.PutSale(New Tables.GenericEntites.GESale With {.document_number = sDocument, .sale_date = Today,
+            .customer_entity = New Tables.GenericEntites.GECustomerEntity With {.external_id = sContactID},
+            .item_list = New List(Of Tables.GenericEntites.GESaleItem)}, New GESaleParams))
+
+        Dim sInvoice As String = New Net.WebClient().DownloadString(ModTransfer.AppSetting("XeroApiUrl") & "Invoices/" & sDocument)
+        Assert.Contains("""ContactID"":""" & sContactID & """", sInvoice)
+    End Sub
 End Class

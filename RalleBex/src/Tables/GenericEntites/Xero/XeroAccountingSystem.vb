@@ -290,7 +290,9 @@ Namespace Tables.GenericEntites.Xero
 
                     .SentToContact = Nothing
 
-                    .Contact = New Contact With {.ContactID = Guid.Parse("a8cb2a69-f2f4-4eb6-a240-ff51ee93dd74")}
+                    ' The order's customer, by its accounting id (the Xero ContactID) where the run
+                    ' found one; else the default contact.
+                    .Contact = New Contact With {.ContactID = Guid.Parse(If(oWebsiteOrder.customer_entity.external_id = "", "a8cb2a69-f2f4-4eb6-a240-ff51ee93dd74", oWebsiteOrder.customer_entity.external_id))}
 
                     .LineItems = New List(Of LineItems)
                     For Each clItem In oWebsiteOrder.item_list

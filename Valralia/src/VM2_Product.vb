@@ -548,12 +548,13 @@ Public Class VM2_Product
     Public Function setETAs(dETADates As Dictionary(Of Integer, Date)) As Boolean
         Try
             Dim strSQL As String
+            If dETADates.Count = 0 Then Return True
 
             strSQL = "UPDATE " & _OUTPUT_TABLE & " SET product_available_date = (CASE external_id "
             For Each ldeta In dETADates
                 strSQL &= " WHEN " & ldeta.Key & " THEN '" & clCommon.MYSQLDate(ldeta.Value) & "' "
             Next
-            strSQL &= "END);"
+            strSQL &= "ELSE product_available_date END);"
 
             Return ExecuteSQL(strSQL, False)
         Catch ex As Exception

@@ -1380,7 +1380,7 @@ LoopEnd:
                         Dim sBuildingName As String = ""
                         If Not IsNothing(nsCustomerAddressBook.addressbookAddress.customFieldList) Then
                             For Each customField As com.netsuite.webservices.CustomFieldRef In nsCustomerAddressBook.addressbookAddress.customFieldList
-                                If customField.scriptId = "custrecord_external_id " AndAlso Not IsNothing(DirectCast(customField, com.netsuite.webservices.StringCustomFieldRef).value) Then
+                                If customField.scriptId = "custrecord_external_id" AndAlso Not IsNothing(DirectCast(customField, com.netsuite.webservices.StringCustomFieldRef).value) Then
                                     iExternalID = Val(DirectCast(customField, com.netsuite.webservices.StringCustomFieldRef).value)
                                 End If
                                 If customField.scriptId = "custrecord_building_name" AndAlso Not IsNothing(DirectCast(customField, com.netsuite.webservices.StringCustomFieldRef).value) Then
@@ -1546,7 +1546,7 @@ LoopEnd:
                     Dim iExternalID As Integer = 0
                     If Not IsNothing(nsCustomerAddressBook.addressbookAddress.customFieldList) Then
                         For Each customField As com.netsuite.webservices.CustomFieldRef In nsCustomerAddressBook.addressbookAddress.customFieldList
-                            If customField.scriptId = "custrecord_external_id " AndAlso Not IsNothing(DirectCast(customField, com.netsuite.webservices.StringCustomFieldRef).value) Then
+                            If customField.scriptId = "custrecord_external_id" AndAlso Not IsNothing(DirectCast(customField, com.netsuite.webservices.StringCustomFieldRef).value) Then
                                 iExternalID = Val(DirectCast(customField, com.netsuite.webservices.StringCustomFieldRef).value)
                             End If
                         Next

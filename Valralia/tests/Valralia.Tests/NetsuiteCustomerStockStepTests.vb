@@ -211,4 +211,63 @@ Public Class NetsuiteCustomerStockStepTests
         Assert.Equal(5, CInt(NetsuiteOrderStepTests.RunSql("valralia_ns_stock_tests", dValues, "SELECT product_in_stock FROM jos_virtuemart_products WHERE product_sku = @b")))
     End Sub
 
+    <Fact>
+    Public Sub EtasOfSomeProductsKeepTheOtherProductsAvailableDates()
+        Dim iID As Integer = New Random().Next(2000000, 2900000)
+        Dim oShop = NewProfileAndShop(iID, "valralia_ns_stock_tests", {{"Items", "stock_inbound_shipment_eta_search_id", 0}})
+        ' A product waiting on a shipment, and one whose available date the shop set itself.
+        Dim dValues As New Dictionary(Of String, Object) From {{"@sku", "NSETA-" & iID}, {"@id", iID}}
+        NetsuiteOrderStepTests.RunSql("valralia_ns_stock_tests", dValues,
+               "INSERT INTO jos_virtuemart_products (product_sku, product_in_stock, published, product_parent_id, external_id, product_available_date) " &
+               "VALUES (CONCAT(@sku, '-A'), 0, 1, 0, @id, NULL), (CONCAT(@sku, '-B'), 4, 1, 0, @id + 1, '2031-02-03')")
+
+        ' The ETA step's write of the shipment's date for the waiting product alone.
+        Assert.True(New Valralia.VM2_Product With {._ConnectedDatabase = oShop}.setETAs(New Dictionary(Of Integer, Date) From {{iID, #2031-05-06#}}))
+        Assert.Equal("2031-05-06 2031-02-03", NetsuiteOrderStepTests.RunSql("valralia_ns_stock_tests", dValues,
+               "SELECT GROUP_CONCAT(DATE_FORMAT(product_available_date, '%Y-%m-%d') ORDER BY product_sku SEPARATOR ' ') FROM jos_virtuemart_products WHERE product_sku LIKE CONCAT(@sku, '-%')"))
+    End Sub
+
+    <Fact>
+    Public Sub EtasForNoWaitingProductAreASuccess()
+        Dim iID As Integer = New Random().Next(2000000, 2900000)
+        Dim oShop = NewProfileAndShop(iID, "valralia_ns_stock_tests", {{"Items", "stock_inbound_shipment_eta_search_id", 0}})
+        ' Shipments are due only for products still in stock, so no waiting product gets a date.
+        Assert.True(New Valralia.VM2_Product With {._ConnectedDatabase = oShop}.setETAs(New Dictionary(Of Integer, Date)))
+    End Sub
+
+    <Fact>
+    Public Sub NetsuiteShippingAddressUpdatesTheWebsiteAddressItsExternalIdNames()
+        Dim iID As Integer = New Random().Next(2000000, 2900000)
+        Dim oShop = NewProfileAndShop(iID, "valralia_ns_customer_tests", {{"Customers", "customer_saved_search_id", iID}, {"General", "id_header", "W"}})
+        For Each aValue In {({"ShoppingCart", "Virtuemart", "Customers"}, "industry_id", 0), ({"ShoppingCart", "Virtuemart", "Customers"}, "shopper_group_id", 1)}
+            Valralia.clCommon.SetRegValue({Valralia.sProfile}.Concat(aValue.Item1).ToArray, aValue.Item2, aValue.Item3)
+        Next
+        Valralia.VALRALIA_OPTIONS = New Valralia.clsValraliaOptions(iID)
+
+        ' The NetSuite customer, its email changed there since; its delivery address carries the website address id (as the
+        ' website-to-NetSuite step writes it in custrecord_external_id).
+        Dim ns = ConnectNetsuite()
+        Dim sContactId = CType(ns.RunAdd(New Contact With {.firstName = "Kim", .lastName = "Ng", .email = "new" & iID & "@example.com"}).baseRef, RecordRef).internalId
+        Dim sCustomerId = CType(ns.RunAdd(New Customer With {.entityId = "WEBIMP-" & iID, .companyName = "Ng Supplies", .email = "new" & iID & "@example.com",
+            .customFieldList = {New SelectCustomFieldRef With {.scriptId = "custentity_primary_website_user", .value = New ListOrRecordRef With {.internalId = sContactId}}},
+            .addressbookList = New CustomerAddressbookList With {.addressbook = {
+                New CustomerAddressbook With {.defaultBilling = True, .defaultBillingSpecified = True, .label = "Office", .addressbookAddress = New Address With {.addr1 = "2 Rose St", .city = "Perth"}},
+                New CustomerAddressbook With {.defaultBilling = False, .defaultBillingSpecified = True, .label = "Depot", .addressbookAddress = New Address With {.addr1 = "5 New Rd", .city = "Perth",
+                    .customFieldList = {New StringCustomFieldRef With {.scriptId = "custrecord_external_id", .value = CStr(iID + 1)}}}}}}}).baseRef, RecordRef).internalId
+        AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="customer" name="Website customers"><entityId operator="is"><searchValue>WEBIMP-<%= iID %></searchValue></entityId></savedSearch>)
+
+        ' The website user paired with that customer, its old email, its billing address and that delivery address.
+        Dim dValues As New Dictionary(Of String, Object) From {{"@user", iID}, {"@email", "old" & iID & "@example.com"}, {"@ns", sCustomerId}}
+        NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues,
+            "INSERT INTO jos_users (id, name, username, email, block, ns_cust_external_id) VALUES (@user, 'Kim Ng', @email, @email, 0, @ns)",
+            "INSERT INTO jos_virtuemart_userinfos (virtuemart_userinfo_id, virtuemart_user_id, address_type, address_1, city, primary_user_id) " &
+            "VALUES (@user, @user, 'BT', '2 Rose St', 'Perth', 0), (@user + 1, @user, 'ST', '9 Old Rd', 'Perth', 0)")
+
+        Dim oStep As New Valralia.clsVM_to_NS_TransferCustomers With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
+        oStep.SetupCustomLists()
+        Assert.True(IxraVel.TransferStatus.Success = oStep.RunCustomersToWebsite(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel), LogText(oStep))
+        Assert.Equal((iID + 1) & " 5 New Rd", NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues,
+            "SELECT GROUP_CONCAT(virtuemart_userinfo_id, ' ', address_1) FROM jos_virtuemart_userinfos WHERE virtuemart_user_id = @user AND address_type = 'ST'"))
+    End Sub
+
 End Class

@@ -266,6 +266,7 @@ Public Class VM2_ProductCustomFields
                 Case "str:"
                     'Pattern is str:expression
                     sCustomProperties = Right(sCustomProperties, Len(sCustomProperties) - 4)
+                    sSql &= " WHERE `external_id` In (" & SqlInList(sCustomProperties) & ")" & " AND virtuemart_custom_id = " & iVirtuemartCustomID & ";"
 
                 Case "val:"
                     'Pattern is val:expression

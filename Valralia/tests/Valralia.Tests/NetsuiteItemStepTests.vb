@@ -43,4 +43,39 @@ Public Class NetsuiteItemStepTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ATextCustomFieldLinksOnlyTheValueItNames()
+        Dim iID As Integer = New Random().Next(1000, 1000000)
+        Dim sSku As String = "NSITEMCF-" & iID
+        Dim oMySQL = NetsuiteCustomerStockStepTests.NewProfileAndShop(iID, DATABASE, {{"Items", "item_saved_search_id", iID}, {"Items", "website_description_field_id", ""}, {"Items", "special_qty_schedule", "1"}}, True)
+        Dim ns = NetsuiteCustomerStockStepTests.ConnectNetsuite()
+        ' The site's custom "Colour" paired with NetSuite's field by its id, with values Red and Blue; "Size" has a value of its own.
+        Dim dValues As New Dictionary(Of String, Object) From {{"@sku", sSku}, {"@field", iID}}
+        NetsuiteOrderStepTests.RunSql(DATABASE, dValues,
+            "ALTER TABLE jos_virtuemart_customs ADD COLUMN IF NOT EXISTS external_id VARCHAR(38) NULL",
+            "INSERT INTO jos_virtuemart_customs (virtuemart_custom_id, custom_title, external_id, published) VALUES (30, 'Colour', @field, 1), (31, 'Size', NULL, 1)",
+            "INSERT INTO jos_virtuemart_custom_plg_customsforall_values (customsforall_value_name, virtuemart_custom_id, external_id) VALUES ('Red', 30, '1'), ('Blue', 30, '2'), ('Large', 31, '2')")
+
+        ' The item in NetSuite, its text field naming the Blue value.
+        Assert.True(ns.RunAdd(New InventoryItem With {
+            .itemId = sSku, .displayName = "Display " & sSku, .storeDisplayName = "Store " & sSku, .quantityPricingSchedule = New RecordRef With {.internalId = "2"},
+            .pricingMatrix = New PricingMatrix With {.pricing = {New Pricing With {.currency = New RecordRef With {.internalId = "1"}, .priceLevel = New RecordRef With {.name = "Base Price"},
+                .priceList = {New Price With {.quantity = 1, .quantitySpecified = True, .value = 12.5, .valueSpecified = True}}}}},
+            .customFieldList = {New BooleanCustomFieldRef With {.scriptId = "custitem_item_modified", .value = True},
+                                New MultiSelectCustomFieldRef With {.scriptId = "custitem_website_category", .value = {New ListOrRecordRef With {.internalId = "1"}}},
+                                New StringCustomFieldRef With {.scriptId = "custitem_cust4all_colour", .internalId = CStr(iID), .value = "2"}}}).status.isSuccess)
+        NetsuiteCustomerStockStepTests.AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="item" name="Website items">
+                                                            <itemId operator="is"><searchValue><%= sSku %></searchValue></itemId>
+                                                        </savedSearch>)
+
+        Dim oStep As New Valralia.clsVM_to_NS_TransferItems With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oMySQL, .PROFILE_ID = iID}
+        oStep.SetupCustomLists()
+        Dim txResult = oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
+        Assert.True(IxraVel.TransferStatus.Success = txResult, NetsuiteCustomerStockStepTests.LogText(oStep))
+        Assert.Equal("Blue", NetsuiteOrderStepTests.RunSql(DATABASE, dValues,
+            "SELECT GROUP_CONCAT(v.customsforall_value_name) FROM jos_virtuemart_product_custom_plg_customsforall l " &
+            "JOIN jos_virtuemart_custom_plg_customsforall_values v ON v.customsforall_value_id = l.customsforall_value_id " &
+            "JOIN jos_virtuemart_products p ON p.virtuemart_product_id = l.virtuemart_product_id WHERE p.product_sku = @sku"))
+    End Sub
+
 End Class

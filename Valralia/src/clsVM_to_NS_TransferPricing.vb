@@ -218,7 +218,8 @@ Public Class clsVM_to_NS_TransferPricing
                             Case GetType(NonInventorySaleItem)
                                 nsItemRef.type = RecordType.noninventorySaleItem
                             Case Else
-                                Return TransferStatus.Failed
+                                RunFunction = TransferStatus.Failed
+                                Continue For
                         End Select
                         If Not IsNothing(nsItemRef) Then
                             nsItemRef.typeSpecified = True

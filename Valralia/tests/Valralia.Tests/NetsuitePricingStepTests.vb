@@ -47,6 +47,37 @@ Public Class NetsuitePricingStepTests
     End Sub
 
     <Fact>
+    Public Sub AnItemOfAnotherTypeDoesNotStopTheItemsAfterIt()
+        Dim iID As Integer = New Random().Next(3000000, 3900000)
+        Dim sSku As String = "NSPRICESVC-" & iID
+        Dim oShop = NetsuiteCustomerStockStepTests.NewProfileAndShop(iID, DATABASE, {{"Items", "special_qty_schedule", CStr(iID + 1)}})
+        Dim dValues As New Dictionary(Of String, Object) From {{"@sku", sSku}}
+        NetsuiteOrderStepTests.RunSql(DATABASE, dValues,
+            "INSERT INTO jos_virtuemart_shoppergroups (shopper_group_name, published) VALUES ('Wholesale', 1)",
+            "INSERT INTO jos_virtuemart_currencies (virtuemart_currency_id, currency_code_3, published) VALUES (47, 'AUD', 1)",
+            "INSERT INTO jos_virtuemart_products (product_sku, published, product_parent_id) VALUES (@sku, 1, 0)")
+        Valralia.VALRALIA_OPTIONS.Transfers.currency_code = "AUD"
+
+        ' NetSuite's online items: a service item, listed without its prices, then an inventory item with its wholesale price.
+        Dim oStep As New Valralia.clsVM_to_NS_TransferPricing With {.NETSUITE_CONNECTION = NetsuiteCustomerStockStepTests.ConnectNetsuite(), .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
+        oStep.SelectedItems = New List(Of Object) From {New ServiceSaleItem With {.internalId = CStr(iID), .itemId = "Fitting " & iID}, New InventoryItem With {.itemId = sSku, .quantityPricingSchedule = New RecordRef With {.internalId = CStr(iID + 2)},
+            .customFieldList = {New BooleanCustomFieldRef With {.scriptId = "custitem_call_for_pricing", .value = False}},
+            .pricingMatrix = New PricingMatrix With {.pricing = {New Pricing With {.currency = New RecordRef With {.internalId = "1"}, .priceLevel = New RecordRef With {.name = "Wholesale"},
+                .priceList = {New Price With {.value = 20, .valueSpecified = True, .quantity = 1, .quantitySpecified = True}}}}}}}
+        oStep.SetupCustomLists()
+        Valralia.bolAutomatic = True
+        Try
+            oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
+        Finally
+            Valralia.bolAutomatic = False
+        End Try
+        Assert.Equal("Wholesale 1-99999 20.00", NetsuiteOrderStepTests.RunSql(DATABASE, dValues,
+            "SELECT GROUP_CONCAT(g.shopper_group_name, ' ', r.price_quantity_start, '-', r.price_quantity_end, ' ', FORMAT(r.product_price, 2)) " &
+            "FROM jos_virtuemart_product_prices r JOIN jos_virtuemart_products p ON p.virtuemart_product_id = r.virtuemart_product_id " &
+            "JOIN jos_virtuemart_shoppergroups g ON g.virtuemart_shoppergroup_id = r.virtuemart_shoppergroup_id WHERE p.product_sku = @sku").ToString)
+    End Sub
+
+    <Fact>
     Public Sub EverySkuWithDuplicatePricesIsNamedByTheIntegrityCheck()
         Dim iID As Integer = New Random().Next(3000000, 3900000)
         Dim oShop = NetsuiteCustomerStockStepTests.NewProfileAndShop(iID, DATABASE, {{"Items", "special_qty_schedule", CStr(iID + 1)}})

@@ -18,6 +18,20 @@ Public Class MainWindowTests
         Valralia.REGKEY_OPTIONS.RegKey = Valralia.sProfile & "General"
     End Sub
 
+    ' Runs the call with each question it asks answered Yes (any other window is closed).
+    Private Shared Sub AnsweringYes(oCall As Action)
+        Using oTimer As New Timer With {.Interval = 200}
+            AddHandler oTimer.Tick, Sub()
+                                        For Each oOpen As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
+                                            Dim oYes = oOpen.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                                            If oYes IsNot Nothing Then oYes.PerformClick() Else oOpen.Close()
+                                        Next
+                                    End Sub
+            oTimer.Start()
+            oCall()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub MainWindowOpensUnlicensedWithTheSyncButtonsOff()
         NewProfile()
@@ -90,17 +104,8 @@ Public Class MainWindowTests
         Dim sLock As String = IO.Path.Combine(Valralia.DOCUMENTS_PATH, "Valralia", "valralia.lck")
         IO.File.WriteAllText(sLock, "2026-01-01 09:00:00|another-user")
         Try
-            Using oTimer As New Timer With {.Interval = 200}
-                ' The warning that another user is running a sync is answered Yes (continue).
-                AddHandler oTimer.Tick, Sub()
-                                            For Each oOpen As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
-                                                Dim oYes = oOpen.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
-                                                If oYes IsNot Nothing Then oYes.PerformClick() Else oOpen.Close()
-                                            Next
-                                        End Sub
-                oTimer.Start()
-                Assert.True(Valralia.UpdateMultiuser(True))
-            End Using
+            ' The warning that another user is running a sync is answered Yes (continue).
+            AnsweringYes(Sub() Assert.True(Valralia.UpdateMultiuser(True)))
             Assert.True(IO.File.Exists(sLock))
             Assert.EndsWith("|" & Environment.UserName, IO.File.ReadAllText(sLock))
         Finally
@@ -116,17 +121,8 @@ Public Class MainWindowTests
         Valralia.clCommon.SetRegValue({Valralia.sProfile, "General"}, "version", "3.5")
         Valralia.clCommon.SetRegValue({Valralia.sProfile, "MYOB"}, "myob_version", "19")
         Valralia.clCommon.SetRegValue({Valralia.sProfile, "MYOB"}, "job_id", "JOB42")
-        Using oTimer As New Timer With {.Interval = 200}
-            ' The question whether to convert it is answered Yes.
-            AddHandler oTimer.Tick, Sub()
-                                        For Each oOpen As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList
-                                            Dim oYes = oOpen.Controls.OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
-                                            If oYes IsNot Nothing Then oYes.PerformClick() Else oOpen.Close()
-                                        Next
-                                    End Sub
-            oTimer.Start()
-            Valralia.CheckOldVersion()
-        End Using
+        ' The question whether to convert it is answered Yes.
+        AnsweringYes(Sub() Valralia.CheckOldVersion())
         Assert.Equal("JOB42", CStr(Valralia.clCommon.GetRegValue({Valralia.sProfile, "Accounting", "MYOB19", "Sales"}, "job_id", "")))
     End Sub
 

@@ -169,20 +169,8 @@ Public Class RestShopRunTests
             wc.UploadString("http://127.0.0.1:8085/magento2/rest/V1/store/websites", "{""website"": {""code"": ""base"", ""name"": ""Main Website""}}")
         End Using
 
-        ' The profile: MYOB AccountRight Live with Magento 2, on the website "base".
-        NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Magento2)
-        SetReg("Accounting\MYOBBrivodex\Items", "custom_list_3", 1)
-        SetReg("Accounting\MYOBBrivodex\Items", "default_price_level", "PLA")
-        For Each kv In New Dictionary(Of String, String) From {{"api_url", "http://127.0.0.1:8085/magento2/"}, {"api_token", "t"}, {"store_id", "1"}, {"website_id", "base"}}
-            SetReg("ShoppingCart\Magento2\Connection", kv.Key, kv.Value)
-        Next
-
-        Dim oMYOB = ConnectMYOB()
-        Assert.True(Valralia.Magento2Conn.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Magento2._getCon))
-        Dim oStep = New Valralia.GenericTransfers.Magento.V2.GCMagentoV2().getItemClass
-        Using pw As New RalleBex.ProgressWindow
-            Assert.True(RunStep(oStep, oMYOB, Valralia.Magento2Conn, pw) = IxraVel.TransferStatus.Success, LogOf(oStep))
-        End Using
+        ' The profile: MYOB AccountRight Live with Magento 2, on the website "base"; its items step.
+        RunMagento2Items(sFileId, "base")
 
         Using wc As New Net.WebClient
             Dim oSaved = JObject.Parse(wc.DownloadString("http://127.0.0.1:8085/magento2/rest/V1/products/" & sSku))
@@ -205,10 +193,22 @@ Public Class RestShopRunTests
             wc.UploadString("http://127.0.0.1:8085/magento2/rest/V1/store/websites", "{""website"": {""code"": """ & sSecond & """, ""name"": ""Second Website""}}")
         End Using
 
+        RunMagento2Items(sFileId, "base," & sSecond)
+
+        Using wc As New Net.WebClient
+            Dim oSaved = JObject.Parse(wc.DownloadString("http://127.0.0.1:8085/magento2/rest/V1/products/" & sSku))
+            Dim oPrices = JObject.Parse(wc.DownloadString("http://127.0.0.1:8085/magento2/rest/V1/products/base-prices?searchCriteria[filter_groups][0][filters][0][field]=sku&searchCriteria[filter_groups][0][filters][0][value]=" & sSku))("items")
+            Assert.Equal(oSaved("extension_attributes")("website_ids").Select(Function(w) CStr(w)), oPrices.Select(Function(p) CStr(p("store_id"))))
+            Assert.All(oPrices, Sub(p) Assert.Equal("12.5", CStr(p("price"))))
+        End Using
+    End Sub
+
+    ' The profile: MYOB AccountRight Live with Magento 2 on the given websites, and its items step run.
+    Private Shared Sub RunMagento2Items(sFileId As String, sWebsites As String)
         NewProfile(sFileId, UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Magento2)
         SetReg("Accounting\MYOBBrivodex\Items", "custom_list_3", 1)
         SetReg("Accounting\MYOBBrivodex\Items", "default_price_level", "PLA")
-        For Each kv In New Dictionary(Of String, String) From {{"api_url", "http://127.0.0.1:8085/magento2/"}, {"api_token", "t"}, {"store_id", "1"}, {"website_id", "base," & sSecond}}
+        For Each kv In New Dictionary(Of String, String) From {{"api_url", "http://127.0.0.1:8085/magento2/"}, {"api_token", "t"}, {"store_id", "1"}, {"website_id", sWebsites}}
             SetReg("ShoppingCart\Magento2\Connection", kv.Key, kv.Value)
         Next
 
@@ -217,13 +217,6 @@ Public Class RestShopRunTests
         Dim oStep = New Valralia.GenericTransfers.Magento.V2.GCMagentoV2().getItemClass
         Using pw As New RalleBex.ProgressWindow
             Assert.True(RunStep(oStep, oMYOB, Valralia.Magento2Conn, pw) = IxraVel.TransferStatus.Success, LogOf(oStep))
-        End Using
-
-        Using wc As New Net.WebClient
-            Dim oSaved = JObject.Parse(wc.DownloadString("http://127.0.0.1:8085/magento2/rest/V1/products/" & sSku))
-            Dim oPrices = JObject.Parse(wc.DownloadString("http://127.0.0.1:8085/magento2/rest/V1/products/base-prices?searchCriteria[filter_groups][0][filters][0][field]=sku&searchCriteria[filter_groups][0][filters][0][value]=" & sSku))("items")
-            Assert.Equal(oSaved("extension_attributes")("website_ids").Select(Function(w) CStr(w)), oPrices.Select(Function(p) CStr(p("store_id"))))
-            Assert.All(oPrices, Sub(p) Assert.Equal("12.5", CStr(p("price"))))
         End Using
     End Sub
 

@@ -9,6 +9,24 @@ Imports RalleBex.com.netsuite.webservices
 Public Class NetsuiteItemStepTests
     Private Const DATABASE As String = "valralia_ns_items_tests"
 
+    ' Adds the item to NetSuite, flagged as modified, with the saved search that lists it, and runs the item step.
+    Private Shared Sub RunItemStep(ns As RalleBex.clsUSNetsuiteService, oMySQL As RalleBex.Tables.clsMYSQL_NET, iID As Integer, sSku As String, ParamArray oMoreFields() As CustomFieldRef)
+        Assert.True(ns.RunAdd(New InventoryItem With {
+            .itemId = sSku, .displayName = "Display " & sSku, .storeDisplayName = "Store " & sSku, .quantityPricingSchedule = New RecordRef With {.internalId = "2"},
+            .pricingMatrix = New PricingMatrix With {.pricing = {New Pricing With {.currency = New RecordRef With {.internalId = "1"}, .priceLevel = New RecordRef With {.name = "Base Price"},
+                .priceList = {New Price With {.quantity = 1, .quantitySpecified = True, .value = 12.5, .valueSpecified = True}}}}},
+            .customFieldList = (New CustomFieldRef() {New BooleanCustomFieldRef With {.scriptId = "custitem_item_modified", .value = True},
+                                New MultiSelectCustomFieldRef With {.scriptId = "custitem_website_category", .value = {New ListOrRecordRef With {.internalId = "1"}}}}).Concat(oMoreFields).ToArray}).status.isSuccess)
+        NetsuiteCustomerStockStepTests.AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="item" name="Website items">
+                                                            <itemId operator="is"><searchValue><%= sSku %></searchValue></itemId>
+                                                        </savedSearch>)
+
+        Dim oStep As New Valralia.clsVM_to_NS_TransferItems With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oMySQL, .PROFILE_ID = iID}
+        oStep.SetupCustomLists()
+        Dim txResult = oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
+        Assert.True(IxraVel.TransferStatus.Success = txResult, NetsuiteCustomerStockStepTests.LogText(oStep))
+    End Sub
+
     <Fact>
     Public Sub AnItemOfTheSavedSearchBecomesAVirtuemartProduct()
         Dim iID As Integer = New Random().Next(1000, 1000000)
@@ -21,20 +39,7 @@ Public Class NetsuiteItemStepTests
         Dim ns = NetsuiteCustomerStockStepTests.ConnectNetsuite()
 
         ' The item in NetSuite, flagged as modified, and the saved search that lists it.
-        Assert.True(ns.RunAdd(New InventoryItem With {
-            .itemId = sSku, .displayName = "Display " & sSku, .storeDisplayName = "Store " & sSku, .quantityPricingSchedule = New RecordRef With {.internalId = "2"},
-            .pricingMatrix = New PricingMatrix With {.pricing = {New Pricing With {.currency = New RecordRef With {.internalId = "1"}, .priceLevel = New RecordRef With {.name = "Base Price"},
-                .priceList = {New Price With {.quantity = 1, .quantitySpecified = True, .value = 12.5, .valueSpecified = True}}}}},
-            .customFieldList = {New BooleanCustomFieldRef With {.scriptId = "custitem_item_modified", .value = True},
-                                New MultiSelectCustomFieldRef With {.scriptId = "custitem_website_category", .value = {New ListOrRecordRef With {.internalId = "1"}}}}}).status.isSuccess)
-        NetsuiteCustomerStockStepTests.AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="item" name="Website items">
-                                                            <itemId operator="is"><searchValue><%= sSku %></searchValue></itemId>
-                                                        </savedSearch>)
-
-        Dim oStep As New Valralia.clsVM_to_NS_TransferItems With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oMySQL, .PROFILE_ID = iID}
-        oStep.SetupCustomLists()
-        Dim txResult = oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
-        Assert.True(IxraVel.TransferStatus.Success = txResult, String.Join(vbLf, oStep.LogErrors.LogEntries.Select(Function(e) e.FunctionName & ": " & e.Message & " " & e.InnerException?.Message)))
+        RunItemStep(ns, oMySQL, iID, sSku)
         Using oConnection As New MySqlConnection("Server=127.0.0.1;Port=3306;Uid=backend;Pwd=backend;Database=" & DATABASE & ";")
             oConnection.Open()
             Dim oCommand As New MySqlCommand("SELECT e.product_name FROM jos_virtuemart_products p JOIN jos_virtuemart_products_en_gb e ON e.virtuemart_product_id = p.virtuemart_product_id WHERE p.product_sku = @sku", oConnection)
@@ -57,21 +62,7 @@ Public Class NetsuiteItemStepTests
             "INSERT INTO jos_virtuemart_custom_plg_customsforall_values (customsforall_value_name, virtuemart_custom_id, external_id) VALUES ('Red', 30, '1'), ('Blue', 30, '2'), ('Large', 31, '2')")
 
         ' The item in NetSuite, its text field naming the Blue value.
-        Assert.True(ns.RunAdd(New InventoryItem With {
-            .itemId = sSku, .displayName = "Display " & sSku, .storeDisplayName = "Store " & sSku, .quantityPricingSchedule = New RecordRef With {.internalId = "2"},
-            .pricingMatrix = New PricingMatrix With {.pricing = {New Pricing With {.currency = New RecordRef With {.internalId = "1"}, .priceLevel = New RecordRef With {.name = "Base Price"},
-                .priceList = {New Price With {.quantity = 1, .quantitySpecified = True, .value = 12.5, .valueSpecified = True}}}}},
-            .customFieldList = {New BooleanCustomFieldRef With {.scriptId = "custitem_item_modified", .value = True},
-                                New MultiSelectCustomFieldRef With {.scriptId = "custitem_website_category", .value = {New ListOrRecordRef With {.internalId = "1"}}},
-                                New StringCustomFieldRef With {.scriptId = "custitem_cust4all_colour", .internalId = CStr(iID), .value = "2"}}}).status.isSuccess)
-        NetsuiteCustomerStockStepTests.AddSavedSearches(<savedSearch internalId=<%= iID %> searchType="item" name="Website items">
-                                                            <itemId operator="is"><searchValue><%= sSku %></searchValue></itemId>
-                                                        </savedSearch>)
-
-        Dim oStep As New Valralia.clsVM_to_NS_TransferItems With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oMySQL, .PROFILE_ID = iID}
-        oStep.SetupCustomLists()
-        Dim txResult = oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
-        Assert.True(IxraVel.TransferStatus.Success = txResult, NetsuiteCustomerStockStepTests.LogText(oStep))
+        RunItemStep(ns, oMySQL, iID, sSku, New StringCustomFieldRef With {.scriptId = "custitem_cust4all_colour", .internalId = CStr(iID), .value = "2"})
         Assert.Equal("Blue", NetsuiteOrderStepTests.RunSql(DATABASE, dValues,
             "SELECT GROUP_CONCAT(v.customsforall_value_name) FROM jos_virtuemart_product_custom_plg_customsforall l " &
             "JOIN jos_virtuemart_custom_plg_customsforall_values v ON v.customsforall_value_id = l.customsforall_value_id " &

@@ -7,6 +7,18 @@ Imports RalleBex.com.netsuite.webservices
 Public Class NetsuitePricingStepTests
     Private Const DATABASE As String = "valralia_ns_pricing_tests"
 
+    ' Runs the step as an automatic run, asking nothing before the prices are carried (set back after: the main window
+    ' ends the program on it).
+    Private Shared Function RunAutomatically(oStep As Valralia.clsVM_to_NS_TransferPricing) As IxraVel.TransferStatus
+        oStep.SetupCustomLists()
+        Valralia.bolAutomatic = True
+        Try
+            Return oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
+        Finally
+            Valralia.bolAutomatic = False
+        End Try
+    End Function
+
     <Fact>
     Public Sub NetsuiteQuantityPricesBecomeTheProductsPrices()
         Dim iID As Integer = New Random().Next(3000000, 3900000)
@@ -30,16 +42,7 @@ Public Class NetsuitePricingStepTests
                 .priceList = {New Price With {.value = 20, .valueSpecified = True, .quantity = 1, .quantitySpecified = True}, New Price With {.value = 18, .valueSpecified = True, .quantity = 10, .quantitySpecified = True}}}}}}).status.isSuccess)
 
         Dim oStep As New Valralia.clsVM_to_NS_TransferPricing With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
-        oStep.SetupCustomLists()
-        ' As an automatic run, asking nothing before the prices are carried (set back after: the main window ends the program on it).
-        Valralia.bolAutomatic = True
-        Dim txResult As IxraVel.TransferStatus
-        Try
-            txResult = oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
-        Finally
-            Valralia.bolAutomatic = False
-        End Try
-        Assert.True(IxraVel.TransferStatus.Success = txResult, NetsuiteCustomerStockStepTests.LogText(oStep))
+        Assert.True(IxraVel.TransferStatus.Success = RunAutomatically(oStep), NetsuiteCustomerStockStepTests.LogText(oStep))
         Assert.Equal("Wholesale 1-9 20.00 47; Wholesale 10-99999 18.00 47", NetsuiteOrderStepTests.RunSql(DATABASE, dValues,
             "SELECT GROUP_CONCAT(g.shopper_group_name, ' ', r.price_quantity_start, '-', r.price_quantity_end, ' ', FORMAT(r.product_price, 2), ' ', r.product_currency ORDER BY r.price_quantity_start SEPARATOR '; ') " &
             "FROM jos_virtuemart_product_prices r JOIN jos_virtuemart_products p ON p.virtuemart_product_id = r.virtuemart_product_id " &
@@ -64,13 +67,7 @@ Public Class NetsuitePricingStepTests
             .customFieldList = {New BooleanCustomFieldRef With {.scriptId = "custitem_call_for_pricing", .value = False}},
             .pricingMatrix = New PricingMatrix With {.pricing = {New Pricing With {.currency = New RecordRef With {.internalId = "1"}, .priceLevel = New RecordRef With {.name = "Wholesale"},
                 .priceList = {New Price With {.value = 20, .valueSpecified = True, .quantity = 1, .quantitySpecified = True}}}}}}}
-        oStep.SetupCustomLists()
-        Valralia.bolAutomatic = True
-        Try
-            oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
-        Finally
-            Valralia.bolAutomatic = False
-        End Try
+        RunAutomatically(oStep)
         Assert.Equal("Wholesale 1-99999 20.00", NetsuiteOrderStepTests.RunSql(DATABASE, dValues,
             "SELECT GROUP_CONCAT(g.shopper_group_name, ' ', r.price_quantity_start, '-', r.price_quantity_end, ' ', FORMAT(r.product_price, 2)) " &
             "FROM jos_virtuemart_product_prices r JOIN jos_virtuemart_products p ON p.virtuemart_product_id = r.virtuemart_product_id " &
@@ -91,13 +88,7 @@ Public Class NetsuitePricingStepTests
         Valralia.VALRALIA_OPTIONS.Transfers.currency_code = "AUD"
 
         Dim oStep As New Valralia.clsVM_to_NS_TransferPricing With {.NETSUITE_CONNECTION = NetsuiteCustomerStockStepTests.ConnectNetsuite(), .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
-        oStep.SetupCustomLists()
-        Valralia.bolAutomatic = True
-        Try
-            oStep.RunFunction(New RalleBex.ProgressWindow, New ProgressBar, New ToolStripStatusLabel)
-        Finally
-            Valralia.bolAutomatic = False
-        End Try
+        RunAutomatically(oStep)
         Assert.Contains("quantity start: XP1-" & iID & ",P1-" & iID & ".", NetsuiteCustomerStockStepTests.LogText(oStep))
     End Sub
 

@@ -19,19 +19,24 @@ Public Class NetsuitePricingStepTests
         End Try
     End Function
 
+    ' A profile and shop with the Wholesale shopper group, the AUD currency (as the sync options name it) and one product.
+    Private Shared Function NewShopWithWholesaleProduct(iID As Integer, sSku As String) As RalleBex.Tables.clsMYSQL_NET
+        ' The options' special schedule is another schedule than the item's, so the item's price levels are carried as they are.
+        Dim oShop = NetsuiteCustomerStockStepTests.NewProfileAndShop(iID, DATABASE, {{"Items", "special_qty_schedule", CStr(iID + 1)}})
+        NetsuiteOrderStepTests.RunSql(DATABASE, New Dictionary(Of String, Object) From {{"@sku", sSku}},
+            "INSERT INTO jos_virtuemart_shoppergroups (shopper_group_name, published) VALUES ('Wholesale', 1)",
+            "INSERT INTO jos_virtuemart_currencies (virtuemart_currency_id, currency_code_3, published) VALUES (47, 'AUD', 1)",
+            "INSERT INTO jos_virtuemart_products (product_sku, published, product_parent_id) VALUES (@sku, 1, 0)")
+        Valralia.VALRALIA_OPTIONS.Transfers.currency_code = "AUD"
+        Return oShop
+    End Function
+
     <Fact>
     Public Sub NetsuiteQuantityPricesBecomeTheProductsPrices()
         Dim iID As Integer = New Random().Next(3000000, 3900000)
         Dim sSku As String = "NSPRICE-" & iID
-        ' The options' special schedule is another schedule than the item's, so the item's price levels are carried as they are.
-        Dim oShop = NetsuiteCustomerStockStepTests.NewProfileAndShop(iID, DATABASE, {{"Items", "special_qty_schedule", CStr(iID + 1)}})
+        Dim oShop = NewShopWithWholesaleProduct(iID, sSku)
         Dim dValues As New Dictionary(Of String, Object) From {{"@sku", sSku}}
-        NetsuiteOrderStepTests.RunSql(DATABASE, dValues,
-            "INSERT INTO jos_virtuemart_shoppergroups (shopper_group_name, published) VALUES ('Wholesale', 1)",
-            "INSERT INTO jos_virtuemart_currencies (virtuemart_currency_id, currency_code_3, published) VALUES (47, 'AUD', 1)",
-            "INSERT INTO jos_virtuemart_products (product_sku, published, product_parent_id) VALUES (@sku, 1, 0)")
-        ' The shop's currency as the sync options name it.
-        Valralia.VALRALIA_OPTIONS.Transfers.currency_code = "AUD"
 
         ' The price level and the online item in NetSuite, its wholesale prices from 1 and from 10 units.
         Dim ns = NetsuiteCustomerStockStepTests.ConnectNetsuite()
@@ -53,13 +58,8 @@ Public Class NetsuitePricingStepTests
     Public Sub AnItemOfAnotherTypeDoesNotStopTheItemsAfterIt()
         Dim iID As Integer = New Random().Next(3000000, 3900000)
         Dim sSku As String = "NSPRICESVC-" & iID
-        Dim oShop = NetsuiteCustomerStockStepTests.NewProfileAndShop(iID, DATABASE, {{"Items", "special_qty_schedule", CStr(iID + 1)}})
+        Dim oShop = NewShopWithWholesaleProduct(iID, sSku)
         Dim dValues As New Dictionary(Of String, Object) From {{"@sku", sSku}}
-        NetsuiteOrderStepTests.RunSql(DATABASE, dValues,
-            "INSERT INTO jos_virtuemart_shoppergroups (shopper_group_name, published) VALUES ('Wholesale', 1)",
-            "INSERT INTO jos_virtuemart_currencies (virtuemart_currency_id, currency_code_3, published) VALUES (47, 'AUD', 1)",
-            "INSERT INTO jos_virtuemart_products (product_sku, published, product_parent_id) VALUES (@sku, 1, 0)")
-        Valralia.VALRALIA_OPTIONS.Transfers.currency_code = "AUD"
 
         ' NetSuite's online items: a service item, listed without its prices, then an inventory item with its wholesale price.
         Dim oStep As New Valralia.clsVM_to_NS_TransferPricing With {.NETSUITE_CONNECTION = NetsuiteCustomerStockStepTests.ConnectNetsuite(), .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}

@@ -27,8 +27,13 @@ Public Class ChooserTests
         End Sub
     End Class
 
+    ' A profile of its own, made the current one as the main window does when a profile is picked, so OK reloads
+    ' the options of the profile it saved to (the options' upgrade steps write to the current profile).
     Private Shared Function NewProfilePath() As String
-        Return "Profiles\ProfileTest" & Guid.NewGuid.ToString("N") & "\"
+        Valralia.PROFILE_ID = New Random().Next(1000, 1000000)
+        Valralia.sProfile = "Profiles\Profile" & Valralia.PROFILE_ID & "\"
+        RalleBex.ModTransfer.PROFILE = Valralia.sProfile
+        Return Valralia.sProfile
     End Function
 
     Private Shared Sub Click(fForm As Form, sButton As String)

@@ -381,6 +381,7 @@ Partial Module modTransfer
 
             Dim ClsWarn As New frmWarnings
             ClsWarn.ShowEmail = False
+            ClsWarn.StringOnlyOutputErrors = sErrors
 
 
             ' Modal: this blocks until the user closes the dialog, after all deletes are done.

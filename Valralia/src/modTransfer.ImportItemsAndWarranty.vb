@@ -320,6 +320,7 @@ Partial Module modTransfer
 
             With My.Application.Info
                 frmNewWarning.ShowEmail = False
+                frmNewWarning.StringOnlyOutputErrors = strErrorMessage
                 frmNewWarning.ShowDialog()
             End With
             Return True
@@ -438,6 +439,7 @@ Partial Module modTransfer
 
             With My.Application.Info
                 frmNewWarning.ShowEmail = False
+                frmNewWarning.StringOnlyOutputErrors = strErrorMessage
                 frmNewWarning.ShowDialog()
             End With
             Return True

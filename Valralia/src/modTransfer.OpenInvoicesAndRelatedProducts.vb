@@ -116,6 +116,7 @@ Partial Module modTransfer
             With My.Application.Info
             End With
             datagrid.ShowEmail = False
+            datagrid.StringOnlyOutputErrors = sErrors
             datagrid.ShowDialog()
             Return True
         Catch ex As Exception
@@ -277,6 +278,7 @@ Partial Module modTransfer
             With My.Application.Info
             End With
             datagrid.ShowEmail = False
+            datagrid.StringOnlyOutputErrors = sErrors
             datagrid.ShowDialog()
             Return True
         Catch ex As Exception
@@ -389,6 +391,7 @@ Partial Module modTransfer
             With My.Application.Info
             End With
             datagrid.ShowEmail = False
+            datagrid.StringOnlyOutputErrors = sErrors
             datagrid.ShowDialog()
             Return True
         Catch ex As Exception

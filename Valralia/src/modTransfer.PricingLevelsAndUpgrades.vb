@@ -158,6 +158,7 @@ Partial Module modTransfer
 
             Dim objWarning As New frmWarnings
             objWarning.ShowEmail = False
+            objWarning.StringOnlyOutputErrors = sErrors
             objWarning.ShowDialog()
             Return iFailed = 0
         Catch ex As Exception

@@ -206,7 +206,7 @@ Partial Module modTransfer
                                                 ' Set by late binding, so a task without a
                                                 ' RunningOnAuto property, or with a failing setter,
                                                 ' does not stop the load; the error is discarded.
-                                                CallByName(TransferItems(TransferItems.Count - 1), "RunningOnAuto", CallType.Set, bolAutomatic)
+                                                CallByName([myClass], "RunningOnAuto", CallType.Set, bolAutomatic)
                                             Catch ex As Exception
                                             End Try
 

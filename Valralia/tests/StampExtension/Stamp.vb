@@ -13,13 +13,14 @@ Public Class frmOptions
 End Class
 
 ''' <summary>
-''' A step the run puts before its own steps; it notes its name and place in the run in StampExtension.log beside the DLL.
+''' A step the run puts before its own steps; it notes its name, its place in the run and "auto" on an automatic run in
+''' StampExtension.log beside the DLL.
 ''' </summary>
 Public Class clsStampBefore
     Inherits IxraVel.clsUSTransfer
 
     Public Overrides Function RunFunction(ByRef pwProgressWindow As RalleBex.ProgressWindow, ByRef FormProgressBar As ProgressBar, ByRef lblStatusLabel As ToolStripStatusLabel) As IxraVel.TransferStatus
-        IO.File.AppendAllText(IO.Path.ChangeExtension(GetType(frmOptions).Assembly.Location, "log"), Me.GetType.Name & " " & Key & vbLf)
+        IO.File.AppendAllText(IO.Path.ChangeExtension(GetType(frmOptions).Assembly.Location, "log"), Me.GetType.Name & " " & Key & If(RunningOnAuto, " auto", "") & vbLf)
         Return IxraVel.TransferStatus.Success
     End Function
 End Class

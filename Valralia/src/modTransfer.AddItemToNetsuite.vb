@@ -425,11 +425,10 @@ Partial Module modTransfer
 
             Dim bFileCriteria As New com.netsuite.webservices.FileSearchBasic
             bFileCriteria.name = New com.netsuite.webservices.SearchStringField
-            bFileCriteria.name.searchValue = nsItem.itemId
-            ' A "contains" search, so an itemId that is a prefix of another item's number also
-            ' picks up that item's files. Where several files fall in one folder, the last one
-            ' wins.
-            bFileCriteria.name.operator = com.netsuite.webservices.SearchStringFieldOperator.contains
+            bFileCriteria.name.searchValue = nsItem.itemId & "."
+            ' Files named the itemId and any extension. Where several files fall in one folder,
+            ' the last one wins.
+            bFileCriteria.name.operator = com.netsuite.webservices.SearchStringFieldOperator.startsWith
             bFileCriteria.name.operatorSpecified = True
 
             Dim nsFiles As List(Of com.netsuite.webservices.File) = fTable.getItems(bFileCriteria, New ProgressBar, True)

@@ -205,6 +205,7 @@ Partial Public Class os_product
                         If _UpdateProductNames Then
                             'changes are only made with the update params.
                             oProductDescriptions.products_name = grItem.displayNameField
+                            oProductDescriptions.products_id = .products_id
                         End If
                     End If
 
@@ -250,6 +251,8 @@ Partial Public Class os_product
                             Else
                                 oProductDescriptions.SetPrimaryID(.products_id)
                             End If
+                        ElseIf _UpdateProductNames Then
+                            blnSuccess = oProductDescriptions.Store(True)
                         End If
 
                         'Departments

@@ -214,6 +214,7 @@ Partial Public Class zc_product
                         .products_image = "{NULL}"
                     ElseIf updateNames Then
                         zProducctDesc.products_name = grItem.displayNameField
+                        zProducctDesc.products_id = .products_id
                     End If
 
 
@@ -262,6 +263,8 @@ Partial Public Class zc_product
                             Else
                                 zProducctDesc.SetPrimaryID(zProduct.products_id)
                             End If
+                        ElseIf updateNames Then
+                            bReturn = zProducctDesc.Store(True, "", False)
                         End If
                         'remove all link to category --rebuild
                         zProdToCat._ConnectedDatabase = _ConnectedDatabase

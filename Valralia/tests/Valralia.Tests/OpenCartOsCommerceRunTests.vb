@@ -63,4 +63,26 @@ Public Class OpenCartOsCommerceRunTests
         Assert.Equal("", sWarnings)
     End Sub
 
+    ' With names updated on existing products, the items step renames the product that the shop has already.
+    <Theory>
+    <InlineData(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.OsCommerce, "OsCommerce", "oscommerce.sql", "")>
+    <InlineData(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Zencart, "Zencart", "zencart.sql", "zen_")>
+    Public Sub TheItemsStepRenamesTheExistingProduct(iCartType As Integer, sCart As String, sSchema As String, sPrefix As String)
+        Const SHOP_DATABASE As String = "valralia_items_os_zc_tests"
+        SqlShopSalesRunTests.NewShopDatabase(SHOP_DATABASE, sSchema)
+        SqlShopSalesRunTests.ShopCommand("MYOB", "DELETE FROM Items WHERE ItemID = @p0; INSERT INTO Items (ItemID, ItemNumber, ItemName, IsInactive, ItemIsSold, ItemIsInventoried, SellTaxCodeID, CustomList3ID, ChangeControl) VALUES (@p0, @p1, 'New name', 'N', 'Y', 'Y', 0, 1, 'v2');" &
+                    "DELETE FROM ItemPrices WHERE ItemID = @p0; INSERT INTO ItemPrices (ItemID, QuantityBreak, QuantityBreakAmount, PriceLevelNameID, SellingPrice, PriceIsInclusive) VALUES (@p0, 1, 0, 'PLA', 11, 'Y')", 23101, "OSZ-1").ExecuteNonQuery()
+        SqlShopSalesRunTests.ShopCommand(SHOP_DATABASE, "INSERT INTO " & sPrefix & "products (products_id, products_model) VALUES (5, @p0); INSERT INTO " & sPrefix & "products_description (products_id, language_id, products_name) VALUES (5, 1, 'Old name')", "OSZ-1").ExecuteNonQuery()
+
+        Dim SetReg = SqlShopSalesRunTests.NewMYOBClassicProfile(iCartType, sCart, SqlShopSalesRunTests.ShopConnection(SHOP_DATABASE, sPrefix))
+        SetReg("Accounting\MYOB19\Items", "custom_list_3", 1)
+        SetReg("Accounting\MYOB19\Items", "update_names", True)
+        SetReg("Transfers", "enable_items", True)
+
+        Dim sWarnings = SqlShopSalesRunTests.RunTransferClosingDialogs()
+
+        Assert.True("New name" = CStr(SqlShopSalesRunTests.ShopCommand(SHOP_DATABASE, "SELECT products_name FROM " & sPrefix & "products_description WHERE products_id = 5").ExecuteScalar()), sWarnings)
+        Assert.DoesNotContain("OSZ-1", sWarnings)
+    End Sub
+
 End Class

@@ -49,6 +49,7 @@ Public Class Group
             Return 0
 
         Catch ex As Exception
+            _LogErrors.AddGenericError(ex, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod.Name, RalleBex.ErrorSeverity.MinorError, "Unhandled Error", "")
             ' Failures also return 0, the same value as the success path.
             Return 0
         End Try

@@ -40,7 +40,7 @@ Module modUSTransfer
     ''' </summary>
     Public Function SetupLists() As Boolean
         Try
-            sCustomLists = "0|Not Available|0,1|Item Category|1,2|Item Manufacturer|2,3|Item Attribute 1|3,3|Item Attribute 2|3"
+            sCustomLists = "0|Not Available|0,1|Item Category|1,2|Item Manufacturer|2,3|Item Attribute 1|3,4|Item Attribute 2|4"
             sCustomFields = "0|Not Available|0,1|Extra Categories|1,2|Item Weight|2,3|Parent SKU|3,4|Default Quantity|4,5|Stock Level|5,6|Item Dimensions (L: D: H: W:)|6,7|Barcode|7,8|Custom Field ID|8,9|Website ID|9, 10|Minimum Price|10"
             Return True
         Catch ex As Exception

@@ -71,7 +71,7 @@ Partial Module modTransfer
                                 "1|Item Category|1," &
                                 "2|Item Manufacturer|2," &
                                 "3|Item Attribute 1|3," &
-                                "3|Item Attribute 2|3"
+                                "4|Item Attribute 2|4"
 
     Public Const sCustomFields = "0|Not Available|0," &
                                  "1|Extra Categories|1," &

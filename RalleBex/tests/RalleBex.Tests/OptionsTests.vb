@@ -51,6 +51,33 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
+    Public Sub ItemAttributesChosenOnTheMYOBBrivodexFormAreReadBack()
+        Dim sProfile As String = modOptionFormMethods._PROFILE_PATH
+        modOptionFormMethods._PROFILE_PATH = "Profiles\ProfileTest" & Guid.NewGuid.ToString("N") & "\"
+        ModTransfer.REGKEY_OPTIONS = modOptionFormMethods._REGKEY_OPTIONS
+        Try
+            Using frmBrivodex As New Tables.GenericEntites.MYOBBrivodex.MYOBBrivodexOptions
+                Dim frmOptions As Form = frmBrivodex
+                ' The fixed lists, as the form's Load registers them.
+                GetType(Tables.GenericEntites.MYOBBrivodex.MYOBBrivodexOptions).GetMethod("LoadFormFields", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frmBrivodex, Nothing)
+                Assert.True(modOptionFormMethods.LoadFormControlValues(frmOptions))
+                Dim cboList1 = DirectCast(frmBrivodex.Controls.Find("custom_list_1", True).Single(), ComboBox)
+                Dim cboList2 = DirectCast(frmBrivodex.Controls.Find("custom_list_2", True).Single(), ComboBox)
+                cboList1.SelectedItem = cboList1.Items.Cast(Of Object).Single(Function(o) o.ToString = "Item Attribute 1")
+                cboList2.SelectedItem = cboList2.Items.Cast(Of Object).Single(Function(o) o.ToString = "Item Attribute 2")
+
+                Assert.True(modOptionFormMethods.SaveFormControlValues(frmOptions))
+                Assert.True(modOptionFormMethods.LoadFormControlValues(frmOptions))
+
+                Assert.Equal("Item Attribute 1", cboList1.Text)
+                Assert.Equal("Item Attribute 2", cboList2.Text)
+            End Using
+        Finally
+            modOptionFormMethods._PROFILE_PATH = sProfile
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ValueThatDoesNotFitThePropertyKeepsItsDefault()
         Dim sProfile As String = "Profiles\ProfileTest" & Guid.NewGuid.ToString("N") & "\"
         ModTransfer.clCommon.SetRegValue(New String() {sProfile, "Transfers"}, "continuous_delay", "soon")

@@ -593,7 +593,7 @@ Public Class MYOBBrivodexOptions
                            "1|Item Category|1," & _
                            "2|Item Manufacturer|2," & _
                            "3|Item Attribute 1|3," & _
-                           "3|Item Attribute 2|3"
+                           "4|Item Attribute 2|4"
             ' CInt ignores the leading space in " 10", so that entry parses as 10. These numbers
             ' are what the item custom_field_n options are compared against in
             ' GetCustomFieldNumber.

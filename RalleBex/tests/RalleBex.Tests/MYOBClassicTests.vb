@@ -116,6 +116,28 @@ Public Class MYOBClassicTests
     End Sub
 
     <Fact>
+    Public Sub TaxFreeLineIsWrittenWithItsZeroTax()
+        Exec("DELETE FROM Customers WHERE CardIdentification = ?", "CUST01")
+        Exec("DELETE FROM Import_Item_Sales WHERE CustomersNumber = ?", "PO-78")
+        Exec("INSERT INTO Customers (CardRecordID, CardIdentification, Name, SalespersonID, ShippingMethodID, InvoiceDeliveryID) VALUES (?, ?, ?, 0, 0, 'P')", 9200, "CUST01", "Test Customer")
+        Dim oSale As New GESale With {
+            .document_number = "W0000078", .cust_po_number = "PO-78", .sale_date = New Date(2026, 3, 4), .freight_tax_code = "FRE",
+            .customer_entity = New GECustomerEntity With {.entity_number = "CUST01"},
+            .item_list = New List(Of GESaleItem) From {New GESaleItem With {.sku = "T-100", .quantity = 1, .tax_exclusive_price = 10, .tax_inclusive_price = 10,
+                                                                             .tax_exclusive_total = 10, .tax_inclusive_total = 10, .tax_code = "FRE", .tax_amount = 0}}}
+
+        Assert.True(Connect().PutSale(oSale, New GESaleParams With {.Header = "W", .SaleStatus = "I", .CurrencyCode = "", .ImportTaxInclusive = False}))
+
+        Using con As New Odbc.OdbcConnection("Driver={MYOB ODBC};Database=MYOB;UID=backend;PWD=backend;")
+            con.Open()
+            Using cmd As New Odbc.OdbcCommand("SELECT GSTAmount FROM Import_Item_Sales WHERE CustomersNumber = ?", con)
+                cmd.Parameters.AddWithValue("p", "PO-78")
+                Assert.Equal("0", cmd.ExecuteScalar().ToString)
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NextInvoiceNumberIsNotOneAlreadyIssued()
         Exec("DELETE FROM Sales WHERE InvoiceNumber LIKE 'Q%'")
         Exec("INSERT INTO Sales (InvoiceNumber) VALUES (?)", "Q0000001")

@@ -83,9 +83,9 @@ Public MustInherit Class ML_MYOB_Table
 
         Dim strCreatedValues As String = ""
         For i As Integer = 0 To UBound(strFields)
-            ' A late-bound comparison with Nothing is also true for zero, an empty string and the
-            ' default date, so those are written as null.
-            If CallByName(SingleRow, strFields(i), CallType.Get) = Nothing Then
+            ' A late-bound comparison with Nothing is also true for zero, False, an empty string and
+            ' the default date. Zero and False are real values, so they are written as such.
+            If CallByName(SingleRow, strFields(i), CallType.Get) = Nothing AndAlso Not IsNumeric(CallByName(SingleRow, strFields(i), CallType.Get)) Then
                 strCreatedValues &= "null,"
             Else
                 Select Case CallByName(SingleRow, strFields(i), CallType.Get).GetType.Name

@@ -28,8 +28,9 @@ Public MustInherit Class ML_MYOB_Table
             For Each RowIteration In AttachedLines
                 ' Chr(4) separates rows, so commas and parentheses inside values do not split
                 ' them. The trailing separator leaves an empty last element after Split, and with
-                ' no lines the array holds only that empty element.
-                strValues = strValues & "(" & FieldValues(RowIteration) & ")" & Chr(4)
+                ' no lines the array holds only that empty element. ExecuteMultiLineMYOBSQL puts
+                ' each row in its parentheses.
+                strValues = strValues & FieldValues(RowIteration) & Chr(4)
             Next
 
             Dim blnReturn As Boolean = ExecuteMultiLineMYOBSQL(Split(strValues, Chr(4)), strSqlHeader, bolUpdateDuplicates, _LogErrors)
@@ -71,9 +72,9 @@ Public MustInherit Class ML_MYOB_Table
         Dim strReturnValue As String = ""
         Dim arrFieldNames() As String = Split(_FIELD_NAMES, ",")
         For iCount As Integer = 0 To UBound(arrFieldNames, 1)
-            ' Because = Nothing is also true for 0, False and "", those values are written as
-            ' null.
-            If CallByName(SingleRow, arrFieldNames(iCount), CallType.Get) = Nothing Then
+            ' = Nothing is also true for 0, False and "". 0 and False are real values, so they are
+            ' written as such.
+            If CallByName(SingleRow, arrFieldNames(iCount), CallType.Get) = Nothing AndAlso Not IsNumeric(CallByName(SingleRow, arrFieldNames(iCount), CallType.Get)) Then
                 strReturnValue = strReturnValue & "null,"
             Else
                 ' Integers are quoted as they are, dates go through AccessDate and all other

@@ -55,4 +55,25 @@ Public Class TablesTests
         Assert.NotNull(oJob)
         Assert.Equal("Fit-out", oJob.Name)
     End Sub
+
+    <Fact>
+    Public Sub PaymentInAForeignCurrencyIsRead()
+        ' A company file of its own in the MYOB AccountRight stand-in, with one payment received in US dollars.
+        Dim sFileId As String
+        Using wc As New Net.WebClient
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            sFileId = Newtonsoft.Json.Linq.JObject.Parse(wc.UploadString("http://localhost:8080/accountright", "{""Name"":""Payments" & Guid.NewGuid.ToString("N") & """,""Username"":""Administrator"",""Password"":""""}"))("Id").ToString
+            wc.Headers("x-myobapi-cftoken") = Convert.ToBase64String(Text.Encoding.UTF8.GetBytes("Administrator:"))
+            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
+            wc.UploadString("http://localhost:8080/accountright/" & sFileId & "/Sale/CustomerPayment", "{""ReceiptNumber"":""R100"",""Date"":""2026-03-04T00:00:00"",""AmountReceived"":25,""Memo"":""Web order"",""ForeignCurrency"":{""UID"":""" & Guid.NewGuid.ToString & """,""Code"":""USD""}}")
+        End Using
+        Dim db As New clsMYOBBrivodex
+        Assert.True(db.NewConnect(New RalleBex.GEMYOBBrivodexParams With {.brivodex_data_file = sFileId, .Username = "Administrator", .Password = "", .Server = "localhost"}))
+
+        Dim oPayments = New MYOBBrivodex.GEBrivodexAccountingSystem With {._ConnectedDatabase = db}.GetPayments(New GEPaymentParams With {.StartDate = New Date(2026, 1, 1)})
+
+        Dim oPayment = Assert.Single(oPayments)
+        Assert.NotNull(oPayment)
+        Assert.Equal("USD", oPayment.currency_code)
+    End Sub
 End Class

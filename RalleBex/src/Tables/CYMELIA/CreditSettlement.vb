@@ -410,7 +410,9 @@ Namespace Tables.CYMELIA
 
                         If IsNothing(clMYOBCredit.ForeignCurrency) = False Then
                             .currency_code = clMYOBCredit.ForeignCurrency.Code
-                            .currency_code_id = clMYOBCredit.ForeignCurrency.UID.ToString
+                            ' AccountRight's currency UID is a GUID, which the Integer currency_code_id
+                            ' cannot hold, so it is set only from a numeric UID.
+                            If IsNumeric(clMYOBCredit.ForeignCurrency.UID.ToString) Then .currency_code_id = clMYOBCredit.ForeignCurrency.UID.ToString
                         End If
 
                         .created_date = clMYOBCredit.Date

@@ -407,7 +407,9 @@ TryAgain:
                         End If
                         If IsNothing(clMYOBPayment.ForeignCurrency) = False Then
                             .currency_code = clMYOBPayment.ForeignCurrency.Code
-                            .currency_code_id = CInt(clMYOBPayment.ForeignCurrency.UID.ToString)
+                            ' AccountRight's currency UID is a GUID, which the Integer currency_code_id
+                            ' cannot hold, so it is set only from a numeric UID.
+                            If IsNumeric(clMYOBPayment.ForeignCurrency.UID.ToString) Then .currency_code_id = CInt(clMYOBPayment.ForeignCurrency.UID.ToString)
                         End If
                         .created_date = clMYOBPayment.Date
 

@@ -76,4 +76,17 @@ Public Class NetsuiteAccountingTests
         Assert.NotNull(lBins)
         Assert.Equal(1001, lBins.Where(Function(b) b.binNumber.StartsWith(sPrefix)).Count())
     End Sub
+
+    <Fact>
+    Public Sub EverySalesTaxItemIsReadPastTheFirstPage()
+        Dim svc = StandInService()
+        Dim sPrefix As String = "TAX-" & Guid.NewGuid.ToString("N").Substring(0, 8) & "-"
+        Dim aTaxItems = Enumerable.Range(1, 1001).Select(Function(i) New com.netsuite.webservices.SalesTaxItem With {.itemId = sPrefix & i}).ToArray()
+        Assert.True(svc.addList(aTaxItems).status.isSuccess)
+
+        Dim lTaxItems = New NetsuiteTables.NetsuiteSalesTaxCode With {._NetSuiteConnection = svc}.getItems(New String() {}, True)
+
+        Assert.NotNull(lTaxItems)
+        Assert.Equal(1001, lTaxItems.Where(Function(t) t.itemId.StartsWith(sPrefix)).Count())
+    End Sub
 End Class

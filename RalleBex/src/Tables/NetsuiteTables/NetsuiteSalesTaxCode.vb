@@ -59,18 +59,20 @@ Retry:
             Try
                 Dim searchBasic As New SalesTaxItemSearchBasic()
 
-                _NetSuiteConnection.searchPreferences = New SearchPreferences()
+                _NetSuiteConnection.searchPreferences = New SearchPreferences() With {.pageSize = 500, .pageSizeSpecified = True}
                 _NetSuiteConnection.searchPreferences.bodyFieldsOnly = bBodyFieldsOnly
                 ' Pumps pending window messages so the form stays responsive around the blocking
                 ' web service call.
                 Application.DoEvents()
                 Dim response As SearchResult = _NetSuiteConnection.RunSearch(searchBasic)
-                response.pageSize = 500
-                response.pageSizeSpecified = True
                 Application.DoEvents()
                 If response.status.isSuccess Then
 
                     Dim lResults As Record() = response.recordList
+                    ' The later pages of the same search follow the first.
+                    For iPage As Integer = 2 To response.totalPages
+                        lResults = lResults.Concat(_NetSuiteConnection.RunSearchMoreWithId(response.searchId, iPage).recordList).ToArray()
+                    Next
                     If Not IsNothing(lResults) AndAlso lResults.Length > 0 Then
                         Dim SalesTaxItems As List(Of SalesTaxItem) = lResults.Select(Function(e As Record) DirectCast(e, SalesTaxItem)).ToList()
                         Return SalesTaxItems

@@ -96,6 +96,33 @@ Public Class ShopifySplynxRunTests
     End Sub
 
     <Fact>
+    Public Sub SplynxInvoiceSaveStoresTheSale()
+        Dim sNumber = New Random().Next(1000000, 9999999).ToString
+        ' The invoice to save over, seeded through the billing platform's own API.
+        Dim sAuth = "Splynx-EA (access_token=" & CStr(Post("splynx/api/2.0/admin/auth/tokens", "{""auth_type"": ""admin"", ""login"": ""admin"", ""password"": ""secret""}")("access_token")) & ")"
+        Dim sId = CStr(Post("splynx/api/2.0/admin/finance/invoices", "{""customer_id"": 42, ""number"": """ & sNumber & """}", sAuth)("id"))
+        Try
+            Dim oConnection As New UnifiedShoppingCarts.Splynx.Connection
+            Assert.True(oConnection.Connect(New RalleBex.GESPLynxParams With {.URL = "http://127.0.0.1:8085/splynx", .Username = "admin", .Password = "secret"}))
+            Dim oInvoice As New UnifiedShoppingCarts.Splynx.Tables.invoice With {._SPLynxConnection = oConnection}
+            Assert.True(oInvoice.SaveRecord(New GESale With {.internal_id = sId, .document_number = sNumber, .sale_date = Today, .customer_entity = New GECustomerEntity With {.internal_id = "43"},
+                .item_list = New List(Of GESaleItem) From {New GESaleItem With {.item_name = "Fibre 100", .quantity = 2, .tax_exclusive_price = 80, .tax_exclusive_total = 160, .tax_amount = 16}}}, False, New RalleBex.GESaleParams, Nothing))
+
+            ' The invoice as the sales step reads it.
+            Dim oSaved = CType(oInvoice.GetRecords(), UnifiedShoppingCarts.Splynx.Tables.invoice.InvoiceObject()).Single(Function(i) CStr(i.id) = sId)
+            Assert.Equal({"43", Today.ToString("yyyy-MM-dd")}, {CStr(oSaved.customer_id), oSaved.date_created})
+            Dim oLine = oSaved.items.Single
+            Assert.Equal({"Fibre 100", "2", "80", "10"}, {oLine.description, CStr(oLine.quantity), CStr(oLine.price), CStr(oLine.tax)})
+        Finally
+            ' The shared platform is left as it was.
+            Using wc As New Net.WebClient
+                wc.Headers(Net.HttpRequestHeader.Authorization) = sAuth
+                wc.UploadString("http://127.0.0.1:8085/splynx/api/2.0/admin/finance/invoices/" & sId, "DELETE", "")
+            End Using
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ShopifyCustomerBecomesMYOBLiveCard()
         Dim sLast = "Lee" & Guid.NewGuid.ToString("N").Substring(0, 8)
         ' The customer, seeded through the shop's own API.

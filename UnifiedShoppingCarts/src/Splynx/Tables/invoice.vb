@@ -110,11 +110,16 @@ Namespace Splynx.Tables
                 ' number, so "17" becomes "/17".
                 If Trim(grSale.internal_id) <> "" Then sId = "/" & Val(grSale.internal_id)
 
-                ' Only id is set on the body. None of the sale's other data is copied into it.
-                Dim oInvoiceObject As New InvoiceObject With {.id = If(Trim(grSale.internal_id) <> "", CInt(grSale.internal_id), New Nullable(Of Integer))}
+                ' The body carries the sale's customer, date, number, status and lines. Each line's
+                ' tax is its percentage of the exclusive total, as GCSPLynx reads it back.
+                Dim oInvoiceObject As New InvoiceObject With {.id = If(Trim(grSale.internal_id) <> "", CInt(grSale.internal_id), New Nullable(Of Integer)), .customer_id = CInt(grSale.customer_entity.internal_id), .date_created = Format(grSale.sale_date, "yyyy-MM-dd"), .number = grSale.document_number, .status = grSale.sale_status,
+                    .items = grSale.item_list.ConvertAll(Function(oItem) New InvoiceObject.sale_item With {.description = oItem.item_name, .quantity = oItem.quantity, .price = oItem.tax_exclusive_price, .tax = If(oItem.tax_exclusive_total.GetValueOrDefault <> 0, oItem.tax_amount / oItem.tax_exclusive_total * 100, 0)})}
 
                 If Not _SPLynxConnection.createRequest("/finance/invoices" & sId, Method.Post, "/api/2.0/admin") Then Throw New Exception("Can't create Splynx request to save invoice")
-                _SPLynxConnection.Request.AddJsonBody(ConvertObjectToDictionary(oInvoiceObject))
+                Dim dBody As Dictionary(Of String, Object) = ConvertObjectToDictionary(oInvoiceObject)
+                ' ConvertObjectToDictionary turns a list into one text value, so each line goes as its own dictionary.
+                dBody("items") = oInvoiceObject.items.ConvertAll(Function(oItem) ConvertObjectToDictionary(oItem))
+                _SPLynxConnection.Request.AddJsonBody(dBody)
 
                 Dim oresponse As RestResponse = Await _SPLynxConnection.Client.PutAsync(_SPLynxConnection.Request)
                 ' The server's status description becomes the message of the wrapped exception.

@@ -396,8 +396,9 @@ Public Class VM2_Product
                 strSQL = "UPDATE " & SafeName(_OUTPUT_TABLE) & " SET has_discount = 1 WHERE virtuemart_product_id IN (" & ProductIDs & ");"
 
                 'Enable specials category on products which need it 
-                _ConnectedDatabase.ExecuteSQL(strSQL, False)
+                Return _ConnectedDatabase.ExecuteSQL(strSQL, False)
             End If
+            Return True
 
         Catch ex As Exception
             Throw New Exception(ex.Message, ex.InnerException)
@@ -441,8 +442,8 @@ Public Class VM2_Product
         Try
             Dim strSQL As String
 
-            'Step 1 Make everything not for sale 
-            strSQL = "UPDATE " & SafeName(_OUTPUT_TABLE) & " SET published = '0';"
+            'Step 1 Make everything else not for sale 
+            strSQL = "UPDATE " & SafeName(_OUTPUT_TABLE) & " SET published = '0' WHERE product_sku IS NULL OR product_sku NOT IN (" & ProductIDs & ");"
             _ConnectedDatabase.ExecuteSQL(strSQL, False)
 
             'Step 2 Make the list on sale
@@ -467,7 +468,7 @@ Public Class VM2_Product
             str_Input_Table = _INPUT_TABLE
             If MakeSafe Then str_Input_Table = SafeName(_INPUT_TABLE)
 
-            strSQL = "SELECT *, unix_timestamp( modified_on ) AS mdate, unix_timestamp( created_on ) AS cdate, modified_on AS full_mdate FROM " & str_Input_Table & " " & Ordering & ";"
+            strSQL = "SELECT *, unix_timestamp( modified_on ) AS mdate, unix_timestamp( created_on ) AS cdate, modified_on AS full_mdate FROM " & str_Input_Table & " " & strCriteria & " " & Ordering & ";"
             Return GetRecordset(strSQL, "")
         Catch ex As Exception
             Return Nothing

@@ -69,4 +69,32 @@ Public Class NetsuiteItemStepTests
             "JOIN jos_virtuemart_products p ON p.virtuemart_product_id = l.virtuemart_product_id WHERE p.product_sku = @sku"))
     End Sub
 
+    <Fact>
+    Public Sub ActivatingAnEmptyListOfProductsUnpublishesNone()
+        Dim iID As Integer = New Random().Next(1000, 1000000)
+        Dim oMySQL = NetsuiteCustomerStockStepTests.NewProfileAndShop(iID, DATABASE, {{"Items", "item_saved_search_id", iID}})
+        Dim dValues As New Dictionary(Of String, Object) From {{"@sku", "NSACTIVE-" & iID}}
+        NetsuiteOrderStepTests.RunSql(DATABASE, dValues, "INSERT INTO jos_virtuemart_products (product_sku, published, product_parent_id) VALUES (CONCAT(@sku, '-A'), 0, 0), (CONCAT(@sku, '-B'), 1, 0)")
+        Dim oProduct As New Valralia.VM2_Product With {._ConnectedDatabase = oMySQL}
+
+        ' No SKU listed, then A alone, as the items steps list the SKUs they carried.
+        For Each aCase In {("", "0 1"), ("'NSACTIVE-" & iID & "-A'", "1 0")}
+            oProduct.ActivateProducts(aCase.Item1)
+            Assert.Equal(aCase.Item2, NetsuiteOrderStepTests.RunSql(DATABASE, dValues, "SELECT GROUP_CONCAT(published ORDER BY product_sku SEPARATOR ' ') FROM jos_virtuemart_products WHERE product_sku LIKE CONCAT(@sku, '-%')"))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ProductRecordsAreTheOnesTheCriteriaName()
+        Dim iID As Integer = New Random().Next(1000, 1000000)
+        Dim oMySQL = NetsuiteCustomerStockStepTests.NewProfileAndShop(iID, DATABASE, {{"Items", "item_saved_search_id", iID}})
+        NetsuiteOrderStepTests.RunSql(DATABASE, New Dictionary(Of String, Object) From {{"@sku", "NSRECORD-" & iID}},
+            "INSERT INTO jos_virtuemart_products (product_sku, published, product_parent_id) VALUES (CONCAT(@sku, '-A'), 1, 0), (CONCAT(@sku, '-B'), 1, 0)")
+
+        Dim rstProducts = New Valralia.VM2_Product With {._ConnectedDatabase = oMySQL}.GetRecords(" WHERE product_sku = 'NSRECORD-" & iID & "-B' ")
+        Assert.Equal("NSRECORD-" & iID & "-B", rstProducts.Fields("product_sku").Value.ToString)
+        rstProducts.MoveNext()
+        Assert.True(rstProducts.EOF)
+    End Sub
+
 End Class

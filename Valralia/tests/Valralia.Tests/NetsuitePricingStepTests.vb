@@ -92,4 +92,16 @@ Public Class NetsuitePricingStepTests
         Assert.Contains("quantity start: XP1-" & iID & ",P1-" & iID & ".", NetsuiteCustomerStockStepTests.LogText(oStep))
     End Sub
 
+    <Fact>
+    Public Sub SettingTheSpecialsOfTheirProductsIsASuccess()
+        Dim iID As Integer = New Random().Next(3000000, 3900000)
+        Dim oShop = NetsuiteCustomerStockStepTests.NewProfileAndShop(iID, DATABASE, {{"Items", "special_qty_schedule", CStr(iID + 1)}})
+        Dim dValues As New Dictionary(Of String, Object) From {{"@sku", "NSSPECIAL-" & iID}}
+        Dim iProduct = CInt(NetsuiteOrderStepTests.RunSql(DATABASE, dValues, "INSERT INTO jos_virtuemart_products (product_sku, published, product_parent_id) VALUES (@sku, 1, 0)", "SELECT LAST_INSERT_ID()"))
+
+        ' The special prices of the step, keyed by product id, as it hands them on after resetting the specials.
+        Assert.True(New Valralia.VM2_Product With {._ConnectedDatabase = oShop}.SetSpecials(True, New Collections.Specialized.NameValueCollection From {{CStr(iProduct), "15"}}))
+        Assert.Equal(1, CInt(NetsuiteOrderStepTests.RunSql(DATABASE, dValues, "SELECT has_discount FROM jos_virtuemart_products WHERE product_sku = @sku")))
+    End Sub
+
 End Class

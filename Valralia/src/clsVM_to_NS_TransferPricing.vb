@@ -231,7 +231,7 @@ Public Class clsVM_to_NS_TransferPricing
                     ' When this flag is set, the regular branch removes the item's prices but adds
                     ' no new price rows. The special branch ignores the flag.
                     Dim callForPricing As Boolean = False
-                    For Each customField As CustomFieldRef In nsItemPrice.customFieldList
+                    For Each customField As CustomFieldRef In If(nsItemPrice?.customFieldList, {})
                         If customField.scriptId = "custitem_call_for_pricing" Then
                             If DirectCast(customField, BooleanCustomFieldRef).value Then
                                 callForPricing = True
@@ -240,13 +240,13 @@ Public Class clsVM_to_NS_TransferPricing
                         End If
                     Next
                     Select Case True
-                        Case IsNothing(nsItemPrice.pricingmatrix)
-                            _LogErrors.AddGenericError(Nothing, Me.GetType().Name, System.Reflection.MethodBase.GetCurrentMethod().Name,
-                                                                ErrorSeverity.Warnings, "Unable no pricing found for item " & selectedItem.itemId)
-                            RunFunction = TransferStatus.Failed
                         Case IsNothing(nsItemPrice)
                             _LogErrors.AddGenericError(Nothing, Me.GetType().Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.Warnings,
                                                                     "Can't load item ", "Item: " & selectedItem.itemId)
+                            RunFunction = TransferStatus.Failed
+                        Case IsNothing(nsItemPrice.pricingmatrix)
+                            _LogErrors.AddGenericError(Nothing, Me.GetType().Name, System.Reflection.MethodBase.GetCurrentMethod().Name,
+                                                                ErrorSeverity.Warnings, "Unable no pricing found for item " & selectedItem.itemId)
                             RunFunction = TransferStatus.Failed
                         Case IsNothing(nsItemPrice.quantityPricingSchedule)
                             _LogErrors.AddGenericError(Nothing, Me.GetType().Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.Warnings,
@@ -267,7 +267,7 @@ Public Class clsVM_to_NS_TransferPricing
                             End If
 
                             'Get the base price from src/base price
-                            For Each itemCustomField As CustomFieldRef In nsItemPrice.customFieldList
+                            For Each itemCustomField As CustomFieldRef In If(nsItemPrice.customFieldList, {})
                                 Select Case itemCustomField.scriptId
                                     Case "custitem_standard_base_price"
                                         ' With no custitem_standard_base_price field the normal

@@ -75,6 +75,29 @@ Public Class NetsuitePricingStepTests
     End Sub
 
     <Fact>
+    Public Sub ItemsWithoutCustomFieldsArePricedAndOneThatFailsToLoadIsNamed()
+        Dim iID As Integer = New Random().Next(3000000, 3900000)
+        Dim sSku As String = "NSPRICENOCF-" & iID
+        Dim oShop = NewShopWithWholesaleProduct(iID, sSku)
+        Dim dValues As New Dictionary(Of String, Object) From {{"@sku", sSku}, {"@special", sSku & "-S"}}
+        NetsuiteOrderStepTests.RunSql(DATABASE, dValues, "INSERT INTO jos_virtuemart_products (product_sku, published, product_parent_id) VALUES (@special, 1, 0)")
+
+        ' An item NetSuite no longer has, then two items with no custom fields: one on the special schedule, one on another.
+        Dim oStep As New Valralia.clsVM_to_NS_TransferPricing With {.NETSUITE_CONNECTION = NetsuiteCustomerStockStepTests.ConnectNetsuite(), .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
+        oStep.SelectedItems = New List(Of Object) From {New InventoryItem With {.internalId = "9" & iID, .itemId = "Gone " & iID}}
+        For Each aItem In {(sSku & "-S", iID + 1), (sSku, iID + 2)}
+            oStep.SelectedItems.Add(New InventoryItem With {.itemId = aItem.Item1, .quantityPricingSchedule = New RecordRef With {.internalId = CStr(aItem.Item2)},
+                .pricingMatrix = New PricingMatrix With {.pricing = {New Pricing With {.currency = New RecordRef With {.internalId = "1"}, .priceLevel = New RecordRef With {.name = "Wholesale"},
+                    .priceList = {New Price With {.value = 20, .valueSpecified = True, .quantity = 1, .quantitySpecified = True}}}}}})
+        Next
+        RunAutomatically(oStep)
+        Assert.Contains("RunFunction: Can't load item", NetsuiteCustomerStockStepTests.LogText(oStep))
+        Assert.Equal("1 20.00", NetsuiteOrderStepTests.RunSql(DATABASE, dValues,
+            "SELECT CONCAT((SELECT COUNT(*) FROM jos_virtuemart_product_prices r JOIN jos_virtuemart_products p ON p.virtuemart_product_id = r.virtuemart_product_id WHERE p.product_sku = @special), ' ', " &
+            "(SELECT FORMAT(r.product_price, 2) FROM jos_virtuemart_product_prices r JOIN jos_virtuemart_products p ON p.virtuemart_product_id = r.virtuemart_product_id WHERE p.product_sku = @sku))").ToString)
+    End Sub
+
+    <Fact>
     Public Sub EverySkuWithDuplicatePricesIsNamedByTheIntegrityCheck()
         Dim iID As Integer = New Random().Next(3000000, 3900000)
         Dim oShop = NetsuiteCustomerStockStepTests.NewProfileAndShop(iID, DATABASE, {{"Items", "special_qty_schedule", CStr(iID + 1)}})

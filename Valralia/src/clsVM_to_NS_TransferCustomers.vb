@@ -324,7 +324,7 @@ Public Class clsVM_to_NS_TransferCustomers
                     .lastName = drRow("last_name").ToString.Trim
                 End If
                 If drRow("first_name").ToString.Trim.Trim.Length > 32 Then
-                    .lastName = drRow("first_name").ToString.Trim.Substring(0, 29) & "..."
+                    .firstName = drRow("first_name").ToString.Trim.Substring(0, 29) & "..."
                 Else
                     .firstName = drRow("first_name").ToString
                 End If
@@ -872,7 +872,7 @@ LoopEnd:
             For Each drIndustry In dtIndustries.Rows
                 Dim bFoundItem As Boolean = False
                 Dim iFoundID As Integer = 0
-                For Each nsCategory In nsListToCheck
+                For Each nsCategory In If(nsListToCheck, New List(Of com.netsuite.webservices.CustomerCategory))
                     ' Both sides go through Val, so "07" matches "7". A category whose external ID
                     ' is not numeric matches any fieldvalue that is not numeric.
                     If Val(nsCategory.externalId) = Val(drIndustry("fieldvalue").ToString) Then
@@ -914,7 +914,7 @@ LoopEnd:
                     End While
 
                     If (writeResponse.status.isSuccess) Then
-                        If (Not tblWebsiteIndustries.setExternalID(drIndustry("virtuemart_userfield_value_id").ToString, nsCategoryToAdd.internalId)) Then
+                        If (Not tblWebsiteIndustries.setExternalID(drIndustry("virtuemart_userfield_value_id").ToString, CType(writeResponse.baseRef, com.netsuite.webservices.RecordRef).internalId)) Then
                             pwProgressWindow.Failed += 1
                             _LogErrors.AddGenericError(Nothing, Me.GetType.Name, System.Reflection.MethodBase.GetCurrentMethod().Name, ErrorSeverity.Warning,
                                                    "Unable to transfer Category " & drIndustry("fieldvalue").ToString & ", Couldn't set the external_id in the website (1)",

@@ -26,7 +26,7 @@ Public Class NetsuiteCustomerStockStepTests
             "INSERT INTO jos_virtuemart_countries (virtuemart_country_id, country_name, country_2_code, country_3_code, published) VALUES (13, 'Australia', 'AU', 'AUS', 1)",
             "INSERT INTO jos_users (id, name, username, email, block) VALUES (@user, 'Kim Ng', @email, @email, 0)",
             "INSERT INTO jos_virtuemart_userinfos (virtuemart_user_id, address_type, first_name, last_name, company, address_1, city, zip, virtuemart_country_id, phone_1, created_by, modified_by) " &
-            "VALUES (@user, 'BT', 'Kim', 'Ng', 'Ng Supplies', '2 Rose St', 'Perth', '6000', 13, '0890001111', @user, @user)",
+            "VALUES (@user, 'BT', 'Kimberley-Anne Josephine Margaret', 'Ng', 'Ng Supplies', '2 Rose St', 'Perth', '6000', 13, '0890001111', @user, @user)",
             "INSERT INTO jos_users (id, name, username, email, block) VALUES (@user + 1, 'Lou Ng', CONCAT('lou', @email), CONCAT('lou', @email), 0)",
             "INSERT INTO jos_virtuemart_userinfos (virtuemart_user_id, address_type, first_name, last_name, address_1, city, primary_user_id, created_by, modified_by) " &
             "VALUES (@user + 1, 'BT', 'Lou', 'Ng', '9 Old Rd', 'Albany', @user, @user, @user)")
@@ -44,9 +44,28 @@ Public Class NetsuiteCustomerStockStepTests
         ' Read back from NetSuite by the external id the step gives it, and its id kept on the website user.
         Dim oCustomer As Customer = New NetsuiteTables.NetsuiteCustomer With {._NetSuiteConnection = ns}.getCustomer(New RecordRef With {.externalId = "W" & Right("0000000" & iID, 7), .type = RecordType.customer, .typeSpecified = True})
         Assert.Equal("Ng Supplies", oCustomer.companyName)
+        ' A first name longer than 32 characters is cut to 29 and "...", the last name kept.
+        Assert.Equal("Kimberley-Anne Josephine Marg... Ng", oCustomer.firstName & " " & oCustomer.lastName)
         Assert.Equal("2 Rose St", oCustomer.addressbookList.addressbook.Single.addressbookAddress.addr1)
         Assert.Equal(oCustomer.internalId, NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues, "SELECT ns_cust_external_id FROM jos_users WHERE id = @user").ToString)
         Assert.Equal(oCustomer.addressbookList.addressbook.Single.internalId, NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues, "SELECT ns_cust_address_external_id FROM jos_virtuemart_userinfos WHERE virtuemart_user_id = @user").ToString)
+    End Sub
+
+    <Fact>
+    Public Sub NewIndustryKeepsTheIdOfTheCategoryAddedInNetsuite()
+        Dim iID As Integer = New Random().Next(2000000, 2900000)
+        Dim oShop = NewProfileAndShop(iID, "valralia_ns_customer_tests", {{"General", "id_header", "W"}})
+        Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetCustomerOpt.industry_id = iID
+        ' An industry of the website's industry field that NetSuite has no customer category for yet.
+        Dim dValues As New Dictionary(Of String, Object) From {{"@field", iID}, {"@value", CStr(iID)}}
+        NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues,
+            "INSERT INTO jos_virtuemart_userfield_values (virtuemart_userfield_id, fieldtitle, fieldvalue, external_id) VALUES (@field, 'Florists', @value, '0')")
+
+        Dim ns = ConnectNetsuite()
+        Dim oStep As New Valralia.clsVM_to_NS_TransferCustomers With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
+        Assert.True(IxraVel.TransferStatus.Successful = oStep.TransferIndustries(New RalleBex.ProgressWindow), LogText(oStep))
+        Dim sCategoryId = New NetsuiteTables.NetsuiteCustomerCategory With {._NetSuiteConnection = ns}.getCustomerCategories(New CustomerCategorySearchBasic).Single(Function(c) c.externalId = CStr(iID)).internalId
+        Assert.Equal(sCategoryId, NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues, "SELECT external_id FROM jos_virtuemart_userfield_values WHERE virtuemart_userfield_id = @field").ToString)
     End Sub
 
     <Fact>

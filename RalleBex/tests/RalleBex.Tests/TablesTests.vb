@@ -36,19 +36,25 @@ Public Class TablesTests
         Assert.Equal("", New GEPurchaseParams().getSQLCriteria)
     End Sub
 
-    <Fact>
-    Public Sub LocationFindsTheJobByItsNumber()
-        ' A company file of its own in the MYOB AccountRight stand-in (stubs/HostStandIn, local route), with one job.
+    ''' <summary>A company file of its own in the MYOB AccountRight stand-in (stubs/HostStandIn, local route), with one record posted to sPath, connected.</summary>
+    Private Shared Function ConnectNewCompanyFile(sName As String, sPath As String, sRecord As String) As clsMYOBBrivodex
         Dim sFileId As String
         Using wc As New Net.WebClient
             wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
-            sFileId = Newtonsoft.Json.Linq.JObject.Parse(wc.UploadString("http://localhost:8080/accountright", "{""Name"":""Jobs" & Guid.NewGuid.ToString("N") & """,""Username"":""Administrator"",""Password"":""""}"))("Id").ToString
+            sFileId = Newtonsoft.Json.Linq.JObject.Parse(wc.UploadString("http://localhost:8080/accountright", "{""Name"":""" & sName & Guid.NewGuid.ToString("N") & """,""Username"":""Administrator"",""Password"":""""}"))("Id").ToString
             wc.Headers("x-myobapi-cftoken") = Convert.ToBase64String(Text.Encoding.UTF8.GetBytes("Administrator:"))
             wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
-            wc.UploadString("http://localhost:8080/accountright/" & sFileId & "/GeneralLedger/Job", "{""Number"":""J100"",""Name"":""Fit-out"",""IsActive"":true}")
+            wc.UploadString("http://localhost:8080/accountright/" & sFileId & sPath, sRecord)
         End Using
         Dim db As New clsMYOBBrivodex
         Assert.True(db.NewConnect(New RalleBex.GEMYOBBrivodexParams With {.brivodex_data_file = sFileId, .Username = "Administrator", .Password = "", .Server = "localhost"}))
+        Return db
+    End Function
+
+    <Fact>
+    Public Sub LocationFindsTheJobByItsNumber()
+        ' A company file with one job.
+        Dim db = ConnectNewCompanyFile("Jobs", "/GeneralLedger/Job", "{""Number"":""J100"",""Name"":""Fit-out"",""IsActive"":true}")
 
         Dim oJob = New Tables.CYMELIA_Brivodex.Location With {._ConnectedDatabase = db}.GetJobByNumber("J100")
 
@@ -58,17 +64,8 @@ Public Class TablesTests
 
     <Fact>
     Public Sub PaymentInAForeignCurrencyIsRead()
-        ' A company file of its own in the MYOB AccountRight stand-in, with one payment received in US dollars.
-        Dim sFileId As String
-        Using wc As New Net.WebClient
-            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
-            sFileId = Newtonsoft.Json.Linq.JObject.Parse(wc.UploadString("http://localhost:8080/accountright", "{""Name"":""Payments" & Guid.NewGuid.ToString("N") & """,""Username"":""Administrator"",""Password"":""""}"))("Id").ToString
-            wc.Headers("x-myobapi-cftoken") = Convert.ToBase64String(Text.Encoding.UTF8.GetBytes("Administrator:"))
-            wc.Headers(Net.HttpRequestHeader.ContentType) = "application/json"
-            wc.UploadString("http://localhost:8080/accountright/" & sFileId & "/Sale/CustomerPayment", "{""ReceiptNumber"":""R100"",""Date"":""2026-03-04T00:00:00"",""AmountReceived"":25,""Memo"":""Web order"",""ForeignCurrency"":{""UID"":""" & Guid.NewGuid.ToString & """,""Code"":""USD""}}")
-        End Using
-        Dim db As New clsMYOBBrivodex
-        Assert.True(db.NewConnect(New RalleBex.GEMYOBBrivodexParams With {.brivodex_data_file = sFileId, .Username = "Administrator", .Password = "", .Server = "localhost"}))
+        ' A company file with one payment received in US dollars.
+        Dim db = ConnectNewCompanyFile("Payments", "/Sale/CustomerPayment", "{""ReceiptNumber"":""R100"",""Date"":""2026-03-04T00:00:00"",""AmountReceived"":25,""Memo"":""Web order"",""ForeignCurrency"":{""UID"":""" & Guid.NewGuid.ToString & """,""Code"":""USD""}}")
 
         Dim oPayments = New MYOBBrivodex.GEBrivodexAccountingSystem With {._ConnectedDatabase = db}.GetPayments(New GEPaymentParams With {.StartDate = New Date(2026, 1, 1)})
 

@@ -127,7 +127,7 @@ Namespace Tables.CYMELIA
                     Dim dYearAgoMonth As Date = DateAdd(DateInterval.Day, 1, DateAdd(DateInterval.Year, -1, dMonth))
                     ' The local journal copy is refreshed only when period 1 is asked for. Calls
                     ' for later periods read whatever the last period 1 call copied.
-                    If iPeriod = 1 Then BackupNextYearData(AccessDB, dYearAgoMonth.ToString("yyyy-MM-dd"))
+                    If iPeriod = 1 AndAlso Not BackupNextYearData(AccessDB, dYearAgoMonth.ToString("yyyy-MM-dd")) Then Return Nothing
                     ' Period is the calendar month shifted so the first month of the financial
                     ' year becomes 13 and the last becomes 12. For example, with a final month of
                     ' 6, July gives 7 + 6 = 13, reduced to 1 below, and June gives 12. With a
@@ -266,11 +266,11 @@ Namespace Tables.CYMELIA
         End Function
 
         Protected Function BackupNextYearData(ByRef AccessDB As clsAccessDatabase, ByVal sStartDate As String) As Boolean
-            ' Errors are swallowed, and the function never sets a return value.
+            ' False when the copy fails. A year with no records still counts as copied.
             Try
                 ' Journal rows are copied for one year from the start date. The date is
                 ' compared as a 'yyyy-MM-dd' string.
-                MoveData(AccessDB, "MYOB.JournalRecords", "MYOB_JournalRecords", {"JournalRecordID", "Date", "AccountID", "TaxExclusiveAmount"}, " WHERE [Date] >= '" & sStartDate & "' AND [Date] < '" & Date.ParseExact(sStartDate, "yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture).AddYears(1).ToString("yyyy-MM-dd") & "'")
+                Return MoveData(AccessDB, "MYOB.JournalRecords", "MYOB_JournalRecords", {"JournalRecordID", "Date", "AccountID", "TaxExclusiveAmount"}, " WHERE [Date] >= '" & sStartDate & "' AND [Date] < '" & Date.ParseExact(sStartDate, "yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture).AddYears(1).ToString("yyyy-MM-dd") & "'") IsNot Nothing
             Catch ex As Exception
 
             End Try
@@ -325,7 +325,8 @@ Namespace Tables.CYMELIA
                     Return False
                 End If
             Catch ex As Exception
-                Return False
+                ' Nothing, not False, so that a failed copy is told apart from an empty source.
+                Return Nothing
             End Try
         End Function
         Public Function getAllChildren(ByVal sAccountNumber As String) As String

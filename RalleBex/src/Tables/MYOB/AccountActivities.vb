@@ -157,7 +157,7 @@ Public Class AccountActivities
                 ' The local copy is refreshed only when period 1 is asked for. A request for
                 ' periods 2 to 12 reuses whatever MYOB_JournalRecords already holds.
                 If iPeriod = 1 Then
-                    BackupNextYearData(AccessDB, sNextYearStart)
+                    If Not BackupNextYearData(AccessDB, sNextYearStart) Then Return Nothing
                 End If
 
                 ' Adding 12 minus the last month turns calendar months into financial periods.
@@ -316,15 +316,15 @@ incAccountRec:
     End Function
 
     ''' <summary>
-    ''' Copies journal records dated in the year from sStartDate into the local table. Errors are
-    ''' swallowed, and the function always returns False. sStartDate must be yyyy-MM-dd, because it
-    ''' is compared as quoted text.
+    ''' Copies journal records dated in the year from sStartDate into the local table. Returns False
+    ''' if the copy fails, and True otherwise, also when the year has no records. sStartDate must be
+    ''' yyyy-MM-dd, because it is compared as quoted text.
     ''' </summary>
     Protected Function BackupNextYearData(
                 ByRef AccessDB As clsAccessDatabase,
                 ByVal sStartDate As String) As Boolean
         Try
-            MoveData(AccessDB, "MYOB.JournalRecords", "MYOB_JournalRecords", "JournalRecordID|Date|AccountID|TaxExclusiveAmount".Split("|"), " WHERE [Date] >= '" & sStartDate & "' AND [Date] < '" & Date.ParseExact(sStartDate, "yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture).AddYears(1).ToString("yyyy-MM-dd") & "'")
+            Return MoveData(AccessDB, "MYOB.JournalRecords", "MYOB_JournalRecords", "JournalRecordID|Date|AccountID|TaxExclusiveAmount".Split("|"), " WHERE [Date] >= '" & sStartDate & "' AND [Date] < '" & Date.ParseExact(sStartDate, "yyyy-MM-dd", System.Globalization.CultureInfo.InvariantCulture).AddYears(1).ToString("yyyy-MM-dd") & "'") IsNot Nothing
         Catch ex As Exception
 
         End Try
@@ -332,7 +332,7 @@ incAccountRec:
 
     ''' <summary>
     ''' Empties the target table, then copies the source rows one INSERT at a time. Returns True if
-    ''' at least one row was copied. Returns False if the source is empty or any step throws. A
+    ''' at least one row was copied, False if the source is empty, and Nothing if any step throws. A
     ''' failure part-way leaves the target partly filled.
     ''' </summary>
     Protected Function MoveData(
@@ -395,7 +395,7 @@ incAccountRec:
             End If
 
         Catch ex As Exception
-            Return False
+            Return Nothing
         End Try
     End Function
 

@@ -444,11 +444,11 @@ Public Class VM2_Product
 
             'Step 1 Make everything else not for sale 
             strSQL = "UPDATE " & SafeName(_OUTPUT_TABLE) & " SET published = '0' WHERE product_sku IS NULL OR product_sku NOT IN (" & ProductIDs & ");"
-            _ConnectedDatabase.ExecuteSQL(strSQL, False)
+            If Not _ConnectedDatabase.ExecuteSQL(strSQL, False) Then Return False
 
             'Step 2 Make the list on sale
             strSQL = "UPDATE " & SafeName(_OUTPUT_TABLE) & " SET published = '1' WHERE product_sku IN (" & ProductIDs & ");"
-            _ConnectedDatabase.ExecuteSQL(strSQL, False)
+            If Not _ConnectedDatabase.ExecuteSQL(strSQL, False) Then Return False
 
             Return True
         Catch ex As Exception

@@ -807,13 +807,13 @@ SkipUpdateQuantityAll:
             ' published. Between the two statements the whole catalogue is unpublished.
             Dim strSQL As String = "UPDATE " & SafeName(_OUTPUT_TABLE) & " SET product_publish = 'N';"
 
-            _ConnectedDatabase.ExecuteSQL(strSQL, False)
+            If Not _ConnectedDatabase.ExecuteSQL(strSQL, False) Then Return False
 
             ' ProductIDs is inserted as given. It must already be a valid SQL list of quoted
             ' SKU values.
             strSQL = "UPDATE " & SafeName(_OUTPUT_TABLE) & " SET product_publish = 'Y' WHERE product_sku IN (" & ProductIDs & ");"
 
-            _ConnectedDatabase.ExecuteSQL(strSQL, False)
+            If Not _ConnectedDatabase.ExecuteSQL(strSQL, False) Then Return False
 
             Return True
         Catch ex As Exception

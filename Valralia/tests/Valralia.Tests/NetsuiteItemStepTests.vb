@@ -85,6 +85,16 @@ Public Class NetsuiteItemStepTests
     End Sub
 
     <Fact>
+    Public Sub ActivatingProductsOnAShopNotConnectedIsAFailure()
+        NetsuiteCustomerStockStepTests.NewProfileAndShop(New Random().Next(1000, 1000000), DATABASE, {{"Items", "item_saved_search_id", ""}})
+        ' The shop's database before a connection is made: neither statement runs.
+        For Each oProduct As Valralia.VMProduct In {New Valralia.VMProduct("vm_product", "product_id", "vm_product"), New Valralia.VM2_Product}
+            oProduct._ConnectedDatabase = New RalleBex.Tables.clsMYSQL_NET
+            Assert.False(oProduct.ActivateProducts("'NSACTIVE-A'"))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub ProductRecordsAreTheOnesTheCriteriaName()
         Dim iID As Integer = New Random().Next(1000, 1000000)
         Dim oMySQL = NetsuiteCustomerStockStepTests.NewProfileAndShop(iID, DATABASE, {{"Items", "item_saved_search_id", iID}})

@@ -515,6 +515,7 @@ LoopEnd:
                 ' above. An address removed on the website therefore disappears from the NetSuite
                 ' customer on update.
                 nsRecord.addressbookList.replaceAll = True
+UpdateLoopEnd:
                 Try
                     writeResponse = Me.NETSUITE_CONNECTION.RunUpdate(nsRecord)
                 Catch ex As Exception
@@ -523,7 +524,7 @@ LoopEnd:
                         writeResponse = Nothing
                     Else
                         iAttempt += 1
-                        GoTo LoopEnd
+                        GoTo UpdateLoopEnd
                     End If
                 End Try
             End If
@@ -873,9 +874,9 @@ LoopEnd:
                 Dim bFoundItem As Boolean = False
                 Dim iFoundID As Integer = 0
                 For Each nsCategory In If(nsListToCheck, New List(Of com.netsuite.webservices.CustomerCategory))
-                    ' Both sides go through Val, so "07" matches "7". A category whose external ID
-                    ' is not numeric matches any fieldvalue that is not numeric.
-                    If Val(nsCategory.externalId) = Val(drIndustry("fieldvalue").ToString) Then
+                    ' The external ID must be the fieldvalue itself, as a category added below
+                    ' takes it and a customer names its category by it.
+                    If nsCategory.externalId = drIndustry("fieldvalue").ToString Then
                         bFoundItem = True
                         iFoundID = nsCategory.internalId
                         pwProgressWindow.Skipped += 1

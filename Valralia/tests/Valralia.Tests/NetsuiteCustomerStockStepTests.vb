@@ -51,20 +51,22 @@ Public Class NetsuiteCustomerStockStepTests
         Assert.Equal(oCustomer.addressbookList.addressbook.Single.internalId, NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues, "SELECT ns_cust_address_external_id FROM jos_virtuemart_userinfos WHERE virtuemart_user_id = @user").ToString)
     End Sub
 
-    <Fact>
-    Public Sub NewIndustryKeepsTheIdOfTheCategoryAddedInNetsuite()
+    <Theory, InlineData(""), InlineData("Florists")>
+    Public Sub NewIndustryKeepsTheIdOfTheCategoryAddedInNetsuite(sText As String)
         Dim iID As Integer = New Random().Next(2000000, 2900000)
         Dim oShop = NewProfileAndShop(iID, "valralia_ns_customer_tests", {{"General", "id_header", "W"}})
         Valralia.VALRALIA_OPTIONS.ShoppingCart.Virtuemart.GetCustomerOpt.industry_id = iID
-        ' An industry of the website's industry field that NetSuite has no customer category for yet.
-        Dim dValues As New Dictionary(Of String, Object) From {{"@field", iID}, {"@value", CStr(iID)}}
+        ' An industry of the website's industry field (a number or a text) that NetSuite has no customer category for yet.
+        Dim dValues As New Dictionary(Of String, Object) From {{"@field", iID}, {"@value", sText & iID}}
         NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues,
             "INSERT INTO jos_virtuemart_userfield_values (virtuemart_userfield_id, fieldtitle, fieldvalue, external_id) VALUES (@field, 'Florists', @value, '0')")
 
         Dim ns = ConnectNetsuite()
+        ' Another category, made in NetSuite without an external id.
+        ns.RunAdd(New CustomerCategory With {.name = "Retail " & iID, .isInactive = False, .isInactiveSpecified = True})
         Dim oStep As New Valralia.clsVM_to_NS_TransferCustomers With {.NETSUITE_CONNECTION = ns, .MYSQLDB = oShop, .JOOMLA_TABLE_HEADER = "jos_", .PROFILE_ID = iID}
         Assert.True(IxraVel.TransferStatus.Successful = oStep.TransferIndustries(New RalleBex.ProgressWindow), LogText(oStep))
-        Dim sCategoryId = New NetsuiteTables.NetsuiteCustomerCategory With {._NetSuiteConnection = ns}.getCustomerCategories(New CustomerCategorySearchBasic).Single(Function(c) c.externalId = CStr(iID)).internalId
+        Dim sCategoryId = New NetsuiteTables.NetsuiteCustomerCategory With {._NetSuiteConnection = ns}.getCustomerCategories(New CustomerCategorySearchBasic).Single(Function(c) c.externalId = sText & iID).internalId
         Assert.Equal(sCategoryId, NetsuiteOrderStepTests.RunSql("valralia_ns_customer_tests", dValues, "SELECT external_id FROM jos_virtuemart_userfield_values WHERE virtuemart_userfield_id = @field").ToString)
     End Sub
 

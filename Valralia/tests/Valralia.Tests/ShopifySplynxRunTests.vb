@@ -145,6 +145,47 @@ Public Class ShopifySplynxRunTests
     End Sub
 
     <Fact>
+    Public Sub ShopifyCustomersWhoseIdsEndAlikeBecomeCardsOfTheirOwn()
+        Dim sLast = "Kim" & Guid.NewGuid.ToString("N").Substring(0, 8)
+        ' Two customers with ids of the store's length that end in the same seven digits, seeded through the shop's own API.
+        Dim iTail = New Random().Next(1000000, 9999999)
+        Dim aIds = {6940080000000L + iTail, 6940090000000L + iTail}
+        For Each iId In aIds
+            Dim iSeeded = CLng(Post("shopify/admin/api/2024-01/customers.json", "{""customer"": {""first_name"": ""Bo"", ""last_name"": """ & sLast & """, ""addresses"": [{""default"": true, ""address1"": ""1 Quay St"", ""city"": ""Sydney"", ""zip"": ""2000"", ""company"": """"}]}}")("customer")("id"))
+            Using wc As New Net.WebClient
+                wc.UploadString("http://127.0.0.1:8085/shopify/admin/api/2024-01/customers/" & iSeeded & ".json", "PUT", "{""customer"": {""id"": " & iId & "}}")
+            End Using
+        Next
+        NewProfile(RestShopRunTests.NewCompanyFile({"GeneralLedger/TaxCode", "{""Code"":""GST"",""Rate"":10,""Type"":3}"}), UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Shopify)
+        RestShopRunTests.SetReg("ShoppingCart\Shopify\Customers", "sync_all_customers", "True")
+
+        Valralia.bolGlobalCancel = False
+        Dim oMYOB = RestShopRunTests.ConnectMYOB()
+        Assert.True(Valralia.ShopifyConnection.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Shopify._getCon))
+        RunStep(New Valralia.GenericTransfers.Shopify.GCShopify().getCustomerClass, oMYOB)
+
+        Assert.Equal(aIds.Select(Function(i) "W" & i), oMYOB.GetCustomers(New RalleBex.GECustomerParams).Where(Function(c) c.last_name = sLast).Select(Function(c) c.entity_number).OrderBy(Function(s) s))
+    End Sub
+
+    <Fact>
+    Public Sub ShopifyOrderOfACustomerWithALongIdIsWrittenToTheirCard()
+        Dim iCustomer = 6940090000000L + New Random().Next(1000000, 9999999)
+        ' The unfulfilled order of a customer with an id of the store's length, seeded through the shop's own API.
+        Dim oOrder = Post("shopify/admin/api/2024-01/orders.json", "{""order"": {""customer"": {""id"": " & iCustomer & ", ""first_name"": ""Cy"", ""last_name"": ""Ng"", ""default_address"": {""address1"": ""1 Main St"", ""city"": ""Perth""}}, ""line_items"": [{""sku"": ""SHL-1"", ""name"": ""Jar"", ""quantity"": 1, ""price"": ""2.50""}], ""shipping_lines"": []}}")("order")
+        NewProfile(RestShopRunTests.NewCompanyFile({"GeneralLedger/TaxCode", "{""Code"":""GST"",""Rate"":10,""Type"":3}"},
+            {"Inventory/Item", "{""Number"":""SHL-1"",""Name"":""Jar"",""IsActive"":true,""IsSold"":true,""IsInventoried"":false}"},
+            {"Contact/Customer", "{""DisplayID"":""W" & iCustomer & """,""LastName"":""Ng"",""FirstName"":""Cy"",""IsIndividual"":true,""IsActive"":true}"}), UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Shopify)
+
+        Dim oMYOB = RestShopRunTests.ConnectMYOB()
+        Assert.True(Valralia.ShopifyConnection.Connect(Valralia.VALRALIA_OPTIONS.ShoppingCart.Shopify._getCon))
+        Dim sLog = RunStep(New Valralia.GenericTransfers.Shopify.GCShopify().getSaleClass, oMYOB)
+
+        Dim clSale = oMYOB.GetSales(New RalleBex.GESaleParams).SingleOrDefault(Function(s) s.document_number = "W" & Right("0000000" & CStr(oOrder("order_number")), 7))
+        Assert.True(clSale IsNot Nothing, sLog)
+        Assert.Equal(oMYOB.GetCustomers(New RalleBex.GECustomerParams).Single(Function(c) c.entity_number = "W" & iCustomer).internal_id, clSale.customer_entity.internal_id)
+    End Sub
+
+    <Fact>
     Public Sub ShopifyOrdersBeyondOnePageAreEachReadOnce()
         ' 251 unfulfilled orders, more than one page of 250, seeded through the shop's own API.
         Dim lsIds As New List(Of Long)

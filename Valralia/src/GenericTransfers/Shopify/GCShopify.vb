@@ -117,11 +117,10 @@ Namespace GenericTransfers.Shopify
                         Dim oNewCustomer = New GECustomerEntity
                         With oNewCustomer
                             .internal_id = cust.Id
-                            ' The number is the header plus the last seven characters of the
-                            ' zero-padded id, so id 42 gives the header followed by "0000042". Ids
-                            ' longer than seven digits keep only their last seven, so two
-                            ' customers can map to the same number.
-                            .entity_number = sIDHeader & Right("000000" & cust.Id, 7)
+                            ' The number is the header plus the id zero-padded to seven digits, so
+                            ' id 42 gives the header followed by "0000042". Ids of eight digits or
+                            ' more keep their last 14, so each customer keeps a number of its own.
+                            .entity_number = sIDHeader & If(CStr(cust.Id).Length < 8, Right("000000" & cust.Id, 7), Right(CStr(cust.Id), 14))
                             .changecontrol = cust.UpdatedAt.ToString()
                             ' UpdatedAt may be Nothing. The modified date is then left unset, and
                             ' changecontrol holds an empty string.
@@ -468,7 +467,7 @@ Namespace GenericTransfers.Shopify
                                     ' whatever company the order carries.
                                     .is_individual = True
                                     .internal_id = ord.Customer.Id
-                                    .entity_number = invHeader & Right("0000000" & ord.Customer.Id, 7)
+                                    .entity_number = invHeader & If(CStr(ord.Customer.Id).Length < 8, Right("0000000" & ord.Customer.Id, 7), Right(CStr(ord.Customer.Id), 14))
                                     .first_name = ord.Customer.FirstName
                                     .last_name = ord.Customer.LastName
                                     ' The billing address comes from the customer's default

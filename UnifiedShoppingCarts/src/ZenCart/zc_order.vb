@@ -133,8 +133,9 @@ Partial Public Class zc_order
     End Sub
 
     ''' <summary>
-    ''' Builds one sale per order row that LoadDataRow accepts; rows it rejects are skipped. Any
-    ''' exception returns Nothing rather than a partial list.
+    ''' Builds one sale per order row that LoadDataRow accepts; rows it rejects are skipped, as are
+    ''' orders whose lines or totals cannot be read. Any exception returns Nothing rather than a
+    ''' partial list.
     ''' </summary>
     Public Function getItems(oParams As GESaleParams, ByRef _LogErrors As clsErrorLogging) As List(Of Tables.GenericEntites.GESale)
         Try
@@ -162,9 +163,14 @@ Partial Public Class zc_order
                         ' item_list.
                         .item_list = getSalelines(clSale.internal_id)
                     End With
-                    getTotals(clSale)
-                    lstItems.Add(clSale)
-                    getSalesComment(clSale)
+                    ' If the totals fail (including when the lines could not be loaded), the sale is
+                    ' logged and left out of the list.
+                    If getTotals(clSale) Then
+                        lstItems.Add(clSale)
+                        getSalesComment(clSale)
+                    Else
+                        _LogErrors.AddGenericErrorOld(Nothing, Me.GetType.Name, Reflection.MethodInfo.GetCurrentMethod.Name, ErrorSeverity.Severe, "Error reading order totals", "Sale: " & clSale.internal_id)
+                    End If
                 End If
             Next
             Return lstItems

@@ -160,6 +160,25 @@ Public Class SqlShopSalesRunTests
     End Sub
 
     <Fact>
+    Public Sub ZenCartOrderWithAnUnreadableLineIsNotTransferredWithoutIt()
+        Const SHOP_DATABASE As String = "valralia_sql_sales_zc_tests"
+        Const iCustomer As Integer = 7320002
+        NewShop(SHOP_DATABASE, "zencart.sql", iCustomer, "ZCS-1")
+        Dim iOrder = New Random().Next(1000000, 9999999)
+        ' A line without its model (NULL), which the line read cannot take.
+        ShopCommand(SHOP_DATABASE, "INSERT INTO zen_orders (orders_id, customers_id, delivery_street_address, delivery_suburb, delivery_city, delivery_postcode, delivery_country, shipping_method, date_purchased, orders_status, order_total) VALUES (@p0, @p1, '1 Quay St', '', 'Sydney', '2000', 'Australia', 'Post', NOW(), 2, 33);" &
+                    "INSERT INTO zen_orders_products (orders_id, products_id, products_name, products_price, final_price, products_tax, products_quantity) VALUES (@p0, 5, 'Sale jar', 10, 10, 10, 3)",
+                    iOrder, iCustomer).ExecuteNonQuery()
+
+        Dim sWarnings = RunSales(UnifiedShoppingCarts.clsGECartRegistryUpgrades.ShoppingCartTypes.Zencart, "Zencart",
+                                 ShopConnection(SHOP_DATABASE, "zen_"), "2", "3")
+
+        ' The sale is logged by its id and left out, not handed on without its line.
+        Assert.True(ImportedSale("W" & iOrder) Is Nothing, sWarnings)
+        Assert.Contains("Sale: " & iOrder, sWarnings)
+    End Sub
+
+    <Fact>
     Public Sub VirtuemartOrderWithNoBillTaxAmountBecomesMYOBClassicSale()
         Const SHOP_DATABASE As String = "valralia_sql_sales_vm_tests"
         Const iUser As Integer = 7310002

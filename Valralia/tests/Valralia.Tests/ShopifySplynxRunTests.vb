@@ -123,6 +123,35 @@ Public Class ShopifySplynxRunTests
     End Sub
 
     <Fact>
+    Public Sub SplynxPaymentSaveLinksEachSaleWithTheAmountAppliedToIt()
+        Dim iCustomer = New Random().Next(1000000, 9999999)
+        ' The payment to save over, seeded through the billing platform's own API.
+        Dim sAuth = "Splynx-EA (access_token=" & CStr(Post("splynx/api/2.0/admin/auth/tokens", "{""auth_type"": ""admin"", ""login"": ""admin"", ""password"": ""secret""}")("access_token")) & ")"
+        Dim sId = CStr(Post("splynx/api/2.0/admin/finance/payments", "{""customer_id"": " & iCustomer & ", ""amount"": 100}", sAuth)("id"))
+        Dim oConnection As New UnifiedShoppingCarts.Splynx.Connection
+        Assert.True(oConnection.Connect(New RalleBex.GESPLynxParams With {.URL = "http://127.0.0.1:8085/splynx", .Username = "admin", .Password = "secret"}))
+        Dim oPayment As New UnifiedShoppingCarts.Splynx.Tables.payment With {._SPLynxConnection = oConnection}
+        ' The customer's payments as the payments step reads them.
+        Dim Saved = Function() CType(oPayment.GetRecords(), UnifiedShoppingCarts.Splynx.Tables.payment.PaymentObject()).Where(Function(p) CStr(p.customer_id) = CStr(iCustomer)).OrderBy(Function(p) p.id).ToList
+        Try
+            ' 100 paid, 60 of it on invoice 11 and 40 on invoice 12.
+            Assert.True(oPayment.SaveRecord(New GEPayment With {.internal_id = sId, .payment_amount = 100, .created_date = Today, .customer_entity = New GECustomerEntity With {.internal_id = CStr(iCustomer)},
+                .sale_list = New List(Of GESale) From {New GESale With {.external_id = "W0000011", .payment = New GEPayment With {.payment_amount = 60}}, New GESale With {.external_id = "W0000012", .payment = New GEPayment With {.payment_amount = 40}}}}, False, New RalleBex.GEPaymentParams, Nothing))
+
+            ' The seeded payment holds the first invoice, and a payment of its own the second.
+            Assert.Equal({"11 60", "12 40"}, Saved().Select(Function(p) p.invoice_id & " " & p.amount))
+        Finally
+            ' The shared platform is left as it was.
+            Using wc As New Net.WebClient
+                wc.Headers(Net.HttpRequestHeader.Authorization) = sAuth
+                For Each p In Saved()
+                    wc.UploadString("http://127.0.0.1:8085/splynx/api/2.0/admin/finance/payments/" & p.id, "DELETE", "")
+                Next
+            End Using
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ShopifyCustomerBecomesMYOBLiveCard()
         Dim sLast = "Lee" & Guid.NewGuid.ToString("N").Substring(0, 8)
         ' The customer, seeded through the shop's own API.

@@ -102,10 +102,12 @@ Namespace Splynx.Tables
                 ' leading number, so "42" gives "/42".
                 If Trim(grPayment.internal_id) <> "" Then sId = "/" & Val(grPayment.internal_id)
 
-                ' One request goes out per sale, each carrying the whole payment_amount. An empty
-                ' sale_list sends nothing and still returns True.
+                ' One request goes out per sale, each carrying the amount applied to that sale (the
+                ' whole payment_amount when the sale has none). Only the first goes to the payment's
+                ' own id; each later sale is a payment record of its own. An empty sale_list sends
+                ' nothing and still returns True.
                 For Each oSale As GESale In grPayment.sale_list
-                    Dim oPaymentObject As New PaymentObject With {.id = If(Trim(grPayment.internal_id) <> "", CInt(grPayment.internal_id), CType(Nothing, Integer?)), .amount = grPayment.payment_amount}
+                    Dim oPaymentObject As New PaymentObject With {.id = If(sId <> "", CInt(grPayment.internal_id), CType(Nothing, Integer?)), .amount = If(IsNothing(oSale.payment), grPayment.payment_amount, oSale.payment.payment_amount)}
                     With oPaymentObject
                         .date = grPayment.created_date
                         .customer_id = CInt(grPayment.customer_entity.internal_id)
@@ -121,6 +123,7 @@ Namespace Splynx.Tables
                     Dim oresponse As RestResponse = Await _SPLynxConnection.Client.PutAsync(_SPLynxConnection.Request)
                     ' A rejected sale ends the loop, so later sales in the list are not sent.
                     If Not oresponse.IsSuccessful Then Throw New Exception(oresponse.StatusDescription)
+                    sId = ""
                 Next
 
                 Return bSaved
